@@ -1,0 +1,156 @@
+Imports PerpetuumSoft.Reporting.Components
+
+Namespace Gui
+Partial Public Class Busqueda
+    Inherits System.Windows.Forms.Form
+
+    Private Class rptVenta
+        Inherits InlineReportSlot
+        Public venta As Venta
+    End Class
+
+    Private Sub ver_reporte()
+        Cursor = System.Windows.Forms.Cursors.WaitCursor
+        Try
+            Dim formato_doc As String
+
+            ' COALESCE prefers the edited layout, then the original, and yields an empty string
+            ' when both are null. An empty result is raised as an error at the next step.
+            formato_doc = Dal.Pg.Query.scalar(String.Format("SELECT COALESCE(formato, formato_original, '') FROM formatos WHERE tipodoc='{0}'", "boletas_sueldos"))
+            If (String.IsNullOrEmpty(formato_doc)) Then Throw New Exception("No se encontró formato de boletas_sueldos")
+
+            Impresion.DocumentStream = formato_doc
+
+            With ReportManager1
+                ' Clearing first keeps exactly one slot in the manager, so repeated previews don't
+                ' pile up reports.
+                .Reports.Clear()
+                .Reports.Add(Impresion)
+                ' Only the selected grid rows are printed. The export handler reads this same
+                ' "Datos" source, so it exports the last prepared selection.
+                .DataSources("Datos") = BoletaSueldo.impresion(dgvLista.SelectedRows)
+                ' The preview is not opened here. It opens from RenderCompleted once rendering
+                ' finishes.
+                Impresion.Prepare()
+            End With
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
+        Cursor = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    Private Sub Impresion_RenderCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles Impresion.RenderCompleted
+        Dim f As Form = New PreviewReport(Impresion)
+        f.Icon = My.Resources.reportes
+        ' The preview is modeless and owned by this form.
+        f.Show(Me)
+    End Sub
+
+    Private Sub cargarSellosFiltro()
+        Dim chk As CheckedListBox = chklstFiltrarSellos
+        chk.DataSource = Sello.listaFiltro(idsLista)
+        chk.DisplayMember = "nombre"
+        chk.ValueMember = "id"
+    End Sub
+
+    Private Sub actualizarSellos(ByVal visible As Boolean)
+        ' Zero widths collapse both side columns. The minimum size is reset so the form can shrink
+        ' without them.
+        If visible = False Then
+            Me.MinimumSize = New Size(0, 0)
+            tlpMain.ColumnStyles.Item(0).Width = 0
+            tlpMain.ColumnStyles.Item(2).Width = 0
+            Exit Sub
+        End If
+        Me.MinimumSize = New Size(1120, 660)
+        tlpMain.ColumnStyles.Item(0).Width = 200
+        tlpMain.ColumnStyles.Item(2).Width = 200
+        ' Without the SellarDocs permission, only the left column is collapsed. Column 2 keeps its
+        ' 200 width.
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.SellarDocs) Then
+            tlpMain.ColumnStyles.Item(0).Width = 0
+            grSellar.Visible = False
+            btnQuitarSellos.Enabled = False
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns (id, tipo_doc) pairs for every grid row, not just the selected ones.
+    ''' </summary>
+    Private Function idsLista() As List(Of Tuple(Of Integer, Integer))
+        Dim ids As List(Of Tuple(Of Integer, Integer)) = New List(Of Tuple(Of Integer, Integer))
+
+        For Each _dgvRow As DataGridViewRow In dgvLista.Rows
+            ids.Add(New Tuple(Of Integer, Integer)(nz_integer(_dgvRow.Cells("id").Value), nz_integer(_dgvRow.Cells("tipo_doc").Value)))
+        Next
+        Return ids
+    End Function
+
+    Private Function idsSeleccionados() As List(Of Tuple(Of Integer, Integer))
+        Dim ids As List(Of Tuple(Of Integer, Integer)) = New List(Of Tuple(Of Integer, Integer))
+
+        For Each _dgvRow As DataGridViewRow In dgvLista.SelectedRows
+            ids.Add(New Tuple(Of Integer, Integer)(nz_integer(_dgvRow.Cells("id").Value), nz_integer(_dgvRow.Cells("tipo_doc").Value)))
+        Next
+        Return ids
+    End Function
+
+    Private Function sellosSeleccionados() As List(Of Integer)
+        Dim ids As List(Of Integer) = New List(Of Integer)
+        Dim r As DataRowView
+
+        ' Items must be DataRowView, as from a bound table. Any other item type fails the loop
+        ' cast.
+        For Each r In lstSellar.SelectedItems
+            ids.Add(nz_integer(r.Item("id")))
+        Next
+        Return ids
+    End Function
+
+    Private Function sellosExistentes() As List(Of Integer)
+        Dim ids As List(Of Integer) = New List(Of Integer)
+        Dim r As DataRowView
+
+        For Each r In lstSellos.SelectedItems
+            ids.Add(nz_integer(r.Item("id")))
+        Next
+        Return ids
+    End Function
+
+    Private Sub mostrarSellosSeleccion()
+        Dim l As ListBox = lstSellos
+        l.DataSource = SelloDocumento.lista(idsSeleccionados)
+        l.DisplayMember = "nombre"
+        l.ValueMember = "id"
+        ' Starting with nothing selected keeps a later removal from acting on seals the user
+        ' didn't pick.
+        l.ClearSelected()
+    End Sub
+
+    Private Sub sellarSeleccion()
+        SelloDocumento.sellar(idsSeleccionados, sellosSeleccionados)
+        mostrarSellosSeleccion()
+    End Sub
+
+    Private Sub quitarSellosSeleccion()
+        ' Seals come first here, which is the reverse of the argument order in sellar.
+        SelloDocumento.quitar(sellosExistentes, idsSeleccionados)
+        mostrarSellosSeleccion()
+    End Sub
+
+    Private Sub actualizar(ByVal id As Object) Handles hijos_ajustes.Actualizar, hijos_compras.Actualizar, hijos_gastos.Actualizar, hijos_fespeciales.Actualizar, hijos_entregas_ventas.Actualizar, hijos_notas_ventas.Actualizar, hijos_recibo_caja.Actualizar, hijos_ventas.Actualizar, hijos_transacciones.Actualizar, hijos_hojas.Actualizar, hijos_salidas.Actualizar, hijos_polizas.Actualizar, hijos_movimientos.Actualizar, hijos_retenciones.Actualizar, hijos_retenciones_isr.Actualizar, hijos_retenciones_isre.Actualizar, hijos_retenciones_isr_no_residentes.Actualizar, hijos_notas_compras.Actualizar, hijos_cotizaciones.Actualizar, hijos_compras_dolares.Actualizar, hijos_recibos_consignacion.Actualizar, hijos_devoluciones_consignacion.Actualizar, hijos_conteos.Actualizar, hijos_boletas_sueldo.Actualizar, hijos_boletas_sueldo_anticipo.Actualizar, hijos_prestamos.Actualizar, hijos_recibos_prestamos.Actualizar, hijos_ausencias.Actualizar
+        buscar(False)
+    End Sub
+
+    Private Sub exportar_excel(ByVal sender As Object, ByVal e As PerpetuumSoft.Reporting.Windows.Forms.ExecutingEventArgs)
+        ' Marking the command handled replaces the viewer's built-in export.
+        e.Handled = True
+        Sesion.exportar_reporte(ReportManager1.DataSources("Datos"), "Exportado")
+    End Sub
+
+
+End Class
+End Namespace

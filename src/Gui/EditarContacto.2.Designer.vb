@@ -1,0 +1,60 @@
+Namespace Gui
+Partial Class EditarContacto
+	Inherits FormEdicion
+    Friend WithEvents btnCerrar As System.Windows.Forms.Button
+    Friend WithEvents btnGuardar As System.Windows.Forms.Button
+    Friend WithEvents pgEnvios As System.Windows.Forms.TabPage
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtObservaciones As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtZonaEnvio As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtDir2Envio As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtDirEnvio As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cbbMunicipioEnvio As DORSANIA.General.Controles.Edicion.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents pgCobro As System.Windows.Forms.TabPage
+    Friend WithEvents pgContacto As System.Windows.Forms.TabPage
+    Friend WithEvents label6 As System.Windows.Forms.Label
+    Friend WithEvents label4 As System.Windows.Forms.Label
+    Friend WithEvents cbbMunicipio As DORSANIA.General.Controles.Edicion.ComboBox
+    Friend WithEvents label5 As System.Windows.Forms.Label
+    Friend WithEvents txtZona As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtDireccion2 As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtDireccion As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtEmailAlterno As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtEmail As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtFax As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtCelular As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtTelefono As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents label3 As System.Windows.Forms.Label
+    Friend WithEvents label2 As System.Windows.Forms.Label
+    Friend WithEvents label1 As System.Windows.Forms.Label
+    Friend WithEvents lblEmails As System.Windows.Forms.Label
+    Friend WithEvents lblTelefonos As System.Windows.Forms.Label
+    Friend WithEvents lblDirecciones As System.Windows.Forms.Label
+    Friend WithEvents pgGenerales As System.Windows.Forms.TabPage
+    Friend WithEvents txtNacimiento As DORSANIA.General.Controles.Edicion.TextBoxFecha
+    Friend WithEvents txtEmpresa As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtApellidos As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents txtNombres As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents lblNacimiento As System.Windows.Forms.Label
+    Friend WithEvents lblSexo As System.Windows.Forms.Label
+    Friend WithEvents cbbSexo As DORSANIA.General.Controles.Edicion.ComboBox
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+    Friend WithEvents cbbTitulo As DORSANIA.General.Controles.Edicion.ComboBox
+    Friend WithEvents lblEmpresa As System.Windows.Forms.Label
+    Friend WithEvents lblApellidos As System.Windows.Forms.Label
+    Friend WithEvents lblNombres As System.Windows.Forms.Label
+    Friend WithEvents tabCliente As System.Windows.Forms.TabControl
+    Friend WithEvents pgNotas As System.Windows.Forms.TabPage
+    Friend WithEvents txtNotas As DORSANIA.General.Controles.Edicion.TextBox
+    Friend WithEvents grPersonales As System.Windows.Forms.GroupBox
+    Friend WithEvents grOtros As System.Windows.Forms.GroupBox
+    Friend WithEvents cbbLista As DORSANIA.General.Controles.Edicion.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents btnVerHistorial As System.Windows.Forms.Button
+    Friend WithEvents txtUltima As DORSANIA.General.Controles.Edicion.TextBoxFecha
+End Class
+End Namespace

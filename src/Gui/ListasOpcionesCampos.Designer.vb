@@ -1,0 +1,138 @@
+Imports System.Windows.Forms
+
+Namespace Gui
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ListasOpcionesCampos
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.pnlLista = New System.Windows.Forms.Panel()
+        Me.lista = New System.Windows.Forms.ListBox()
+        Me.pnlBuscar = New System.Windows.Forms.Panel()
+        Me.txtBuscar = New System.Windows.Forms.TextBox()
+        Me.lblBuscar = New System.Windows.Forms.Label()
+        Me.pnlBoton = New System.Windows.Forms.Panel()
+        Me.btnNueva = New System.Windows.Forms.Button()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.pnlLista.SuspendLayout()
+        Me.pnlBuscar.SuspendLayout()
+        Me.pnlBoton.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.ColumnCount = 1
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.pnlLista, 0, 1)
+        Me.TableLayoutPanel1.Controls.Add(Me.pnlBuscar, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.pnlBoton, 0, 2)
+        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 3
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 60.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 65.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(301, 416)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'pnlLista
+        '
+        Me.pnlLista.Controls.Add(Me.lista)
+        Me.pnlLista.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlLista.Location = New System.Drawing.Point(3, 63)
+        Me.pnlLista.Name = "pnlLista"
+        Me.pnlLista.Size = New System.Drawing.Size(295, 285)
+        Me.pnlLista.TabIndex = 1
+        '
+        'lista
+        '
+        Me.lista.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lista.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lista.FormattingEnabled = True
+        Me.lista.ItemHeight = 16
+        Me.lista.Location = New System.Drawing.Point(0, 0)
+        Me.lista.Name = "lista"
+        Me.lista.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.lista.Size = New System.Drawing.Size(295, 285)
+        Me.lista.TabIndex = 2
+        '
+        'pnlBuscar
+        '
+        Me.pnlBuscar.Controls.Add(Me.txtBuscar)
+        Me.pnlBuscar.Controls.Add(Me.lblBuscar)
+        Me.pnlBuscar.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlBuscar.Location = New System.Drawing.Point(3, 3)
+        Me.pnlBuscar.Name = "pnlBuscar"
+        Me.pnlBuscar.Size = New System.Drawing.Size(295, 54)
+        Me.pnlBuscar.TabIndex = 0
+        '
+        'txtBuscar
+        '
+        Me.txtBuscar.Location = New System.Drawing.Point(57, 16)
+        Me.txtBuscar.Name = "txtBuscar"
+        Me.txtBuscar.Size = New System.Drawing.Size(186, 20)
+        Me.txtBuscar.TabIndex = 0
+        '
+        'lblBuscar
+        '
+        Me.lblBuscar.AutoSize = True
+        Me.lblBuscar.Location = New System.Drawing.Point(8, 19)
+        Me.lblBuscar.Name = "lblBuscar"
+        Me.lblBuscar.Size = New System.Drawing.Size(43, 13)
+        Me.lblBuscar.TabIndex = 0
+        Me.lblBuscar.Text = "Buscar:"
+        '
+        'pnlBoton
+        '
+        Me.pnlBoton.Controls.Add(Me.btnNueva)
+        Me.pnlBoton.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlBoton.Location = New System.Drawing.Point(3, 354)
+        Me.pnlBoton.Name = "pnlBoton"
+        Me.pnlBoton.Size = New System.Drawing.Size(295, 59)
+        Me.pnlBoton.TabIndex = 2
+        '
+        'btnNueva
+        '
+        Me.btnNueva.Location = New System.Drawing.Point(95, 11)
+        Me.btnNueva.Name = "btnNueva"
+        Me.btnNueva.Size = New System.Drawing.Size(105, 32)
+        Me.btnNueva.TabIndex = 0
+        Me.btnNueva.Text = "&Nuevo"
+        Me.btnNueva.UseVisualStyleBackColor = True
+        '
+        'ListasOpcionesCampos
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(301, 416)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.KeyPreview = True
+        Me.Name = "ListasOpcionesCampos"
+        Me.Text = "Listas de Opciones para Campos"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.pnlLista.ResumeLayout(False)
+        Me.pnlBuscar.ResumeLayout(False)
+        Me.pnlBuscar.PerformLayout()
+        Me.pnlBoton.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pnlLista As System.Windows.Forms.Panel
+    Friend WithEvents lista As System.Windows.Forms.ListBox
+    Friend WithEvents pnlBuscar As System.Windows.Forms.Panel
+    Friend WithEvents txtBuscar As System.Windows.Forms.TextBox
+    Friend WithEvents lblBuscar As System.Windows.Forms.Label
+    Friend WithEvents pnlBoton As System.Windows.Forms.Panel
+    Friend WithEvents btnNueva As Button
+End Class
+End Namespace

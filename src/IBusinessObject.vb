@@ -1,0 +1,6 @@
+''' <summary>
+''' Objects that delete themselves; delete takes no id, unlike ICategoria.delete.
+''' </summary>
+Public Interface IBusinessObject
+    Sub delete()
+End Interface

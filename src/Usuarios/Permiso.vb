@@ -1,0 +1,84 @@
+Imports DORSANIA.Lang
+Imports DORSANIA.Dal.Pg
+Imports DORSANIA.Dal
+Namespace Usuarios
+Public Class Permiso
+    Private padmin As PropAdmin
+    Private c As New Npgsql.NpgsqlConnection(ConnString.ConString())
+
+    Public Sub insert()
+        c.Open()
+        padmin.insert(c, True)
+        c.Close()
+    End Sub
+
+    Public Sub update()
+        If padmin.dirty = False Then Exit Sub
+        c.Open()
+        padmin.update(c)
+        c.Close()
+    End Sub
+
+    Public Sub delete()
+        c.Open()
+        padmin.delete(c)
+        c.Close()
+    End Sub
+
+    Public Shared Function permitida(tarea As Integer) As Boolean
+        Dim cn As New Npgsql.NpgsqlConnection(ConnString.ConString)
+        Dim cmd As New Npgsql.NpgsqlCommand(ConstantesSql.permitido(Dal.Pg.ConnString.usuario, tarea), cn)
+        Try
+            cn.Open()
+            Dim Tiene As Boolean = cmd.ExecuteReader.HasRows
+            Return Tiene
+        Catch ex As Npgsql.NpgsqlException
+            Throw New Dal.ConexionException(ex.Message)
+        Finally
+            cn.Close()
+        End Try
+    End Function
+
+
+    Private _tarea As Integer
+    <Prop("tarea", "int4", True, False, "")>
+    Public Property tarea As Integer
+        Get
+            Return _tarea
+        End Get
+        Set(value As Integer)
+            padmin("tarea") = value
+            _tarea = value
+        End Set
+    End Property
+
+    Private _usuario As String
+    <Prop("usuario", "varchar", True, False, "")>
+    Public Property usuario As String
+        Get
+            Return _usuario
+        End Get
+        Set(value As String)
+            padmin("usuario") = value
+            _usuario = value
+        End Set
+    End Property
+    Public Sub New()
+        padmin = New PropAdmin(Me, "permisos", "public")
+        If usuario <> "" AndAlso
+               tarea <> Integer.MinValue Then
+
+            Try
+                c.Open()
+                usuario = usuario
+                tarea = tarea
+                padmin.cargar(c)
+                padmin.reset_modificado()
+            Finally
+                c.Close()
+            End Try
+        End If
+    End Sub
+
+End Class
+End Namespace
