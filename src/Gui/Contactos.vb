@@ -3,7 +3,6 @@ Imports System.Reflection
 Imports DORSANIA.Dal.Pg
 Imports NPOI.SS.UserModel
 Imports System.Windows.Forms
-Imports Excel = Microsoft.Office.Interop.Excel
 Imports PerpetuumSoft.Reporting.Windows.Forms
 Imports PerpetuumSoft.Reporting.Components
 Imports PerpetuumSoft.Reporting

@@ -2,7 +2,6 @@ Imports Newtonsoft.Json.Linq
 Imports Q3.Seguridad
 Imports Npgsql
 Imports System.Data.SqlClient
-Imports Excel = Microsoft.Office.Interop.Excel
 
 Namespace Gui
 
