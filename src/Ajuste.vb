@@ -47,7 +47,7 @@ Public Class Ajuste
         End Set
     End Property
 
-    ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nuevo ajuste >: " & numero
@@ -71,7 +71,7 @@ Public Class Ajuste
 
     Private _numero As String
     <Dal.Prop("numero", "varchar", True)> _
-    Public Property numero() As String
+    Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -83,7 +83,7 @@ Public Class Ajuste
 
     Private _id As Integer
     <Dal.Prop("id", "int4", True, True, "ajustes_id_seq")> _
-    Public Overloads Property id() As Integer
+    Public Overloads Property id() As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -172,7 +172,10 @@ Public Class Ajuste
     ''' so "9" sorts after "10".
     ''' </summary>
     Public Shared Function siguiente() As String
-        Return Utilidades.inc_correl(Utilidades.nz_string(Dal.Pg.Query.scalar("SELECT Max(numero) FROM ajustes")))
+        Dim numero As String = Utilidades.inc_correl(Utilidades.nz_string(Dal.Pg.Query.scalar("SELECT Max(numero) FROM ajustes")))
+        ' Like the other inventory documents, the first one is "0001".
+        If String.IsNullOrEmpty(numero) Then Return "0001"
+        Return numero
     End Function
 
     Public Function total_lineas() As Integer

@@ -35,7 +35,7 @@ Public Class AsociacionCategoria
         End Set
     End Property
 
-    ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nueva asociacion>"

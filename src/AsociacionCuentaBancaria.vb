@@ -14,7 +14,7 @@ Public Class AsociacionCuentaBancaria
             _id = value
         End Set
     End Property
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nueva asociacion>"

@@ -283,7 +283,7 @@ Public Class BoletaAusencia
 
   Private _id As Integer
   <Dal.Prop("id", "int4", True, True, "boletas_ausencias_id_seq")>
-  Public Property id As Integer
+  Public Property id As Integer Implements IOperable.id
     Get
       Return _id
     End Get
@@ -294,7 +294,7 @@ Public Class BoletaAusencia
   End Property
   Private _numero As String
   <Dal.Prop("numero", "varchar", True, False)>
-  Public Property numero As String
+  Public Property numero As String Implements IOperable.numero
     Get
       Return _numero
     End Get

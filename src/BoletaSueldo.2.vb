@@ -10,32 +10,35 @@ Imports DORSANIA.Dal.Pg
 Partial Public Class BoletaSueldo
 #Region "Propiedades"
     Private _id As Integer
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "documentos_id_seq")>
+    Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id
         Get
             Return _id
         End Get
         Set(value As Integer)
-            padmin.modificado("id") = value
+            padmin("id") = value
             _id = value
         End Set
     End Property
     Private _numero As String
-    Public Property numero As String
+    <Prop("numero", "varchar", False, False)>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
         Set(value As String)
-            padmin.modificado("numero") = value
+            padmin("numero") = value
             _numero = value
         End Set
     End Property
     Private _fecha_emision As Date
-    Public Property fecha_emision As Date
+    <Prop("fecha_emision", "date", False, False)>
+    Public Property fecha_emision As Date Implements IRepartibleEnProyectos.emision, IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
         Set(value As Date)
-            padmin.modificado("fecha_emision") = value
+            padmin("fecha_emision") = value
             _fecha_emision = value
         End Set
     End Property
@@ -46,7 +49,7 @@ Partial Public Class BoletaSueldo
             Return _fecha_contable
         End Get
         Set(value As Date)
-            padmin.modificado("fecha_contable") = value
+            padmin("fecha_contable") = value
             _fecha_contable = value
         End Set
     End Property
@@ -60,11 +63,11 @@ Partial Public Class BoletaSueldo
             ' anticipo_anterior keeps the value held before this assignment, so it must be read
             ' before _anticipo is overwritten.
             anticipo_anterior = anticipo
-            padmin.modificado("anticipo") = value
+            padmin("anticipo") = value
             _anticipo = value
         End Set
     End Property
-    Public Property impresa As Boolean
+    Public Property impresa As Boolean Implements IPoliza.impresa
         Get
             Return False
         End Get
@@ -72,23 +75,24 @@ Partial Public Class BoletaSueldo
         End Set
     End Property
     Private _monto As Decimal
-    Public Property monto As Decimal
+    <Prop("monto", "numeric", False, False)>
+    Public Property monto As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Get
             Return _monto
         End Get
         Set(value As Decimal)
-            padmin.modificado("monto") = value
+            padmin("monto") = value
             _monto = value
         End Set
     End Property
     Private _pago_hasta As Date
     <Prop("pago_hasta", "date", False, False)>
-    Public Property hasta As Date
+    Public Property hasta As Date Implements IPagoPrestamoTerceros.hasta
         Get
             Return _pago_hasta
         End Get
         Set(value As Date)
-            padmin.modificado("pago_hasta") = value
+            padmin("hasta") = value
             _pago_hasta = value
         End Set
     End Property
@@ -99,14 +103,14 @@ Partial Public Class BoletaSueldo
             Return _rubro_proyecto
         End Get
         Set(value As Integer)
-            padmin.modificado("rubro_proyecto") = value
+            padmin("rubro") = value
             _rubro_proyecto = value
         End Set
     End Property
 #End Region
 #Region "Otras propiedades"
 
-    ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    ReadOnly Property titulo(ByVal nuevo As Boolean) As String Implements IPagoPrestamoTerceros.titulo
         Get
             If nuevo Then
                 Return String.Format("< nueva boleta de pago de sueldo >: {0}", numero)
@@ -392,13 +396,13 @@ Partial Public Class BoletaSueldo
     ''' <summary>
     ''' The result is positive when debe exceeds haber.
     ''' </summary>
-    Public ReadOnly Property saldo() As Decimal
+    Public ReadOnly Property saldo() As Decimal Implements IPoliza.saldo
         Get
             Return total_debe - total_haber
         End Get
     End Property
 
-    Public ReadOnly Property cantidad_lineas() As Integer
+    Public ReadOnly Property cantidad_lineas() As Integer Implements IPoliza.cantidad_lineas
         Get
             Return nz_integer(Query.scalar("SELECT COUNT(id) FROM lineas_partidas_boletas_sueldos WHERE padre=" & id))
         End Get
@@ -442,7 +446,7 @@ Partial Public Class BoletaSueldo
         End Get
     End Property
 
-    Public ReadOnly Property titulo_detalle() As String
+    Public ReadOnly Property titulo_detalle() As String Implements IPoliza.titulo_detalle
         Get
             Return "Detalle " & titulo(False)
         End Get
@@ -609,7 +613,7 @@ Partial Public Class BoletaSueldo
     ''' ref_contacto is Nothing when empleado is Integer.MinValue, so this title requires an
     ''' employee to be set.
     ''' </summary>
-    Private ReadOnly Property titulo_asociacion As String
+    Private ReadOnly Property titulo_asociacion As String Implements IAsociableConTransaccion.titulo
         Get
             Return String.Format("{0} {1} - {2}", titulo(False), ref_contacto.nombre_completo, concepto)
         End Get
@@ -662,7 +666,7 @@ Partial Public Class BoletaSueldo
         Return New Gui.EditarBoletaSueldo(id)
     End Function
 
-    ReadOnly Property dolarizado As Boolean
+    ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return False
         End Get
@@ -672,7 +676,7 @@ Partial Public Class BoletaSueldo
     ''' <summary>
     ''' This is the same text as titulo(False).
     ''' </summary>
-    Public ReadOnly Property titulo() As String
+    Public ReadOnly Property titulo() As String Implements IRepartibleEnProyectos.titulo
         Get
             Return titulo(False)
         End Get
@@ -683,13 +687,13 @@ Partial Public Class BoletaSueldo
     ''' This uses monto, not monto_pago. For example, a monto of 5000 with 3000 assigned leaves
     ''' 2000.
     ''' </summary>
-    ReadOnly Property por_asignar_a_proyectos As Decimal
+    ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             Return monto - total_asignado_a_proyectos
         End Get
     End Property
 
-    ReadOnly Property total_asignado_a_proyectos() As Decimal
+    ReadOnly Property total_asignado_a_proyectos() As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Return nz_decimal(Query.scalar("SELECT SUM(monto) FROM boletas_sueldos_proyectos WHERE boleta_sueldo = " & id))
         End Get
@@ -794,7 +798,7 @@ Partial Public Class BoletaSueldo
             Return _anulado
         End Get
         Set(value As Boolean)
-            padmin.modificado("anulado") = value
+            padmin("anulado") = value
             _anulado = value
         End Set
     End Property
@@ -806,7 +810,7 @@ Partial Public Class BoletaSueldo
             Return _apertura
         End Get
         Set(value As Boolean)
-            padmin.modificado("apertura") = value
+            padmin("apertura") = value
             _apertura = value
         End Set
     End Property
@@ -818,7 +822,7 @@ Partial Public Class BoletaSueldo
             Return _concepto
         End Get
         Set(value As String)
-            padmin.modificado("concepto") = value
+            padmin("concepto") = value
             _concepto = value
         End Set
     End Property
@@ -830,7 +834,7 @@ Partial Public Class BoletaSueldo
             Return _contrato
         End Get
         Set(value As Integer)
-            padmin.modificado("contrato") = value
+            padmin("contrato") = value
             _contrato = value
         End Set
     End Property
@@ -842,7 +846,7 @@ Partial Public Class BoletaSueldo
             Return _dias_trabajados
         End Get
         Set(value As Integer)
-            padmin.modificado("dias_trabajados") = value
+            padmin("dias_trabajados") = value
             _dias_trabajados = value
         End Set
     End Property
@@ -854,7 +858,7 @@ Partial Public Class BoletaSueldo
             Return _dias_vacaciones
         End Get
         Set(value As Integer)
-            padmin.modificado("dias_vacaciones") = value
+            padmin("dias_vacaciones") = value
             _dias_vacaciones = value
         End Set
     End Property
@@ -866,7 +870,7 @@ Partial Public Class BoletaSueldo
             Return _empleado
         End Get
         Set(value As Integer)
-            padmin.modificado("empleado") = value
+            padmin("empleado") = value
             _empleado = value
         End Set
     End Property
@@ -878,7 +882,7 @@ Partial Public Class BoletaSueldo
             Return _escenario
         End Get
         Set(value As String)
-            padmin.modificado("escenario") = value
+            padmin("escenario") = value
             _escenario = value
         End Set
     End Property
@@ -890,7 +894,7 @@ Partial Public Class BoletaSueldo
             Return _fecha_operacion
         End Get
         Set(value As Date)
-            padmin.modificado("fecha_operacion") = value
+            padmin("fecha_operacion") = value
             _fecha_operacion = value
         End Set
     End Property
@@ -902,7 +906,7 @@ Partial Public Class BoletaSueldo
             Return _fiscal
         End Get
         Set(value As Boolean)
-            padmin.modificado("fiscal") = value
+            padmin("fiscal") = value
             _fiscal = value
         End Set
     End Property
@@ -914,7 +918,7 @@ Partial Public Class BoletaSueldo
             Return _horas_dobles
         End Get
         Set(value As Decimal)
-            padmin.modificado("horas_dobles") = value
+            padmin("horas_dobles") = value
             _horas_dobles = value
         End Set
     End Property
@@ -926,7 +930,7 @@ Partial Public Class BoletaSueldo
             Return _horas_extra
         End Get
         Set(value As Decimal)
-            padmin.modificado("horas_extra") = value
+            padmin("horas_extra") = value
             _horas_extra = value
         End Set
     End Property
@@ -938,7 +942,7 @@ Partial Public Class BoletaSueldo
             Return _horas_ordinarias
         End Get
         Set(value As Decimal)
-            padmin.modificado("horas_ordinarias") = value
+            padmin("horas_ordinarias") = value
             _horas_ordinarias = value
         End Set
     End Property
@@ -950,7 +954,7 @@ Partial Public Class BoletaSueldo
             Return _monto_pago
         End Get
         Set(value As Decimal)
-            padmin.modificado("monto_pago") = value
+            padmin("monto_pago") = value
             _monto_pago = value
         End Set
     End Property
@@ -962,7 +966,7 @@ Partial Public Class BoletaSueldo
             Return _nombre
         End Get
         Set(value As String)
-            padmin.modificado("nombre") = value
+            padmin("nombre") = value
             _nombre = value
         End Set
     End Property
@@ -974,7 +978,7 @@ Partial Public Class BoletaSueldo
             Return _nomina
         End Get
         Set(value As String)
-            padmin.modificado("nomina") = value
+            padmin("nomina") = value
             _nomina = value
         End Set
     End Property
@@ -986,7 +990,7 @@ Partial Public Class BoletaSueldo
             Return _pago_desde
         End Get
         Set(value As Date)
-            padmin.modificado("pago_desde") = value
+            padmin("pago_desde") = value
             _pago_desde = value
         End Set
     End Property
@@ -998,7 +1002,7 @@ Partial Public Class BoletaSueldo
             Return _serie
         End Get
         Set(value As String)
-            padmin.modificado("serie") = value
+            padmin("serie") = value
             _serie = value
         End Set
     End Property
@@ -1010,7 +1014,7 @@ Partial Public Class BoletaSueldo
             Return _tipo_documento
         End Get
         Set(value As Integer)
-            padmin.modificado("tipo_documento") = value
+            padmin("tipo_documento") = value
             _tipo_documento = value
         End Set
     End Property
@@ -1022,7 +1026,7 @@ Partial Public Class BoletaSueldo
             Return _usuario
         End Get
         Set(value As String)
-            padmin.modificado("usuario") = value
+            padmin("usuario") = value
             _usuario = value
         End Set
     End Property
@@ -1076,8 +1080,8 @@ Partial Public Class BoletaSueldo
             Me.nomina = Convert.ToString(padmin("nomina"))
             Me.numero = Convert.ToString(padmin("numero"))
             Me.pago_desde = Convert.ToDateTime(padmin("pago_desde"))
-            Me.hasta = Convert.ToDateTime(padmin("pago_hasta"))
-            Me.rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+            Me.hasta = Convert.ToDateTime(padmin("hasta"))
+            Me.rubro = Convert.ToInt32(padmin("rubro"))
             Me.serie = Convert.ToString(padmin("serie"))
             Me.tipo_documento = Convert.ToInt32(padmin("tipo_documento"))
             Me.usuario = Convert.ToString(padmin("usuario"))

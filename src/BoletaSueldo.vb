@@ -38,7 +38,7 @@ Partial Public Class BoletaSueldo
     ''' <summary>
     ''' This returns monto_pago, not monto.
     ''' </summary>
-    ReadOnly Property total As Decimal
+    ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return monto_pago
         End Get

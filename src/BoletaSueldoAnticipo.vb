@@ -20,7 +20,7 @@ Public Class BoletaSueldoAnticipo
 
 
     <Prop("id", "int4", True, True, "boletas_sueldos_anticipos_id_seq")>
-    Public Property id As Integer
+    Public Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -32,8 +32,8 @@ Public Class BoletaSueldoAnticipo
     Private _id As Integer
 
 
-    <Prop("numero")>
-    Public Property numero As String
+    <Prop("numero", "varchar")>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -46,12 +46,12 @@ Public Class BoletaSueldoAnticipo
 
 
     <Prop("fecha_emision", "date", False, False, "")>
-    Public Property fecha As Date
+    Public Property fecha As Date Implements IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
         Set(value As Date)
-            padmin("fecha_emision") = value
+            padmin("fecha") = value
             _fecha_emision = value
         End Set
     End Property
@@ -100,7 +100,7 @@ Public Class BoletaSueldoAnticipo
     End Property
 
 
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return monto
         End Get
@@ -126,7 +126,7 @@ Public Class BoletaSueldoAnticipo
     End Property
 
 
-    Private ReadOnly Property titulo_asociacion As String
+    Private ReadOnly Property titulo_asociacion As String Implements IAsociableConTransaccion.titulo
         Get
             Return String.Format("{0} {1} - {2}",
                 Me(False),
@@ -385,7 +385,7 @@ Public Class BoletaSueldoAnticipo
                 Me.boleta_sueldo = Convert.ToInt32(padmin("boleta_sueldo"))
                 Me.descripcion = Convert.ToString(padmin("descripcion"))
                 Me.empleado = Convert.ToInt32(padmin("empleado"))
-                Me.fecha = Convert.ToDateTime(padmin("fecha_emision"))
+                Me.fecha = Convert.ToDateTime(padmin("fecha"))
                 Me.fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 Me.id = Convert.ToInt32(padmin("id"))
                 Me.monto = Convert.ToDecimal(padmin("monto"))

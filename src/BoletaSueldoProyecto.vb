@@ -112,7 +112,7 @@ Public Class BoletaSueldoProyecto
     ''' cannot reach it.
     ''' </summary>
     <Dal.Prop("boleta_sueldo", "int4", False, False, "")> _
-    Public Property boleta_sueldo As Integer
+    Public Property boleta_sueldo As Integer Implements ILineaRepartibleEnProyectos.padre, IHijoImportableXls.idRelacion
         Get
             Return _boleta_sueldo
         End Get

@@ -38,7 +38,7 @@ Public Class ColumnaXls
     ''' <summary>
     ''' Index defaults to -1 when no position is given. ValorDefault always starts as Nothing.
     ''' </summary>
-    Sub New(nombre As String, requerida As Boolean, Optional index As Integer = -1)
+    Sub New(nombre As String, Optional requerida As Boolean = True, Optional index As Integer = -1)
         Me.Nombre = nombre
         Me.Index = index
         Me.Requerida = requerida

@@ -39,7 +39,7 @@ Public Class Compra
         End Set
     End Property
 
-    Public Property numero As String
+    <Prop("numero", "varchar", False, False, "")> Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -49,7 +49,7 @@ Public Class Compra
         End Set
     End Property
 
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "documentos_id_seq")> Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id, IImportableXls.id, ICuentaCorriente.id
         Get
             Return _id
         End Get
@@ -59,7 +59,7 @@ Public Class Compra
         End Set
     End Property
 
-    Public Property fecha_emision As System.DateTime
+    <Prop("fecha_emision", "date", False, False, "")> Public Property fecha_emision As System.DateTime Implements IRepartibleEnProyectos.emision, IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
@@ -80,7 +80,7 @@ Public Class Compra
         End Get
     End Property
 
-    Public Property impresa As Boolean
+    <Prop("impresa", "bool", False, False, "")> Public Property impresa As Boolean Implements IPoliza.impresa
         Get
             Return _impresa
         End Get
@@ -90,17 +90,17 @@ Public Class Compra
         End Set
     End Property
 
-    <Prop("proveedor", "int4", False, False, "")> Public Overloads Property idReferenciaContacto As Integer
+    <Prop("proveedor", "int4", False, False, "")> Public Overloads Property idReferenciaContacto As Integer Implements IImportableXls.idReferenciaContacto
         Get
             Return _proveedor
         End Get
         Set(value As Integer)
-            padmin("proveedor") = value
+            padmin("idReferenciaContacto") = value
             _proveedor = value
         End Set
     End Property
 
-    Public Property monto As Decimal
+    <Prop("monto", "numeric", False, False, "")> Public Property monto As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Get
             Return _monto
         End Get
@@ -115,7 +115,7 @@ Public Class Compra
             Return _rubro_proyecto
         End Get
         Set(value As Integer)
-            padmin("rubro_proyecto") = value
+            padmin("rubro") = value
             _rubro_proyecto = value
         End Set
     End Property
@@ -147,7 +147,7 @@ Public Class Compra
 
     End Property
 
-    Public ReadOnly Property labelText As String
+    Public ReadOnly Property labelText As String Implements IConImagen.labelText
         Get
             Return Me(False)
         End Get
@@ -183,7 +183,7 @@ Public Class Compra
         End Get
     End Property
 
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return monto
         End Get
@@ -232,13 +232,13 @@ Public Class Compra
         End Get
     End Property
 
-    ReadOnly Property saldo As Decimal
+    ReadOnly Property saldo As Decimal Implements IPoliza.saldo
         Get
             Return total_debe - total_haber
         End Get
     End Property
 
-    ReadOnly Property cantidad_lineas As Integer
+    ReadOnly Property cantidad_lineas As Integer Implements IPoliza.cantidad_lineas
         Get
             Dim q As String = "SELECT COUNT(id) FROM lineas_partidas_compras WHERE padre=" & id
             Return nz_integer(scalar(q))
@@ -282,7 +282,7 @@ Public Class Compra
         End Get
     End Property
 
-    ReadOnly Property titulo_detalle As String
+    ReadOnly Property titulo_detalle As String Implements IPoliza.titulo_detalle
 
         Get
             Return "Detalle " & titulo(False)
@@ -326,14 +326,14 @@ Public Class Compra
         End Get
     End Property
 
-    ReadOnly Property total_asignado_a_proyectos As Decimal
+    ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Dim q As String = String.Format("SELECT SUM(monto) FROM lineas_gastos WHERE compra = {0}", id)
             Return nz_decimal(scalar(q))
         End Get
     End Property
 
-    ReadOnly Property por_asignar_a_proyectos As Decimal
+    ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             Return monto - total_asignado_a_proyectos
         End Get
@@ -346,7 +346,7 @@ Public Class Compra
         End Get
     End Property
 
-    ReadOnly Property dolarizado As Boolean
+    ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return False
         End Get
@@ -1409,11 +1409,11 @@ Public Class Compra
             numero = Convert.ToString(padmin("numero"))
             pago_estimado = Convert.ToDateTime(padmin("pago_estimado"))
             peqcontrib = Convert.ToDecimal(padmin("peqcontrib"))
-            idReferenciaContacto = Convert.ToInt32(padmin("proveedor"))
+            idReferenciaContacto = Convert.ToInt32(padmin("idReferenciaContacto"))
             retencion = Convert.ToInt32(padmin("retencion"))
             retencion_isr = Convert.ToInt32(padmin("retencion_isr"))
             retenido = Convert.ToDecimal(padmin("retenido"))
-            rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+            rubro = Convert.ToInt32(padmin("rubro"))
             serie = Convert.ToString(padmin("serie"))
             serie_id = Convert.ToInt32(padmin("serie_id"))
             servicios = Convert.ToDecimal(padmin("servicios"))

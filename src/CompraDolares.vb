@@ -22,7 +22,7 @@ Public Class CompraDolares
 #Region "Definición de Propiedades"
     <Prop("id", "int4", PrimaryKey:=True, Autoincrement:=True,
             Secuencia:="compras_dolares_id_seq")>
-    Property id As Integer
+    Property id As Integer Implements IOperable.id, IPoliza.id
     Set(ByVal value As Integer)
         padmin("id") = value
         _id = value
@@ -176,7 +176,8 @@ Public Class CompraDolares
     ''' <summary>
     ''' Stored under the column key "monto". Both por_asociar and total are derived from it.
     ''' </summary>
-    Property monto As Decimal
+    <Prop("monto", "numeric")>
+    Property monto As Decimal Implements IPoliza.monto
         Set(ByVal Value As Decimal)
             padmin("monto") = Value
             _monto = Value
@@ -186,7 +187,7 @@ Public Class CompraDolares
         End Get
     End Property
 
-    Property impresa As Boolean
+    Property impresa As Boolean Implements IPoliza.impresa
         Set(ByVal value As Boolean)
 
         End Set
@@ -200,9 +201,9 @@ Public Class CompraDolares
     ''' be set after fecha, never before.
     ''' </summary>
     <Prop("fecha_emision", "date")>
-    Property fecha As Date
+    Property fecha As Date Implements IAsociableConTransaccion.fecha
         Set(ByVal value As Date)
-            padmin("fecha_emision") = value
+            padmin("fecha") = value
             fecha_contable = value
             _fecha_emision = value
         End Set
@@ -232,7 +233,7 @@ Public Class CompraDolares
         End Get
     End Property
 
-    ReadOnly Property titulo As String
+    ReadOnly Property titulo As String Implements IAsociableConTransaccion.titulo
         Get
             Return titulo(False)
         End Get
@@ -250,6 +251,7 @@ Public Class CompraDolares
         End Get
     End Property
 
+    <Prop("numero", "varchar")>
     Property numero As String Implements IOperable.numero
         Set(ByVal value As String)
             padmin("numero") = value
@@ -289,13 +291,13 @@ Public Class CompraDolares
     ''' <summary>
     ''' Positive when debe exceeds haber. With debe 150.00 and haber 100.00 this gives 50.00.
     ''' </summary>
-    ReadOnly Property saldo As Decimal
+    ReadOnly Property saldo As Decimal Implements IPoliza.saldo
         Get
             Return total_debe - total_haber
         End Get
     End Property
 
-    ReadOnly Property cantidad_lineas As Integer
+    ReadOnly Property cantidad_lineas As Integer Implements IPoliza.cantidad_lineas
         Get
             Return nz_integer(Query.scalar("SELECT COUNT(id) FROM lineas_partidas_compras_dolares WHERE padre=" & id))
         End Get
@@ -337,7 +339,7 @@ Public Class CompraDolares
         End Get
     End Property
 
-    ReadOnly Property titulo_detalle As String
+    ReadOnly Property titulo_detalle As String Implements IPoliza.titulo_detalle
         Get
             Return "Detalle " & titulo(False)
         End Get
@@ -388,7 +390,7 @@ Public Class CompraDolares
         End Get
     End Property
 
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return monto
         End Get
@@ -562,7 +564,7 @@ Public Class CompraDolares
                 Me.id = Convert.ToInt32(padmin("id"))
                 usuario = Convert.ToString(padmin("usuario"))
                 nombre = Convert.ToString(padmin("nombre"))
-                fecha = Convert.ToDateTime(padmin("fecha_emision"))
+                fecha = Convert.ToDateTime(padmin("fecha"))
                 apertura = Convert.ToBoolean(padmin("apertura"))
                 fiscal = Convert.ToBoolean(padmin("fiscal"))
                 serie = Convert.ToString(padmin("serie"))

@@ -10,13 +10,17 @@ Imports Npgsql
 ''' can serve a whole import.
 ''' </summary>
 Public Interface IHijoImportableXls
+    Property idRelacion() As Integer
     Sub guardar(ByVal c As Npgsql.NpgsqlConnection)
 End Interface
 
 Public Interface IReferenciaImportableXls
+    ReadOnly Property id() As Integer
     Sub guardar(ByVal c As NpgsqlConnection)
 End Interface
 Public Interface IImportableXls
+    ReadOnly Property id() As Integer
+    Property idReferenciaContacto() As Integer
     Property hijos() As List(Of IHijoImportableXls)
     Property referenciaContacto() As IReferenciaImportableXls
     Property crearReferenciaContacto() As Boolean

@@ -6,6 +6,10 @@ Public Module Constantes
 		''' </summary>
 		Public FMoneda As String = "Q#,##0.00;(Q#,##0.00)"
 		''' <summary>
+		''' The currency sign that FMoneda shows.
+		''' </summary>
+		Public Const Moneda As String = "Q"
+		''' <summary>
 		''' The third section shows zero as "-".
 		''' </summary>
 		Public FMonedaVacio As String = "Q#,##0.00;(Q#,##0.00);-"

@@ -6,7 +6,8 @@ Public Class Contacto
     Implements IReferenciaImportableXls
     Implements IConImagen
     Private _id As Integer
-    Public Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "contactos_id_seq")>
+    Public Property id As Integer Implements IConImagen.id, IReferenciaImportableXls.id
         Get
             Return _id
         End Get
@@ -91,7 +92,7 @@ Public Class Contacto
             Return "contactos"
         End Get
     End Property
-    Public ReadOnly Property labelText As String
+    Public ReadOnly Property labelText As String Implements IConImagen.labelText
         Get
             Return nombre_completo
         End Get
@@ -488,7 +489,7 @@ Public Class Contacto
         tbl.TableName = "Encabezado"
         ds.Tables.Add(tbl)
         Dim criterio = String.Empty
-        If seleccion_ids.Count > 0 Then criterio = Utilidades.build_criterio(" AND ventas.id IN (", seleccion_ids, ") ")
+        If seleccion_ids.Count > 0 Then criterio = Utilidades.build_criterio(" AND ventas.vendedor IN (", seleccion_ids, ") ")
         Dim tblDetalle = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_cuentas_por_cobrar_por_vendedor_integrado_detalle, Utilidades.fix(al, True, False), criterio), "tabla")
         tblDetalle.TableName = "Detalle"
         ds.Tables.Add(tblDetalle)

@@ -15,7 +15,8 @@ Public Class Conteo
     Dim c As New Npgsql.NpgsqlConnection(ConnString.ConString)
     Private _id As Integer
     'Sobreescribimos al campo id  para delegar su valor al PropAdmin
-    Overloads Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "conteos_id_seq")>
+    Overloads Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -28,7 +29,8 @@ Public Class Conteo
     End Property
     Private _numero As String
     'Sobreescribimos al campo numero  para delegar su valor al PropAdmin
-    Overloads Property numero As String
+    <Dal.Prop("numero", "varchar", False, False, "")>
+    Overloads Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get

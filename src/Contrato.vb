@@ -9,8 +9,8 @@ Public Class Contrato
 	Implements IConImagen
 
 
-	<Dal.Prop("id", "int4", False, False)>
-	Public Property id() As Integer
+	<Dal.Prop("id", "int4", True, True, "contratos_id_seq")>
+	Public Property id() As Integer Implements IConImagen.id
 		Get
 			Return _id
 		End Get
@@ -27,7 +27,7 @@ Public Class Contrato
 	''' </summary>
 	Dim conexion As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
 
-	Public ReadOnly Property labelText() As String
+	Public ReadOnly Property labelText() As String Implements IConImagen.labelText
 		Get
 			Return String.Concat("Contrato ", Me.numero)
 		End Get

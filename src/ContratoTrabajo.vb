@@ -42,7 +42,7 @@ Public Class ContratoTrabajo
         End Get
     End Property
 
-    ReadOnly Property labelText As String
+    ReadOnly Property labelText As String Implements IConImagen.labelText
         Get
             Return "Contrato de Trabajo"
         End Get
@@ -59,8 +59,8 @@ Public Class ContratoTrabajo
     End Property
 
     Private _id As Integer
-    <Prop("id", "int4", False, True)>
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "contratos_trabajo_id_seq")>
+    Public Property id As Integer Implements IConImagen.id
         Get
             Return _id
         End Get

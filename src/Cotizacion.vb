@@ -511,8 +511,8 @@ Public Class Cotizacion
     End Property
     Private _venta As Integer
 
-    <Prop("", "integer", True, True, "cotizaciones_id_seq")> _
-    Public Property id As Integer
+    <Prop("id", "integer", True, True, "cotizaciones_id_seq")> _
+    Public Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -523,8 +523,8 @@ Public Class Cotizacion
     End Property
     Private _id As Integer
 
-    <Prop("", "character varying", True, True, "")> _
-    Public Property numero As String
+    <Prop("numero", "character varying")> _
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -568,6 +568,13 @@ Public Class Cotizacion
             End If
         End Get
     End Property
+
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
 
     Public ReadOnly Property singular As String Implements IOperable.singular
         Get
@@ -853,7 +860,7 @@ Public Class Cotizacion
             If TipoDocumento.es_fiscal(.tipo_documento) Then
                 .libro_iva = cfg.libro_iva_ventas
             Else
-                .libro_iva = LibroIVA.Ninguno
+                .libro_iva = LibroIVA.Tipos.Ninguno
             End If
             .iva = TipoDocumento.iva(.tipo_documento)
             .serie_id = Sesion.ultimaSerieVenta
@@ -865,7 +872,7 @@ Public Class Cotizacion
             Else
                 .serie = .ref_serie.serie
             End If
-            .numero = Venta.siguiente(.fecha_emision, .tipo_documento, .serie)
+            .numero = DORSANIA.Venta.siguiente(.fecha_emision, .tipo_documento, .serie)
             .fecha_emision = Servidor.fecha
             .fecha_operacion = .fecha_emision
             .fecha_contable = .fecha_emision
@@ -995,7 +1002,7 @@ Public Class Cotizacion
                         lv.guardar(c)
                     Else
                         'Verificamos que haya existencias para la venta:
-                        Dim exis As Decimal = prod.item(v.bodega)
+                        Dim exis As Decimal = prod.disponibleActual(v.bodega)
                         ' Stock is read for the sale's warehouse (v.bodega). With no stock the
                         ' line is dropped and the user is told.
                         If exis = 0 Then
@@ -1185,7 +1192,7 @@ Public Class Cotizacion
                                     'Sin inventario libre se debe de agregar la línea
                                     mov.lineasDetalle.Add(lin)
                                 Else
-                                    Dim disp As Decimal = p.item(bodegaOrigen)
+                                    Dim disp As Decimal = p.disponibleActual(bodegaOrigen)
 
                                     ' Otherwise, a line short of stock in the origin warehouse is
                                     ' left out whole, with no partial quantity, and reported. E.g.

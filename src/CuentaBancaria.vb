@@ -324,6 +324,29 @@ Public Class CuentaBancaria
     Return New DataView(Query.tabla(sql, "tabla"))
   End Function
 
+  ''' <summary>
+  ''' The print data of this account's cheques numbered from desde to hasta, both included, compared
+  ''' by their digits as listaCheques orders them.
+  ''' </summary>
+  Public Function chequesImpresion(ByVal desde As String, ByVal hasta As String) As DataSet
+    Dim ids As New List(Of Integer)
+    Using cn As New NpgsqlConnection(ConnString.ConString)
+      cn.Open()
+      Dim cmd As New NpgsqlCommand("SELECT id FROM transacciones WHERE cuenta_bancaria = @cuenta AND tipo_documento = 5 " &
+        "AND regexp_replace(numero, '\D', '', 'g')::int8 BETWEEN regexp_replace(@desde, '\D', '', 'g')::int8 AND regexp_replace(@hasta, '\D', '', 'g')::int8 " &
+        "ORDER BY regexp_replace(numero, '\D', '', 'g')::int8", cn)
+      cmd.Parameters.AddWithValue("cuenta", Me.id)
+      cmd.Parameters.AddWithValue("desde", desde)
+      cmd.Parameters.AddWithValue("hasta", hasta)
+      Using r As NpgsqlDataReader = cmd.ExecuteReader()
+        While r.Read()
+          ids.Add(r.GetInt32(0))
+        End While
+      End Using
+    End Using
+    Return imprimirTransacciones(ids)
+  End Function
+
   <Dal.Prop("banco", "int4", False, False, "")>
   Public Property banco As Integer
     Get

@@ -77,6 +77,19 @@ Public Class CuentaContable
     End Function
 
     ''' <summary>
+    ''' The id of the account with this code, when it takes entries. An unknown code or a summary
+    ''' account throws ImportarXlsException, whose message names the code as {1}.
+    ''' </summary>
+    Public Shared Function buscar_con_movimiento_por_codigo(ByVal codigo As String) As Integer
+        Dim id As Integer = buscar_por_codigo(codigo)
+        If id = 0 Then Throw New ImportarXlsException("No existe la cuenta contable {1}.")
+        If Not nz_boolean(Dal.Pg.Query.scalar("SELECT recibe_movimiento FROM cuentas_contables WHERE id = " & fix(id))) Then
+            Throw New ImportarXlsException("La cuenta contable {1} no recibe movimiento.")
+        End If
+        Return id
+    End Function
+
+    ''' <summary>
     ''' Devuelve lista de cuentas contables para ser usadas como items de combobox
     ''' </summary>
     ''' <param name="campo">campo de texto que será mostrado en el combobox</param>

@@ -179,7 +179,7 @@ Public Class DescuentoCantidad
         End If
 
     End Sub
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             ' nuevo selects the caption prefix. The caller decides whether the rule counts as new.
             ' Nothing here looks at id.

@@ -67,7 +67,7 @@ Public Class DevolucionConsignacion : Implements IOperable
 
     <Prop("id", "int4", PrimaryKey:=True, Autoincrement:=True,
           Secuencia:="consignacion_devoluciones_id_seq")>
-    Property id As Integer
+    Property id As Integer Implements IOperable.id
         Set(ByVal value As Integer)
             padmin("id") = value
             _id = value
@@ -150,6 +150,13 @@ Public Class DevolucionConsignacion : Implements IOperable
             End If
         End Get
     End Property
+
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
 
     ReadOnly Property tipo As String
         Get

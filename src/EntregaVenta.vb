@@ -329,7 +329,8 @@ Public Class EntregaVenta : Implements IOperable
 
     End Sub
 
-    Public Property numero() As String
+    <Dal.Prop("numero", "varchar")>
+    Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -338,7 +339,8 @@ Public Class EntregaVenta : Implements IOperable
             _numero = value
         End Set
     End Property
-    Public Property id() As Integer
+    <Dal.Prop("id", "int4", True, True, "entregas_ventas_id_seq")>
+    Public Property id() As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -366,6 +368,13 @@ Public Class EntregaVenta : Implements IOperable
             End If
         End Get
     End Property
+
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
     ReadOnly Property titulo_detalle() As String
         Get
             Return "Detalle Entrega No." & numero
@@ -505,7 +514,7 @@ Public Class EntregaVenta : Implements IOperable
     ''' <summary>
     ''' tipo is untyped and goes through CInt, which throws on a value it cannot convert.
     ''' </summary>
-    Shared Function lista_del_dia(ByVal fecha As Date, ByVal tipo) As DataTable
+    Shared Function lista_del_dia(ByVal fecha As Date, ByVal tipo As Object) As DataTable
         Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_lista_entregas_del_dia,
                                        fix(fecha, True, False),
                                        fix(CInt(tipo), True, False)), "tabla")
@@ -645,7 +654,7 @@ Public Class EntregaVenta : Implements IOperable
         dt.Columns.Add("hecho_por", t1)
 
         ' hecho_por comes from the user stored in usuario.
-        Dim u As New Usuario(Usuario.id_por_usuario(usuario))
+        Dim u As New Usuario(DORSANIA.Usuario.id_por_usuario(usuario))
         Dim vta As New Venta(venta)
 
         Dim cliente As String = vta.nombre

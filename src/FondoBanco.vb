@@ -193,7 +193,7 @@ Public Class FondoBanco
     End If
 
   End Sub
-  Public ReadOnly Property titulo(ByVal nuevo_registro As Boolean) As String
+  Default Public ReadOnly Property titulo(ByVal nuevo_registro As Boolean) As String
     Get
 
       ' New records get a distinct caption so the form shows that the record is not saved yet.

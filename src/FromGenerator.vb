@@ -8,6 +8,7 @@ Imports System.Windows.Forms
 ''' A current account lists its documents and its partidas as two separate tables.
 ''' </summary>
 Public Interface ICuentaCorriente
+    ReadOnly Property id() As Integer
     ReadOnly Property labelNumero() As String
     ReadOnly Property labelLiquidado() As String
 
@@ -15,6 +16,9 @@ Public Interface ICuentaCorriente
     Function listaPartidas() As DataTable
 End Interface
 Public Interface IAsociableConTransaccion
+    ReadOnly Property titulo() As String
+    ReadOnly Property fecha() As Date
+    ReadOnly Property total() As Decimal
     ReadOnly Property asociado() As Decimal
     ReadOnly Property por_asociar() As Decimal
     ReadOnly Property tiene_transacciones() As Boolean

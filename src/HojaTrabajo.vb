@@ -199,7 +199,8 @@ Public Class HojaTrabajo
         End Set
     End Property
 
-    Public Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "hojas_trabajo_id_seq")>
+    Public Property id As Integer Implements IOperable.id, IConImagen.id
         Get
             Return _id
         End Get
@@ -220,7 +221,8 @@ Public Class HojaTrabajo
         End Set
     End Property
 
-    Public Property numero As String
+    <Dal.Prop("numero", "varchar", False, False, "")>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -413,6 +415,12 @@ Public Class HojaTrabajo
         NoCobrada = 2
         Cobrada = 3
         Proyecto = 4
+        ' The names EditarHojaTrabajo gives the same kinds: a sheet charged to the client on its
+        ' own, one under the client's contract, one already in a sale, and no kind chosen yet.
+        Cliente = PorCobrar
+        Contrato = NoCobrada
+        Venta = Cobrada
+        Todos = Ignorado
     End Enum
 
     ''' <summary>
@@ -435,7 +443,7 @@ Public Class HojaTrabajo
         End Get
     End Property
 
-    Public ReadOnly Property labelText As String
+    Public ReadOnly Property labelText As String Implements IConImagen.labelText
         Get
             Return id
         End Get

@@ -3,4 +3,5 @@
 ''' </summary>
 Public Interface IBusinessObject
     Sub delete()
+    Function descripcion() As String
 End Interface

@@ -6,6 +6,8 @@ Imports DORSANIA.Gui
 ''' </summary>
 Public Interface IPagoPrestamoTerceros
     ReadOnly Property ref_contacto() As Contacto
+    ReadOnly Property hasta() As Date
+    Default ReadOnly Property titulo(ByVal nuevo As Boolean) As String
     Function cuotasPagadas() As DataTable
     Sub quitarCuota(ByVal idCuota As Integer)
     Sub asociarCuota(ByVal lista As List(Of Integer))

@@ -4,6 +4,7 @@
 ''' </summary>
 Public Interface ILineaRepartibleEnProyectos
     Property id() As Integer
+    Property padre() As Integer
     Property monto() As Decimal
     Property proyecto() As Integer
 
@@ -15,6 +16,13 @@ End Interface
 ''' Owner of the split lines: lineas lists them and linea fetches one by id.
 ''' </summary>
 Public Interface IRepartibleEnProyectos
+    ReadOnly Property id() As Integer
+    ReadOnly Property monto() As Decimal
+    ReadOnly Property emision() As Date
+    ReadOnly Property titulo() As String
+    ReadOnly Property dolarizado() As Boolean
+    ReadOnly Property total_asignado_a_proyectos() As Decimal
+    ReadOnly Property por_asignar_a_proyectos() As Decimal
     Property rubro() As Integer
     ReadOnly Property cantidad_lineas_proyectos() As Integer
     ReadOnly Property rubro_proyecto_default() As Integer

@@ -28,12 +28,12 @@ Public Class LineaCompra
     ''' The closed-month checks load the Compra from this value, so it must be set before insert(c)
     ''' or delete.
     ''' </summary>
-    <Dal.Prop("compra", "int4", False, False, "")> Public Property idRelacion As Integer
+    <Dal.Prop("compra", "int4", False, False, "")> Public Property idRelacion As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return _compra
         End Get
         Set(value As Integer)
-            padmin.Item("compra") = value
+            padmin.Item("idRelacion") = value
             _compra = value
         End Set
     End Property
@@ -273,7 +273,7 @@ Public Class LineaCompra
             Me.cantidad = Convert.ToDecimal(padmin.Item("cantidad"))
             Me.cantidad_conversion = Convert.ToDecimal(padmin.Item("cantidad_conversion"))
             ' The compra column is loaded into idRelacion.
-            Me.idRelacion = Convert.ToInt32(padmin.Item("compra"))
+            Me.idRelacion = Convert.ToInt32(padmin.Item("idRelacion"))
             Me.id = Convert.ToInt32(padmin.Item("id"))
             Me.monto = Convert.ToDecimal(padmin.Item("monto"))
             Me.monto_anterior = Convert.ToDecimal(padmin.Item("monto_anterior"))

@@ -119,7 +119,7 @@ Public Class LineaConteo
 
             Me.cantidad = Convert.ToDecimal(Me.padmin("cantidad"))
             ' The conteo column is loaded through idRelacion, since no property is named conteo.
-            Me.idRelacion = Convert.ToInt32(Me.padmin("conteo"))
+            Me.idRelacion = Convert.ToInt32(Me.padmin("idRelacion"))
             Me.id = Convert.ToInt32(Me.padmin("id"))
             Me.observaciones = Convert.ToString(Me.padmin("observaciones"))
             Me.producto = Convert.ToInt32(Me.padmin("producto"))
@@ -136,12 +136,12 @@ Public Class LineaConteo
     ''' idRelacion can differ from the column.
     ''' </summary>
     <Dal.Prop("conteo", "int4", False, False, "")>
-    Public Property idRelacion() As Integer
+    Public Property idRelacion() As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return Me._conteo
         End Get
         Set(ByVal value As Integer)
-            Me.padmin("conteo") = value
+            Me.padmin("idRelacion") = value
             Me._conteo = value
         End Set
     End Property

@@ -11,7 +11,7 @@ Public Class LineaCotizacion : Implements IHijoImportableXls
   ''' Columna cotizacion
   ''' </summary>
   <Prop("cotizacion", "int4", False, False, "")> _
-  Public Property idRelacion() As Integer
+  Public Property idRelacion() As Integer Implements IHijoImportableXls.idRelacion
 		Get
 			Return _cotizacion
 		End Get
@@ -19,7 +19,7 @@ Public Class LineaCotizacion : Implements IHijoImportableXls
 			' Every setter writes into padmin as well as the field. padmin supplies the column
 			' values for insert and update, so a field changed without its property is never
 			' saved.
-			padmin("cotizacion") = value
+			padmin("idRelacion") = value
 			_cotizacion = value
 		End Set
 	End Property
@@ -377,11 +377,11 @@ Public Class LineaCotizacion : Implements IHijoImportableXls
 
         Me.padmin.cargar(Me.c)
 
-        Me.idRelacion = Convert.ToInt32(padmin("cotizacion"))
+        Me.idRelacion = Convert.ToInt32(padmin("idRelacion"))
         Me.id = Convert.ToInt32(padmin("id"))
 
         Me.cantidad = Convert.ToDecimal(padmin("cantidad"))
-        Me.idRelacion = Convert.ToInt32(padmin("cotizacion"))
+        Me.idRelacion = Convert.ToInt32(padmin("idRelacion"))
         Me.descripcion = Convert.ToString(padmin("descripcion"))
         Me.descuento = Convert.ToDecimal(padmin("descuento"))
         Me.descuento_dolares = Convert.ToDecimal(padmin("descuento_dolares"))

@@ -10,12 +10,12 @@ Public Class LineaGasto
 
     Private _compra As Integer
     <Dal.Prop("compra", "int4", False, False, "")> _
-    Public Property padre() As Integer
+    Public Property padre() As Integer Implements ILineaRepartibleEnProyectos.padre
         Get
             Return _compra
         End Get
         Set(value As Integer)
-            padmin("compra") = value
+            padmin("padre") = value
             _compra = value
 
         End Set
@@ -118,7 +118,7 @@ Public Class LineaGasto
         If id <> Integer.MinValue Then
             Try
                 c.Open() : Me.id = id : padmin.cargar(c)
-                padre = Convert.ToInt32(padmin("compra"))
+                padre = Convert.ToInt32(padmin("padre"))
                 proyecto = Convert.ToInt32(padmin("proyecto"))
                 Me.id = Convert.ToInt32(padmin("id"))
                 monto = Convert.ToDecimal(padmin("monto"))

@@ -133,7 +133,7 @@ Public Class LineaOrdenCompra : Implements IHijoImportableXls
                 Me.id = Convert.ToInt32(padmin("id"))
                 Me.monto = Convert.ToDecimal(padmin("monto"))
                 Me.monto_dolares = Convert.ToDecimal(padmin("monto_dolares"))
-                Me.idRelacion = Convert.ToInt32(padmin("orden_compra"))
+                Me.idRelacion = Convert.ToInt32(padmin("idRelacion"))
                 Me.producto = Convert.ToInt32(padmin("producto"))
                 ' Reassigning every field above marks it modified in padmin, so this reset must
                 ' come last or the next update would rewrite an unchanged row.
@@ -145,12 +145,12 @@ Public Class LineaOrdenCompra : Implements IHijoImportableXls
     End Sub
 
     <Dal.Prop("orden_compra", "int4", False, False, "")>
-    Public Property idRelacion As Integer
+    Public Property idRelacion As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return _orden_compra
         End Get
         Set(value As Integer)
-            padmin("orden_compra") = value
+            padmin("idRelacion") = value
             _orden_compra = value
         End Set
     End Property

@@ -106,7 +106,7 @@ Public Class LineaReciboConsignacion : Implements IHijoImportableXls
                 Me.id = Convert.ToInt32(padmin("id"))
                 Me.monto = Convert.ToDecimal(padmin("monto"))
                 Me.producto = Convert.ToInt32(padmin("producto"))
-                Me.idRelacion = Convert.ToInt32(padmin("recibo"))
+                Me.idRelacion = Convert.ToInt32(padmin("idRelacion"))
                 padmin.reset_modificado()
             Finally
                 c.Close()
@@ -115,12 +115,12 @@ Public Class LineaReciboConsignacion : Implements IHijoImportableXls
     End Sub
 
     <Dal.Prop("recibo", "int4", False, False, "")>
-    Public Property idRelacion As Integer
+    Public Property idRelacion As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return _recibo
         End Get
         Set(value As Integer)
-            padmin("recibo") = value
+            padmin("idRelacion") = value
             _recibo = value
         End Set
     End Property

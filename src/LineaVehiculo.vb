@@ -73,7 +73,7 @@ Public Class LineaVehiculo
         End If
     End Sub
 
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nueva línea >: " & nombre

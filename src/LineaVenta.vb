@@ -168,7 +168,7 @@ Public Class LineaVenta
                 producto = Convert.ToInt32(padmin.Prop("producto"))
                 salida_bodega = Convert.ToInt32(padmin.Prop("salida_bodega"))
                 ' The venta column is exposed as idRelacion.
-                idRelacion = Convert.ToInt32(padmin.Prop("venta"))
+                idRelacion = Convert.ToInt32(padmin.Prop("idRelacion"))
                 ' The setters above also write into padmin, so the change marks are cleared here.
                 ' Without this, the loaded values would count as modifications.
                 padmin.reset_modificado()
@@ -181,12 +181,12 @@ Public Class LineaVenta
 
 #Region "IRELACIONABLE"
     <Dal.Prop("venta", "int4", False, False, "")>
-    Public Property idRelacion() As Integer
+    Public Property idRelacion() As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return _venta
         End Get
         Set(value As Integer)
-            padmin.Prop("venta") = value
+            padmin.Prop("idRelacion") = value
             _venta = value
         End Set
     End Property

@@ -191,7 +191,7 @@ Public Class LineaVentaImpresion : Implements IHijoImportableXls
                 Me.monto = Convert.ToDecimal(padmin("monto"))
                 Me.monto_dolares = Convert.ToDecimal(padmin("monto_dolares"))
                 Me.orden = Convert.ToInt32(padmin("orden"))
-                Me.idRelacion = Convert.ToInt32(padmin("venta"))
+                Me.idRelacion = Convert.ToInt32(padmin("idRelacion"))
                 padmin.reset_modificado()
             Finally
                 c.Close()
@@ -200,12 +200,12 @@ Public Class LineaVentaImpresion : Implements IHijoImportableXls
     End Sub
 
     <Dal.Prop("venta", "int4", False, False, "")>
-    Public Property idRelacion As Integer
+    Public Property idRelacion As Integer Implements IHijoImportableXls.idRelacion
         Get
             Return _venta
         End Get
         Set(value As Integer)
-            padmin("venta") = value
+            padmin("idRelacion") = value
             _venta = value
         End Set
     End Property

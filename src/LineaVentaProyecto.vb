@@ -68,7 +68,7 @@ Public Class LineaVentaProyecto : Implements ILineaRepartibleEnProyectos, IHijoI
     End Property
 
     <Dal.Prop("venta", "int4", False, False, "")>
-    Public Property venta As Integer
+    Public Property venta As Integer Implements ILineaRepartibleEnProyectos.padre, IHijoImportableXls.idRelacion
         Get
             Return _venta
         End Get

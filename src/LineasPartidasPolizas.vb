@@ -52,3 +52,29 @@ Partial Public Class LineaPartidaCompra
     End Function
 
 End Class
+
+Partial Public Class LineaPartidaNotaCompra
+    Inherits BaseLineaPoliza
+
+    Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
+        MyBase.New(id, "lineas_partidas_notas_compras")
+    End Sub
+
+    Public Overrides Function ref_padre() As IPoliza
+        Return New NotaCompra(Me.padre)
+    End Function
+
+End Class
+
+Partial Public Class LineaPartidaRetencion
+    Inherits BaseLineaPoliza
+
+    Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
+        MyBase.New(id, "lineas_partidas_retenciones")
+    End Sub
+
+    Public Overrides Function ref_padre() As IPoliza
+        Return New Retencion(Me.padre)
+    End Function
+
+End Class

@@ -96,4 +96,10 @@ Public Class ListaTipoProducto
         End If
     End Sub
 
+    ''' <summary>
+    ''' The options of this list, for its editor.
+    ''' </summary>
+    Public Function opciones() As DataTable
+        Return tablaParametros("SELECT id, nombre, fragmento_codigo, fragmento_nombre FROM motor.productos_tipos_listas_opciones WHERE lista = @p0 ORDER BY nombre", id)
+    End Function
 End Class

@@ -60,7 +60,7 @@ Public Class MarcaVehiculo
         End If
     End Sub
 
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nueva marca >: " & nombre

@@ -5,6 +5,12 @@ Imports System.ComponentModel
 ''' creation.
 ''' </summary>
 Public Interface IPoliza
+    ReadOnly Property id() As Integer
+    ReadOnly Property monto() As Decimal
+    Property impresa() As Boolean
+    ReadOnly Property titulo_detalle() As String
+    ReadOnly Property cantidad_lineas() As Integer
+    ReadOnly Property saldo() As Decimal
     ReadOnly Property total_debe() As Decimal
     ReadOnly Property total_haber() As Decimal
     ReadOnly Property diferencia_debe() As Decimal
@@ -27,6 +33,7 @@ Public Interface ILineaPoliza
     Inherits DORSANIA.IHijoImportableXls
 
     Property id() As Integer
+    Property padre() As Integer
     Property cuenta_contable() As Integer
     Property debe() As Decimal
     Property haber() As Decimal

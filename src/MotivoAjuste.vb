@@ -119,7 +119,7 @@ Public Class MotivoAjuste
     ''' <summary>
     ''' The caller decides whether the reason is new; it is not derived from id.
     ''' </summary>
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             If nuevo Then
                 Return "< nuevo motivo >: " & nombre

@@ -24,7 +24,7 @@ Public Class MovimientoBodega
     'llave primaria ----------------------------------
     Private _id As Integer
     <Prop("id", "int4", True, True, "movimientos_bodega_id_seq")> _
-    Public Property id() As Integer
+    Public Property id() As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -37,7 +37,7 @@ Public Class MovimientoBodega
     'numero --------------------------
     Private _numero As String
     <Prop("numero", "varchar")> _
-    Public Property numero() As String
+    Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero
         End Get

@@ -30,7 +30,7 @@ Public Class NotaCompraProyecto
 
                 Me.id = Convert.ToInt32(padmin.Item("id"))
                 Me.monto = Convert.ToDecimal(padmin.Item("monto"))
-                Me.padre = Convert.ToInt32(padmin.Item("nota_compra"))
+                Me.padre = Convert.ToInt32(padmin.Item("padre"))
                 Me.proyecto = Convert.ToInt32(padmin.Item("proyecto"))
 
                 ' The setters above record each field as modified; clearing that leaves a freshly
@@ -77,12 +77,12 @@ Public Class NotaCompraProyecto
     End Property
 
     Private _nota_compra As Integer
-    <Prop("nota_compra", "int4", False, False, "")> Public Property padre As Integer
+    <Prop("nota_compra", "int4", False, False, "")> Public Property padre As Integer Implements ILineaRepartibleEnProyectos.padre
         Get
             Return _nota_compra
         End Get
         Set(value As Integer)
-            padmin.Item("nota_compra") = value
+            padmin.Item("padre") = value
             _nota_compra = value
         End Set
     End Property

@@ -44,7 +44,7 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Public Property numero As String
+    <Dal.Prop("numero", "varchar", False, False, "")> Public Property numero As String Implements IOperable.numero
         Set(Value As String)
             padmin("numero") = Value
             _numero = Value
@@ -54,7 +54,7 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Public Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "documentos_id_seq")> Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id
         Set(value As Integer)
             padmin("id") = value : _id = value
         End Set
@@ -63,7 +63,7 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Public Property monto As Decimal
+    <Dal.Prop("monto", "numeric", False, False, "")> Public Property monto As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Set(value As Decimal)
             padmin("monto") = value : _monto = value
         End Set
@@ -76,9 +76,9 @@ Public Class NotaVenta
     ''' Setting the emission date also moves the accounting date to the same value. Code that
     ''' needs a different fecha_contable must assign it after emision.
     ''' </summary>
-    <Dal.Prop("fecha_emision", "date", False, False, "")> Public Property emision As Date
+    <Dal.Prop("fecha_emision", "date", False, False, "")> Public Property emision As Date Implements IRepartibleEnProyectos.emision
         Set(value As Date)
-            padmin("fecha_emision") = value
+            padmin("emision") = value
             fecha_contable = value : _fecha_emision = value
         End Set
         Get
@@ -104,7 +104,7 @@ Public Class NotaVenta
     ''' <summary>
     ''' Always reports not printed. Assignments are discarded.
     ''' </summary>
-    Public Property impresa As Boolean
+    Public Property impresa As Boolean Implements IPoliza.impresa
         Set(value As Boolean)
         End Set
         Get
@@ -114,14 +114,14 @@ Public Class NotaVenta
 
     <Dal.Prop("rubro_proyecto", "int4", False, False, "")> Public Property rubro As Integer Implements IRepartibleEnProyectos.rubro
         Set(value As Integer)
-            padmin("rubro_proyecto") = value : _rubro_proyecto = value
+            padmin("rubro") = value : _rubro_proyecto = value
         End Set
         Get
             Return _rubro_proyecto
         End Get
     End Property
 
-    Public ReadOnly Property dolarizado As Boolean
+    Public ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return False
         End Get
@@ -140,7 +140,14 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Public ReadOnly Property titulo_detalle As String
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
+
+    Public ReadOnly Property titulo_detalle As String Implements IPoliza.titulo_detalle
         Get
             Return "Detalle Nota de Crédito No." & numero
         End Get
@@ -176,14 +183,14 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Public ReadOnly Property saldo As Decimal
+    Public ReadOnly Property saldo As Decimal Implements IPoliza.saldo
         Get
             ' Positive when debe exceeds haber. Each total is a separate query.
             Return total_debe - total_haber
         End Get
     End Property
 
-    Public ReadOnly Property cantidad_lineas As Integer
+    Public ReadOnly Property cantidad_lineas As Integer Implements IPoliza.cantidad_lineas
         Get
             ' This counts ledger lines (lineas_partidas_notas_ventas), not item lines;
             ' total_lineas counts item lines.
@@ -269,19 +276,19 @@ Public Class NotaVenta
         End Get
     End Property
 
-    Private ReadOnly Property titulo_proyectos As String
+    Private ReadOnly Property titulo_proyectos As String Implements IRepartibleEnProyectos.titulo
         Get
             Return "Proyectos Nota Venta " & numero
         End Get
     End Property
 
-    Public ReadOnly Property total_asignado_a_proyectos As Decimal
+    Public ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Return nz_decimal(Dal.Pg.Query.scalar($"SELECT SUM(monto) FROM notas_ventas_proyectos WHERE nota_venta = {id}"))
         End Get
     End Property
 
-    Public ReadOnly Property por_asignar_a_proyectos As Decimal
+    Public ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             ' Uses the stored monto, not the item-line total. Example: monto 500 with 320
             ' assigned leaves 180.
@@ -715,7 +722,7 @@ Public Class NotaVenta
                 ' The emision setter also overwrites fecha_contable. After loading,
                 ' fecha_contable therefore holds fecha_emision, not the stored fecha_contable
                 ' read just above.
-                emision = Convert.ToDateTime(padmin("fecha_emision"))
+                emision = Convert.ToDateTime(padmin("emision"))
                 fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 fel_nit_certificador = Convert.ToString(padmin("fel_nit_certificador"))
                 fel_nombre_certificador = Convert.ToString(padmin("fel_nombre_certificador"))
@@ -732,7 +739,7 @@ Public Class NotaVenta
                 nit = Convert.ToString(padmin("nit"))
                 nombre = Convert.ToString(padmin("nombre"))
                 numero = Convert.ToString(padmin("numero"))
-                rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+                rubro = Convert.ToInt32(padmin("rubro"))
                 serie = Convert.ToString(padmin("serie"))
                 ' The tipo_documento setter recomputes fiscal from TipoDocumento.es_fiscal,
                 ' replacing the stored fiscal value loaded earlier. Moving this line above the

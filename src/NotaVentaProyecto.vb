@@ -68,7 +68,7 @@ Public Class NotaVentaProyecto : Implements ILineaRepartibleEnProyectos, IHijoIm
     End Property
 
     <Dal.Prop("nota_venta", "int4", False, False, "")>
-    Public Property nota_venta As Integer
+    Public Property nota_venta As Integer Implements ILineaRepartibleEnProyectos.padre, IHijoImportableXls.idRelacion
         Get
             Return _nota_venta
         End Get

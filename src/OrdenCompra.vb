@@ -261,7 +261,7 @@ Public Class OrdenCompra
 			_vence = value
 		End Set
 	End Property
-	Public Property id As Integer
+	<Dal.Prop("id", "int4", True, True, "documentos_id_seq")> Public Property id As Integer Implements IOperable.id
 		Get
 			Return _id
 		End Get
@@ -270,7 +270,7 @@ Public Class OrdenCompra
 			_id = value
 		End Set
 	End Property
-	Public Property numero As String
+	<Dal.Prop("numero", "varchar", False, False, "")> Public Property numero As String Implements IOperable.numero
 		Get
 			Return _numero
 		End Get

@@ -15,12 +15,12 @@ Public Class PolizaProyecto
 
     Private _poliza As Integer
     <Prop("poliza", "integer", False, False, "")>
-    Public Property padre As Integer
+    Public Property padre As Integer Implements ILineaRepartibleEnProyectos.padre
         Get
             Return _poliza
         End Get
         Set(value As Integer)
-            padmin("poliza") = value
+            padmin("padre") = value
             _poliza = value
         End Set
     End Property
@@ -76,7 +76,7 @@ Public Class PolizaProyecto
                 padmin.cargar(c)
                 Me.id = Convert.ToInt32(padmin("id"))
                 monto = Convert.ToDecimal(padmin("monto"))
-                Me.padre = Convert.ToInt32(padmin("poliza"))
+                Me.padre = Convert.ToInt32(padmin("padre"))
                 proyecto = Convert.ToInt32(padmin("proyecto"))
                 ' Each setter above also wrote into padmin. Resetting here means a freshly
                 ' loaded object is not dirty, so update does nothing until a property actually

@@ -1,4 +1,4 @@
-Imports Ut = Utilidades
+Imports Ut = DORSANIA.Utilidades
 Imports Db = DORSANIA.Dal.Pg
 Public Class PrecioProducto
 

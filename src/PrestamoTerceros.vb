@@ -27,7 +27,7 @@ Public Class PrestamoTerceros
                 Me.cuotas = Convert.ToInt32(padmin.Item("cuotas"))
                 Me.descontar_nomina = Convert.ToBoolean(padmin.Item("descontar_nomina"))
                 Me.descripcion = Convert.ToString(padmin.Item("descripcion"))
-                Me.fecha = Convert.ToDateTime(padmin.Item("fecha_emision"))
+                Me.fecha = Convert.ToDateTime(padmin.Item("fecha"))
                 Me.fecha_operacion = Convert.ToDateTime(padmin.Item("fecha_operacion"))
                 Me.id = Convert.ToInt32(padmin.Item("id"))
                 Me.monto = Convert.ToDecimal(padmin.Item("monto"))
@@ -134,7 +134,8 @@ Public Class PrestamoTerceros
     End Property
 
     Private _id As Integer
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "prestamos_terceros_id_seq")>
+    Public Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -145,7 +146,8 @@ Public Class PrestamoTerceros
     End Property
 
     Private _numero As String
-    Public Property numero As String
+    <Prop("numero", "varchar", False, False, "")>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -156,12 +158,12 @@ Public Class PrestamoTerceros
     End Property
 
     Private _fecha_emision As Date
-    <Prop("fecha_emision", "date", False, False, "")> Public Property fecha As Date
+    <Prop("fecha_emision", "date", False, False, "")> Public Property fecha As Date Implements IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
         Set(value As Date)
-            padmin.Item("fecha_emision") = value
+            padmin.Item("fecha") = value
             _fecha_emision = value
         End Set
     End Property
@@ -205,7 +207,7 @@ Public Class PrestamoTerceros
         End Get
     End Property
 
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return Me.monto
         End Get

@@ -393,7 +393,8 @@ Public Class Producto
     End Sub
 
 
-    Public Property id As Integer
+    <DORSANIA.Dal.Prop("id", "int4", True, True, "productos_id_seq")>
+    Public Property id As Integer Implements IConImagen.id, IImportableXls.id
         Get
             Return _id
         End Get
@@ -408,7 +409,7 @@ Public Class Producto
     ''' any other value is one warehouse id. Composite products and products without inventory
     ''' return 0 without running a query.
     ''' </summary>
-    Default Public ReadOnly Property disponibleActual(Optional bodega As Integer = -1) As Decimal
+    Default Public ReadOnly Property disponibleActual(bodega As Integer) As Decimal
         Get
             If es_compuesto Then Return 0
             If lleva_inventario = False Then Return 0
@@ -425,7 +426,7 @@ Public Class Producto
             If es_compuesto Then Return 0
             If lleva_inventario = False Then Return 0
             ' Example: 10 available plus 3 pending delivery gives 13.
-            Return disponibleActual + pendientes_entrega_total
+            Return disponibleActual(-1) + pendientes_entrega_total
         End Get
     End Property
 
@@ -522,7 +523,7 @@ Public Class Producto
         End Get
     End Property
 
-    Public ReadOnly Property labelText() As String
+    Public ReadOnly Property labelText() As String Implements IConImagen.labelText
         Get
             Return Me.codigo & " - " & Me.nombre
         End Get
@@ -753,7 +754,7 @@ Public Class Producto
         Return Query.tabla(My.Resources.qry_lista_productos_salida_bodega)
     End Function
 
-    Public Shared Function historialIngresos(id_producto, fecha_del As Date, fecha_al As Date, bodega) As System.Data.DataTable
+    Public Shared Function historialIngresos(id_producto As Object, fecha_del As Date, fecha_al As Date, bodega As Object) As System.Data.DataTable
         Dim filtro_bodega As String = ""
         ' A bodega of -1 means all warehouses. The same holds for historialEgresos,
         ' imprimirHistorial, enBodega and the movement totals.
@@ -765,7 +766,7 @@ Public Class Producto
                                          filtro_bodega))
     End Function
 
-    Public Shared Function historialEgresos(id_producto, fecha_del As Date, fecha_al As Date, bodega) As System.Data.DataTable
+    Public Shared Function historialEgresos(id_producto As Object, fecha_del As Date, fecha_al As Date, bodega As Object) As System.Data.DataTable
         Dim filtro_bodega As String = ""
         If CInt(bodega) <> -1 Then filtro_bodega = " AND bodega=" & Utilidades.fix(CInt(bodega))
         Return Query.tabla(String.Format(My.Resources.qry_historial_egresos_producto,
@@ -775,7 +776,7 @@ Public Class Producto
                                          filtro_bodega))
     End Function
 
-    Public Shared Function resumenPorBodega(idProducto, del As Date, al As Date) As Data.DataTable
+    Public Shared Function resumenPorBodega(idProducto As Object, del As Date, al As Date) As Data.DataTable
         Return Query.tabla(String.Format(My.Resources.qry_historial_producto_resumen, Utilidades.fix(CInt(idProducto)), Utilidades.fix(del), Utilidades.fix(al)))
     End Function
 
@@ -785,7 +786,7 @@ Public Class Producto
         Return Query.tabla(qry)
     End Function
 
-    Public Shared Function imprimirHistorial(id_producto, fecha_del As Date, fecha_al As Date, bodega) As System.Data.DataTable
+    Public Shared Function imprimirHistorial(id_producto As Object, fecha_del As Date, fecha_al As Date, bodega As Object) As System.Data.DataTable
         Dim filtro_bodega As String = ""
         If CInt(bodega) <> -1 Then filtro_bodega = " AND bodega=" & Utilidades.fix(CInt(bodega))
         Dim res As Data.DataTable =
@@ -892,6 +893,41 @@ Public Class Producto
 
     Public Shared Function integracion_costo(producto As Integer, del As Date, al As Date) As Data.DataTable
         Return Query.tabla(String.Format("SELECT * FROM costo_promedio WHERE producto={0} AND fecha>={1} AND fecha<={2} ORDER BY fecha, ingresos, numero", Utilidades.fix(producto), Utilidades.fix(del), Utilidades.fix(al)))
+    End Function
+
+    ''' <summary>
+    ''' The product types (motor.productos_tipos).
+    ''' </summary>
+    Public Shared Function listaTipos() As Data.DataTable
+        Return Query.tabla("SELECT id, nombre, descripcion FROM motor.productos_tipos ORDER BY nombre")
+    End Function
+
+    ''' <summary>
+    ''' The fields of a product type in their order, with the name of the option list each draws on.
+    ''' </summary>
+    Public Shared Function listaCamposTipo(tipo As Integer) As Data.DataTable
+        Return tablaParametros("SELECT c.id, c.nombre, l.nombre AS nombre_opciones, c.orden FROM motor.productos_tipos_campos c LEFT JOIN motor.productos_tipos_listas l ON l.id = c.opciones WHERE c.tipo = @p0 ORDER BY c.orden, c.id", tipo)
+    End Function
+
+    ''' <summary>
+    ''' The option lists the fields of product types draw on.
+    ''' </summary>
+    Public Shared Function listasOpcionesCampos() As Data.DataTable
+        Return Query.tabla("SELECT id, nombre, descripcion FROM motor.productos_tipos_listas ORDER BY nombre")
+    End Function
+
+    ''' <summary>
+    ''' The variation bases with the number of products generated from each.
+    ''' </summary>
+    Public Shared Function listaCodigosBase() As Data.DataTable
+        Return Query.tabla("SELECT b.id, b.codigo, b.nombre, (SELECT count(*) FROM productos p WHERE p.base_variacion = b.id) AS variaciones FROM motor.productos_base_variaciones b ORDER BY b.codigo")
+    End Function
+
+    ''' <summary>
+    ''' The products generated from a variation base.
+    ''' </summary>
+    Public Shared Function listaVariaciones(base As Integer) As Data.DataTable
+        Return tablaParametros("SELECT id, codigo, nombre, desactivado, id AS producto FROM productos WHERE base_variacion = @p0 ORDER BY codigo", base)
     End Function
 
     Public Shared Function insumos(id As Integer) As Data.DataTable
@@ -1360,7 +1396,7 @@ Public Class Producto
 
     End Function
 
-    Public Shared Function totalMovimientosEgresos(producto, del As Date, al As Date, bodega) As Decimal
+    Public Shared Function totalMovimientosEgresos(producto As Object, del As Date, al As Date, bodega As Object) As Decimal
         Dim filtro_bodega As String = ""
         If CInt(bodega) <> -1 Then
             filtro_bodega = " AND bodega=" & Utilidades.fix(CInt(bodega))
@@ -1371,7 +1407,7 @@ Public Class Producto
         End If
     End Function
 
-    Public Shared Function totalMovimientosIngresos(producto, del As Date, al As Date, bodega) As Decimal
+    Public Shared Function totalMovimientosIngresos(producto As Object, del As Date, al As Date, bodega As Object) As Decimal
         Dim filtro_bodega As String = ""
         If CInt(bodega) <> -1 Then
             filtro_bodega = " AND bodega=" & Utilidades.fix(CInt(bodega))
@@ -1516,7 +1552,7 @@ Public Class Producto
         End Set
     End Property
     Public Property crearReferenciaContacto As Boolean Implements IImportableXls.crearReferenciaContacto
-    Public Property idReferenciaContacto As Integer
+    Public Property idReferenciaContacto As Integer Implements IImportableXls.idReferenciaContacto
     Public Property referenciaContacto As IReferenciaImportableXls Implements IImportableXls.referenciaContacto
 
 #End Region

@@ -192,7 +192,8 @@ Public Class Recibo
     ''' fecha_emision is the date checked against closed months when this receipt is inserted or
     ''' deleted. It is also checked when any of its project lines is inserted, updated or deleted.
     ''' </summary>
-    Public Property fecha_emision() As DateTime
+    <Dal.Prop("fecha_emision", "date")> _
+    Public Property fecha_emision() As DateTime Implements IRepartibleEnProyectos.emision, IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
@@ -203,7 +204,8 @@ Public Class Recibo
     End Property
     Private _fecha_emision As DateTime
 
-    Public Property id() As Integer
+    <Dal.Prop("id", "int4", True, True, "documentos_id_seq")> _
+    Public Property id() As Integer Implements IOperable.id, IRepartibleEnProyectos.id, IConImagen.id
         Get
             Return _id
         End Get
@@ -214,7 +216,8 @@ Public Class Recibo
     End Property
     Private _id As Integer
 
-    Public Property monto() As Decimal
+    <Dal.Prop("monto", "numeric")> _
+    Public Property monto() As Decimal Implements IRepartibleEnProyectos.monto, IAsociableConTransaccion.total
         Get
             Return _monto
         End Get
@@ -225,7 +228,8 @@ Public Class Recibo
     End Property
     Private _monto As Decimal
 
-    Public Property numero() As String
+    <Dal.Prop("numero", "character varying")> _
+    Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -237,12 +241,12 @@ Public Class Recibo
     Private _numero As String
 
     <Dal.Prop("rubro_proyecto", "integer")> _
-    Public Property rubro() As Integer
+    Public Property rubro() As Integer Implements IRepartibleEnProyectos.rubro
         Get
             Return _rubro_proyecto
         End Get
         Set(ByVal Value As Integer)
-            padmin.data_row("rubro_proyecto") = Value
+            padmin.data_row("rubro") = Value
             _rubro_proyecto = Value
         End Set
     End Property
@@ -254,7 +258,7 @@ Public Class Recibo
             Return _tipo_documento
         End Get
         Set(ByVal Value As Integer)
-            padmin.data_row("tipo_documento") = Value
+            padmin.data_row("tipodoc") = Value
             _tipo_documento = Value
         End Set
     End Property
@@ -331,7 +335,7 @@ Public Class Recibo
         End Get
     End Property
 
-    Public ReadOnly Property singular() As String Implements IAsociableConTransaccion.singular
+    Public ReadOnly Property singular() As String Implements IOperable.singular
         Get
             Return "el recibo"
         End Get
@@ -376,7 +380,7 @@ Public Class Recibo
     ''' <summary>
     ''' The interface title and labelText both always use the form for a stored receipt.
     ''' </summary>
-    Public ReadOnly Property titulo() As String Implements IRepartibleEnProyectos.titulo
+    Public ReadOnly Property titulo() As String Implements IRepartibleEnProyectos.titulo, IAsociableConTransaccion.titulo
         Get
             Return titulo(False)
         End Get
@@ -400,7 +404,7 @@ Public Class Recibo
         End Get
     End Property
 
-    Public Sub insert() Implements IOperable.insert
+    Public Sub insert()
         ' The closed-month check runs before the connection is opened, so a refused insert never
         ' touches the database.
         If Not MesAbierto.permitido(fecha_emision) Then
@@ -417,7 +421,7 @@ Public Class Recibo
         End Try
     End Sub
 
-    Public Sub update() Implements IOperable.update
+    Public Sub update() Implements IRepartibleEnProyectos.update
         ' A receipt with no changes since loading or saving makes no database call.
         If Me.padmin.dirty Then
             Try
@@ -446,7 +450,7 @@ Public Class Recibo
         End Try
     End Sub
 
-    Public Function impresion() As DataTable Implements IOperable.impresion
+    Public Function impresion() As DataTable
         Return Nothing
     End Function
 
@@ -454,7 +458,7 @@ Public Class Recibo
         Return New Contacto(cliente)
     End Function
 
-    Public Function editar(ByVal id As Integer) As Gui.FormEdicion Implements IOperable.editar
+    Public Function editar(ByVal id As Integer) As Gui.FormEdicion Implements IAsociableConTransaccion.editar
         ' The permission check runs before the form is built, so no editor opens without
         ' RecibosCuentaAjena.
         If Not Sesion.permitidos().tareaPermitida(Tarea.Tareas.RecibosCuentaAjena) Then
@@ -465,6 +469,36 @@ Public Class Recibo
 
     Public Function linea(ByVal id As Integer) As AsociacionTransaccion Implements IAsociableConTransaccion.linea
         Return New TransaccionReciboCuentaAjena(id)
+    End Function
+
+    ''' <summary>
+    ''' The part of the amount already linked to bank transactions.
+    ''' </summary>
+    Public ReadOnly Property asociado() As Decimal Implements IAsociableConTransaccion.asociado
+        Get
+            Return Utilidades.nz_decimal(Query.scalar(String.Format("SELECT SUM(monto) FROM transacciones_recibos_cuenta_ajena WHERE recibo = {0}", Utilidades.fix(id, True, False))))
+        End Get
+    End Property
+
+    Public ReadOnly Property por_asociar() As Decimal Implements IAsociableConTransaccion.por_asociar
+        Get
+            Return monto - asociado
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A new link for the amount still to link, or for the transaction's pending amount when it is
+    ''' smaller, as ReciboCaja.nueva_linea does.
+    ''' </summary>
+    Public Function nueva_linea(ByVal porAsociarTransaccion As Decimal, ByVal esCero As Boolean) As AsociacionTransaccion Implements IAsociableConTransaccion.nueva_linea
+        Dim l As New TransaccionReciboCuentaAjena(Integer.MinValue)
+        l.recibo = id
+        If esCero OrElse por_asociar <= porAsociarTransaccion Then
+            l.monto = por_asociar
+        Else
+            l.monto = porAsociarTransaccion
+        End If
+        Return l
     End Function
 
     Public Function lineas() As DataTable Implements IRepartibleEnProyectos.lineas
@@ -516,11 +550,11 @@ Public Class Recibo
                 nit = Convert.ToString(Me.padmin.data_row("nit"))
                 nombre = Convert.ToString(Me.padmin.data_row("nombre"))
                 numero = Convert.ToString(Me.padmin.data_row("numero"))
-                rubro = Convert.ToInt32(Me.padmin.data_row("rubro_proyecto"))
+                rubro = Convert.ToInt32(Me.padmin.data_row("rubro"))
                 serie = Convert.ToString(Me.padmin.data_row("serie"))
                 serie_id = Convert.ToInt32(Me.padmin.data_row("serie_id"))
                 tasa_dolares = Convert.ToDecimal(Me.padmin.data_row("tasa_dolares"))
-                tipodoc = Convert.ToInt32(Me.padmin.data_row("tipo_documento"))
+                tipodoc = Convert.ToInt32(Me.padmin.data_row("tipodoc"))
                 usuario = Convert.ToString(Me.padmin.data_row("usuario"))
 
                 ' Every assignment above also wrote the data row. Resetting here means update
@@ -549,7 +583,7 @@ Public Class ReciboProyecto
             Return _recibo
         End Get
         Set(ByVal Value As Integer)
-            padmin.data_row("recibo") = Value
+            padmin.data_row("padre") = Value
             _recibo = Value
         End Set
     End Property
@@ -589,7 +623,7 @@ Public Class ReciboProyecto
     End Property
     Private _monto As Decimal
 
-    Public Overloads Sub insert()
+    Public Overloads Sub insert() Implements ILineaRepartibleEnProyectos.insert
         ' Building the parent Recibo loads it from the database to get its fecha_emision. An
         ' insert is refused in a closed month.
         If Not MesAbierto.permitido(New Recibo(padre).fecha_emision) Then
@@ -614,7 +648,7 @@ Public Class ReciboProyecto
                 Me.id = Me.padmin.data_row("id")
                 Me.monto = Me.padmin.data_row("monto")
                 Me.proyecto = Me.padmin.data_row("proyecto")
-                Me.padre = Me.padmin.data_row("recibo")
+                Me.padre = Me.padmin.data_row("padre")
 
                 padmin.reset_modificado()
             Finally
@@ -623,7 +657,7 @@ Public Class ReciboProyecto
         End If
     End Sub
 
-    Public Overloads Sub update()
+    Public Overloads Sub update() Implements ILineaRepartibleEnProyectos.update
         ' The checks and the write happen only when something changed. The month of the parent
         ' receipt is checked first, then whether the project is closed.
         If Me.padmin.dirty Then
@@ -643,7 +677,7 @@ Public Class ReciboProyecto
         End If
     End Sub
 
-    Public Overloads Sub delete()
+    Public Overloads Sub delete() Implements ILineaRepartibleEnProyectos.delete
         ' Unlike update, these checks always run, because a delete changes the project totals
         ' whatever the dirty state.
         If Not MesAbierto.permitido(New Recibo(padre).fecha_emision) Then

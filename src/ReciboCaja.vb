@@ -251,7 +251,8 @@ Public Class ReciboCaja
     ''' <summary>
     ''' Has no Dal.Prop attribute, but the setter still pushes the value into padmin under "numero".
     ''' </summary>
-    Property numero As String
+    <Dal.Prop("numero", "varchar", False)>
+    Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -263,7 +264,8 @@ Public Class ReciboCaja
 
     Private _numero As String
 
-    Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "recibos_caja_id_seq")>
+    Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -276,12 +278,12 @@ Public Class ReciboCaja
     Private _id As Integer
 
     <Dal.Prop("emision", "date", False)>
-    Property fecha As DateTime
+    Property fecha As DateTime Implements IAsociableConTransaccion.fecha
         Get
             Return _emision
         End Get
         Set(value As DateTime)
-            padmin("emision") = value
+            padmin("fecha") = value
             _emision = value
         End Set
     End Property
@@ -322,6 +324,13 @@ Public Class ReciboCaja
     End Property
 
     ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Function Texto(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
+
+    ''' <summary>
     ''' With the default Integer.MinValue nothing is loaded, and the object starts as a new, unsaved
     ''' receipt.
     ''' </summary>
@@ -358,7 +367,7 @@ Public Class ReciboCaja
                 Me.es_anticipo = Convert.ToBoolean(padmin.Item("es_anticipo"))
                 Me.venta = Convert.ToInt32(padmin("venta"))
 
-                fecha = Convert.ToDateTime(padmin("emision"))
+                fecha = Convert.ToDateTime(padmin("fecha"))
 
                 ' Runs after every setter above, because each of them wrote into padmin. This
                 ' keeps the loaded values from counting as edits when update checks padmin.dirty.
@@ -387,7 +396,7 @@ Public Class ReciboCaja
     ''' Example: subtotal 500 and descuento 25 give 475. Each read of subtotal runs a query, except
     ''' for an advance.
     ''' </summary>
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return subtotal - descuento
         End Get
@@ -410,7 +419,7 @@ Public Class ReciboCaja
         End Get
     End Property
 
-    Private ReadOnly Property titulo_asociacion As String
+    Private ReadOnly Property titulo_asociacion As String Implements IAsociableConTransaccion.titulo
         Get
             Dim cli As New Contacto(cliente)
             Return String.Format("Recibo de Caja No.{0} - {1}", numero, cli.nombre_completo)
@@ -842,7 +851,7 @@ Public Class ReciboCaja
         Return New Gui.EditarReciboCaja(id)
 
     End Function
-    Public Function descripcion() As String
+    Public Function descripcion() As String Implements IBusinessObject.descripcion
         Return "el recibo No." & numero
     End Function
     Public Shared Function reporte(ByVal seleccion_categorias As List(Of String), ByVal del As Date, ByVal al As Date, ByVal seleccion_ids As List(Of Integer)) As DataTable

@@ -75,8 +75,8 @@ Public Class ReciboConsignacion
     End Property
     Private _fecha_operacion As Date
 
-    <Dal.Prop("id")>
-    Public Property id As Integer
+    <Dal.Prop("id", PrimaryKey:=True, Autoincrement:=True, Secuencia:="consignacion_recibos_id_seq")>
+    Public Property id As Integer Implements IOperable.id
         Set(value As Integer)
             padmin("id") = value
             _id = value
@@ -182,6 +182,13 @@ Public Class ReciboConsignacion
             Return "Recibo de consignación No." & numero
         End Get
     End Property
+
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Function text(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
     Public ReadOnly Property tipo As String
         Get
             Return "Recibo de Consignación"

@@ -99,7 +99,8 @@ Public Class ReciboPrestamoTerceros
     End Property
 
     Private _id As Integer
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "prestamos_terceros_recibos_id_seq")>
+    Public Property id As Integer Implements IOperable.id
         Get
             Return _id
         End Get
@@ -110,7 +111,8 @@ Public Class ReciboPrestamoTerceros
     End Property
 
     Private _numero As String
-    Public Property numero As String
+    <Prop("numero", "varchar", False, False, "")>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -121,7 +123,8 @@ Public Class ReciboPrestamoTerceros
     End Property
 
     Private _fecha_emision As Date
-    Public Property fecha_emision As Date
+    <Prop("fecha_emision", "date", False, False, "")>
+    Public Property fecha_emision As Date Implements IAsociableConTransaccion.fecha, IPagoPrestamoTerceros.hasta
         Get
             Return _fecha_emision
         End Get
@@ -134,7 +137,7 @@ Public Class ReciboPrestamoTerceros
     ''' <summary>
     ''' nuevo selects the caption for an unsaved receipt; both forms end with numero.
     ''' </summary>
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String Implements IPagoPrestamoTerceros.titulo
         Get
             If nuevo Then
                 Return String.Format("< nuevo recibo de préstamo a empleado >: {0}", Me.numero)
@@ -169,7 +172,7 @@ Public Class ReciboPrestamoTerceros
         End Get
     End Property
 
-    Public ReadOnly Property total As Decimal
+    Public ReadOnly Property total As Decimal Implements IAsociableConTransaccion.total
         Get
             Return Me.monto
         End Get

@@ -79,7 +79,7 @@ Public Class ReportesContables
   Public Shared Function diario_mayor(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
     ' A range starting in January goes to the query as del, al and the scenario.
     If del.Month = 1 Then
-      Return DORSANIA.Dal.Pg.Query.tabla(String.Format(My.Resources.qry_diario_mayor_general, Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), False, False)), "tabla")
+      Return DORSANIA.Dal.Pg.Query.tabla(String.Format(My.Resources.qry_diario_mayor_general, Utilidades.fix(del, True, False), Utilidades.fix(del, True, False), Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), False, False)), "tabla")
     Else
       ' For any other starting month the query also gets the span from 1 January of that year up
       ' to del, for example del in March of year Y gives del0 = 1 January Y.

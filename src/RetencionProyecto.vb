@@ -50,7 +50,8 @@ Public Class RetencionProyecto
     ''' Unlike the other columns this property has no Dal.Prop attribute, though its setter still
     ''' writes padmin("retencion").
     ''' </summary>
-    Public Property retencion As Integer
+    <Dal.Prop("retencion", "int4", False, False, "")>
+    Public Property retencion As Integer Implements ILineaRepartibleEnProyectos.padre, IHijoImportableXls.idRelacion
         Set(value As Integer)
             padmin("retencion") = value
             _retencion = value

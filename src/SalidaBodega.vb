@@ -12,7 +12,8 @@ Public Class SalidaBodega : Implements IOperable
     End Enum
 
     Private _numero As String
-    Property numero As String
+    <Prop("numero", "varchar")>
+    Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -23,7 +24,7 @@ Public Class SalidaBodega : Implements IOperable
             _numero = value
         End Set
     End Property
-    Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(ByVal nuevo As Boolean) As String
         Get
             ' The nuevo flag only picks the caption. The number is shown either way.
             If nuevo Then
@@ -47,7 +48,8 @@ Public Class SalidaBodega : Implements IOperable
         End Get
     End Property
     Private _id As Integer
-    Property id As Integer
+    <Prop("id", "int4", True, True, "salidas_bodega_id_seq")>
+    Property id As Integer Implements IOperable.id
         Get
             Return Me._id
         End Get

@@ -84,7 +84,7 @@ Public Class Sello
             End Try
         End If
     End Sub
-    Public ReadOnly Property titulo(nuevo As Boolean) As String
+    Default Public ReadOnly Property titulo(nuevo As Boolean) As String
         Get
             If nuevo Then
                 titulo = "< nuevo sello >: " & nombre

@@ -355,6 +355,13 @@ Public Class SerieVenta
     End Property
 
     ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
+
+    ''' <summary>
     ''' These strings are the values stored in series.tipo and the keys used by tipodocDe. They
     ''' must match the column text exactly, accents and case included.
     ''' </summary>

@@ -105,6 +105,8 @@ Public Module Tarea
         BoletasVacaciones = 69
         BoletasIGSS = 70
         ReciboPrestamoTerceros = 71
+        EditarPresupuestoCotizacion = 72
+        RecibosCuentaAjena = 73
         ModificarPagoVentaImpresa = 76
         LimitesDescuentoProductos = 77
         IgnorarLimitesDescuentos = 78

@@ -342,7 +342,7 @@ Public Class TipoDocumento
                 Return True
             Case TiposDocumento.RetencionIsrRecibida
                 Return True
-            Case TiposDocumento.BonVale
+            Case TiposDocumento.RetencionIsrEmitida
                 Return True
             Case TiposDocumento.BoletaSueldo
                 Return True
@@ -385,7 +385,7 @@ Public Class TipoDocumento
                 Return New Retencion(id)
             Case TiposDocumento.RetencionIsrRecibida
                 Return New Retencion(id)
-            Case TiposDocumento.BonVale
+            Case TiposDocumento.RetencionIsrEmitida
                 Return New Retencion(id)
             Case TiposDocumento.RetencionISRNoResidentes
                 Return New Retencion(id)
@@ -459,7 +459,7 @@ Public Class TipoDocumento
                 Return New Retencion(id)
             Case TiposDocumento.RetencionIsrRecibida
                 Return New Retencion(id)
-            Case TiposDocumento.BonVale
+            Case TiposDocumento.RetencionIsrEmitida
                 Return New Retencion(id)
             Case TiposDocumento.RetencionISRNoResidentes
                 Return New Retencion(id)
@@ -476,6 +476,14 @@ Public Class TipoDocumento
             Case Else
                 Return Nothing
         End Select
+    End Function
+
+    ''' <summary>
+    ''' The document of a row of the bank-link lists (doc, tipodoc, tipodoc_nombre), found as
+    ''' get_documento finds it; Nothing for a kind that is not paid or collected through the bank.
+    ''' </summary>
+    Public Shared Function get_documento_asociable_transaccion(ByVal id, ByVal tipodoc, ByVal tipodoc_nombre) As IAsociableConTransaccion
+        Return TryCast(get_documento(id, tipodoc_nombre, tipodoc), IAsociableConTransaccion)
     End Function
 
     ''' <summary>

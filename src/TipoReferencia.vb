@@ -272,6 +272,15 @@ Public Class TipoReferencia
             titulo = res
         End Get
     End Property
+    Public ReadOnly Property tituloUnidad(nuevoRegistro As Boolean, codigo As String) As String
+        Get
+            ' Same as titulo, for a unit: "< nueva unidad >: U-1" or "Unidad: U-1".
+            If nuevoRegistro Then
+                Return String.Format("< {0} {1} >: {2}", If(fem_unidades, "nueva", "nuevo"), singular_unidades.ToLower, codigo)
+            End If
+            Return String.Format("{0}: {1}", singular_unidades, codigo)
+        End Get
+    End Property
     '''MÉTODOS DE CLASE'''
     Public Shared Function hayAlguno() As Boolean
         ' True as soon as referencias.tipos has at least one row.

@@ -218,7 +218,7 @@ Public Class Transaccion
 				fecha_contable = Convert.ToDateTime(padmin("fecha_contable"))
 				' The emision setter also overwrites fecha_contable. After loading, fecha_contable
 				' therefore holds the fecha_emision value, not the stored fecha_contable.
-				emision = Convert.ToDateTime(padmin("fecha_emision"))
+				emision = Convert.ToDateTime(padmin("emision"))
 				fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
 				' This must stay after cuenta_bancaria. That setter copies the account's fiscal
 				' flag, and this line then restores the stored value.
@@ -232,7 +232,7 @@ Public Class Transaccion
 				usuario = Convert.ToString(padmin("usuario"))
 				categoria = Convert.ToInt32(padmin("categoria"))
 				monto = Convert.ToDecimal(padmin("monto"))
-				rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+				rubro = Convert.ToInt32(padmin("rubro"))
 				tasa_dolares = Convert.ToDecimal(padmin("tasa_dolares"))
 
 				padmin.reset_modificado()
@@ -253,8 +253,8 @@ Public Class Transaccion
 		End Set
 	End Property
 
-	<Prop("id", "int4", True)>
-	Public Property id() As Integer
+	<Prop("id", "int4", True, True, "transacciones_id_seq")>
+	Public Property id() As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id
 		Get
 			Return _id
 		End Get
@@ -265,7 +265,7 @@ Public Class Transaccion
 	End Property
 
 	<Prop("monto", "numeric")>
-	Public Property monto() As Decimal
+	Public Property monto() As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
 		Get
 			Return _monto
 		End Get
@@ -289,9 +289,9 @@ Public Class Transaccion
 		End Set
 	End Property
 
-	<Prop("fecha_emision", "date", False, False, "")> Public Property emision() As Date
+	<Prop("fecha_emision", "date", False, False, "")> Public Property emision() As Date Implements IRepartibleEnProyectos.emision
 		Set(ByVal value As Date)
-			padmin("fecha_emision") = value
+			padmin("emision") = value
 			' Changing the emission date also moves the accounting date, and the accounting date
 			' is what the MesAbierto checks use.
 			fecha_contable = value
@@ -336,7 +336,7 @@ Public Class Transaccion
 			Return _rubro_proyecto
 		End Get
 		Set(ByVal value As Integer)
-			padmin("rubro_proyecto") = value
+			padmin("rubro") = value
 			_rubro_proyecto = value
 		End Set
 	End Property
@@ -344,7 +344,7 @@ Public Class Transaccion
 	''' <summary>
 	''' This loads the bank account on every read. It is true only when the account's moneda is 2.
 	''' </summary>
-	Public ReadOnly Property dolarizado As Boolean
+	Public ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
 		Get
 			Dim cb As New CuentaBancaria(cuenta_bancaria)
 			Return cb.moneda = 2
@@ -381,7 +381,7 @@ Public Class Transaccion
 		End Get
 	End Property
 
-	Public ReadOnly Property labelText() As String
+	Public ReadOnly Property labelText() As String Implements IConImagen.labelText
 		Get
 			Return titulo(False)
 		End Get
@@ -459,7 +459,7 @@ Public Class Transaccion
 		End Get
 	End Property
 
-	Public ReadOnly Property cantidad_lineas As Integer
+	Public ReadOnly Property cantidad_lineas As Integer Implements IPoliza.cantidad_lineas
 		Get
 			Return nz_integer(Query.scalar("SELECT COUNT(id) FROM lineas_partidas_transacciones WHERE padre=" & id))
 		End Get
@@ -502,7 +502,7 @@ Public Class Transaccion
 		End Get
 	End Property
 
-	Public ReadOnly Property titulo_detalle As String
+	Public ReadOnly Property titulo_detalle As String Implements IPoliza.titulo_detalle
 		Get
 			Return "Detalle " + titulo(False)
 		End Get
@@ -514,7 +514,7 @@ Public Class Transaccion
 		End Get
 	End Property
 
-	Public ReadOnly Property total_asignado_a_proyectos As Decimal
+	Public ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
 		Get
 			Return nz_decimal(Query.scalar(String.Format("SELECT SUM(monto) FROM transacciones_proyectos WHERE transaccion = {0}", id)))
 		End Get
@@ -523,7 +523,7 @@ Public Class Transaccion
 	''' <summary>
 	''' With monto 500 and 300 already split among projects, this gives 200.
 	''' </summary>
-	Public ReadOnly Property por_asignar_a_proyectos As Decimal
+	Public ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
 		Get
 			Return monto - Me.total_asignado_a_proyectos
 		End Get

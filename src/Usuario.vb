@@ -261,13 +261,15 @@ Public Class Usuario
 
             ' The LOGIN/NOLOGIN step below runs only when desactivado changed.
             Dim qLogin As Boolean = padmin.modificado("desactivado")
+            ' Read before padmin.update, which clears the change flags.
+            Dim qRenombrar As Boolean = padmin.modificado("usuario")
             If padmin.dirty Then
                 padmin.update(c)
-                If padmin.modificado("usuario") Then
+                If qRenombrar Then
                     ' The old role name comes from the value first loaded. The new name comes from
                     ' the edited usuario.
                     cmd.CommandText = "ALTER ROLE " & Utilidades.quote(padmin.inicial("usuario").ToString) & _
-                    " RENAME TO " & Utilidades.fix(padmin("usuario"))
+                    " RENAME TO " & Utilidades.quote(padmin("usuario").ToString)
                     cmd.ExecuteNonQuery()
                 End If
             End If
@@ -602,7 +604,7 @@ Public Class Usuario
     ''' Finds the usuarios row whose usuario equals Dal.Pg.ConnString.usuario.
     ''' </summary>
     Shared Function actual() As Usuario
-        Return New Usuario(Usuario.id_por_usuario(Dal.Pg.ConnString.usuario))
+        Return New Usuario(id_por_usuario(Dal.Pg.ConnString.usuario))
     End Function
 #End Region
 

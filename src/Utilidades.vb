@@ -114,7 +114,7 @@ Public Class Utilidades
     ''' for display.
     ''' </summary>
     Public Shared Function fix(ByVal Objeto As Object, _
-                                      Optional ByVal ParaSQL As Boolean = False, _
+                                      Optional ByVal ParaSQL As Boolean = True, _
                                       Optional ByVal bool_as_int As Boolean = False) As String
 
         If IsNothing(Objeto) Or Objeto Is System.DBNull.Value Then
@@ -956,6 +956,37 @@ Public Class Utilidades
 
     Public Shared Function se_puede_abrir(form As Windows.Forms.Form) As Boolean
         Return existe_referencia(form)
+    End Function
+
+    Public Shared Function se_puede_abrir(Of T As Windows.Forms.Form)(form As T) As Boolean
+        Return existe_referencia(form)
+    End Function
+
+    ''' <summary>
+    ''' Reads a date typed as day, day/month or day/month/year ("/" or "-", year of two or four
+    ''' digits). Without a year the date falls on the last such day up to hoy (1/3 typed on 28 Feb
+    ''' 2026 is 1 Mar 2025); without a month it falls in hoy's month. Anything else, or a day the
+    ''' month does not have, throws FormatException.
+    ''' </summary>
+    Public Shared Function ParseFecha(texto As String, hoy As Date) As Date
+        Dim m As Match = Regex.Match(texto.Trim(), "^(\d{1,2})(?:([/-])(\d{1,2})(?:\2(\d{2}|\d{4}))?)?$")
+        Try
+            If Not m.Success Then Throw New ArgumentException()
+            Dim dia As Integer = CInt(m.Groups(1).Value)
+            If Not m.Groups(3).Success Then Return New Date(hoy.Year, hoy.Month, dia)
+            Dim mes As Integer = CInt(m.Groups(3).Value)
+            If m.Groups(4).Success Then
+                Dim anio As Integer = CInt(m.Groups(4).Value)
+                If anio < 100 Then anio += 2000
+                Return New Date(anio, mes, dia)
+            End If
+            Dim fecha As New Date(hoy.Year, mes, dia)
+            If fecha > hoy.Date Then fecha = New Date(hoy.Year - 1, mes, dia)
+            Return fecha
+        Catch ex As ArgumentException
+            Throw New FormatException(String.Format("Fecha inválida '{0}'", texto) & vbNewLine &
+                                      "Por favor ingrese una fecha válida, p.ej.: '19/12/26'")
+        End Try
     End Function
 
     Private Shared Function existe_referencia(form As Windows.Forms.Form) As Boolean

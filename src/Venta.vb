@@ -655,13 +655,11 @@ Public Class Venta
         End Set
     End Property
 
-    Public Overloads ReadOnly Property vuelto(ByVal pago As Decimal, ByVal recibido As Decimal) As Decimal
-        Get
+    Public Function get_vuelto(ByVal pago As Decimal, ByVal recibido As Decimal) As Decimal
             ' Example: vuelto(100, 80) is 20. A negative result means pago was smaller than
             ' recibido.
             Return pago - recibido
-        End Get
-    End Property
+    End Function
 
     Private _anulado As Boolean
     Private _apertura As Boolean
@@ -753,7 +751,7 @@ Public Class Venta
 
     ' FECHA_EMISION
     <Prop("fecha_emision", "date")>
-    Public Property fecha_emision() As Date
+    Public Property fecha_emision() As Date Implements IRepartibleEnProyectos.emision, IAsociableConTransaccion.fecha
         Get
             Return _fecha_emision
         End Get
@@ -767,7 +765,7 @@ Public Class Venta
 
     ' NUMERO
     <Prop("numero", "varchar")>
-    Public Property numero() As String
+    Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -780,8 +778,8 @@ Public Class Venta
     Private _numero As String
 
     ' ID
-    <Prop("id", "int4")>
-    Public Property id() As Integer
+    <Prop("id", "int4", True, True, "documentos_id_seq")>
+    Public Property id() As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IImportableXls.id
         Get
             Return _id
         End Get
@@ -844,7 +842,7 @@ Public Class Venta
 
     ' IMPRESA
     <Prop("impresa")>
-    Public Property impresa() As Boolean
+    Public Property impresa() As Boolean Implements IPoliza.impresa
         Get
             Return _impresa
         End Get
@@ -858,12 +856,12 @@ Public Class Venta
 
     ' CLIENTE
     <Prop("cliente", "int4")>
-    Public Property idReferenciaContacto() As Integer
+    Public Property idReferenciaContacto() As Integer Implements IImportableXls.idReferenciaContacto
         Get
             Return _cliente
         End Get
         Set(value As Integer)
-            padmin("cliente") = value
+            padmin("idReferenciaContacto") = value
             _cliente = value
         End Set
     End Property
@@ -872,7 +870,7 @@ Public Class Venta
 
     ' MONTO
     <Prop("monto")>
-    Public Property monto() As Decimal
+    Public Property monto() As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Get
             Return _monto
         End Get
@@ -891,7 +889,7 @@ Public Class Venta
             Return _rubro_proyecto
         End Get
         Set(value As Integer)
-            padmin("rubro_proyecto") = value
+            padmin("rubro") = value
             _rubro_proyecto = value
         End Set
     End Property
@@ -917,6 +915,29 @@ Public Class Venta
             End If
         End Get
     End Property
+
+    ''' <summary>
+    ''' The window title, as titulo.
+    ''' </summary>
+    Public Overloads Function ToString(ByVal nuevo As Boolean) As String
+        Return titulo(nuevo)
+    End Function
+
+    Public Function get_numero_completo(Optional ByVal interno As Boolean = False) As String
+        Return numero_completo(interno)
+    End Function
+
+    Public Function get_certificada(ByVal es_electronica As Boolean) As Boolean
+        Return certificada(es_electronica)
+    End Function
+
+    ''' <summary>
+    ''' Series and number, e.g. "A-000123".
+    ''' </summary>
+    Public Function get_serie_numero() As String
+        Return serie & "-" & numero
+    End Function
+
 #End Region
 
 #Region "Propiedades"
@@ -932,8 +953,7 @@ Public Class Venta
     ''' are used instead, unless interno is True. Example: "FAC", serie "A" and numero "000123" give
     ''' "FAC A000123".
     ''' </summary>
-    ReadOnly Property numero_completo(Optional ByVal interno As Boolean = False) As String
-        Get
+    Function numero_completo(Optional ByVal interno As Boolean = False) As String
             Dim numero_ As String
 
             If tipo_documento = 30 Then
@@ -948,8 +968,7 @@ Public Class Venta
             End If
 
             Return numero_
-        End Get
-    End Property
+    End Function
 
     Public ReadOnly Property numero_interno As String
         Get
@@ -1008,7 +1027,7 @@ Public Class Venta
     End Property
 
     ' TOTAL
-    Public ReadOnly Property total() As Decimal
+    Public ReadOnly Property total() As Decimal Implements IAsociableConTransaccion.total
         Get
             ' In the sale's currency: dollars when es_dolarizada, otherwise local. Example:
             ' subtotal 1,000, discounts 50 and returns 100 give 850.
@@ -1083,7 +1102,7 @@ Public Class Venta
         End Get
     End Property
 
-    Private ReadOnly Property titulo_asociacion() As String
+    Private ReadOnly Property titulo_asociacion() As String Implements IAsociableConTransaccion.titulo
         Get
             Return String.Format("Venta No.{0} - {1}", numero_completo(), nombre)
         End Get
@@ -1109,12 +1128,12 @@ Public Class Venta
             Return Nz_decimal(scalar("SELECT SUM(haber) FROM lineas_partidas_ventas WHERE padre=" & CStr(id)))
         End Get
     End Property
-    Public ReadOnly Property saldo() As Decimal
+    Public ReadOnly Property saldo() As Decimal Implements IPoliza.saldo
         Get
             Return total_debe() - total_haber()
         End Get
     End Property
-    Public ReadOnly Property cantidad_lineas() As Integer
+    Public ReadOnly Property cantidad_lineas() As Integer Implements IPoliza.cantidad_lineas
         Get
             Return Nz_integer(scalar("SELECT COUNT(id) FROM lineas_partidas_ventas WHERE padre=" & CStr(id)))
         End Get
@@ -1158,7 +1177,7 @@ Public Class Venta
     End Property
 
     ' Titulo: String
-    Public ReadOnly Property titulo_detalle() As String
+    Public ReadOnly Property titulo_detalle() As String Implements IPoliza.titulo_detalle
         Get
             Return "Detalle " & titulo(False)
         End Get
@@ -1330,12 +1349,10 @@ Public Class Venta
         End Get
     End Property
 
-    Public ReadOnly Property certificada(es_electronica As Boolean) As Boolean
-        Get
+    Public Function certificada(es_electronica As Boolean) As Boolean
             ' A uuid alone is not enough; the caller must pass the series' electronic flag.
             If Not es_electronica Then Return False Else Return Not String.IsNullOrEmpty(fel_uuid)
-        End Get
-    End Property
+    End Function
 
 #End Region
 
@@ -1360,19 +1377,19 @@ Public Class Venta
         End Set
     End Property
 
-    Private ReadOnly Property titulo_repartir_entre_proyectos() As String
+    Private ReadOnly Property titulo_repartir_entre_proyectos() As String Implements IRepartibleEnProyectos.titulo
         Get
             Return "Proyectos Venta " & numero_completo()
         End Get
     End Property
 
-    Public ReadOnly Property total_asignado_a_proyectos As Decimal
+    Public ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Return Nz_decimal(scalar(String.Format("SELECT SUM(monto) FROM lineas_ventas_proyectos WHERE venta = {0}", id)))
         End Get
     End Property
 
-    Public ReadOnly Property por_asignar_a_proyectos As Decimal
+    Public ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             ' In the sale's currency: monto or monto_dolares, minus the sum of the project lines.
             If es_dolarizada Then
@@ -1401,7 +1418,7 @@ Public Class Venta
         End Get
     End Property
 
-    Public ReadOnly Property dolarizado As Boolean
+    Public ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return es_dolarizada
         End Get
@@ -2794,7 +2811,7 @@ Public Class Venta
     End Function
 
     ' Corte de caja por usuario
-    Public Shared Function corte_usuario(ByVal del As Date, usuario) As String
+    Public Shared Function corte_usuario(ByVal del As Date, usuario As Object) As String
         Return String.Format("SELECT * FROM corte_caja({0}) WHERE cajero={1}", fix(del, True, False), fix(CStr(usuario), True, False))
     End Function
 
@@ -3056,7 +3073,7 @@ Public Class Venta
     End Function
 
     ' Total de efectivo de día
-    Shared Function total_efectivo(ByVal fecha As Date, ByVal usuario) As Decimal
+    Shared Function total_efectivo(ByVal fecha As Date, ByVal usuario As Object) As Decimal
         Return Nz_decimal(scalar( _
                         String.Format(My.Resources.qry_caja_total_efectivo, _
                                         fix(fecha, True, False), _
@@ -3064,7 +3081,7 @@ Public Class Venta
     End Function
 
     ' Total de tarjeta del día
-    Shared Function total_tarjeta(ByVal fecha As Date, ByVal usuario) As Decimal
+    Shared Function total_tarjeta(ByVal fecha As Date, ByVal usuario As Object) As Decimal
         Return Nz_decimal(scalar( _
                         String.Format(My.Resources.qry_caja_total_tarjeta, _
                                         fix(fecha, True, False), _
@@ -3072,7 +3089,7 @@ Public Class Venta
     End Function
 
     ' Total de cheque del día
-    Shared Function total_cheque(ByVal fecha As Date, ByVal usuario) As Decimal
+    Shared Function total_cheque(ByVal fecha As Date, ByVal usuario As Object) As Decimal
         Return Nz_decimal(scalar( _
                         String.Format(My.Resources.qry_caja_total_cheque, _
                                         fix(fecha, True, False), _
@@ -3080,7 +3097,7 @@ Public Class Venta
     End Function
 
 
-    Shared Function total_pago_dolares(ByVal fecha As Date, ByVal usuario) As Decimal
+    Shared Function total_pago_dolares(ByVal fecha As Date, ByVal usuario As Object) As Decimal
         Return Nz_decimal(scalar( _
                         String.Format(My.Resources.qry_caja_total_dolares, _
                                         fix(fecha, True, False), _
@@ -3090,17 +3107,17 @@ Public Class Venta
 
 #Region "Numeración"
 
-    Private Shared Function siguiente_general(ByVal tipo, ByVal serie As String) As String
+    Private Shared Function siguiente_general(ByVal tipo As Object, ByVal serie As String) As String
         ' tipo is untyped and converted with CInt here, but with CStr in siguiente_hoy.
         Return Nz_string(scalar(String.Format(My.Resources.qry_siguiente_venta_general, fix(CInt(tipo), True, False), fix(serie, True, False))))
     End Function
 
-    Private Shared Function siguiente_hoy(ByVal tipo, ByVal serie As String) As String
+    Private Shared Function siguiente_hoy(ByVal tipo As Object, ByVal serie As String) As String
         Return Nz_string(scalar(String.Format(My.Resources.qry_siguiente_venta_hoy, fix(Servidor.fecha(), True, False), fix(CStr(tipo), True, False), fix(serie, True, False))))
     End Function
 
     ' SIGUIENTE
-    Shared Function siguiente(ByVal fecha As Date, ByVal tipo, ByVal serie As String) As String
+    Shared Function siguiente(ByVal fecha As Date, ByVal tipo As Object, ByVal serie As String) As String
         Dim s As String = String.Empty
 
         If String.IsNullOrEmpty(s) Then
@@ -3507,7 +3524,7 @@ Public Class Venta
                 Me.anulado = Convert.ToBoolean(padmin("anulado"))
                 Me.apertura = Convert.ToBoolean(padmin("apertura"))
                 Me.bodega = Convert.ToInt32(padmin("bodega"))
-                Me.idReferenciaContacto = Convert.ToInt32(padmin("cliente"))
+                Me.idReferenciaContacto = Convert.ToInt32(padmin("idReferenciaContacto"))
                 Me.cobro_estimado = Convert.ToDateTime(padmin("cobro_estimado"))
                 Me.comision = Convert.ToDecimal(padmin("comision"))
                 Me.comision_tarjeta = Convert.ToDecimal(padmin("comision_tarjeta"))
@@ -3560,7 +3577,7 @@ Public Class Venta
                 Me.retencion = Convert.ToInt32(padmin("retencion"))
                 Me.retencion_isr = Convert.ToInt32(padmin("retencion_isr"))
                 Me.retenido = Convert.ToDecimal(padmin("retenido"))
-                Me.rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+                Me.rubro = Convert.ToInt32(padmin("rubro"))
                 Me.serie = Convert.ToString(padmin("serie"))
                 Me.serie_id = Convert.ToInt32(padmin("serie_id"))
                 Me.solicitante = Convert.ToInt32(padmin("solicitante"))
@@ -4002,7 +4019,7 @@ Public Class Venta
 #End Region
 
 #Region "Detalle mínimo en la bitácora"
-    Function descripcion() As String
+    Function descripcion() As String Implements IBusinessObject.descripcion
         Return String.Format("la venta No.{0}-{1}", serie, numero)
     End Function
 #End Region

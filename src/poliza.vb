@@ -166,14 +166,14 @@ Public Class Poliza
                 ' The emision setter also sets fecha_contable, so the value loaded on the previous
                 ' line is replaced by fecha_emision. Swapping these two lines changes which date
                 ' wins.
-                emision = Convert.ToDateTime(padmin("fecha_emision"))
+                emision = Convert.ToDateTime(padmin("emision"))
                 fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 fiscal = Convert.ToBoolean(padmin("fiscal"))
                 Me.id = Convert.ToInt32(padmin("id"))
                 monto = Convert.ToDecimal(padmin("monto"))
                 nombre = Convert.ToString(padmin("nombre"))
                 numero = Convert.ToString(padmin("numero"))
-                rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+                rubro = Convert.ToInt32(padmin("rubro"))
                 serie = Convert.ToString(padmin("serie"))
                 tipo_documento = Convert.ToInt32(padmin("tipo_documento"))
                 usuario = Convert.ToString(padmin("usuario"))
@@ -185,7 +185,8 @@ Public Class Poliza
     End Sub
 
     Private _id As Integer
-    Public Property id As Integer
+    <Prop("id", "int4", True, True, "documentos_id_seq")>
+    Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IImportableXls.id
         Get
             Return _id
         End Get
@@ -196,7 +197,8 @@ Public Class Poliza
     End Property
 
     Private _monto As Decimal
-    Public Property monto As Decimal
+    <Prop("monto", "numeric")>
+    Public Property monto As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Get
             Return _monto
         End Get
@@ -207,7 +209,8 @@ Public Class Poliza
     End Property
 
     Private _numero As String
-    Public Property numero As String
+    <Prop("numero", "varchar")>
+    Public Property numero As String Implements IOperable.numero
         Get
             Return _numero
         End Get
@@ -222,12 +225,12 @@ Public Class Poliza
     ''' Setting emision also sets fecha_contable to the same date, so assign fecha_contable after
     ''' emision when the two must differ.
     ''' </summary>
-    <Prop("fecha_emision", "date")>Public Property emision As Date
+    <Prop("fecha_emision", "date")>Public Property emision As Date Implements IRepartibleEnProyectos.emision
         Get
             Return _fecha_emision
         End Get
         Set
-            padmin("fecha_emision") = Value
+            padmin("emision") = Value
             fecha_contable = Value
             _fecha_emision = Value
         End Set
@@ -250,12 +253,12 @@ Public Class Poliza
             Return _rubro_proyecto
         End Get
         Set(value As Integer)
-            padmin("rubro_proyecto") = value
+            padmin("rubro") = value
             _rubro_proyecto = value
         End Set
     End Property
 
-    Public Property impresa As Boolean
+    Public Property impresa As Boolean Implements IPoliza.impresa
 
     ReadOnly Property singular As String Implements IOperable.singular
         Get
@@ -293,13 +296,13 @@ Public Class Poliza
     ''' Costs two queries per read. It is positive when debe exceeds haber: debe 150 and haber 100
     ''' give 50.
     ''' </summary>
-    ReadOnly Property saldo As Decimal
+    ReadOnly Property saldo As Decimal Implements IPoliza.saldo
         Get
             Return total_debe - total_haber
         End Get
     End Property
 
-    ReadOnly Property cantidad_lineas As Integer
+    ReadOnly Property cantidad_lineas As Integer Implements IPoliza.cantidad_lineas
         Get
             Return Utilidades.nz_integer(Dal.Pg.Query.scalar("SELECT COUNT(id) FROM lineas_polizas WHERE padre=" & id))
         End Get
@@ -331,7 +334,7 @@ Public Class Poliza
         End Get
     End Property
 
-    ReadOnly Property titulo_detalle As String
+    ReadOnly Property titulo_detalle As String Implements IPoliza.titulo_detalle
         Get
             Return "Detalle Póliza No." & numero
         End Get
@@ -365,7 +368,7 @@ Public Class Poliza
         End Get
     End Property
 
-    ReadOnly Property dolarizado As Boolean
+    ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return False
         End Get
@@ -478,7 +481,7 @@ Public Class Poliza
         End Get
     End Property
 
-    ReadOnly Property total_asignado_a_proyectos As Decimal
+    ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Return Utilidades.nz_decimal(Dal.Pg.Query.scalar(String.Format("SELECT SUM(monto) FROM polizas_proyectos WHERE poliza = {0}", id)))
         End Get
@@ -488,7 +491,7 @@ Public Class Poliza
     ''' Uses the stored monto, not the live debe total. Monto 1000 with 600 assigned gives 400, and
     ''' the result turns negative when more than monto is assigned.
     ''' </summary>
-    ReadOnly Property por_asignar_a_proyectos As Decimal
+    ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             Return monto - total_asignado_a_proyectos
         End Get
@@ -520,7 +523,7 @@ Public Class Poliza
     ''' </summary>
     Dim idRefContacto As Integer
 
-    Public Property idReferenciaContacto As Integer
+    Public Property idReferenciaContacto As Integer Implements IImportableXls.idReferenciaContacto
         Set(value As Integer)
             idRefContacto = value
         End Set

@@ -9,6 +9,13 @@ Public Class Retencion
     Implements IConImagen
     Implements IRepartibleEnProyectos
 
+    ''' <summary>
+    ''' The withholding types under the names their editors use.
+    ''' </summary>
+    Public Enum tipos_documento
+        isr_no_residente = TiposDocumento.RetencionISRNoResidentes
+    End Enum
+
     Private padmin As Dal.Pg.PropAdmin
     Private c As Npgsql.NpgsqlConnection
     Private _numero As String
@@ -19,12 +26,12 @@ Public Class Retencion
     Private _fecha_contable As Date
     Private _rubro_proyecto As Integer
 
-    <Dal.Prop("fecha_emision", "date")> Public Shadows Property emision As Date
+    <Dal.Prop("fecha_emision", "date")> Public Shadows Property emision As Date Implements IRepartibleEnProyectos.emision
         Get
             Return _fecha_emision
         End Get
         Set(ByVal value As Date)
-            padmin("fecha_emision") = value
+            padmin("emision") = value
             _fecha_emision = value
         End Set
     End Property
@@ -52,7 +59,7 @@ Public Class Retencion
         End Set
     End Property
 
-    Public Property impresa As Boolean
+    Public Property impresa As Boolean Implements IPoliza.impresa
         Get
             Return False
         End Get
@@ -65,12 +72,12 @@ Public Class Retencion
             Return _rubro_proyecto
         End Get
         Set(ByVal value As Integer)
-            padmin("rubro_proyecto") = value
+            padmin("rubro") = value
             _rubro_proyecto = value
         End Set
     End Property
 
-    Public ReadOnly Property dolarizado() As Boolean
+    Public ReadOnly Property dolarizado() As Boolean Implements IRepartibleEnProyectos.dolarizado
         Get
             Return False
         End Get
@@ -90,7 +97,7 @@ Public Class Retencion
         End Get
     End Property
 
-    Public ReadOnly Property labelText() As String
+    Public ReadOnly Property labelText() As String Implements IConImagen.labelText
         Get
             Return Me.titulo(False)
         End Get
@@ -141,13 +148,13 @@ Public Class Retencion
     ''' <summary>
     ''' Positive when debe exceeds haber. Example: debe 300 and haber 200 give 100.
     ''' </summary>
-    Public ReadOnly Property saldo() As Decimal
+    Public ReadOnly Property saldo() As Decimal Implements IPoliza.saldo
         Get
             Return Me.total_debe - Me.total_haber
         End Get
     End Property
 
-    Public ReadOnly Property cantidad_lineas() As Integer
+    Public ReadOnly Property cantidad_lineas() As Integer Implements IPoliza.cantidad_lineas
         Get
             Return Utilidades.nz_integer(Dal.Pg.Query.scalar(String.Concat("SELECT COUNT(id) FROM lineas_partidas_retenciones WHERE padre=", Me.id)))
         End Get
@@ -189,7 +196,7 @@ Public Class Retencion
         End Get
     End Property
 
-    Public ReadOnly Property titulo_detalle() As String
+    Public ReadOnly Property titulo_detalle() As String Implements IPoliza.titulo_detalle
         Get
             Return String.Concat("Detalle ", Me.titulo(False))
         End Get
@@ -219,13 +226,13 @@ Public Class Retencion
         End Get
     End Property
 
-    ReadOnly Property titulo_proyectos As String
+    ReadOnly Property titulo_proyectos As String Implements IRepartibleEnProyectos.titulo
         Get
             Return String.Concat("Proyectos Retención ", numero_completo)
         End Get
     End Property
 
-    ReadOnly Property total_asignado_a_proyectos As Decimal
+    ReadOnly Property total_asignado_a_proyectos As Decimal Implements IRepartibleEnProyectos.total_asignado_a_proyectos
         Get
             Return Utilidades.nz_decimal(Dal.Pg.Query.scalar(String.Format("SELECT SUM(monto) FROM retenciones_proyectos WHERE retencion = {0}", Me.id)))
         End Get
@@ -235,7 +242,7 @@ Public Class Retencion
     ''' Unassigned remainder of monto. Example: monto 500 with project lines of 200 and 120 gives
     ''' 180. It goes negative when the lines exceed monto.
     ''' </summary>
-    ReadOnly Property por_asignar_a_proyectos As Decimal
+    ReadOnly Property por_asignar_a_proyectos As Decimal Implements IRepartibleEnProyectos.por_asignar_a_proyectos
         Get
             Return Me.monto - Me.total_asignado_a_proyectos
         End Get
@@ -562,7 +569,7 @@ Public Class Retencion
             Return _nombre
         End Get
     End Property
-    Public Shadows Property numero As String
+    <Dal.Prop("numero", "varchar")> Public Shadows Property numero As String Implements IOperable.numero
         Set(ByVal value As String)
             padmin("numero") = value
             _numero = value
@@ -580,7 +587,7 @@ Public Class Retencion
             Return _serie
         End Get
     End Property
-    Public Shadows Property id As Integer
+    <Dal.Prop("id", "int4", True, True, "documentos_id_seq")> Public Shadows Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id
         Set(ByVal value As Integer)
             padmin("id") = value
             _id = value
@@ -589,7 +596,7 @@ Public Class Retencion
             Return _id
         End Get
     End Property
-    Public Shadows Property monto As Decimal
+    <Dal.Prop("monto", "numeric")> Public Shadows Property monto As Decimal Implements IPoliza.monto, IRepartibleEnProyectos.monto
         Set(ByVal value As Decimal)
             padmin("monto") = value
             _monto = value
@@ -633,7 +640,7 @@ Public Class Retencion
                 contacto = Convert.ToInt32(padmin("contacto"))
                 empresa = Convert.ToInt32(padmin("empresa"))
                 fecha_contable = Convert.ToDateTime(padmin("fecha_contable"))
-                emision = Convert.ToDateTime(padmin("fecha_emision"))
+                emision = Convert.ToDateTime(padmin("emision"))
                 fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 fiscal = Convert.ToBoolean(padmin("fiscal"))
                 Me.id = Convert.ToInt32(padmin("id"))
@@ -641,7 +648,7 @@ Public Class Retencion
                 nit = Convert.ToString(padmin("nit"))
                 nombre = Convert.ToString(padmin("nombre"))
                 numero = Convert.ToString(padmin("numero"))
-                rubro = Convert.ToInt32(padmin("rubro_proyecto"))
+                rubro = Convert.ToInt32(padmin("rubro"))
                 serie = Convert.ToString(padmin("serie"))
                 ' Assigned after fiscal, and the tipo_documento setter recomputes fiscal. The
                 ' fiscal value read from the row is therefore replaced by TipoDocumento.es_fiscal

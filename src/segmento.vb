@@ -31,7 +31,7 @@ Public Class Segmento
     End Property
     Private _id As String
 
-    Public ReadOnly Property titulo(nuevo As Boolean) As String
+    Public ReadOnly Property et(nuevo As Boolean) As String
         Get
             If nuevo Then Return "< nuevo segmento >: " & Me.id
             Return "Segmento " & id

@@ -17,7 +17,7 @@ Namespace System.Data.SQLite
         Function ejecutar(Of T)(f As Func(Of T)) As T
             Try
                 Return f()
-            Catch ex As SqliteException
+            Catch ex As Mono.Data.Sqlite.SqliteException
                 Throw New SQLiteException(ex)
             End Try
         End Function
@@ -25,14 +25,14 @@ Namespace System.Data.SQLite
 
     Public Class SQLiteConnection
         Inherits DbConnection
-        Friend ReadOnly Interna As SqliteConnection
+        Friend ReadOnly Interna As Mono.Data.Sqlite.SqliteConnection
 
         Public Sub New()
-            Interna = New SqliteConnection()
+            Interna = New Mono.Data.Sqlite.SqliteConnection()
         End Sub
 
         Public Sub New(connectionString As String)
-            Interna = New SqliteConnection(connectionString)
+            Interna = New Mono.Data.Sqlite.SqliteConnection(connectionString)
         End Sub
 
         Public Overrides Property ConnectionString As String
@@ -104,9 +104,9 @@ Namespace System.Data.SQLite
     Public Class SQLiteTransaction
         Inherits DbTransaction
         Private ReadOnly conexion As SQLiteConnection
-        Friend ReadOnly Interna As SqliteTransaction
+        Friend ReadOnly Interna As Mono.Data.Sqlite.SqliteTransaction
 
-        Friend Sub New(conexion As SQLiteConnection, interna As SqliteTransaction)
+        Friend Sub New(conexion As SQLiteConnection, interna As Mono.Data.Sqlite.SqliteTransaction)
             Me.conexion = conexion
             Me.Interna = interna
         End Sub
@@ -137,7 +137,7 @@ Namespace System.Data.SQLite
 
     Public Class SQLiteCommand
         Inherits DbCommand
-        Private ReadOnly interna As New SqliteCommand()
+        Private ReadOnly interna As New Mono.Data.Sqlite.SqliteCommand()
         Private conexion As SQLiteConnection
         Private transaccion As SQLiteTransaction
 
@@ -280,9 +280,9 @@ Namespace System.Data.SQLite
 
     Public Class SQLiteDataReader
         Inherits DbDataReader
-        Private ReadOnly r As SqliteDataReader
+        Private ReadOnly r As Mono.Data.Sqlite.SqliteDataReader
 
-        Friend Sub New(r As SqliteDataReader)
+        Friend Sub New(r As Mono.Data.Sqlite.SqliteDataReader)
             Me.r = r
         End Sub
 

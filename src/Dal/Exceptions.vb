@@ -1,5 +1,35 @@
 Namespace Dal
 ''' <summary>
+''' Base of the data layer's exceptions: inside namespace Dal the bare name Exception means this
+''' class. id tells which datum failed (see LoginException).
+''' </summary>
+Public Class Exception
+    Inherits Global.System.Exception
+
+    Public id As Integer
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Sub New(ByVal message As String)
+        MyBase.New(message)
+    End Sub
+End Class
+
+''' <summary>
+''' A required field is empty or wrong; campo names it. It derives from the program's
+''' CampoRequeridoException, so the forms that catch that one catch this one too.
+''' </summary>
+Public Class CampoRequeridoException
+    Inherits DORSANIA.CampoRequeridoException
+
+    Public Sub New(ByVal message As String, ByVal campo As String)
+        MyBase.New(message, campo)
+    End Sub
+End Class
+
+''' <summary>
 ''' Error que se lanza al tratar de insertar con un id ya existente.
 ''' </summary>
 Public Class LlaveDuplicadaException

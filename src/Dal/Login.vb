@@ -23,15 +23,8 @@ Public Class LoginException : Inherits Exception
         Me.id = id
     End Sub
 
-    ''' <summary>
-    ''' Identifica el dato conflictivo:
-    ''' 1 Usuario,
-    ''' 2 Servidor,
-    ''' 3 DB,
-    ''' 4 Password,
-    ''' 5 Error que no pudo ser identificado.
-    ''' </summary>
-    Public id As Integer
+    ' id (inherited from Dal.Exception, so a Catch of Dal.Exception reads it) identifica el dato
+    ' conflictivo: 1 Usuario, 2 Servidor, 3 DB, 4 Password, 5 Error que no pudo ser identificado.
 End Class
 End Namespace
 
@@ -154,7 +147,7 @@ Public Module ConnString
             End If
             ' The new SocketException only supplies the type to compare. The match is exact, so
             ' subclasses fall through to Throw.
-            Dim errorSocket As New Sockets.SocketException()
+            Dim errorSocket As New Net.Sockets.SocketException()
             If ex.InnerException.GetType().Equals(errorSocket.GetType()) Then
                 Throw New ConexionException(String.Format("Se ha producido un error al conectar con el servidor {0}." & vbCrLf & vbCrLf &
                                                           "Por favor, verifique su conexión a internet y asegúrese de que el servidor esté encendido y conectado a la red." & vbCrLf &

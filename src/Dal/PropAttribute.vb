@@ -24,6 +24,41 @@ Public Class PropAttribute
 
     End Sub
 
+    ''' <summary>
+    ''' Only the column name: the data type comes from the property's own type (PropAdmin), and
+    ''' key, autonumber and sequence from the named PrimaryKey, Autoincrement and Secuencia.
+    ''' </summary>
+    Public Sub New(ByVal NombreCampo As String)
+        Me.New(NombreCampo, "")
+    End Sub
+
+    Public Property PrimaryKey As Boolean
+        Get
+            Return _pkey
+        End Get
+        Set(ByVal value As Boolean)
+            _pkey = value
+        End Set
+    End Property
+
+    Public Property Autoincrement As Boolean
+        Get
+            Return _autonum
+        End Get
+        Set(ByVal value As Boolean)
+            _autonum = value
+        End Set
+    End Property
+
+    Public Property Secuencia As String
+        Get
+            Return _sequence
+        End Get
+        Set(ByVal value As String)
+            _sequence = value
+        End Set
+    End Property
+
     'Propiedades
     Public ReadOnly Property campo() As String
         Get

@@ -5,7 +5,7 @@ Namespace Gui
 Public Class AsociadosComprasVentas
     Implements IFormHijo
     Private inicializado As Boolean
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
     Public Event Cerrado()
     Private forms As Dictionary(Of TiposDocumento, Hijos)
     Private documento As ICuentaCorriente
@@ -309,6 +309,6 @@ Public Class AsociadosComprasVentas
         If id_cuenta = cuentaContable Then e.CellStyle.BackColor = Color.AliceBlue
     End Sub
 
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
 End Class
 End Namespace

@@ -883,6 +883,13 @@ Public Class Bancos
         e.Parameters("al").Value = Me.al_reporte.ToString("dd/MM/yyyy")
     End Sub
 
+    Private Sub ChequesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChequesToolStripMenuItem.Click
+        If Me.dgvLista.SelectedRows.Count <> 0 Then
+            Dim f As New SeleccionarChequesImprimir("Imprimir Cheques", New CuentaBancaria(Me.dgvLista.SelectedRows(0).Cells("id").Value))
+            f.Show()
+        End If
+    End Sub
+
     Private Sub FondosVerHistorialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FondosVerHistorialToolStripMenuItem.Click
         Me.ver_historial_fondo()
     End Sub
@@ -919,7 +926,7 @@ Public Class Bancos
     End Sub
     Private Sub Fondos_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) _
         Handles GastosPorProyecto.GetReportParameter, TransaccionesPorProyecto.GetReportParameter
-        e.Parameters("al").Value = Me.al_reporte.ToString("dd/MM/yyyy")
+        e.Parameters("al").Value = Sesion.fecha_al.ToString("dd/MM/yyyy")
         e.Parameters("codigo").Value = CStr(Me.dgvLista.SelectedRows(0).Cells("codigo").Value)
         e.Parameters("nombre").Value = CStr(Me.dgvLista.SelectedRows(0).Cells("nombre").Value)
         e.Parameters("nombre_contacto").Value = CStr(Me.dgvLista.SelectedRows(0).Cells("contacto").Value)
@@ -1116,7 +1123,6 @@ Public Class Bancos
     ''' </summary>
     Private Sub bajarArchivoOriginal(archivo As String, Optional otros As Boolean = False)
         Dim selRow As DataGridViewRow = Me.dgvLista.SelectedRows(0)
-        Dim sv As New SerieVenta(nz_integer(selRow.Cells("id").Value))
         Dim tipo As String = "cheques"
         If otros Then tipo = "transacciones"
         IO.File.WriteAllText(archivo, nz_string(Dal.Pg.Query.scalar(String.Format("SELECT formato_original FROM formatos WHERE tipodoc='{0}'", tipo))))

@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Friend WithEvents tlpMain As TableLayoutPanel
     Friend WithEvents pnlTop As Panel

@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Public Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Private Sub buscar(Optional ByVal eliminando As Boolean = False)
         ' This routine does double duty. When the grid has focus, it acts on the selected row
@@ -12,7 +12,7 @@ Partial Public Class Busqueda
                 ' Bank transactions are only looked up for documents outside
                 ' ContabilidadOperativa, plus the "Anticipo de Sueldo" type. Other
                 ' operational-accounting rows do nothing on Shift.
-                If nz_integer(dgvLista.SelectedRows(0).Cells("tipo_doc").Value) <> TiposDeDocumento.ContabilidadOperativa _
+                If nz_integer(dgvLista.SelectedRows(0).Cells("tipo_doc").Value) <> TiposDocumento.Ninguno _
                 OrElse dgvLista.SelectedRows(0).Cells("tipo").Value.ToString = "Anticipo de Sueldo" Then
                     Dim row As Object = TipoDocumento.get_documento(dgvLista.SelectedRows(0).Cells("id").Value, dgvLista.SelectedRows(0).Cells("tipo").Value, dgvLista.SelectedRows(0).Cells("tipo_doc").Value)
 
@@ -274,7 +274,7 @@ Partial Public Class Busqueda
     ''' no message is shown.
     ''' </summary>
     Private Sub editarPartida(ByVal id As Integer, ByVal tipodoc As Object)
-        If nz_integer(tipodoc) <> TiposDeDocumento.ContabilidadOperativa Then
+        If nz_integer(tipodoc) <> TiposDocumento.Ninguno Then
             Dim editar As EditarLineasPoliza = hijos_partidas.referencia(id)
             If not se_puede_abrir(editar) Then
                 Dim doc As IPoliza = TipoDocumento.get_documento_conta(id, tipodoc)
@@ -289,6 +289,189 @@ Partial Public Class Busqueda
                 editar.Focus()
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the first selected row in its editor: by tipo_doc, and by the tipo text for the
+    ''' purchase kinds and for the operational documents (tipo_doc 0).
+    ''' </summary>
+    Private Sub editar()
+        If dgvLista.SelectedRows.Count = 0 Then Exit Sub
+
+        Dim id As Integer = nz_integer(dgvLista.SelectedRows(0).Cells("id").Value)
+        Dim tipo As String = nz_string(dgvLista.SelectedRows(0).Cells("tipo").Value)
+
+        Select Case nz_integer(dgvLista.SelectedRows(0).Cells("tipo_doc").Value)
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.VentaDolares, TiposDocumento.FYDUCA, TiposDocumento.DTO2989
+                editar_venta(id)
+            Case TiposDocumento.NotaCreditoVenta
+                editar_nota_venta(id)
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
+                editar_transaccion(id)
+            Case TiposDocumento.Poliza
+                editar_poliza(id)
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIvaEmitida
+                editar_retencion(id)
+            Case TiposDocumento.RetencionIsrRecibida
+                editar_retencion_isr(id)
+            Case TiposDocumento.RetencionIsrEmitida
+                editar_retencion_isre(id)
+            Case TiposDocumento.RetencionISRNoResidentes
+                editar_retencion_isr_no_residentes(id)
+            Case TiposDocumento.NotaCreditoCompra, TiposDocumento.NotaDebitoCompra
+                editar_nota_compra(id)
+            Case TiposDocumento.FacturaCompra, TiposDocumento.ReciboCompra, TiposDocumento.PolizaImportacion, TiposDocumento.FacturaEspecial
+                If tipo = CGasto Then
+                    editar_gasto(id)
+                ElseIf tipo = CFacturaEspecial Then
+                    editar_factura_especial(id)
+                Else
+                    editar_compra(id)
+                End If
+            Case TiposDocumento.Cotizacion
+                editar_cotizacion(id)
+            Case TiposDocumento.CompraDolares
+                editar_compra_dolares(id)
+            Case TiposDocumento.OrdenCompra
+                editar_orden_compra(id)
+            Case TiposDocumento.BoletaSueldo
+                editar_boleta_sueldo(id)
+            Case TiposDocumento.HojaTrabajo
+                editar_hoja(id)
+            Case TiposDocumento.Ninguno
+                Select Case tipo
+                    Case "Ajuste"
+                        editar_ajuste(id)
+                    Case "Recibo de Caja"
+                        editar_recibo_caja(id)
+                    Case "Hoja de Trabajo"
+                        editar_hoja(id)
+                    Case "Salida de Bodega"
+                        editar_salida(id)
+                    Case "Movimiento de Bodega"
+                        editar_movimiento(id)
+                    Case "Entrega Venta"
+                        editar_entrega(id)
+                    Case "Recibo de Consignación"
+                        editar_recibo_consignacion(id)
+                    Case "Devolución de Consignación"
+                        editar_devolucion_consignacion(id)
+                    Case "Conteo de Existencias"
+                        editar_conteo(id)
+                    Case "Venta en Dólares"
+                        editar_venta(id)
+                    Case "Anticipo de Sueldo"
+                        editar_boleta_sueldo_anticipo(id)
+                    Case "Préstamo a Empleado"
+                        editar_prestamo(id)
+                    Case "Recibo de Préstamo a Empleado"
+                        editar_recibo_prestamo(id)
+                    Case "Boleta de Vacaciones", "Boleta de Suspensión IGSS", "Boleta de Licencia IGSS"
+                        editar_ausencia(id)
+                End Select
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Whether the user may delete a row of this kind: the task that its editor asks for.
+    ''' </summary>
+    Private Function permitido(ByVal tipo As Object, ByVal tipo_doc As Object) As Boolean
+        Dim p As Permiso = Sesion.permitidos
+        Select Case nz_integer(tipo_doc)
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.VentaDolares, TiposDocumento.FYDUCA, TiposDocumento.DTO2989
+                Return p.tareaPermitida(Tarea.Tareas.Caja) OrElse p.tareaPermitida(Tarea.Tareas.CajaGeneral)
+            Case TiposDocumento.NotaCreditoVenta
+                Return p.tareaPermitida(Tarea.Tareas.NotasVentas)
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
+                Return p.tareaPermitida(Tarea.Tareas.TransaccionesBancos) OrElse p.tareaPermitida(Tarea.Tareas.CuentasBancos)
+            Case TiposDocumento.Poliza
+                Return p.tareaPermitida(Tarea.Tareas.PolizasContables)
+            Case TiposDocumento.RetencionIvaEmitida, TiposDocumento.RetencionIsrEmitida
+                Return p.tareaPermitida(Tarea.Tareas.RetencionesEmitidas)
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionISRNoResidentes
+                Return p.tareaPermitida(Tarea.Tareas.RetencionesRecibidas)
+            Case TiposDocumento.NotaCreditoCompra, TiposDocumento.NotaDebitoCompra
+                Return p.tareaPermitida(Tarea.Tareas.NotasCompras)
+            Case TiposDocumento.FacturaCompra, TiposDocumento.ReciboCompra, TiposDocumento.PolizaImportacion, TiposDocumento.FacturaEspecial
+                If CStr(tipo) = CGasto Then Return p.tareaPermitida(Tarea.Tareas.Gastos)
+                If CStr(tipo) = CFacturaEspecial Then Return p.tareaPermitida(Tarea.Tareas.FacturasEspeciales)
+                Return p.tareaPermitida(Tarea.Tareas.Compras)
+            Case TiposDocumento.Cotizacion
+                Return p.tareaPermitida(Tarea.Tareas.Cotizaciones)
+            Case TiposDocumento.CompraDolares
+                Return p.tareaPermitida(Tarea.Tareas.ComprasDolares)
+            Case TiposDocumento.OrdenCompra
+                Return p.tareaPermitida(Tarea.Tareas.OrdenesCompra)
+            Case TiposDocumento.BoletaSueldo
+                Return p.tareaPermitida(Tarea.Tareas.BoletasSueldos)
+            Case TiposDocumento.HojaTrabajo
+                Return p.tareaPermitida(Tarea.Tareas.HojasTrabajo)
+            Case TiposDocumento.Ninguno
+                Select Case CStr(tipo)
+                    Case "Ajuste"
+                        Return p.tareaPermitida(Tarea.Tareas.Ajustes)
+                    Case "Recibo de Caja", "Entrega Venta", "Venta en Dólares"
+                        Return p.tareaPermitida(Tarea.Tareas.Caja) OrElse p.tareaPermitida(Tarea.Tareas.CajaGeneral)
+                    Case "Hoja de Trabajo"
+                        Return p.tareaPermitida(Tarea.Tareas.HojasTrabajo)
+                    Case "Salida de Bodega"
+                        Return p.tareaPermitida(Tarea.Tareas.SalidasBodega)
+                    Case "Movimiento de Bodega"
+                        Return p.tareaPermitida(Tarea.Tareas.MovimientosBodega)
+                    Case "Recibo de Consignación", "Devolución de Consignación"
+                        Return p.tareaPermitida(Tarea.Tareas.RecibosConsignacion)
+                    Case "Conteo de Existencias"
+                        Return p.tareaPermitida(Tarea.Tareas.Conteo)
+                    Case "Anticipo de Sueldo"
+                        Return p.tareaPermitida(Tarea.Tareas.BoletasSueldos)
+                    Case "Préstamo a Empleado"
+                        Return p.tareaPermitida(Tarea.Tareas.PrestamosTerceros)
+                    Case "Recibo de Préstamo a Empleado"
+                        Return p.tareaPermitida(Tarea.Tareas.ReciboPrestamoTerceros)
+                    Case "Boleta de Vacaciones"
+                        Return p.tareaPermitida(Tarea.Tareas.BoletasVacaciones)
+                    Case "Boleta de Suspensión IGSS", "Boleta de Licencia IGSS"
+                        Return p.tareaPermitida(Tarea.Tareas.BoletasIGSS)
+                End Select
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Applies the type filter and then the stamps checked in chklstFiltrarSellos: item 0 keeps the
+    ''' documents without stamps, the others keep the documents that carry any of them.
+    ''' </summary>
+    Private Sub actualizar_lista()
+        If IsNothing(bsource) OrElse IsNothing(bsource.DataSource) Then Exit Sub
+        Dim dv As DataView = bsource.DataSource
+        Dim condicion As String = ""
+        If Not CStr(Me.cbbDocumento.SelectedItem) = CTodos Then
+            condicion = String.Format("tipo like '*{0}*'", Me.cbbDocumento.SelectedItem.ToString)
+        End If
+        dv.RowFilter = condicion
+        If chklstFiltrarSellos.CheckedIndices.Count = 0 Then
+            actualizarTotales()
+            Exit Sub
+        End If
+
+        Dim filtrar_sello As String
+        If chklstFiltrarSellos.GetItemChecked(0) Then
+            filtrar_sello = Sello.docsSinSellos(idsLista())
+        Else
+            Dim sellos As New List(Of Integer)
+            For Each idx As Integer In chklstFiltrarSellos.CheckedIndices
+                sellos.Add(nz_integer(CType(chklstFiltrarSellos.Items(idx), DataRowView)("id")))
+            Next
+            filtrar_sello = Sello.docsConSellos(idsLista(), sellos)
+        End If
+        If condicion <> "" Then condicion &= " AND "
+        If String.IsNullOrEmpty(filtrar_sello) Then
+            condicion &= "(id is null)"
+        Else
+            condicion &= String.Format("({0})", filtrar_sello)
+        End If
+        dv.RowFilter = condicion
+        actualizarTotales()
     End Sub
 
 #Region "Editar Libro Hijo"
@@ -516,7 +699,7 @@ Partial Public Class Busqueda
         Dim ret As New Retencion(id)
         Dim permitido As Boolean = False
 
-        If ret.tipo_documento = TipoDocumento.RetencionIva.Emitida Then
+        If ret.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
             permitido = Sesion.permitidos.tareaPermitida(Tarea.Tareas.RetencionesEmitidas)
         Else
             permitido = Sesion.permitidos.tareaPermitida(Tarea.Tareas.RetencionesRecibidas)
@@ -616,6 +799,153 @@ Partial Public Class Busqueda
             Return
         End If
 
+    End Sub
+
+    Private Sub editar_compra_dolares(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.ComprasDolares) Then
+            MessageBox.Show("No tiene permitido el acceso a editar compras en dólares.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarCompraDolares = hijos_compras_dolares.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarCompraDolares(id)
+            hijos_compras_dolares.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_recibo_consignacion(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.RecibosConsignacion) Then
+            MessageBox.Show("No tiene permitido el acceso a editar recibos de consignación.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarReciboConsignacion = hijos_recibos_consignacion.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarReciboConsignacion(id)
+            hijos_recibos_consignacion.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_devolucion_consignacion(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.RecibosConsignacion) Then
+            MessageBox.Show("No tiene permitido el acceso a editar devoluciones de consignación.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarDevolucionConsignacion = hijos_devoluciones_consignacion.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarDevolucionConsignacion(id)
+            hijos_devoluciones_consignacion.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_conteo(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.Conteo) Then
+            MessageBox.Show("No tiene permitido el acceso a editar conteos de existencias.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarConteo = hijos_conteos.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarConteo(id)
+            hijos_conteos.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_orden_compra(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.OrdenesCompra) Then
+            MessageBox.Show("No tiene permitido el acceso a editar órdenes de compra.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarOrdenCompra = hijos_ordenes_compra.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarOrdenCompra(id)
+            hijos_ordenes_compra.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_boleta_sueldo(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.BoletasSueldos) Then
+            MessageBox.Show("No tiene permitido el acceso a editar boletas de sueldo.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarBoletaSueldo = hijos_boletas_sueldo.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarBoletaSueldo(id)
+            hijos_boletas_sueldo.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_boleta_sueldo_anticipo(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.BoletasSueldos) Then
+            MessageBox.Show("No tiene permitido el acceso a editar anticipos de sueldo.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarBoletaSueldoAnticipo = hijos_boletas_sueldo_anticipo.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarBoletaSueldoAnticipo(id)
+            hijos_boletas_sueldo_anticipo.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_prestamo(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.PrestamosTerceros) Then
+            MessageBox.Show("No tiene permitido el acceso a editar préstamos a empleados.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarPrestamoEmpleado = hijos_prestamos.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarPrestamoEmpleado(id)
+            hijos_prestamos.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_recibo_prestamo(ByVal id As Integer)
+        If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.ReciboPrestamoTerceros) Then
+            MessageBox.Show("No tiene permitido el acceso a editar recibos de préstamos a empleados.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+
+        Dim editar As EditarReciboPrestamoEmpleado = hijos_recibos_prestamos.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarReciboPrestamoEmpleado(id)
+            hijos_recibos_prestamos.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
+    End Sub
+
+    Private Sub editar_ausencia(ByVal id As Integer)
+        ' The editor needs the absence type, so the record is loaded first.
+        Dim reg As New BoletaAusencia(id)
+        Dim editar As EditarBoletaAusencia = hijos_ausencias.referencia(id)
+        If not se_puede_abrir(editar) Then
+            editar = New EditarBoletaAusencia(reg.tipo, id)
+            hijos_ausencias.registrar(editar)
+        End If
+        editar.Show()
+        editar.Focus()
     End Sub
 #End Region
 End Class

@@ -3,7 +3,7 @@ Imports PerpetuumSoft.Reporting.Export.Pdf
 
 Namespace Gui
 Partial Public Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Private Sub DuplicarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DuplicarToolStripMenuItem.Click
         If dgvLista.SelectedRows.Count = 0 Then Exit Sub
@@ -518,7 +518,7 @@ Partial Public Class Busqueda
         End Try
     End Sub
 
-    Private Sub ImprimirPolizas_GetReportParameter(ByVal sender As Object, ByVal e As GetReportParameterEventArgs)
+    Private Sub ImprimirPolizas_GetReportParameter(ByVal sender As Object, ByVal e As GetReportParameterEventArgs) Handles ImpresionPolizas.GetReportParameter
         e.Parameters("empresa").Value = Sesion.empresa.razon
         e.Parameters("nit").Value = Sesion.empresa.nit
     End Sub

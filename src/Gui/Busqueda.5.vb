@@ -2,7 +2,7 @@ Imports PerpetuumSoft.Reporting.Components
 
 Namespace Gui
 Partial Public Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Private Class rptVenta
         Inherits InlineReportSlot
@@ -42,7 +42,7 @@ Partial Public Class Busqueda
     End Sub
 
     Private Sub Impresion_RenderCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles Impresion.RenderCompleted
-        Dim f As Form = New PreviewReport(Impresion)
+        Dim f As System.Windows.Forms.Form = New PreviewReport(Impresion)
         f.Icon = My.Resources.reportes
         ' The preview is modeless and owned by this form.
         f.Show(Me)
@@ -151,6 +151,156 @@ Partial Public Class Busqueda
         Sesion.exportar_reporte(ReportManager1.DataSources("Datos"), "Exportado")
     End Sub
 
+
+    Private Sub btnBuscar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBuscar.Click
+        buscar()
+    End Sub
+
+    Private Sub btnLimpiar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLimpiar.Click
+        limpiar()
+    End Sub
+
+    ''' <summary>
+    ''' Enter searches (in the grid it opens the row, with Shift its transactions) and Esc clears;
+    ''' the base form keeps F3, F7 and Alt+C.
+    ''' </summary>
+    Protected Overrides Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        MyBase.Form_KeyDown(sender, e)
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            buscar()
+        ElseIf e.KeyCode = Keys.Escape Then
+            e.SuppressKeyPress = True
+            limpiar()
+        End If
+    End Sub
+
+    Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtBuscar.KeyDown
+        If e.KeyCode = Keys.Down Then
+            If dgvLista.Rows.Count = 0 Then Exit Sub
+            dgvLista.Rows(0).Selected = True
+            dgvLista.Focus()
+        End If
+    End Sub
+
+    Private Sub dgvLista_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgvLista.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Delete
+                e.SuppressKeyPress = True
+                If dgvLista.SelectedRows.Count = 1 Then
+                    Dim row As DataGridViewRow = dgvLista.SelectedRows(0)
+                    eliminar_uno(row.Cells("id").Value, row.Cells("tipo").Value, row.Cells("tipo_doc").Value)
+                ElseIf dgvLista.SelectedRows.Count > 1 Then
+                    eliminar_varios()
+                End If
+            Case Keys.Up
+                If dgvLista.CurrentCell IsNot Nothing AndAlso dgvLista.CurrentCell.RowIndex = 0 Then
+                    e.SuppressKeyPress = True
+                    txtBuscar.Focus()
+                End If
+            Case Keys.Enter
+                ' The form's KeyDown already acted on Enter.
+                e.SuppressKeyPress = True
+        End Select
+    End Sub
+
+    Private Sub dgvLista_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvLista.CellDoubleClick
+        If e.RowIndex = -1 Then Exit Sub
+        editar()
+    End Sub
+
+    Private Sub dgvLista_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgvLista.CellFormatting
+        ' Annulled documents are painted like in Operación.
+        If nz_boolean(dgvLista.Rows(e.RowIndex).Cells("anulado").Value) Then
+            e.CellStyle.BackColor = Color.OrangeRed
+            e.CellStyle.ForeColor = Color.White
+            e.CellStyle.SelectionForeColor = Color.White
+            e.CellStyle.SelectionBackColor = Color.Orange
+        End If
+    End Sub
+
+    Private Sub cbbDocumento_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbbDocumento.SelectedIndexChanged
+        ' Payslips are printed only while the list shows payslips.
+        ImprimirToolStripMenuItem.Enabled = (CStr(cbbDocumento.SelectedItem) = "Boleta de Pago de Sueldo")
+        If Not inicializado Then Exit Sub
+        filtrar()
+        actualizarTotales()
+    End Sub
+
+    Private Sub TransaccionesAsociadasToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TransaccionesAsociadasToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then Exit Sub
+        Dim row As DataGridViewRow = dgvLista.SelectedRows(0)
+        Dim doc As IAsociableConTransaccion = TryCast(TipoDocumento.get_documento(row.Cells("id").Value, row.Cells("tipo").Value, row.Cells("tipo_doc").Value), IAsociableConTransaccion)
+        If IsNothing(doc) Then
+            MessageBox.Show("El documento no se asocia con transacciones bancarias.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        mostrar_transacciones(doc)
+    End Sub
+
+    Private Sub ImprimirToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ImprimirToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then Exit Sub
+        ver_reporte()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the selected sales to a file that Operación imports again (ImportarVentas).
+    ''' </summary>
+    Private Sub ExportarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportarToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then Exit Sub
+        Try
+            Dim nombreArchivo As String = General.Controles.Dialogos.get_exportar("Exportar...")
+            If String.IsNullOrEmpty(nombreArchivo) Then Exit Sub
+            Me.Cursor = Cursors.WaitCursor
+            Dim l_exportar As New ExportarSqlite(nombreArchivo)
+            l_exportar.ventas(dgvLista.SelectedRows)
+            MessageBox.Show("Exportado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As System.IO.IOException
+            MessageBox.Show("No se pudo accesar el archivo." & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub GenerarPolizasToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GenerarPolizasToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then Return
+
+        For Each fila As DataGridViewRow In dgvLista.SelectedRows
+            Dim doc = TipoDocumento.get_documento(fila.Cells("id").Value, fila.Cells("tipo").Value, fila.Cells("tipo_doc").Value)
+            ' Document types that have no journal entry are skipped.
+            If TypeOf doc Is IPoliza Then
+                Dim poliza = DirectCast(doc, IPoliza)
+                If poliza.cantidad_lineas > 0 Then
+                    ' Accepting deletes the entry's lines before they are generated again.
+                    If MessageBox.Show(String.Format("{0} número {1} ya tiene póliza, ¿desea sobreescribirla?", StrConv(doc.singular, VbStrConv.ProperCase), doc.numero), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                        Dal.Pg.Query.non_query(String.Format("DELETE FROM lineas WHERE padre={0}", Utilidades.fix(doc.id, True, False)))
+                        poliza.generar_lineas()
+                    End If
+                Else
+                    poliza.generar_lineas()
+                End If
+            End If
+        Next
+
+        MessageBox.Show("Pólizas creadas con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub EliminarPartidasToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EliminarPartidasToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then Return
+        If MessageBox.Show("¿Desea eliminar la póliza de los documentos seleccionados?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Stop) = Windows.Forms.DialogResult.No Then Return
+
+        For Each fila As DataGridViewRow In dgvLista.SelectedRows
+            Dim id = CInt(fila.Cells("id").Value)
+            Dim doc = TipoDocumento.get_documento(id, fila.Cells("tipo").Value, fila.Cells("tipo_doc").Value)
+            If TypeOf doc Is IPoliza Then
+                Dal.Pg.Query.non_query(String.Format("DELETE FROM lineas WHERE padre={0}", Utilidades.fix(id, True, False)))
+            End If
+        Next
+
+        MessageBox.Show("Pólizas eliminadas con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
 
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  

@@ -6,7 +6,7 @@ Imports PerpetuumSoft.Reporting.DOM
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Busqueda
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

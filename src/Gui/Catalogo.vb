@@ -227,7 +227,7 @@ Public Class Catalogo
                 filtro_general = "(codigo like '*" & buscar & "*' OR nombre Like '*" & buscar & "*') AND "
             End If
             Select Case CInt(cbbFiltro.SelectedValue)
-                Case Producto.EstadosExistencias.Inventariables
+                Case Producto.EstadosExistencias.Productos
                     filtro_general &= " es_libro=FALSE AND lleva_inventario=TRUE AND "
                 Case Producto.EstadosExistencias.Servicios
                     filtro_general &= " lleva_inventario =FALSE AND "
@@ -235,7 +235,7 @@ Public Class Catalogo
                     filtro_general &= " es_consignacion=TRUE AND "
                 Case Producto.EstadosExistencias.Libros
                     filtro_general &= " es_libro=TRUE AND "
-                Case Producto.EstadosExistencias.DiferenciasNegativas
+                Case Producto.EstadosExistencias.BajoMinimo
                     filtro_general &= " lleva_inventario AND diferencia > 0 AND "
                 Case Producto.EstadosExistencias.Insumos
                     filtro_general &= " es_insumo = TRUE AND "
@@ -402,11 +402,11 @@ Public Class Catalogo
                 dgvLista.Columns("minimo").Visible = False
                 dgvLista.Columns("diferencia").Visible = False
                 dgvLista.Columns("disponible").Visible = False
-            Case Producto.EstadosExistencias.DiferenciasNegativas
+            Case Producto.EstadosExistencias.BajoMinimo
                 dgvLista.Columns("minimo").Visible = True
                 dgvLista.Columns("diferencia").Visible = True
                 dgvLista.Columns("disponible").Visible = True
-            Case Producto.EstadosExistencias.Valores
+            Case Producto.EstadosExistencias.ValorInventario
                 dgvLista.Columns("minimo").Visible = False
                 dgvLista.Columns("diferencia").Visible = False
                 dgvLista.Columns("disponible").Visible = False
@@ -418,7 +418,7 @@ Public Class Catalogo
                         column.Visible = True
                     End If
                 Next
-            Case Producto.EstadosExistencias.Imagenes, Producto.EstadosExistencias.SinImagen
+            Case Producto.EstadosExistencias.ConImagenes, Producto.EstadosExistencias.SinImagenes
                 dgvLista.Columns("minimo").Visible = False
                 dgvLista.Columns("diferencia").Visible = False
                 dgvLista.Columns("disponible").Visible = False
@@ -442,7 +442,7 @@ Public Class Catalogo
                     ' A DataGridView cannot hide the row that holds the current cell, so the
                     ' current cell is cleared before each row's Visible is changed.
                     dgvLista.CurrentCell = Nothing
-                    If CInt(cbbFiltro.SelectedValue) = Producto.EstadosExistencias.Imagenes Then
+                    If CInt(cbbFiltro.SelectedValue) = Producto.EstadosExistencias.ConImagenes Then
                         If CBool(row.Cells("imagen").Value) Then
                             dgvLista.Rows(row.Index).Visible = True
                             mostrados += 1
@@ -1178,7 +1178,7 @@ Public Class Catalogo
     ''' Prepare only renders the report. The preview window opens here once rendering finishes.
     ''' </summary>
     Private Sub ImpresionEtiquetasCatalogo_RenderCompleted(sender As Object, e As EventArgs) Handles ImpresionEtiquetasCatalogo.RenderCompleted
-        Dim PreviewReport As Form = New PreviewReport(ImpresionEtiquetasCatalogo)
+        Dim PreviewReport As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasCatalogo)
         PreviewReport.Icon = My.Resources.reportes
         PreviewReport.Show(Me)
     End Sub
@@ -1224,7 +1224,7 @@ Public Class Catalogo
     End Sub
 
     Private Sub ImpresionEtiquetasSerie_RenderCompleted(sender As Object, e As EventArgs) Handles ImpresionEtiquetasSerie.RenderCompleted
-        Dim PreviewReport As Form = New PreviewReport(ImpresionEtiquetasSerie)
+        Dim PreviewReport As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasSerie)
         PreviewReport.Icon = My.Resources.reportes
         PreviewReport.Show(Me)
     End Sub

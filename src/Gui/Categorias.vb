@@ -32,7 +32,7 @@ Public Class Categorias
 		' Creating categories needs both a non-branch installation and the product-sheet
 		' permission.
 		btnNueva.Enabled = Not esSucursal
-		If btnNueva.Enabled Then btnNueva.Enabled = permitido(Tarea.Tareas.EditarFichaProducto)
+		If btnNueva.Enabled Then btnNueva.Enabled = Permiso.permitido(Tarea.Tareas.EditarFichaProducto)
 	End Sub
 
 	Private Sub cargarListas()
@@ -151,7 +151,7 @@ Public Class Categorias
 		If Not lstCategorias.SelectedIndex >= 0 Then Exit Sub
 		If esSucursal Then Exit Sub
 
-		If Not permitido(Tarea.Tareas.EditarFichaProducto) Then
+		If Not Permiso.permitido(Tarea.Tareas.EditarFichaProducto) Then
 			MessageBox.Show("No tiene permiso para editar fichas de productos.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Exit Sub
 		End If
@@ -176,7 +176,7 @@ Public Class Categorias
 		If lstGrupos.SelectedValue.ToString = "< general >" Then Exit Sub
 		If lstGrupos.SelectedValue.ToString = "*" Then Exit Sub
 
-		If Not permitido(Tarea.Tareas.EditarFichaProducto) Then
+		If Not Permiso.permitido(Tarea.Tareas.EditarFichaProducto) Then
 			MessageBox.Show("No tiene permiso para editar fichas de productos.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Exit Sub
 		End If

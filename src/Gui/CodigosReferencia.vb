@@ -74,7 +74,7 @@ Public Class CodigosReferencia
 
         txtBuscar.Focus()
 
-        Dim params As Parametros = Sesion.parametros
+        Dim params As ParametroGeneral = Sesion.parametros
         ' Each report slot opens its preview through render once rendering completes.
         For Each rep As InlineReportSlot In ReportManager1.Reports
             AddHandler rep.RenderCompleted, AddressOf render

@@ -5,7 +5,7 @@ Imports DORSANIA.Dal.ComercialDS
 
 
 Namespace Gui
-Public Class Comisiones : Inherits FormHija
+Public Class Comisiones : Inherits Form
 
     Private WithEvents f_reglas As ReglasComisiones
 

@@ -90,7 +90,9 @@ Public Class Conciliaciones
     End Sub
 
     Private Sub cargar_tipos()
-        Dim dv As New DataView(Sesion.lista_tipos_transacciones())
+        Dim tipos As DataTable = Sesion.lista_tipos_transacciones()
+        tipos.Rows.Add(0, "< todos >")
+        Dim dv As New DataView(tipos)
         dv.Sort = "nombre"
         cbbTipo.DataSource = dv
         cbbTipo.ValueMember = "nombre"
@@ -131,9 +133,9 @@ Public Class Conciliaciones
 
     Private Sub calcular_totales()
         Dim saldo As New CuentaBancaria.Saldo(m_cuenta.id, dtFecha.Value)
-        lblReal.set_decimales(2, saldo.real)
-        lblTransito.set_decimales(2, saldo.en_transito)
-        lblBanco.set_decimales(2, saldo.banco)
+        lblReal.decimales(2) = saldo.real
+        lblTransito.decimales(2) = saldo.en_transito
+        lblBanco.decimales(2) = saldo.banco
         StatusStrip1.Items.Clear()
         ' The integer count is used as a Boolean, so with zero rows the status strip stays empty.
         If dgvLista.RowCount Then StatusStrip1.Items.Add("Documentos en la lista: " & dgvLista.RowCount.ToString)

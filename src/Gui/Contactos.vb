@@ -191,7 +191,7 @@ Public Class Contactos
         End If
         Dim id As Integer = Me.dgvLista.SelectedRows(0).Cells("id").Value
 
-        Dim editor As EditarContacto = Me.hijos_historial.referencia(id)
+        Dim editor As EditarContacto = TryCast(Me.hijos_historial.referencia(id), EditarContacto)
 
         If Not Utilidades.se_puede_abrir(editor) Then
             editor = New EditarContacto(id, "")
@@ -323,7 +323,7 @@ Public Class Contactos
     Private Sub verEstadoCuenta()
         Dim i As Integer = Me.dgvLista.SelectedRows(0).Cells("id").Value
 
-        Dim movimiento_historial As HistorialContacto = hijos_historial.referencia(i)
+        Dim movimiento_historial As HistorialContacto = TryCast(hijos_historial.referencia(i), HistorialContacto)
 
         If Not Utilidades.se_puede_abrir(movimiento_historial) Then
             movimiento_historial = New HistorialContacto(New Contacto(i))

@@ -121,7 +121,7 @@ Partial Public Class ContratosTrabajo
                 ' An editor still open for the deleted contract is closed; there may be none,
                 ' hence the Nothing check.
                 Dim f_contrato = hijos.referencia(contrato_trabajo.id)
-                If Not IsNothing(f_contrato) Then f_contrato.Close()
+                If Not IsNothing(f_contrato) Then f_contrato.cerrar()
                 RaiseEvent Actualizado()
 
             Catch ex As Exception

@@ -26,7 +26,7 @@ Public Class EditarBoletaAusencia
             cargar_datos()
         End If
         btnEditar.Enabled = (m.empleado > 0)
-        Me.Text = m.Contenedor(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
         Me.Icon = My.Resources.clientes
         ' This is set last so the change handlers ignore the values filled in during construction
         ' and only copy what the user types into m.
@@ -53,7 +53,7 @@ Public Class EditarBoletaAusencia
         lblEmpleado.Text = String.Empty
 
         nuevo_registro = True
-        Me.Text = m.Contenedor(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
     End Sub
 
     Private Sub cargar_datos()
@@ -67,7 +67,7 @@ Public Class EditarBoletaAusencia
             txtHasta.fecha = .hasta
             txtCantidad.numero = .cantidad
         End With
-        Me.Text = m.Contenedor(False)
+        Me.Text = m.titulo(False)
     End Sub
 
     ''' <summary>
@@ -135,7 +135,7 @@ Public Class EditarBoletaAusencia
             OnActualizado(m.id)
             btnImprimir.Enabled = True
             reset(btnCerrar)
-            Me.Text = m.Contenedor(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         Catch ex As MesCerradoException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As DORSANIA.Dal.Exception
@@ -153,7 +153,7 @@ Public Class EditarBoletaAusencia
     Private Sub txtNumero_TextChanged(sender As Object, e As EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m.numero = txtNumero.Text
-            Me.Text = m.Contenedor(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         End If
     End Sub
 

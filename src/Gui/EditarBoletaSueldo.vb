@@ -71,7 +71,7 @@ Public Class EditarBoletaSueldo
             .anulado = False
             .fiscal = True
             .apertura = False
-            .tipo_documento = TipoDocumento.Tipos.Pago_de_sueldo
+            .tipo_documento = TiposDocumento.BoletaSueldo
             .horas_ordinarias = 0
             txtHorasOrdinarias.numero = 0
             .horas_extra = 0

@@ -76,7 +76,7 @@ Public Class EditarCodigoReferencia
         ' The constructor set SelectedValue before cargar_cbbs bound the list, so it is set again
         ' here, once the items exist.
         cbbEncargado.SelectedValue = m.encargado
-        Text = m_tipo(nuevo_registro, m.codigo)
+        Text = m_tipo.titulo(nuevo_registro, m.codigo)
         Icon = My.Resources.caja
         ' Set last so the TextChanged, CheckedChanged and SelectedIndexChanged handlers ignore the
         ' values written by the constructor and by binding. Binding cbbEncargado's DataSource

@@ -135,7 +135,7 @@ Public Class EditarCompra
             .fecha_emision = txtEmision.Fecha
             .fecha_contable = fecha_contable
             .fecha_operacion = Servidor.fecha
-            .usuario = Sesion.usuario.nombre
+            .usuario = Sesion.usuario.usuario
             .egreso = -1
             .iva = iva
             .libro_iva = libro_iva
@@ -408,7 +408,7 @@ Public Class EditarCompra
             If nuevo_registro Then
                 ' The user and operation date are stamped only on insert; an update keeps the
                 ' original values.
-                m_compra.usuario = Sesion.usuario.nombre
+                m_compra.usuario = Sesion.usuario.usuario
                 m_compra.fecha_operacion = Servidor.fecha
                 m_compra.insert()
                 id = m_compra.id
@@ -421,7 +421,7 @@ Public Class EditarCompra
             actualizar_totales()
 
             OnActualizado(m_compra.id)
-            reset()
+            reset(btnLineas)
 
             ' nuevo_registro is still True here after a first insert. That lets the child buttons
             ' be enabled and the line editor opened once, before the flag flips.

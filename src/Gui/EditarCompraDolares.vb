@@ -33,7 +33,7 @@ Public Class EditarCompraDolares
 
 
     actualizar_totales()
-    Me.Text = m_compra.Text(nuevo_registro)
+    Me.Text = m_compra.titulo(nuevo_registro)
     Me.Icon = My.Resources.compras
     ' Set last so that the TextChanged and SelectedIndexChanged handlers fired while the controls
     ' are being filled do not write back into m_compra.
@@ -171,7 +171,7 @@ Public Class EditarCompraDolares
       OnActualizado(m_compra.id)
       btnLineasPartida.Enabled = True
       reset(btnLineasPartida)
-      Me.Text = m_compra.Text(nuevo_registro)
+      Me.Text = m_compra.titulo(nuevo_registro)
 
       ' Offers to review the entry only when it already has lines and the form was modified.
       If m_compra.cantidad_lineas > 0 And modificado AndAlso DialogResult.Yes = MessageBox.Show("El documento ha cambiado ¿desea revisar la partida?", Application.ProductName, MessageBoxButtons.YesNo) Then
@@ -201,7 +201,7 @@ Public Class EditarCompraDolares
   Private Sub txtNumero_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNumero.TextChanged
     If inicializado Then
       m_compra.numero = txtNumero.Text
-      Me.Text = m_compra.Text(nuevo_registro)
+      Me.Text = m_compra.titulo(nuevo_registro)
     End If
   End Sub
 

@@ -60,7 +60,7 @@ Partial Public Class EditarContacto
 		End If
 
 		' The title is built after the name override so that it reflects the final name.
-		Me.Text = m_contacto.descripcionDeObjeto(nuevo_registro)
+		Me.Text = m_contacto(nuevo_registro)
 
 		' This runs last among the data steps because it reads nombres and empresa from
 		' m_contacto, after any override.
@@ -75,7 +75,6 @@ Partial Public Class EditarContacto
 	Private WithEvents f_contratos As ContratosTrabajo
 	Private WithEvents f_imagen As SeleccionarImagen
 	Private WithEvents f_fecha As SeleccionarFecha
-	Dim Impresion As New InlineReportSlot
 
 	Private Sub cargar_datos()
 		With m_contacto

@@ -7,7 +7,7 @@ Imports DORSANIA.Interfaces.Impresion
 
 Namespace Gui
 Partial Public Class EditarContacto
-    Inherits DORSANIA.Interfaces.FormEdicion
+    Inherits FormEdicion
 
 #Region "Métodos"
     Private Sub cargarDatosTrabajo()
@@ -79,7 +79,7 @@ Partial Public Class EditarContacto
     End Sub
 
 #Region "Preliquidación"
-    Private WithEvents Impresion As PerpetuumSoft.Reporting.Components.InlineReportSlot
+    Private WithEvents Impresion As New PerpetuumSoft.Reporting.Components.InlineReportSlot
 
     Private Sub imprimirLiquidacion(al As Date)
         Cursor = Cursors.WaitCursor
@@ -310,7 +310,7 @@ Partial Public Class EditarContacto
                 ' the lookup rejected it.
                 If certificadorConfigurado() Then
                     Try
-                        Dim n As Nit = validarNit(nuevoNit, False)
+                        Dim n As Nit = Venta.validarNit(nuevoNit, False)
                         txtNombreFac.Text = n.nombre
                         If String.IsNullOrEmpty(txtDireccionFac.Text) Then
                             txtDireccionFac.Text = "CIUDAD"

@@ -54,7 +54,7 @@ Public Class EditarConteo
                 Me.lblTotalLineas.numero = .totalLineas
             End With
         End If
-        Me.Text = m_conteo.toS(nuevo_registro)
+        Me.Text = m_conteo.titulo(nuevo_registro)
         Icon = My.Resources.inventario
         ' Set last on purpose: the change handlers exit while this is False, so filling the
         ' controls above does not write back into m_conteo.
@@ -72,7 +72,7 @@ Public Class EditarConteo
         Me.txtNumero.Focus()
         Me.txtNumero.SelectAll()
         Me.txtDescripcion.Clear()
-        Me.Text = m_conteo.toS(nuevo_registro)
+        Me.Text = m_conteo.titulo(nuevo_registro)
         Me.lblTotalLineas.numero = 0
     End Sub
 
@@ -133,7 +133,7 @@ Public Class EditarConteo
             btnImprimir.Enabled = True
             btnImprimirDiferencias.Enabled = True
             btnGenerar.Enabled = True
-            Me.Text = m_conteo.toS(nuevo_registro)
+            Me.Text = m_conteo.titulo(nuevo_registro)
             reset(btnLineas)
         Catch ex As MesCerradoException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -149,7 +149,7 @@ Public Class EditarConteo
     Private Sub txtNumero_TextChanged(sender As Object, e As EventArgs) Handles txtNumero.TextChanged
         If Not inicializado Then Exit Sub
         m_conteo.numero = txtNumero.Text
-        Me.Text = m_conteo.toS(nuevo_registro)
+        Me.Text = m_conteo.titulo(nuevo_registro)
     End Sub
 
     Private Sub txtFecha_Validated(sender As Object, e As EventArgs) Handles txtFecha.Validated

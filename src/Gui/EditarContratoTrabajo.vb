@@ -414,7 +414,7 @@ Public Class EditarContratoTrabajo
             Dim n As String
 
             n = "txt" & d & "Inicio"
-            Dim hi As TextBoxHora = groupHorarioDias.Controls(n)
+            Dim hi As Edicion.TextBoxHora = groupHorarioDias.Controls(n)
             hi.Enabled = mostrar_opcion
             If Not mostrar_opcion Then
                 hi.Text = ""
@@ -422,7 +422,7 @@ Public Class EditarContratoTrabajo
             End If
 
             n = "txt" & d & "Fin"
-            Dim hf As TextBoxHora = groupHorarioDias.Controls(n)
+            Dim hf As Edicion.TextBoxHora = groupHorarioDias.Controls(n)
             hf.Enabled = mostrar_opcion
             If Not mostrar_opcion Then
                 hf.Text = ""
@@ -430,7 +430,7 @@ Public Class EditarContratoTrabajo
             End If
 
             n = "txt" & d & "Descanso"
-            Dim td As TextBoxDecimal = groupHorarioDias.Controls(n)
+            Dim td As Edicion.TextBoxDecimal = groupHorarioDias.Controls(n)
             td.Enabled = mostrar_opcion
             If Not mostrar_opcion Then
                 td.numero = 0
@@ -454,9 +454,9 @@ Public Class EditarContratoTrabajo
         l_dias.Add("Domingo")
 
         Dim n As String
-        Dim hi As TextBoxHora
-        Dim hf As TextBoxHora
-        Dim tDescanso As TextBoxDecimal
+        Dim hi As Edicion.TextBoxHora
+        Dim hf As Edicion.TextBoxHora
+        Dim tDescanso As Edicion.TextBoxDecimal
 
         Dim total_trabajo As Double = 0
         Dim total_descanso As Decimal = 0
@@ -495,7 +495,7 @@ Public Class EditarContratoTrabajo
             Me.btnVer.Enabled = True
             Me.btnImagen.Enabled = True
             Me.OnActualizado(m.id)
-        Catch ex As General.ValidacionException
+        Catch ex As ValidacionException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             If Not IsNothing(ex.control) Then
                 ex.control.Focus()
@@ -577,7 +577,7 @@ Public Class EditarContratoTrabajo
         Dim punto_partida As TimeSpan
 
         For Each dia As String In l_dias
-            Dim hora As TextBoxHora = sender
+            Dim hora As Edicion.TextBoxHora = sender
             Dim tipo_hora As String
             If hora.Name.Contains("Inicio") Then
                 tipo_hora = "Inicio"
@@ -591,7 +591,7 @@ Public Class EditarContratoTrabajo
             End If
             If empezar Then
                 Dim n As String = "txt" & dia & tipo_hora
-                Dim hh As TextBoxHora = groupHorarioDias.Controls(n)
+                Dim hh As Edicion.TextBoxHora = groupHorarioDias.Controls(n)
                 If hh.Enabled Then
                     hh.Hora = punto_partida
                 End If
@@ -623,7 +623,7 @@ Public Class EditarContratoTrabajo
         Dim punto_partida As Decimal
 
         For Each dia As String In l_dias
-            Dim t As TextBoxDecimal = sender
+            Dim t As Edicion.TextBoxDecimal = sender
 
             If "txt" & dia & "Descanso" = t.Name Then
                 empezar = True
@@ -631,7 +631,7 @@ Public Class EditarContratoTrabajo
             End If
             If empezar Then
                 Dim n As String = "txt" & dia & "Descanso"
-                Dim t2 As TextBoxDecimal = groupHorarioDias.Controls(n)
+                Dim t2 As Edicion.TextBoxDecimal = groupHorarioDias.Controls(n)
                 If t2.Enabled Then
                     t2.numero = punto_partida
                 End If

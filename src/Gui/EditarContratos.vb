@@ -76,7 +76,7 @@ Public Class EditarContratos
         End Set
     End Property
 
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
         Get
             Return _id
         End Get

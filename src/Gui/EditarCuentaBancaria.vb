@@ -49,7 +49,7 @@ Public Class EditarCuentaBancaria
             cbbEmpresa.SelectedValue = m_cuenta.empresa
             chbFiscal.Checked = m_cuenta.fiscal
         End If
-        Text = m_cuenta.ToString(nuevo_registro)
+        Text = m_cuenta.titulo(nuevo_registro)
         ' Set only after the controls are filled, because filling them fires the change handlers
         ' below and those must not write back into m_cuenta during load.
         inicializado = True
@@ -109,21 +109,21 @@ Public Class EditarCuentaBancaria
     Private Sub txtNumero_TextChanged(sender As Object, e As EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m_cuenta.numero = txtNumero.Text
-            Text = m_cuenta.ToString(nuevo_registro)
+            Text = m_cuenta.titulo(nuevo_registro)
         End If
     End Sub
 
     Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
         If inicializado Then
             m_cuenta.nombre = txtNombre.Text
-            Text = m_cuenta.ToString(nuevo_registro)
+            Text = m_cuenta.titulo(nuevo_registro)
         End If
     End Sub
 
     Private Sub cbbBanco_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbBanco.SelectedIndexChanged
         If inicializado Then
             m_cuenta.banco = cbbBanco.SelectedValue
-            Text = m_cuenta.ToString(nuevo_registro)
+            Text = m_cuenta.titulo(nuevo_registro)
         End If
     End Sub
 

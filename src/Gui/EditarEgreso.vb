@@ -19,7 +19,7 @@ Public Class EditarEgreso
       m_egreso = New Egreso(id)
       txtNombre.Text = m_egreso.nombre
     End If
-    Me.Text = m_egreso.getTituloEdicion(nuevo_registro)
+    Me.Text = m_egreso.titulo(nuevo_registro)
     Me.Icon = My.Resources.catalogo
     ' Set last so the TextChanged raised by loading the name above does not touch the model or the
     ' title.
@@ -51,7 +51,7 @@ Public Class EditarEgreso
   Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
     If (Me.inicializado) Then
       Me.m_egreso.nombre = txtNombre.Text
-      Me.Text = Me.m_egreso.getTituloEdicion(nuevo_registro)
+      Me.Text = Me.m_egreso.titulo(nuevo_registro)
     End If
   End Sub
 

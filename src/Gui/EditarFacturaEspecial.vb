@@ -53,7 +53,7 @@ Public Class EditarFacturaEspecial
             ' enabled only when a contact is linked.
             btnEditar.Enabled = m.idReferenciaContacto > 0
 
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
             Icon = My.Resources.compras
             ' Set last so the TextChanged and SelectedIndexChanged handlers, which all check this
             ' flag, don't write into m while the controls are being filled.
@@ -132,7 +132,7 @@ Public Class EditarFacturaEspecial
         nuevo_registro = True
         btnImagen.Enabled = False
         btnVer.Enabled = False
-        Me.Text = m.ToString(True)
+        Me.Text = m.titulo(True)
 
     End Sub
 
@@ -353,7 +353,7 @@ Public Class EditarFacturaEspecial
 
                 reset(btnLineas)
 
-                Me.Text = m.ToString(nuevo_registro)
+                Me.Text = m.titulo(nuevo_registro)
 
                 ' The entry is offered for review only when it already has lines and the form has
                 ' unsaved changes.
@@ -406,14 +406,14 @@ Public Class EditarFacturaEspecial
     Private Sub txtSerie_TextChanged(sender As Object, e As EventArgs) Handles txtSerie.TextChanged
         If inicializado Then
             m.serie = txtSerie.Text
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         End If
     End Sub
 
     Private Sub txtNumero_TextChanged(sender As Object, e As EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m.numero = txtNumero.Text
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         End If
     End Sub
 

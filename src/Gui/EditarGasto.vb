@@ -53,7 +53,7 @@ Public Class EditarGasto
         actualizarTotalesPartida()
         btnEditar.Enabled = m_compra.idReferenciaContacto > 0
 
-        Me.Text = m_compra.ToString(nuevo_registro)
+        Me.Text = m_compra.titulo(nuevo_registro)
         Icon = My.Resources.compras
         ' Set last so the handlers guarded by inicializado don't copy control values into m_compra
         ' while the form fills them.
@@ -424,7 +424,7 @@ Public Class EditarGasto
                 btnImagen.Enabled = True
                 btnVer.Enabled = True
                 reset(btnLineas)
-                Me.Text = m_compra.ToString(nuevo_registro)
+                Me.Text = m_compra.titulo(nuevo_registro)
                 ' Offers to review the journal entry only when it already has lines and the form
                 ' was modified.
                 If m_compra.cantidad_lineas > 0 And modificado Then
@@ -481,7 +481,7 @@ Public Class EditarGasto
     Private Sub txtNumero_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m_compra.numero = txtNumero.Text
-            Me.Text = m_compra.ToString(nuevo_registro)
+            Me.Text = m_compra.titulo(nuevo_registro)
         End If
     End Sub
     ''' <summary>

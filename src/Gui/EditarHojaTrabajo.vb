@@ -400,10 +400,10 @@ Public Class EditarHojaTrabajo
         End If
 
         Dim tiposCobro = m.tipo_cobro
-        If tiposCobro = Gui.HojaTrabajo.TipoCobro.Todos Then tiposCobro = cbbTipo.SelectedValue
+        If tiposCobro = HojaTrabajo.TipoCobro.Todos Then tiposCobro = cbbTipo.SelectedValue
 
         Select Case tiposCobro
-            Case Gui.HojaTrabajo.TipoCobro.Proyecto
+            Case HojaTrabajo.TipoCobro.Proyecto
                 ' "< 0" also catches the Integer.MinValue used for no reference.
                 If m.proyecto < 0 Then
                     MessageBox.Show(String.Format(My.Resources.CampoVacio, "Proyecto"),
@@ -413,7 +413,7 @@ Public Class EditarHojaTrabajo
                     btnBuscar.Focus()
                     Return False
                 End If
-            Case Gui.HojaTrabajo.TipoCobro.Contrato, Gui.HojaTrabajo.TipoCobro.Cliente
+            Case HojaTrabajo.TipoCobro.Contrato, HojaTrabajo.TipoCobro.Cliente
                 If m.cliente < 0 Then
                     MessageBox.Show(String.Format(My.Resources.CampoVacio, "Cliente"),
                                             Application.ProductName,
@@ -422,7 +422,7 @@ Public Class EditarHojaTrabajo
                     btnBuscar.Focus()
                     Return False
                 End If
-            Case Gui.HojaTrabajo.TipoCobro.Venta
+            Case HojaTrabajo.TipoCobro.Venta
                 If m.venta < 0 Then
                     MessageBox.Show(String.Format(My.Resources.CampoVacio, "Venta"),
                                             Application.ProductName,
@@ -641,7 +641,7 @@ Public Class EditarHojaTrabajo
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
         ' For every type except Proyecto the client editor is used. For Venta the client is
         ' Integer.MinValue, so nothing opens.
-        If CInt(cbbTipo.SelectedValue) = Gui.HojaTrabajo.TipoCobro.Proyecto Then
+        If CInt(cbbTipo.SelectedValue) = HojaTrabajo.TipoCobro.Proyecto Then
             If m.proyecto <> Integer.MinValue Then
                 If Not se_puede_abrir(f_proyecto) Then
                     f_proyecto = New EditarProyecto(m.proyecto)
@@ -662,21 +662,21 @@ Public Class EditarHojaTrabajo
 
     Private Sub btnBuscar_Click(sender As Object, e As EventArgs) Handles btnBuscar.Click
         Select Case CInt(cbbTipo.SelectedValue)
-            Case Gui.HojaTrabajo.TipoCobro.Proyecto
+            Case HojaTrabajo.TipoCobro.Proyecto
                 If Not se_puede_abrir(f_proyectos) Then
                     f_proyectos = New BusquedaProyectos(Integer.MinValue)
                 End If
                 f_proyectos.Show()
                 f_proyectos.Focus()
 
-            Case Gui.HojaTrabajo.TipoCobro.Contrato, Gui.HojaTrabajo.TipoCobro.Cliente
+            Case HojaTrabajo.TipoCobro.Contrato, HojaTrabajo.TipoCobro.Cliente
                 If Not se_puede_abrir(f_clientes) Then
                     f_clientes = New Contactos(True, Contactos.tipoContacto.Clientes)
                 End If
                 f_clientes.Show()
                 f_clientes.Focus()
 
-            Case Gui.HojaTrabajo.TipoCobro.Venta
+            Case HojaTrabajo.TipoCobro.Venta
                 If Not se_puede_abrir(f_ventas) Then
                     f_ventas = New BusquedaVentas()
                 End If
@@ -687,7 +687,7 @@ Public Class EditarHojaTrabajo
 
     Private Sub btnBuscarCotizacion_Click(sender As Object, e As EventArgs) Handles btnBuscarCotizacion.Click
         Dim id As Integer
-        If m.tipo_cobro = Gui.HojaTrabajo.TipoCobro.Proyecto Then
+        If m.tipo_cobro = HojaTrabajo.TipoCobro.Proyecto Then
             id = m.ref_proyecto.cliente
         Else
             id = m.cliente

@@ -2,6 +2,7 @@ Namespace Gui
 Public Class EditarInsumosProducto
     Public Event Cerrado()
     Public Event Actualizado()
+    Private WithEvents f_busqueda As BusquedaProductos
 
     Public Sub New(ByVal producto As Producto)
         InitializeComponent()
@@ -264,6 +265,10 @@ Public Class EditarInsumosProducto
             e.SuppressKeyPress = True
             modo_agregar = True
             dgvLineas.Focus()
+        ElseIf e.KeyCode = Keys.F3 Then
+            If Not Utilidades.se_puede_abrir(f_busqueda) Then f_busqueda = New BusquedaProductos(True, False, False, 0)
+            f_busqueda.Show()
+            f_busqueda.Focus()
         End If
     End Sub
     Private permitidoEditar As Boolean

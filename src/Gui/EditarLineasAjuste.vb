@@ -255,7 +255,7 @@ Public Class EditarLineasAjuste
         If Not producto.lleva_inventario Then Return True
 
         Dim existencias_disponibles As Decimal = 0
-        existencias_disponibles = producto.existencias(bodega:=m_ajuste.bodega)
+        existencias_disponibles = producto.disponibleActual(bodega:=m_ajuste.bodega)
 
         If Not modo_agregar Then
             ' Edit mode assumes a row is still selected in the grid.

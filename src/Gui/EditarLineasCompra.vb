@@ -202,7 +202,7 @@ Public Class EditarLineasCompra
     lblCodigo.Text = p.codigo
     lblNombre.Text = p.nombre
     lblExistencia.decimales = 2
-    lblExistencia.numero = p.existencia
+    lblExistencia.numero = p.disponibleActual(-1)
 
   End Sub
 

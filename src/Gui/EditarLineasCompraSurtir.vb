@@ -349,7 +349,7 @@ Public Class EditarLineasCompraSurtir
         lblNombre.Text() = prod.nombre()
 
         lblExistencia.decimales() = 2
-        lblExistencia.numero() = prod.Inventario(-1)
+        lblExistencia.numero() = prod.disponibleActual(-1)
     End Sub
 
     Private Sub agregarLinea()

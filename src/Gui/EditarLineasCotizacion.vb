@@ -8,7 +8,7 @@ Namespace Gui
 ''' tells the owner the lines changed.
 ''' </summary>
 Public Class EditarLineasCotizacion
-    Inherits FormHija
+    Inherits Form
     Dim m_cotizacion As Cotizacion
     Dim _permitido_editar As Boolean
     Dim _permitido_abiertos As Boolean

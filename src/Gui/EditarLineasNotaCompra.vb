@@ -275,7 +275,7 @@ Public Class EditarLineasNotaCompra
             End With
             Try
                 m_linea.insert()
-            Catch ex As Perpetuum.MesCerradoException
+            Catch ex As MesCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End Try
@@ -289,7 +289,7 @@ Public Class EditarLineasNotaCompra
 
             Try
                 m_linea.update()
-            Catch ex As Perpetuum.MesCerradoException
+            Catch ex As MesCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End Try
@@ -366,7 +366,7 @@ Public Class EditarLineasNotaCompra
                     m_nota.monto -= linea.monto
                     Try
                         linea.delete()
-                    Catch ex As Perpetuum.MesCerradoException
+                    Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message,
                            Application.ProductName,
                            MessageBoxButtons.OK,

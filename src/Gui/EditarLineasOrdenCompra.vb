@@ -4,7 +4,7 @@ Namespace Gui
 ''' ("abierto") lines, and every save writes both the local and the dollar amount.
 ''' </summary>
 Public Class EditarLineasOrdenCompra
-    Inherits Formularios.FormLineas
+    Inherits Form
 
     Private WithEvents m As OrdenCompra ' Orden de Compra
     Private _permitido_editar As Boolean ' Indica si el usuario tiene permiso de editar líneas
@@ -131,10 +131,10 @@ Public Class EditarLineasOrdenCompra
             ' Negative amounts show in parentheses, e.g. -1234.5 shows as ($1,234.50).
             formatoMoneda = "$#,##0.00;($#,##0.00)"
         Else
-            formatoMoneda = General.Constantes.FMoneda
+            formatoMoneda = Constantes.FMoneda
         End If
         ' Shows zero in the new format; actualizar_total writes the real amount afterwards.
-        lblTotal(formatoMoneda) = 0
+        lblTotal.moneda(formatoMoneda) = 0
 
         txtPrecio.Formato = formatoMoneda
         txtSubtotal.Formato = formatoMoneda
@@ -216,7 +216,7 @@ Public Class EditarLineasOrdenCompra
     End Sub
 
     Public Sub actualizar_total()
-        lblTotal(formatoMoneda) = m.total
+        lblTotal.moneda(formatoMoneda) = m.total
     End Sub
 
     Public Sub calcular_subtotal()

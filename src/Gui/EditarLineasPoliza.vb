@@ -14,7 +14,7 @@ Public Class EditarLineasPoliza
     Private WithEvents f_importar As ImportarExcelLineasPoliza
 
     Private _id_form As Integer
-    Public Property id() As Integer
+    Public Property id() As Integer Implements IFormHijo.id
         Get
             Return _id_form
         End Get

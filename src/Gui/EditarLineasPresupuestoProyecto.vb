@@ -57,7 +57,7 @@ Public Class EditarLineasPresupuestoProyecto
 #End Region
 
 #Region "IFormHijo"
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
     Private Event HijoActualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
     ''' <summary>
     ''' Raises IFormHijo.Actualizado with this form's id. This is separate from the public

@@ -7,6 +7,10 @@ Namespace Gui
 ''' inicializar can be called again to load it with another transaction.
 ''' </summary>
 Public Class EditarLineasTransacciones
+    Implements IFormPadre
+    Public Event FormCerrado() Implements IFormPadre.FormCerrado
+    ' The editors of the linked documents opened from here.
+    Private hijos As Hijos
     Public Event actualizado()
     Public m_transaccion As Transaccion
     Private m_linea As AsociacionTransaccion
@@ -418,6 +422,7 @@ Public Class EditarLineasTransacciones
     ''' This runs only when the owner closes, because every other close is cancelled.
     ''' </summary>
     Private Sub EditarLineasTransacciones_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RaiseEvent FormCerrado()
         cerrar_si_se_puede(f_busqueda_auxiliar)
     End Sub
 

@@ -31,7 +31,7 @@ Public Class EditarLineasVentaImpresion
         Me.txtPrecio.Formato = Venta.FPrecioUnitario(Me.m_venta.es_dolarizada)
         Me.txtPrecio.decimales = Sesion.parametros.decimales_precio_unitario_ventas
         Me.Text = "Impresión Detalle Venta No." + venta.numero
-        formatoMoneda = General.Constantes.FMoneda
+        formatoMoneda = Constantes.FMoneda
         ' Dollar sales use a dollar format for the total, subtotal, discount and grid amounts.
         ' Everything else uses the shared currency format.
         If Me.m_venta.es_dolarizada Then

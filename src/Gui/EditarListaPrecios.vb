@@ -26,7 +26,7 @@ Public Class EditarListaPrecios
             chbMostrar.Checked = m_lista.mostrar_como_descuento
             cbbRedondear.SelectedValue = m_lista.redondear
         End If
-        Me.Text = m_lista.ToString(nuevo_registro)
+        Me.Text = m_lista.titulo(nuevo_registro)
         Me.Icon = My.Resources.catalogo
         ' Set last, so control changes during setup do not reach m_lista through the change
         ' handlers. This includes the binding in cargar_cbb, which runs while m_lista is still
@@ -73,7 +73,7 @@ Public Class EditarListaPrecios
     Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
         If inicializado Then
             m_lista.nombre = txtNombre.Text
-            Me.Text = m_lista.ToString(nuevo_registro)
+            Me.Text = m_lista.titulo(nuevo_registro)
         End If
     End Sub
 

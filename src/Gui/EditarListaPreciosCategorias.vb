@@ -58,19 +58,19 @@ Public Class EditarListaPreciosCategorias
 
     Private Sub cargar_cbbs()
         With cbbLista
-            .DataSource = Dal.ListaPrecios.lista()
+            .DataSource = ListaPrecios.lista()
             .ValueMember = "id"
             .DisplayMember = "nombre"
         End With
         With cbbRedondeo
-            .DataSource = Dal.ListaPrecios.lista_redondeo()
+            .DataSource = ListaPrecios.lista_redondeo()
             .ValueMember = "id"
             .DisplayMember = "nombre"
         End With
     End Sub
 
     Private Sub cargar_lineas()
-        dgvLineas.DataSource = data.ListaPreciosCategoria.lineas(_categoria.id)
+        dgvLineas.DataSource = ListaPreciosCategoria.lineas(_categoria.id)
 
 
     End Sub
@@ -98,7 +98,7 @@ Public Class EditarListaPreciosCategorias
         ' A count of zero means nothing is selected and no edit starts.
         If dgvLineas.SelectedRows.Count Then
             Me.modo_agregar = False
-            Dim linea As New data.ListaPreciosCategoria(dgvLineas.SelectedRows(0).Cells("id").Value)
+            Dim linea As New ListaPreciosCategoria(dgvLineas.SelectedRows(0).Cells("id").Value)
             With linea
                 cbbLista.SelectedValue = .lista_precios
                 cbbRedondeo.SelectedValue = .redondeo
@@ -119,7 +119,7 @@ Public Class EditarListaPreciosCategorias
 
     Private Sub guardar()
         If modo_agregar Then
-            With New data.ListaPreciosCategoria
+            With New ListaPreciosCategoria
                 .lista_precios = cbbLista.SelectedValue
                 .categoria = _categoria.id
                 .redondeo = cbbRedondeo.SelectedValue
@@ -129,7 +129,7 @@ Public Class EditarListaPreciosCategorias
         Else
             ' Edit mode saves over the line still selected in the grid; leaving that row resets to
             ' add mode, so the two cannot drift apart.
-            With New data.ListaPreciosCategoria(dgvLineas.SelectedRows(0).Cells("id").Value)
+            With New ListaPreciosCategoria(dgvLineas.SelectedRows(0).Cells("id").Value)
                 .lista_precios = cbbLista.SelectedValue
                 .categoria = _categoria.id
                 .redondeo = cbbRedondeo.SelectedValue
@@ -169,9 +169,9 @@ Public Class EditarListaPreciosCategorias
                 Case Keys.Delete
                     e.SuppressKeyPress = True
                     If DialogResult.Yes = MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
-                        Dim linea As data.ListaPreciosCategoria
+                        Dim linea As ListaPreciosCategoria
                         For Each l As DataGridViewRow In dgvLineas.SelectedRows
-                            linea = New data.ListaPreciosCategoria(l.Cells("id").Value)
+                            linea = New ListaPreciosCategoria(l.Cells("id").Value)
                             ' A failed delete is reported and the loop goes on with the remaining
                             ' rows; the grid is reloaded once after all of them.
                             Try
@@ -209,7 +209,7 @@ Public Class EditarListaPreciosCategorias
         ' Only in add mode; while editing, selecting the stored list would otherwise overwrite the
         ' line's saved percentage with the list's own.
         If Inicializado AndAlso modo_agregar Then
-            Dim lista As New data.ListaPrecios(cbbLista.SelectedValue)
+            Dim lista As New ListaPrecios(cbbLista.SelectedValue)
             txtDescuento.Valor = lista.porcentaje
         End If
     End Sub

@@ -43,7 +43,7 @@ Public Class EditarMovimientoBodega
             End With
         End If
 
-        Me.Text = m_movimiento.titulo_formulario(Me.nuevo_registro)
+        Me.Text = m_movimiento.titulo(Me.nuevo_registro)
         Me.Icon = My.Resources.inventario
         actualizarImpreso()
         ' Set last so that filling the controls above does not fire the change handlers and write
@@ -68,7 +68,7 @@ Public Class EditarMovimientoBodega
         Me.txtNumero.Focus()
         Me.txtNumero.SelectAll()
         Me.txtDescripcion.Clear()
-        Me.Text = m_movimiento.titulo_formulario(Me.nuevo_registro)
+        Me.Text = m_movimiento.titulo(Me.nuevo_registro)
         Me.lblTotalLineas.numero = 0
     End Sub
 
@@ -140,7 +140,7 @@ Public Class EditarMovimientoBodega
             ' Lines and printing need a saved id, so they are enabled only after the first save.
             Me.btnLineas.Enabled = True
             Me.btnImprimir.Enabled = True
-            Me.Text = m_movimiento.titulo_formulario(Me.nuevo_registro)
+            Me.Text = m_movimiento.titulo(Me.nuevo_registro)
             reset(btnLineas)
             actualizarImpreso()
 
@@ -159,7 +159,7 @@ Public Class EditarMovimientoBodega
     Private Sub txtNumero_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m_movimiento.numero = txtNumero.Text
-            Me.Text = m_movimiento.titulo_formulario(Me.nuevo_registro)
+            Me.Text = m_movimiento.titulo(Me.nuevo_registro)
         End If
     End Sub
 

@@ -62,7 +62,7 @@ Public Class EditarNotaCompra
     ''' </summary>
     Private Sub aplicar_permisos()
         Me.Size = New Size(760, 570)
-        If (Not permitido(Tarea.Tareas.PartidasContables)) Then
+        If (Not Permiso.permitido(Tarea.Tareas.PartidasContables)) Then
             ' The flow panel moves the remaining group boxes up, but F2 still reaches
             ' ver_lineas_poliza, which checks the permission again.
             flpDerecha.Controls.Remove(grPartida)
@@ -198,7 +198,7 @@ Public Class EditarNotaCompra
     Private Sub ver_lineas_poliza()
         ' Checked here as well because the F2 key reaches this method even when the group was
         ' removed.
-        If Not permitido(Tarea.Tareas.PartidasContables) Then
+        If Not Permiso.permitido(Tarea.Tareas.PartidasContables) Then
             Return
         End If
 

@@ -66,7 +66,7 @@ Public Class EditarNotaVenta
     End Sub
     Private Sub actualizar_serie()
         With cbbSerie
-            .DataSource = SerieVenta.lista_combo_sin_dte(TipoDocumentosSat.NotaCreditoFac)
+            .DataSource = SerieVenta.lista_combo_sin_dte(TiposDocumento.NotaCreditoVenta)
             .DisplayMember = "serie"
             .ValueMember = "serie"
             If .Items.Count > 0 Then
@@ -85,7 +85,7 @@ Public Class EditarNotaVenta
     End Sub
     Private Sub inicializar()
         m = New NotaVenta(Integer.MinValue)
-        m.tipo_documento = TipoDocumentoSistema.NotaCredito
+        m.tipo_documento = TiposDocumento.NotaCreditoVenta
         With m
             ' Needs a selected series, which Load guarantees for a new note.
             .serie = cbbSerie.SelectedValue.ToString

@@ -48,7 +48,7 @@ Public Class EditarOrdenCompra
         End If
         actualizarTotales()
         actualizarBotonesCompra()
-        Me.Text = m.item(nuevoRegistro)
+        Me.Text = m.titulo(nuevoRegistro)
         Me.Icon = My.Resources.clientes
         inicializado = True
     End Sub
@@ -87,7 +87,7 @@ Public Class EditarOrdenCompra
             ' SelectedValue matches the "dias" column, so 0 selects the entry for zero days.
             cbbVence.SelectedValue = 0
             txtEmision.Focus()
-            Me.Text = m.item(nuevoRegistro)
+            Me.Text = m.titulo(nuevoRegistro)
         End With
 
     End Sub
@@ -225,7 +225,7 @@ Public Class EditarOrdenCompra
     End Sub
 
     Private Sub actualizarTotales()
-        labelTotal.item(formatoMoneda) = m.total
+        labelTotal.moneda(formatoMoneda) = m.total
         lblTotalLineas.numero = m.total_lineas
     End Sub
 
@@ -285,7 +285,7 @@ Public Class EditarOrdenCompra
                     .actualizar_total()
                 End With
             End If
-            Me.Text = m.item(nuevoRegistro)
+            Me.Text = m.titulo(nuevoRegistro)
             btnImprimir.Enabled = True
             actualizarBotonesCompra()
 
@@ -306,7 +306,7 @@ Public Class EditarOrdenCompra
         If Not inicializado Then Exit Sub
         With m
             .numero = txtNumero.Text
-            Me.Text = .item(nuevoRegistro)
+            Me.Text = .titulo(nuevoRegistro)
         End With
     End Sub
 
@@ -606,7 +606,7 @@ Public Class EditarOrdenCompra
     End Sub
 
     Private Sub Impresion_RenderCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles Impresion.RenderCompleted
-        Dim frm_preview As New Gui.PreviewReport(Impresion)
+        Dim frm_preview As New PreviewReport(Impresion)
         frm_preview.Icon = My.Resources.reportes
         AddHandler frm_preview.ReportViewer.Actions("Export").Executing, AddressOf exportar_excel
         frm_preview.Show(Me)

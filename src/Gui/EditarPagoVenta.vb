@@ -19,15 +19,15 @@ Public Class EditarPagoVenta
 
         Me.Tag = padre
 
-        txtEfectivo.Formato = General.Constantes.FMoneda
-        txtTarjeta.Formato = General.Constantes.FMoneda
-        txtCheque.Formato = General.Constantes.FMoneda
-        txtPagoVuelto.Formato = General.Constantes.FMoneda
+        txtEfectivo.Formato = Constantes.FMoneda
+        txtTarjeta.Formato = Constantes.FMoneda
+        txtCheque.Formato = Constantes.FMoneda
+        txtPagoVuelto.Formato = Constantes.FMoneda
 
         txtDolares.Formato = "$#,##0.00;($#,##0.00)"
         txtVueltoDolares.Formato = "$#,##0.00;($#,##0.00)"
 
-        txtTasa.Formato = General.Constantes.FMoneda
+        txtTasa.Formato = Constantes.FMoneda
 
         ' The combo must be bound before its SelectedValue is assigned below, or there is no item
         ' to select.
@@ -50,7 +50,7 @@ Public Class EditarPagoVenta
 
             txtTasa.Numero = .tasa_dolares
 
-            lblVuelto.moneda(General.Constantes.FMoneda) = .vuelto_efectivo
+            lblVuelto.moneda(Constantes.FMoneda) = .vuelto_efectivo
             ' The Pago box holds the amount handed over, not the payment, so it is rebuilt as
             ' change plus payment: 80 paid with 20 change shows 100.
             txtPagoVuelto.Numero = .vuelto_efectivo + .pago_efectivo

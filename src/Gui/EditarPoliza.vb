@@ -43,7 +43,7 @@ Public Class EditarPoliza
                 ' scenario change renumbers it.
                 .numero = Poliza.siguiente(.escenario)
                 txtNumero.Text = .numero
-                .tipo_documento = Comunes.TiposDocumento.CONTABILIDAD
+                .tipo_documento = TiposDocumento.Poliza
                 .empresa = Sesion.empresa.id
                 .fiscal = True
                 chbFiscal.Checked = .fiscal
@@ -222,7 +222,7 @@ Public Class EditarPoliza
 
     Private Sub btnDuplicar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDuplicar.Click
         Try
-            Dim nv As Poliza = m_poliza.duplicar()
+            Dim nv As Poliza = CType(m_poliza.duplicar(), Poliza)
             ' Listeners get the copy's id, while this form keeps editing the original.
             RaiseEvent Actualizado(nv.id)
             MessageBox.Show("Se creó la nueva póliza " + nv.numero + ". Puede verla desde la pantalla de Operación.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)

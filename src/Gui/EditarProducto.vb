@@ -52,7 +52,7 @@ Namespace Gui
                 lblCosto("$#,##0.00;($#,##0.00)") = 0D
                 lblUltimaCompra("$#,##0.00;($#,##0.00)") = 0D
             End If
-            txtPrecio.Formato = DORSANIA.Dal.Venta.FPrecioUnitario(preciosEnDolares)
+            txtPrecio.Formato = Venta.FPrecioUnitario(preciosEnDolares)
             txtPrecio.decimales = Sesion.parametros.decimales_precio_unitario_ventas
             txtMinimo.Formato = FDecimales()
             txtMaximo.Formato = FDecimales()
@@ -238,7 +238,7 @@ Namespace Gui
         ''' </summary>
         Private Sub cargar_categorias()
 
-            Dim v As New DataView(General.Categoria.listaTodas)
+            Dim v As New DataView(Categoria.listaTodas)
             v.Sort = "id"
 
             With cbbCategoria
@@ -262,17 +262,16 @@ Namespace Gui
                 lblPrecioSinIva.moneda = m.precio_sin_iva
                 lblCosto.moneda = m.costo_actual
                 lblUltimaCompra.moneda = monto_ultima_compra
-                lblMargen.set_porcentaje(2, m.margen)
-                lblMargenCompra.set_porcentaje(2, DORSANIA.Dal.General.Utilidades.margen(m.precio_sin_iva, monto_ultima_compra))
-
+                lblMargen.porcentaje(2) = m.margen
+                lblMargenCompra.porcentaje(2) = Utilidades.margen(m.precio_sin_iva, monto_ultima_compra)
             Else
                 m.costo_ultimo_periodo(Date.Today.AddYears(-1), Date.Today)
                 Dim monto_ultima_compra_dolares = m.ultimo_precio_compra_sin_iva_dolares
                 lblPrecioSinIva("$#,##0.00;($#,##0.00)") = m.precio_dolares_sin_iva
                 lblCosto("$#,##0.00;($#,##0.00)") = m.costo_actual_dolares
                 lblUltimaCompra("$#,##0.00;($#,##0.00)") = monto_ultima_compra_dolares
-                lblMargen.set_porcentaje(2, m.margen_dolares)
-                lblMargenCompra.set_porcentaje(2, DORSANIA.Dal.General.Utilidades.margen(m.precio_dolares_sin_iva, monto_ultima_compra_dolares))
+                lblMargen.porcentaje(2) = m.margen_dolares
+                lblMargenCompra.porcentaje(2) = Utilidades.margen(m.precio_dolares_sin_iva, monto_ultima_compra_dolares)
             End If
 
         End Sub
@@ -280,7 +279,7 @@ Namespace Gui
         Private Sub actualizar_existencias()
             lblEnBodega.Text = m.totalEnBodega.ToString("g")
             lblPendiente.Text = m.pendientes_entrega_total.ToString("g")
-            lblDisponible.Text = m.disponible().ToString("g")
+            lblDisponible.Text = m.disponibleActual(-1).ToString("g")
         End Sub
 
         ''' <summary>

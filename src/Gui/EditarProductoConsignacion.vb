@@ -83,7 +83,7 @@ Public Class EditarProductoConsignacion
                     txtMonto.numero = m.limite_descuento
             End Select
         End If
-        Me.Text = m.get_titulo(nuevo_registro, True)
+        Me.Text = m.titulo(nuevo_registro, True)
         ' Every change handler checks inicializado, so the controls filled above do not write back
         ' into m or set modificado. Keep this assignment last.
         inicializado = True
@@ -158,7 +158,7 @@ Public Class EditarProductoConsignacion
     Private Sub actualizarExistencias()
         Me.lblEnBodega.Text = m.totalEnBodega.ToString("g")
         Me.lblPendiente.Text = m.pendientes_entrega_total().ToString("g")
-        Me.lblDisponible.Text = m.disponible(-1).ToString("g")
+        Me.lblDisponible.Text = m.disponibleActual(-1).ToString("g")
     End Sub
 
     ''' <summary>
@@ -207,7 +207,7 @@ Public Class EditarProductoConsignacion
             End If
             ' The caller is told about the saved id before the form closes.
             OnActualizado(m.id)
-            Me.Text = m.get_titulo(nuevo_registro, False)
+            Me.Text = m.titulo(nuevo_registro, False)
             DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As DORSANIA.Dal.Exception
@@ -218,7 +218,7 @@ Public Class EditarProductoConsignacion
     Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
         If inicializado Then
             m.nombre = txtNombre.Text
-            Me.Text = m.get_titulo(nuevo_registro, True)
+            Me.Text = m.titulo(nuevo_registro, True)
         End If
     End Sub
 

@@ -126,7 +126,7 @@ Public Class EditarProductoLibro
             End Select
         End If
 
-        Text = m.ToString(nuevo_registro)
+        Text = m.titulo(nuevo_registro)
 
         ' This flag is set last on purpose. Every handler below checks inicializado, so the Text,
         ' Checked and SelectedValue assignments made while loading do not write back into m or set
@@ -241,8 +241,8 @@ Public Class EditarProductoLibro
             lblPrecioSinIva.moneda = m.precio_sin_iva
             lblCosto.moneda = m.costo_actual
             lblUltimaCompra.moneda = precio_ultima_compra
-            lblMargen.set_porcentaje(2, m.margen)
-            lblMargenCompra.set_porcentaje(2, Utilidades.margen(m.precio_sin_iva, precio_ultima_compra))
+            lblMargen.porcentaje(2) = m.margen
+            lblMargenCompra.porcentaje(2) = Utilidades.margen(m.precio_sin_iva, precio_ultima_compra)
         Else
             m.costo_ultimo_periodo(Date.Today.AddYears(-1), Date.Today)
             Dim precio_ultima_compra As Decimal = m.ultimo_precio_compra_sin_iva_dolares()
@@ -250,15 +250,15 @@ Public Class EditarProductoLibro
             lblPrecioSinIva("$#,##0.00;($#,##0.00)") = m.precio_dolares_sin_iva
             lblCosto("$#,##0.00;($#,##0.00)") = m.costo_actual_dolares
             lblUltimaCompra("$#,##0.00;($#,##0.00)") = precio_ultima_compra
-            lblMargen.set_porcentaje(2, m.margen_dolares)
-            lblMargenCompra.set_porcentaje(2, Utilidades.margen(m.precio_dolares_sin_iva, precio_ultima_compra))
+            lblMargen.porcentaje(2) = m.margen_dolares
+            lblMargenCompra.porcentaje(2) = Utilidades.margen(m.precio_dolares_sin_iva, precio_ultima_compra)
         End If
     End Sub
 
     Private Sub actualizar_existencias()
         lblEnBodega.Text = m.totalEnBodega.ToString("g")
         lblPendiente.Text = m.pendientes_entrega_total.ToString("g")
-        lblDisponible.Text = m.disponible().ToString("g")
+        lblDisponible.Text = m.disponibleActual(-1).ToString("g")
     End Sub
 
     ''' <summary>
@@ -362,7 +362,7 @@ Public Class EditarProductoLibro
 
             OnActualizado(m.id)
 
-            Text = m.ToString(nuevo_registro)
+            Text = m.titulo(nuevo_registro)
 
             ' DialogResult is set before reset or Close, so the ShowDialog overload below returns
             ' m.id rather than 0.
@@ -386,7 +386,7 @@ Public Class EditarProductoLibro
     Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtNombre.TextChanged
         If inicializado Then
             m.nombre = txtNombre.Text
-            Text = m.ToString(nuevo_registro)
+            Text = m.titulo(nuevo_registro)
         End If
     End Sub
 

@@ -112,7 +112,7 @@ Public Class EditarProductoLibroConsignacion
             End Select
         End If
 
-        Me.Text = m(nuevo_registro, False)
+        Me.Text = m.titulo(nuevo_registro, False)
 
         ' Set last on purpose: every change handler checks inicializado, so filling the controls
         ' from m above does not write back into m or set modificado.
@@ -269,7 +269,7 @@ Public Class EditarProductoLibroConsignacion
             End If
 
             Me.OnActualizado(Me.m.id)
-            Me.Text = Me.m(nuevo_registro, False)
+            Me.Text = Me.m.titulo(nuevo_registro, False)
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
             Me.Close()
@@ -282,7 +282,7 @@ Public Class EditarProductoLibroConsignacion
         If Me.inicializado Then
             Me.m.nombre = Me.txtNombre.Text
             ' The window title follows the name as it is typed.
-            Me.Text = Me.m(Me.nuevo_registro, False)
+            Me.Text = Me.m.titulo(Me.nuevo_registro, False)
         End If
     End Sub
 

@@ -496,7 +496,7 @@ Public Class EditarProyecto
             ReportManager1.DataSources.Clear()
             ' The data source name "Datos" must match the name read back in exportar_excel.
             ReportManager1.DataSources.Add("Datos", Proyecto.impresion(New List(Of Integer) From {m_proyecto.id}))
-            prepararReporte(ReportManager1, Impresion, "proyectos")
+            Formato.prepararReporte(ReportManager1, Impresion, "proyectos")
             Impresion.Prepare()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -44,7 +44,7 @@ Public Class EditarReciboCuentaAjena
         Else
             cargarDatos()
         End If
-        Text = m(nuevo_registro)
+        Text = m.titulo(nuevo_registro)
 
         Icon = My.Resources.clientes
         ' Set last on purpose: while the fields are being filled above, the TextChanged/Validated
@@ -73,7 +73,7 @@ Public Class EditarReciboCuentaAjena
         End With
 
         txtNit.Focus()
-        Text = m(nuevo_registro)
+        Text = m.titulo(nuevo_registro)
     End Sub
 
     Private Sub cargarDatos()
@@ -129,7 +129,7 @@ Public Class EditarReciboCuentaAjena
         If btnLineas.Enabled Then
 
             If Not se_puede_abrir(f_lineas) Then
-                f_lineas = New RepartirEnProyectos(m, True, Sesion.parametros.tasa_dolares)
+                f_lineas = New RepartirEnProyectos(m, True)
             End If
             f_lineas.Show()
             f_lineas.Focus()
@@ -170,13 +170,13 @@ Public Class EditarReciboCuentaAjena
                 id = m.id
                 nuevo_registro = False
                 btnLineas.Enabled = True
-                Text = m(nuevo_registro)
+                Text = m.titulo(nuevo_registro)
                 btnVer.Enabled = True
                 btnImagen.Enabled = True
                 reset(btnLineas)
             Else
                 m.update()
-                Text = m(nuevo_registro)
+                Text = m.titulo(nuevo_registro)
                 reset(btnLineas)
             End If
             OnActualizado(m.id)
@@ -276,7 +276,7 @@ Public Class EditarReciboCuentaAjena
     Private Sub txtNumero_TextChanged(sender As Object, e As EventArgs) Handles txtNumero.TextChanged
         If Not inicializado Then Exit Sub
         m.numero = txtNumero.Text.Trim
-        Text = m(nuevo_registro)
+        Text = m.titulo(nuevo_registro)
     End Sub
 
     Private Sub txtEmision_Validated(sender As Object, e As EventArgs) Handles txtEmision.Validated
@@ -328,7 +328,7 @@ Public Class EditarReciboCuentaAjena
         If m.cliente = Integer.MinValue Then Exit Sub
 
         If Not se_puede_abrir(f_cliente) Then
-            f_cliente = New EditarContacto(m.cliente, "", False)
+            f_cliente = New EditarContacto(m.cliente, "")
         End If
         f_cliente.Show()
         f_cliente.Focus()

@@ -69,7 +69,7 @@ Public Class EditarReciboPrestamoEmpleado
         ' Reuses an open lines window instead of opening a second one. The flag from
         ' MesAbierto.permitido is computed for the emission date at the time the window is
         ' created.
-        If Not se_puede_abrir(f_lineas) Then f_lineas = New EditarCuotasPrestamosPago(m, Gui.MesAbierto.permitido(m.fecha_emision))
+        If Not se_puede_abrir(f_lineas) Then f_lineas = New EditarCuotasPrestamosPago(m, MesAbierto.permitido(m.fecha_emision))
         f_lineas.Show()
         f_lineas.Focus()
     End Sub
@@ -234,7 +234,7 @@ Public Class EditarReciboPrestamoEmpleado
     ''' Runs after Prepare finishes rendering. The preview is owned by this form.
     ''' </summary>
     Private Sub Impresion_RenderCompleted(sender As Object, e As EventArgs) Handles Impresion.RenderCompleted
-        Dim print_form As Form = New PreviewReport(Impresion)
+        Dim print_form As System.Windows.Forms.Form = New PreviewReport(Impresion)
         print_form.Icon = My.Resources.reportes
         print_form.Show(Me)
     End Sub

@@ -14,9 +14,9 @@ Public Class EditarReporteContablePersonalizado
     Private inicializado As Boolean = False
     Private WithEvents f_encabezado As EditarTituloReporteContablePersonalizado
     Private m As ReporteContable
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
 
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
         Get
             If IsNothing(m) Then
                 ' Returns the same no-record marker when no ReporteContable exists yet.
@@ -379,8 +379,8 @@ Public Class EditarReporteContablePersonalizado
         If DialogResult.OK = f_rango.ShowDialog() Then
             ' Scenarios are asked for only when any exist; otherwise seleccion_escenarios keeps
             ' its last value, an empty list at first. Cancelling this dialog cancels the preview.
-            If Contabilidad.ReportesContables.listaEscenariosFiltro.Count > 0 Then
-                f_escenarios = New SeleccionarCategorias("Seleccione el escenario contable", False, Contabilidad.ReportesContables.listaEscenariosReportes)
+            If ReportesContables.listaEscenariosFiltro.Count > 0 Then
+                f_escenarios = New SeleccionarCategorias("Seleccione el escenario contable", False, ReportesContables.listaEscenariosReportes)
                 If DialogResult.OK <> f_escenarios.ShowDialog() Then
                     Exit Sub
                 End If
@@ -405,7 +405,7 @@ Public Class EditarReporteContablePersonalizado
 
                 'Esto es para crear la tabla con los saldos y poder mandar todos los datos al reporte.
                 'Solo se crea una vez.
-                Me.ReportManager1.DataSources("Datos") = Contabilidad.ReportesContables.personalizado(seleccion_escenarios, fecha_inicial, fecha_final, Nothing, Me.id.ToString)
+                Me.ReportManager1.DataSources("Datos") = ReportesContables.personalizado(seleccion_escenarios, fecha_inicial, fecha_final, Nothing, Me.id.ToString)
 
                 reporte = slot
                 If IsNothing(reporte) Then Throw New Exception("No se pudo cargar el reporte.")

@@ -38,7 +38,7 @@ Public Class EditarRetencion
             cargar_datos()
             ' For a saved document the stored type replaces the flag passed in. The Load handler
             ' reads it afterwards to label the contact group as Proveedor or Cliente.
-            Me.emitida = (m.tipo_documento = Tarea.Tareas.FacturasEmitidas)
+            Me.emitida = (m.tipo_documento = TiposDocumento.RetencionIvaEmitida)
         End If
         actualizar_totales()
         ' Runs after loading, so a document that already has lines opens with NIT, name and amount
@@ -68,9 +68,9 @@ Public Class EditarRetencion
         m = New Retencion(Integer.MinValue)
         With m
             If emitida Then
-                .tipo_documento = Tarea.Tareas.FacturasEmitidas
+                .tipo_documento = TiposDocumento.RetencionIvaEmitida
             Else
-                .tipo_documento = Tarea.Tareas.FacturasRecibidas
+                .tipo_documento = TiposDocumento.RetencionIvaRecibida
             End If
             .emision = Servidor.fecha
             ' Must follow setting .emision, because the valid periods depend on it. If the list

@@ -27,7 +27,7 @@ Public Class EditarRetencionIsrEmitida
         Me.id = id
         ' Integer.MinValue is the "no id" value, so calling without an id opens a blank record.
         nuevo_registro = id = Integer.MinValue
-        txtMonto.Formato = General.Constantes.FMoneda
+        txtMonto.Formato = Constantes.FMoneda
 
         ' Aplicar permisos
         aplicar_permisos()
@@ -39,7 +39,7 @@ Public Class EditarRetencionIsrEmitida
         End If
 
         actualizar_totales()
-        Text = m_retencion.ToString(nuevo_registro)
+        Text = m_retencion.titulo(nuevo_registro)
         Icon = My.Resources.compras
         ' Set last so the change handlers below stay silent while the constructor fills the
         ' controls. Without it, loading would write control values back into m_retencion.
@@ -65,7 +65,7 @@ Public Class EditarRetencionIsrEmitida
         txtDescripcion.Clear()
         lblCompra.Text = String.Empty
         nuevo_registro = True
-        Text = m_retencion.ToString(nuevo_registro)
+        Text = m_retencion.titulo(nuevo_registro)
     End Sub
 
     Protected Sub aplicar_permisos()
@@ -175,7 +175,7 @@ Public Class EditarRetencionIsrEmitida
                 btnLineasProyectos.Enabled = True
                 btnImagen.Enabled = True
                 btnVer.Enabled = True
-                Text = m_retencion.ToString(nuevo_registro)
+                Text = m_retencion.titulo(nuevo_registro)
                 'Si hubo cambios en el encabezado verificar las líneas de poliza
                 If m_retencion.cantidad_lineas > 0 And modificado AndAlso DialogResult.Yes = MessageBox.Show("El documento ha cambiado ¿desea revisar la partida?", Application.ProductName, MessageBoxButtons.YesNo) Then
                     ver_lineas_poliza()
@@ -191,7 +191,7 @@ Public Class EditarRetencionIsrEmitida
     Protected Sub txtNumero_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m_retencion.numero = txtNumero.Text
-            Text = m_retencion.ToString(nuevo_registro)
+            Text = m_retencion.titulo(nuevo_registro)
         End If
     End Sub
 

@@ -24,7 +24,7 @@ Public Class EditarRetencionIsrNoResidentes
         End If
         Me.actualizar_totales()
 
-        Me.Text = m.ToString(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
         Icon = My.Resources.compras
         ' Set last, so change events raised while filling the controls don't copy their values
         ' back into m.
@@ -50,7 +50,7 @@ Public Class EditarRetencionIsrNoResidentes
         txtDescripcion.Clear()
         lblCompra.Text = String.Empty
         Me.nuevo_registro = True
-        Me.Text = m.ToString(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
     End Sub
 
     Protected Sub aplicar_permisos()
@@ -156,7 +156,7 @@ Public Class EditarRetencionIsrNoResidentes
             Me.btnLineasProyectos.Enabled = True
             Me.btnLineasPartida.Enabled = True
             Me.reset(Me.btnLineasPartida)
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
             ' An open project split window gets the new amount left to assign.
             If Utilidades.se_puede_abrir(Me.f_lineas_proyecto) Then
                 Me.f_lineas_proyecto.lblTotal.moneda = m.por_asignar_a_proyectos
@@ -178,7 +178,7 @@ Public Class EditarRetencionIsrNoResidentes
     Protected Sub txtNumero_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNumero.TextChanged
         If inicializado Then
             m.numero = txtNumero.Text
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         End If
     End Sub
 

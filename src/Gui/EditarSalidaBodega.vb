@@ -145,7 +145,7 @@ Public Class EditarSalidaBodega
                 End If
                 cbbRubro.SelectedValue = 0
                 cbbRubro.Enabled = False
-            Case SalidaBodega.TipoCobro.Cobrada
+            Case SalidaBodega.TipoCobro.PorCobrar
                 labelAsociacion.Text = "Cliente:"
                 m_salida.proyecto = Integer.MinValue
                 m_salida.venta = Integer.MinValue
@@ -173,7 +173,7 @@ Public Class EditarSalidaBodega
                 ' with the combo locked.
                 cbbRubro.SelectedValue = Sesion.parametros.rubro_salidas
                 cbbRubro.Enabled = True
-            Case SalidaBodega.TipoCobro.Venta
+            Case SalidaBodega.TipoCobro.Cobrada
                 labelAsociacion.Text = "Venta:"
                 m_salida.contacto = Integer.MinValue
                 m_salida.proyecto = Integer.MinValue
@@ -219,7 +219,7 @@ Public Class EditarSalidaBodega
                 tipo_cobro = cbbTipo.SelectedValue
             End If
             Select Case tipo_cobro
-                Case SalidaBodega.TipoCobro.NoCobrada, SalidaBodega.TipoCobro.Cobrada
+                Case SalidaBodega.TipoCobro.NoCobrada, SalidaBodega.TipoCobro.PorCobrar
                     If m_salida.contacto < 0 Then
                         MessageBox.Show(String.Format(My.Resources.CampoVacio, "Contacto"),
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -233,7 +233,7 @@ Public Class EditarSalidaBodega
                         btnBuscar.Focus()
                         Return False
                     End If
-                Case SalidaBodega.TipoCobro.Venta
+                Case SalidaBodega.TipoCobro.Cobrada
                     If m_salida.venta < 0 Then
                         MessageBox.Show(String.Format(My.Resources.CampoVacio, "Venta"),
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -355,13 +355,13 @@ Public Class EditarSalidaBodega
                 End If
                 f_proyectos.Show()
                 f_proyectos.Focus()
-            Case SalidaBodega.TipoCobro.NoCobrada, SalidaBodega.TipoCobro.Cobrada
+            Case SalidaBodega.TipoCobro.NoCobrada, SalidaBodega.TipoCobro.PorCobrar
                 If Not Utilidades.se_puede_abrir(f_contactos) Then
                     f_contactos = New Gui.Contactos(True, Contactos.tipoContacto.Clientes)
                 End If
                 f_contactos.Show()
                 f_contactos.Focus()
-            Case SalidaBodega.TipoCobro.Venta
+            Case SalidaBodega.TipoCobro.Cobrada
                 If Not Utilidades.se_puede_abrir(f_ventas) Then
                     f_ventas = New BusquedaVentas
                 End If
@@ -375,7 +375,7 @@ Public Class EditarSalidaBodega
             ' Only a switch to Venta while lines exist deletes the detail. Other type changes keep
             ' the lines. Answering No puts back the record's own type with inicializado off,
             ' because setting SelectedValue raises this event again.
-            If m_salida.total_lineas > 0 And CInt(cbbTipo.SelectedValue) = SalidaBodega.TipoCobro.Venta Then
+            If m_salida.total_lineas > 0 And CInt(cbbTipo.SelectedValue) = SalidaBodega.TipoCobro.Cobrada Then
                 If DialogResult.No = MessageBox.Show("Al cambiar el tipo de salida se borrará el detalle, ¿desea continuar?",
                                 Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
                     inicializado = False

@@ -37,7 +37,7 @@ Public Class EditarSerieCotizacion
         ' These are the defaults for a quote series: 1000 lines, not electronic and no ticket.
         m.lineas = 1000
         m.tipo = SerieVenta.Tipos.Cotizacion
-        m.tipo_documento = Serie.TiposDocumento.Cotizacion
+        m.tipo_documento = TiposDocumento.Cotizacion
     End Sub
 
     Private Sub cargarDatos()

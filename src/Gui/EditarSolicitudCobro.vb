@@ -24,7 +24,7 @@ Public Class EditarSolicitudCobro
       m_solicitud = New SolicitudCobro()
 
 
-      Dim v = New DORSANIA.Dal.Pg.Venta(venta)
+      Dim v = New DORSANIA.Venta(venta)
       Dim c = New Contacto(v.idReferenciaContacto)
       If Not String.IsNullOrEmpty(c.direccion_completa_envio) Then
         m_solicitud.direccion = c.direccion_completa_cobro
@@ -38,7 +38,7 @@ Public Class EditarSolicitudCobro
       With m_solicitud
         ' The proposed number can still collide by the time it is saved. The insert then raises
         ' LlaveDuplicadaException, which guardar handles.
-        .numero = Dal.Pg.SolicitudCobro.siguiente()
+        .numero = SolicitudCobro.siguiente()
         txtNumero.Text = m_solicitud.numero
         .fecha_cobro = Servidor.fecha()
         txtFechaCobro.Fecha() = .fecha_cobro

@@ -342,14 +342,14 @@ Public Class EditarVenta
                 grPago.Enabled = False
             End If
             txtEfectivo.Numero = .pago_efectivo
-            lblVuelto.Formato(Constantes.FMoneda) = .vuelto_efectivo
+            lblVuelto.moneda(Constantes.FMoneda) = .vuelto_efectivo
             ' txtPagoVuelto holds the cash tendered, rebuilt as payment plus change. A cash
             ' payment of 90 with change of 10 shows 100.
             txtPagoVuelto.Numero = .vuelto_efectivo + .pago_efectivo
             txtTarjeta.Numero = .pago_tarjeta
             txtCheque.Numero = .pago_cheque
             txtDolares.Numero = .pago_dolares
-            lblVueltoDolares.Formato("$#,##0.00;($#,##0.00)") = .vuelto_dolares
+            lblVueltoDolares.moneda("$#,##0.00;($#,##0.00)") = .vuelto_dolares
             ' Same rebuild for dollars: amount tendered = dollar change + dollar payment.
             txtVueltoDolares.Numero = .vuelto_dolares + .pago_dolares
             txtNumCheque.Text = .detalle_cheque
@@ -1324,7 +1324,7 @@ Public Class EditarVenta
                         ' The NIT is validated again when it was not validated during this session
                         ' or came back as Original. The type passed to certifarFEL is therefore
                         ' always from a fresh lookup in those cases.
-                        If IsNothing(nitValidado) OrElse nitValidado.tipo = Nit.TipoNit.Original Then
+                        If IsNothing(nitValidado) OrElse nitValidado.tipo = Nit.tipoIdFel.SinDefinir Then
                             nitValidado = Venta.validarNit(m_venta.nit, m_venta.es_exportacion)
                         End If
                         m_venta.certificarFEL(nitValidado.tipo)

@@ -17,9 +17,8 @@ Partial Public Class EditarVentaOperacion
 #End Region
 
     Private _cancelarLoad As Boolean = False
-    Private ImpresionFactura As New InlineReportSlot()
-    Private DetalleFactura As New InlineReportSlot()
-    Private frmPreview As New PreviewForm()
+    ' ImpresionFactura, DetalleFactura and frmPreview are declared WithEvents, with their New, in
+    ' EditarVentaOperacion.vb.
 
 #Region "Inicialización"
     ''' <summary>
@@ -68,9 +67,9 @@ Partial Public Class EditarVentaOperacion
                 Me.permitido_editar = True
                 If IsNothing(Me.cbbSerie.SelectedValue) Then
                     Dim mensaje As String = "No ha configurado series de {0} y en parámetros generales el tipo de venta default es {0}, por favor configure una serie en Operación->Mantenimiento->Series de Ventas o cambie el parámetro general a un tipo de venta que tenga series configuradas."
-                    If .tipodoc_ventas = TipoDocumento.FACTURA Then
+                    If .tipodoc_ventas = TiposDocumento.FacturaVenta Then
                         mensaje = String.Format(mensaje, "facturas")
-                    ElseIf .tipodoc_ventas = TipoDocumento.RECIBO Then
+                    ElseIf .tipodoc_ventas = TiposDocumento.ReciboVenta Then
                         mensaje = String.Format(mensaje, "recibos")
                     End If
                     MessageBox.Show(mensaje, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -84,7 +83,7 @@ Partial Public Class EditarVentaOperacion
                 Me.actualizar_vencimiento()
                 ' This must run after inicializar, which always sets entrega_inmediata to True.
                 ' Only internal-origin sales keep immediate delivery.
-                If Me.m_venta.origen <> OrigenVenta.INTERNA Then
+                If Me.m_venta.origen <> OrigenesVentas.Mostrador Then
                     Me.m_venta.entrega_inmediata = False
                     Me.chkInmediata.Checked = False
                 End If
@@ -419,7 +418,7 @@ Partial Public Class EditarVentaOperacion
         Dim dolarizada As Boolean = Me.m_venta.es_dolarizada
         ' Totals are recalculated from stored data for this sale id on every call, so unsaved
         ' changes are not reflected until they are stored.
-        totales = New Tot.TotalVenta(Me.m_venta.id, dolarizada)
+        totales = New TotalVenta(Me.m_venta.id, dolarizada)
 
         'just to keep things compatible
         Me.m_venta.monto_dolares = totales.detalle_total_dolares
@@ -696,7 +695,7 @@ Partial Public Class EditarVentaOperacion
 
 #Region "Logica de partidas."
     Private Sub actualizar_totales_partida()
-        Me.totalesPartida = New Tot.TotalPartida(Me.id)
+        Me.totalesPartida = New TotalPartida(Me.id)
         With Me.totalesPartida
             Me.lblDebe.moneda = .debe
             Me.lblHaber.moneda = .haber

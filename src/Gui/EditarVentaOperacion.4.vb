@@ -123,7 +123,7 @@ Partial Public Class EditarVentaOperacion
 
                 ' The NIT is validated once and kept in the field. It is validated again only when
                 ' none is held yet or its type is still undefined.
-                If IsNothing(nit) OrElse nit.tipo = Gui.nit.TiposNit.SinDefinir Then
+                If IsNothing(nit) OrElse nit.tipo = DORSANIA.Nit.tipoIdFel.SinDefinir Then
                     nit = Venta.validarNit(m_venta.nit, m_venta.es_exportacion)
                 End If
 

@@ -52,9 +52,9 @@ Partial Public Class EditarVentaOperacion
     ''' The report slots and preview form follow the same WithEvents rule: their Handles methods
     ''' fire only for the instance currently stored in the field.
     ''' </summary>
-    Private WithEvents ImpresionFactura As PerpetuumSoft.Reporting.Components.InlineReportSlot
-    Private WithEvents DetalleFactura As PerpetuumSoft.Reporting.Components.InlineReportSlot
-    Private WithEvents frmPreview As PerpetuumSoft.Reporting.View.PreviewForm
+    Private WithEvents ImpresionFactura As New PerpetuumSoft.Reporting.Components.InlineReportSlot
+    Private WithEvents DetalleFactura As New PerpetuumSoft.Reporting.Components.InlineReportSlot
+    Private WithEvents frmPreview As New PerpetuumSoft.Reporting.View.PreviewForm
 
 End Class
 End Namespace

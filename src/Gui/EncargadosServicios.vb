@@ -169,7 +169,7 @@ Public Class EncargadosServicios
                     editar()
                 Case Keys.Delete
                     If dgvLista.SelectedRows.Count = 1 Then
-                        Dim mae As New Dal.EncargadoServicio(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
+                        Dim mae As New EncargadoServicio(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
 
                         If DialogResult.Yes = MessageBox.Show(
                             String.Format(My.Resources.DeseaEliminar, "el encargado ", mae.ref_contacto.nombre_persona),
@@ -200,7 +200,7 @@ Public Class EncargadosServicios
                             ' loop goes on with the remaining rows. The list is reloaded once at
                             ' the end.
                             For Each eli As DataGridViewRow In dgvLista.SelectedRows
-                                Dim mae As New Dal.EncargadoServicio(CInt(eli.Cells(0).Value))
+                                Dim mae As New EncargadoServicio(CInt(eli.Cells(0).Value))
 
                                 Try
                                     mae.delete()

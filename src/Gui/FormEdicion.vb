@@ -10,7 +10,7 @@ Public Class FormEdicion
     End Sub
 
 #Region "Propiedades"
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
 
 #End Region
 
@@ -55,7 +55,7 @@ Public Class FormEdicion
     ''' </summary>
     ''' <param name="obj">Puede ser el id de la categoria, algo que identifique el modulo, true si se ha actualizado de forma generica</param>
     ''' <remarks></remarks>
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
 #End Region
 
     ''' <summary>

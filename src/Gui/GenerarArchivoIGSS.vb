@@ -252,7 +252,7 @@ Public Class GenerarArchivoIGSS
         Dim output As String = template.TransformText
 
         Dim escritor As StreamWriter = Nothing
-        Dim archivo As String = Controles.Dialogos.texto("Seleccione el nombre del archivo a exportar...")
+        Dim archivo As String = Controles.Dialogos.get_texto("Seleccione el nombre del archivo a exportar...")
 
         Try
             ' This constructor overwrites an existing file and writes UTF-8 without a byte order

@@ -16,7 +16,7 @@ Public Class GenerarBancaEnLinea
     End Sub
 
     Private Sub GenerarBancaEnLinea_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        cbbNomina.DataSource = Config.ConfiguracionNomina.listaCombo()
+        cbbNomina.DataSource = ConfiguracionNomina.listaCombo()
         ' With no payroll configured the form closes during Load, and the Return skips the rest of
         ' the setup, so the other combos stay empty.
         If CType(cbbNomina.DataSource, DataTable).Rows.Count = 0 Then
@@ -33,7 +33,7 @@ Public Class GenerarBancaEnLinea
         cbbNomina.DisplayMember = "nombre"
         cbbNomina.ValueMember = "nombre"
 
-        cbbCuenta.DataSource = Contabilidad.CuentaBancaria.lista_combobox()
+        cbbCuenta.DataSource = CuentaBancaria.lista_combobox()
         cbbCuenta.DisplayMember = "nombre"
         ' SelectedValue is the bank account id, which the click handler uses to load the source
         ' account.
@@ -68,7 +68,7 @@ Public Class GenerarBancaEnLinea
             txtMonetario.Focus()
             Return
         End If
-        Dim cuenta As New Contabilidad.CuentaBancaria(Utilidades.nz_integer(cbbCuenta.SelectedValue))
+        Dim cuenta As New CuentaBancaria(Utilidades.nz_integer(cbbCuenta.SelectedValue))
         ' The combo holds only these two strings, so exactly one export runs.
         If cbbTipoArchivo.SelectedItem.ToString = XLSX Then
             exportar_xlsx(cuenta)
@@ -77,7 +77,7 @@ Public Class GenerarBancaEnLinea
             exportar_csv(cuenta)
         End If
     End Sub
-    Private Sub exportar_xlsx(cuenta As Contabilidad.CuentaBancaria)
+    Private Sub exportar_xlsx(cuenta As CuentaBancaria)
         Dim file As String = Dialogos.get_xlsx("Seleccione el archivo para exportar...")
         ' An empty path means the dialog was cancelled, and nothing is queried.
         If String.IsNullOrEmpty(file) Then Return
@@ -95,7 +95,7 @@ Public Class GenerarBancaEnLinea
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub exportar_csv(cuenta As Contabilidad.CuentaBancaria)
+    Private Sub exportar_csv(cuenta As CuentaBancaria)
         Dim file As String = Dialogos.get_csv("Seleccione el archivo para exportar...")
         If String.IsNullOrEmpty(file) Then Return
         ' Savings accounts get the savings code, and any other or null flag gets the monetary

@@ -39,7 +39,7 @@ Public Class GenerarInformeEmpleador
     ''' </summary>
     Private Sub btnGenerar_Click(sender As Object, e As EventArgs) Handles btnGenerar.Click
         ' An empty or null name means no file was chosen, so no workbook is built.
-        Dim filename = Dialogos.xlsx("Seleccione el archivo para exportar...")
+        Dim filename = Dialogos.get_xlsx("Seleccione el archivo para exportar...")
         If String.IsNullOrEmpty(filename) Then
             Exit Sub
         End If

@@ -9,7 +9,7 @@ Public Class HistorialContacto
     Implements IFormHijo
 
     Public WithEvents padre As Form
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
     Private tipo_seleccionado As String
 
 
@@ -97,7 +97,7 @@ Public Class HistorialContacto
         inicializado = True
     End Sub
 
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
 
     Public Sub cerrar() Implements IFormHijo.cerrar
         Me.Close()
@@ -315,7 +315,7 @@ Public Class HistorialContacto
             Case New SalidaBodega(Integer.MinValue).tipo
                 If Not Permiso.permitido(Tarea.Tareas.SalidasBodega) Then Return Nothing
                 Return New SalidaBodega(id)
-            Case New EntregaVenta(Integer.MinValue).tipo
+            Case "Entrega Venta"
                 Return New EntregaVenta(id)
             Case New NotaVenta(Integer.MinValue).tipo
                 Return New NotaVenta(id)
@@ -357,7 +357,7 @@ Public Class HistorialContacto
                 editar_gasto(id)
             Case New SalidaBodega(Integer.MinValue).tipo
                 editar_salida(id)
-            Case New EntregaVenta(Integer.MinValue).tipo
+            Case "Entrega Venta"
                 editar_entrega(id)
             Case New HojaTrabajo(Integer.MinValue).tipo
                 editar_hoja(id)

@@ -2,7 +2,7 @@ Namespace Gui
 Public Class HistorialCuentaContable
     Implements IFormHijo
 
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
     Public WithEvents padre As Form
     Private WithEvents hijos_partidas As Hijos
     Private WithEvents hijos_compras As Hijos
@@ -90,7 +90,7 @@ Public Class HistorialCuentaContable
     End Sub
 
 #Region "ITipoLista"
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
 
 
     Private Sub crear_columnas(ByVal lista As DataGridView)
@@ -268,17 +268,17 @@ Public Class HistorialCuentaContable
         Dim documento As IOperable
         Dim _id As Integer = CInt(id)
         Select Case CInt(tipo)
-            Case TiposDocumento.ReciboCompra, Gui.TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
+            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
                 documento = New Compra(_id)
             Case TiposDocumento.NotaCreditoVenta
                 documento = New NotaVenta(_id)
-            Case TiposDocumento.FacturaVenta, Gui.TiposDocumento.ReciboVenta
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta
                 documento = New Venta(_id)
-            Case TiposDocumento.Cheque, Gui.TiposDocumento.Deposito, Gui.TiposDocumento.DebitoBanco, Gui.TiposDocumento.CreditoBanco
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
                 documento = New Transaccion(_id)
             Case TiposDocumento.Poliza
                 documento = New Poliza(_id)
-            Case TiposDocumento.RetencionIvaRecibida, Gui.TiposDocumento.RetencionIsrRecibida, Gui.TiposDocumento.RetencionIsrEmitida, Gui.TiposDocumento.RetencionISRNoResidentes
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida, TiposDocumento.RetencionISRNoResidentes
                 documento = New Retencion(_id)
             Case TiposDocumento.CompraDolares
                 documento = New CompraDolares(_id)
@@ -296,7 +296,7 @@ Public Class HistorialCuentaContable
     ''' </summary>
     Private Function permitido(tipo As Object, id As Object) As Boolean
         Select Case CInt(tipo)
-            Case TiposDocumento.ReciboCompra, Gui.TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
+            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
                 ' averigua si es compra o gasto
                 Dim fac As New Compra(CInt(id))
                 If fac.es_compra Then
@@ -306,20 +306,20 @@ Public Class HistorialCuentaContable
                 End If
             Case TiposDocumento.NotaCreditoVenta
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.NotasVentas)
-            Case TiposDocumento.Cheque, Gui.TiposDocumento.Deposito, Gui.TiposDocumento.DebitoBanco, Gui.TiposDocumento.CreditoBanco
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
                 ' Either bank task is enough to delete a bank transaction.
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.TransaccionesBancos) OrElse Sesion.permitidos().tareaPermitida(Tarea.Tareas.CuentasBancos)
             Case TiposDocumento.Poliza
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.PolizasContables)
-            Case TiposDocumento.FacturaVenta, Gui.TiposDocumento.ReciboVenta
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.Caja) OrElse Sesion.permitidos().tareaPermitida(Tarea.Tareas.CajaGeneral)
-            Case TiposDocumento.RetencionIvaRecibida, Gui.TiposDocumento.RetencionIsrRecibida, Gui.TiposDocumento.RetencionISRNoResidentes
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionISRNoResidentes
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.RetencionesRecibidas)
-            Case TiposDocumento.RetencionIsrEmitida, Gui.TiposDocumento.RetencionIvaEmitida
+            Case TiposDocumento.RetencionIsrEmitida, TiposDocumento.RetencionIvaEmitida
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.RetencionesEmitidas)
             Case TiposDocumento.CompraDolares
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.ComprasDolares)
-            Case Gui.TiposDocumento.VentaDolares
+            Case TiposDocumento.VentaDolares
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.VentasDolares)
             Case TiposDocumento.BoletaSueldo
                 Return Sesion.permitidos().tareaPermitida(Tarea.Tareas.BoletasSueldos)
@@ -461,13 +461,13 @@ Public Class HistorialCuentaContable
 
     Private Sub editar_documento(tipo As Object, id As Object)
         Select Case CInt(tipo)
-            Case TiposDocumento.FacturaVenta, Gui.TiposDocumento.ReciboVenta
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta
                 editar_venta(CInt(id))
-            Case TiposDocumento.ReciboCompra, Gui.TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
+            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
                 editar_compra(CInt(id))
             Case TiposDocumento.NotaCreditoVenta
                 editar_nota_venta(CInt(id))
-            Case TiposDocumento.Cheque, Gui.TiposDocumento.Deposito, Gui.TiposDocumento.DebitoBanco, Gui.TiposDocumento.CreditoBanco
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
                 editar_transaccion(CInt(id))
             Case TiposDocumento.Poliza
                 editar_poliza(CInt(id))

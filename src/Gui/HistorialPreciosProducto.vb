@@ -22,11 +22,11 @@ Public Class HistorialPreciosProducto
     ''' Shares the session-wide sales registry, so a sale already open elsewhere is reused.
     ''' </summary>
     Private WithEvents hijos_ventas As Hijos
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
 
     Private Const CVenta = "Venta"
     Private Const CCompra = "Compra"
-    Public Property [id] As Int32
+    Public Property [id] As Int32 Implements IFormHijo.id
 
     Public Sub New(producto As Int32)
 
@@ -114,7 +114,7 @@ Public Class HistorialPreciosProducto
         grid.Columns(5).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
         grid.Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         ' Same format as lblAlto, lblBajo and lblPromedio use for sales.
-        grid.Columns(5).DefaultCellStyle.Format = Venta.FPrecioUnitario()
+        grid.Columns(5).DefaultCellStyle.Format = Venta.FPrecioUnitario(False)
         grid.Columns(5).Width = 100
 
         grid.Columns(6).DataPropertyName = "descuento"
@@ -178,11 +178,11 @@ Public Class HistorialPreciosProducto
     Private Sub calcular_totales()
 
         If cbbTipo.SelectedItem = CVenta Then
-            Me.lblAlto(Venta.FPrecioUnitario()) = Producto.precio_maximo_venta(_producto.id, dtDel.Value, dtAl.Value)
+            Me.lblAlto(Venta.FPrecioUnitario(False)) = Producto.precio_maximo_venta(_producto.id, dtDel.Value, dtAl.Value)
             Me.lblContactoAlto.Text = Producto.contacto_precio_maximo_venta(_producto.id, dtDel.Value, dtAl.Value)
-            Me.lblBajo(Venta.FPrecioUnitario()) = Producto.precio_minimo_venta(_producto.id, dtDel.Value, dtAl.Value)
+            Me.lblBajo(Venta.FPrecioUnitario(False)) = Producto.precio_minimo_venta(_producto.id, dtDel.Value, dtAl.Value)
             Me.lblContactoBajo.Text = Producto.contacto_precio_minimo_venta(_producto.id, dtDel.Value, dtAl.Value)
-            Me.lblPromedio(Venta.FPrecioUnitario()) = Producto.precio_promedio_venta(_producto.id, dtDel.Value, dtAl.Value)
+            Me.lblPromedio(Venta.FPrecioUnitario(False)) = Producto.precio_promedio_venta(_producto.id, dtDel.Value, dtAl.Value)
         Else
             If cbbTipo.SelectedItem = CCompra Then
                 Me.lblAlto.moneda = Producto.precio_maximo_compra(_producto.id, dtDel.Value, dtAl.Value)

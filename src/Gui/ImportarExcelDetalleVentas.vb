@@ -276,5 +276,12 @@ Public Class ImportarExcelDetalleVentas
         InitializeComponent()
         Me.Icon = My.Resources.clientes
     End Sub
+    ''' <summary>
+    ''' Decimals kept when a unit price is converted between quetzales and dollars: those of the
+    ''' sales unit prices in the parameters.
+    ''' </summary>
+    Private Function GetlPrecision() As Integer
+        Return Sesion.parametros.decimales_precio_unitario_ventas
+    End Function
 End Class
 End Namespace

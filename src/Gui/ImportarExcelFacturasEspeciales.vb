@@ -106,7 +106,7 @@ Public Class ImportarExcelFacturasEspeciales
         ' Binding this list raises SelectedIndexChanged, which fills txtNumero with the next
         ' number for the first series.
         With Me.cbbSerie
-            .DataSource = SerieVenta.combo(Documento.FacturaEspecial, False) 'devuelve false, porque solo puede haber una serie de Factura especial
+            .DataSource = SerieVenta.combo(TiposDocumento.FacturaEspecial, False) 'devuelve false, porque solo puede haber una serie de Factura especial
             .DisplayMember = "serie"
             .ValueMember = "serie"
         End With
@@ -138,7 +138,7 @@ Public Class ImportarExcelFacturasEspeciales
         ' row holds titles, and on row 1 otherwise.
         Dim whichRow As Integer = 1
         If m_importar.titulosPrimeraFila Then whichRow = 2
-        For Each row As DataRow In m_importar.filas()
+        For Each row As DataRow In m_importar.filas
             Try
 
                 Dim factura As New Compra(Integer.MinValue)
@@ -191,7 +191,7 @@ Public Class ImportarExcelFacturasEspeciales
                                                            "No existe el vencimiento especificado.")
                         End If
                     End If
-                    .tipo_documento = Documento.FacturaEspecial
+                    .tipo_documento = TiposDocumento.FacturaEspecial
                     .iva = Sesion.iva
                     .isr = Constantes.CIsr
                     .fiscal = True

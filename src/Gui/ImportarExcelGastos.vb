@@ -234,7 +234,7 @@ Public Class ImportarExcelGastos
 
         With compra
             .empresa = Sesion.empresa.id
-            .tipo_documento = TipoDocumento.Compra.peqcontrib
+            .tipo_documento = TiposDocumento.FacturaCompra
             .serie = nz_string(m_importar.valor(Columnas.serie, fila))
             .numero = nz_string(m_importar.valor(Columnas.numero, fila))
             .fecha_operacion = Dal.Pg.Servidor.fecha
@@ -248,7 +248,7 @@ Public Class ImportarExcelGastos
 
             .monto = nz_decimal(m_importar.valor(Columnas.monto, fila))
 
-            .libro_iva = LibroIva.peq_contrib
+            .libro_iva = LibroIva.Tipos.PequenoContribuyente
             .iva = 0
             .es_compra = False
 
@@ -320,7 +320,7 @@ Public Class ImportarExcelGastos
 
         With compra
             .empresa = Sesion.empresa.id
-            .tipo_documento = TipoDocumento.Compra.fcam
+            .tipo_documento = TiposDocumento.FacturaCompra
             .serie = nz_string(m_importar.valor(Columnas.serie, fila))
             .numero = nz_string(m_importar.valor(Columnas.numero, fila))
             .fecha_operacion = Dal.Pg.Servidor.fecha
@@ -338,7 +338,7 @@ Public Class ImportarExcelGastos
 
             .iva = Sesion.iva
 
-            .libro_iva = LibroIva.Compra
+            .libro_iva = LibroIva.Tipos.Compras
 
             .es_compra = False
 
@@ -347,7 +347,7 @@ Public Class ImportarExcelGastos
 
             ' Any non-zero petroleo amount moves the document to the petroleum VAT book.
             If nz_decimal(m_importar.valor(Columnas.petroleo, fila)) <> 0 Then
-                .libro_iva = LibroIva.Petroleo
+                .libro_iva = LibroIva.Tipos.Combustible
             End If
 
             If Me.chkSegunEmision.Checked Then

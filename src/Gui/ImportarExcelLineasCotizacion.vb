@@ -192,7 +192,7 @@ Public Class ImportarExcelLineasCotizacion
             Exit Sub
         End If
 
-        Me.m_importar.cargarMapeo(Sesion.ultimaImportacionExcel.Item(Sesion.ImportarExcelTipo.LineasCotizacion))
+        Me.m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.LineasCotizacion))
 
         ' Nothing here means no mapping was saved for this import type.
         If (IsNothing(Me.m_importar.mapeoColumnas)) Then
@@ -251,7 +251,7 @@ Public Class ImportarExcelLineasCotizacion
             ' If validar throws, the mapping is not saved and nothing is inserted.
             i.validar()
 
-            i.guardarMapeo(Sesion.ultimaImportacionExcel.Item(Sesion.ImportarExcelTipo.LineasCotizacion))
+            i.guardarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.LineasCotizacion))
 
             Dim ii As Integer = 0
 

@@ -198,7 +198,7 @@ Public Class ImportarExcelLineasReciboConsignacion
             Exit Sub
         End If
 
-        m_importar.cargarMapeo(Sesion.ultimaImportacionExcel.Item(Sesion.ImportarExcelTipo.LineasReciboConsignacion))
+        m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.LineasReciboConsignacion))
 
         ' After loading, a missing mapping means nothing was saved for this import type.
         If IsNothing(m_importar.mapeoColumnas) Then
@@ -248,7 +248,7 @@ Public Class ImportarExcelLineasReciboConsignacion
                     .validar()
                     ' The mapping is saved before the rows are read, so it is kept even when a row
                     ' below fails the checks.
-                    .guardarMapeo(Sesion.ultimaImportacionExcel.Item(Sesion.ImportarExcelTipo.LineasReciboConsignacion))
+                    .guardarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.LineasReciboConsignacion))
                     .importarLineas(crearLineas())
                 End With
 

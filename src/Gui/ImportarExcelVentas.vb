@@ -283,7 +283,7 @@ Public Class ImportarExcelVentas
                         End If
                         ' Only Factura rows carry session IVA and are fiscal. Every other document
                         ' type gets zero IVA.
-                        If .tipo_documento = TiposDocumento.Factura Then
+                        If .tipo_documento = TiposDocumento.FacturaVenta Then
                             .iva = Sesion.iva
                             .fiscal = True
                             If .libro_iva = 8 Then

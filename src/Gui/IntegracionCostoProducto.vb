@@ -14,8 +14,8 @@ Public Class IntegracionCostoProducto
     Private WithEvents hijos_ajustes As Hijos
     Private WithEvents hijos_salidas As Hijos
 
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
-    Property id As Integer
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
+    Property id As Integer Implements IFormHijo.id
 
     Public Sub New(producto As Integer)
         InitializeComponent()

@@ -1,6 +1,6 @@
 Namespace Gui
 Public Class ListaBancos
-    Inherits FormHijoListas
+    Inherits Form
     Implements IFormPadre
     Public Event Actualizado()
 

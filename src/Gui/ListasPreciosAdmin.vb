@@ -5,6 +5,7 @@ Imports Npgsql
 Namespace Gui
 Public Class ListasPreciosAdmin
     Implements IFormPadre
+    Public Event FormCerrado() Implements IFormPadre.FormCerrado
     Dim p As ParametroGeneral = Sesion.parametros
     Private WithEvents f_cat As EditarCategoria
     Private WithEvents hijosProducto As New Hijos(Me)
@@ -356,6 +357,7 @@ Public Class ListasPreciosAdmin
     Private Sub ListasPreciosAdmin_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         cerrar_si_se_puede(Me.f_listas)
         cerrar_si_se_puede(Me.f_redondeo)
+        RaiseEvent FormCerrado()
     End Sub
 
     Private Sub btnRefrescar_Click(sender As Object, e As EventArgs) Handles btnRefrescar.Click

@@ -3,7 +3,7 @@ Imports PerpetuumSoft.Reporting.Components
 
 Namespace Gui
 Public Class Nomenclatura
-    Inherits Sesion
+    Inherits Form
 
     Event Actualizado()
     Private inicializado As Boolean
@@ -84,6 +84,7 @@ Public Class Nomenclatura
                 ' The node is removed only after delete succeeds, so on a database error the tree
                 ' still shows the account.
                 _nodo.Remove()
+                RaiseEvent Actualizado()
             Catch ex As Npgsql.NpgsqlException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Catch ex As Dal.Exception
@@ -217,6 +218,7 @@ Public Class Nomenclatura
             End With
 
         End Try
+        RaiseEvent Actualizado()
     End Sub
 
     Private Sub exportar_excel(ByVal sender As Object, ByVal e As PerpetuumSoft.Reporting.Windows.Forms.ExecutingEventArgs)

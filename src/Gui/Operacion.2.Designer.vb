@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Class Operacion
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Friend WithEvents tlpMain As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents tlpListas As System.Windows.Forms.TableLayoutPanel

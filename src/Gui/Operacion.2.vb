@@ -9,7 +9,6 @@ Partial Public Class Operacion
     Private CCompra As String = "Compra"
     Private CGasto As String = "Gasto"
     Private CFacEspecial As String = "Factura Especial"
-    Private ImpresionPolizas As New PerpetuumSoft.Reporting.Components.InlineReportSlot
 
     Sub New()
         InitializeComponent()

@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Class Operacion
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Friend WithEvents GenerarPolizasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator

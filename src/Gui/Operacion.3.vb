@@ -4,7 +4,7 @@ Imports DORSANIA.Exception
 Imports DORSANIA.Dal
 Namespace Gui
 Partial Public Class Operacion
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     ''' <summary>
     ''' Maps a list row to the object that can delete it. The tipo text is matched first and
@@ -89,7 +89,7 @@ Partial Public Class Operacion
     ''' was.
     ''' </summary>
     Private Sub eliminar_uno(id, tipo, tipo_doc)
-        Dim operable = get_documento(id, tipo, tipo_doc)
+        Dim operable = TipoDocumento.get_documento(id, tipo, tipo_doc)
         ' Any answer other than No proceeds, so closing the box without a choice counts as Yes
         ' only if MessageBox returns something other than No.
         If DialogResult.No <> MessageBox.Show(String.Format(My.Resources.DeseaEliminar, operable.singular, operable.numero),
@@ -127,7 +127,7 @@ Partial Public Class Operacion
             For Each fila As DataGridViewRow In dgvLista.SelectedRows
                 ' Each row needs its id, tipo and tipo_doc columns; get_documento uses these to
                 ' choose the class.
-                Dim operable = get_documento(fila.Cells("id").Value, fila.Cells("tipo").Value, fila.Cells("tipo_doc").Value)
+                Dim operable = TipoDocumento.get_documento(fila.Cells("id").Value, fila.Cells("tipo").Value, fila.Cells("tipo_doc").Value)
                 Try
 
                     operable.delete()
@@ -276,12 +276,6 @@ Partial Public Class Operacion
             Me.Text = "Operación de Documentos - " & Sesion.empresa.nombre
         End If
     End Sub
-
-    ''' <summary>
-    ''' Tracks the journal-entry editors opened from this screen so that a second request for the
-    ''' same id can reuse its window.
-    ''' </summary>
-    Private Property hijos_partidas As Hijos
 
     ''' <summary>
     ''' Opens or brings forward the journal-entry editor for a document. In Visual Basic, comparing

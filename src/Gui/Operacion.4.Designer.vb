@@ -1,6 +1,6 @@
 Namespace Gui
 Partial Class Operacion
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     Friend WithEvents ReciboPréstamoEmpleadoToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents PréstamoAEmpleadoToolStripMenuItem As ToolStripMenuItem

@@ -8,7 +8,7 @@ Imports DORSANIA.Reportes
 
 Namespace Gui
 Partial Public Class Operacion
-    Inherits DORSANIA.Gui.Herramientas
+    Inherits Form
 
 #Region "Variables"
 #End Region
@@ -459,11 +459,6 @@ Partial Public Class Operacion
         quitarSellosSeleccion()
     End Sub
 
-    Private Sub chklstFiltrarSellos_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chklstFiltrarSellos.ItemCheck
-        ' ItemCheck fires before the item's checked state changes. Filtering is deferred with
-        ' BeginInvoke so filtrar sees the new state rather than the old one.
-        BeginInvoke(New MethodInvoker(AddressOf filtrar))
-    End Sub
 #End Region
 
 #Region "Imprimir"
@@ -482,7 +477,7 @@ Partial Public Class Operacion
     End Sub
 
 
-    Private WithEvents ImpresionPolizas As PerpetuumSoft.Reporting.Components.InlineReportSlot
+    Private WithEvents ImpresionPolizas As New PerpetuumSoft.Reporting.Components.InlineReportSlot
     Private Sub imprimir_polizas()
         ' Only the selected rows are printed, located through the index of the "id" column.
         Dim tabla = ReportesContables.impresion_polizas(dgvLista.SelectedRows, dgvLista.Columns("id").Index)
@@ -529,7 +524,7 @@ Partial Public Class Operacion
         End Try
     End Sub
 
-    Private Sub ImprimirPolizas_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs)
+    Private Sub ImprimirPolizas_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) Handles ImpresionPolizas.GetReportParameter
         e.Parameters("empresa").Value = Sesion.empresa.razon
         e.Parameters("nit").Value = Sesion.empresa.nit
     End Sub

@@ -8,7 +8,7 @@ Namespace Gui
     Partial Public Class Operacion
         Inherits Form
 
-        Private Sub chklstFiltrarSellos_ItemCheck(sender As Object, e As ItemCheckEventArgs)
+        Private Sub chklstFiltrarSellos_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chklstFiltrarSellos.ItemCheck
             ' ItemCheck fires before the new check state is applied, so the work is deferred with
             ' BeginInvoke until CheckedIndices reflects the click.
             BeginInvoke(Sub()

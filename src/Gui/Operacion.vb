@@ -3,7 +3,7 @@ Imports Q3.Clases
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Operacion
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

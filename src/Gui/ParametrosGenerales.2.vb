@@ -351,7 +351,7 @@ Partial Public Class ParametrosGenerales
 
             Sesion.asignar_empresa_default()
             Me.Close()
-        Catch ex As Exception
+        Catch ex As System.Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

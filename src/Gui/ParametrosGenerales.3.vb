@@ -373,7 +373,7 @@ Partial Public Class ParametrosGenerales
                     smtp.Send(msj) ' envio de datos
                 End Using
             End Using
-        Catch ex As Exception
+        Catch ex As System.Exception
             ' Any failure, from a malformed address to a server error, is shown with its message
             ' and focus moves to the server field.
             MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)

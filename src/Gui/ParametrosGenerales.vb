@@ -8,7 +8,7 @@ Imports DORSANIA.General.Controles.Edicion
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ParametrosGenerales
-    Inherits DORSANIA.General.Controles.Edicion.FormEdicion
+    Inherits DORSANIA.Gui.FormEdicion
     Implements IFormPadre
 
     ''' <summary>

@@ -2,7 +2,7 @@ Imports Q3.Bibliotecas
 
 Namespace Gui
 Public Class PerfilesImportacion
-    Inherits FormBase
+    Inherits Form
 
     Public Sub New()
         InitializeComponent()

@@ -74,7 +74,7 @@ Partial Class Proyectos
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.grFiltrar = New System.Windows.Forms.GroupBox()
         Me.labelAl = New System.Windows.Forms.Label()
-        Me.txtAl = New Q3.General.Controles.TextBoxFecha()
+        Me.txtAl = New DORSANIA.General.Controles.TextBoxFecha()
         Me.cbbFiltro = New System.Windows.Forms.ComboBox()
         Me.grVer = New System.Windows.Forms.GroupBox()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -684,7 +684,7 @@ Partial Class Proyectos
     Friend WithEvents GastosPorFondo As PerpetuumSoft.Reporting.Components.InlineReportSlot
     Friend WithEvents TransaccionesPorFondo As PerpetuumSoft.Reporting.Components.InlineReportSlot
     Friend WithEvents labelAl As System.Windows.Forms.Label
-    Friend WithEvents txtAl As Q3.General.Controles.TextBoxFecha
+    Friend WithEvents txtAl As DORSANIA.General.Controles.TextBoxFecha
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents DuplicarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel

@@ -355,7 +355,7 @@ Partial Public Class Proyectos
             Dim proyecto As New Proyecto(CInt(row.Cells(0).Value))
             Try
                 proyecto.delete()
-            Catch ex As Q3.Dal.Exception
+            Catch ex As DORSANIA.Dal.Exception
                 If DialogResult.No = MessageBox.Show("No se puede eliminar el proyecto " & vbCrLf & proyecto.codigo & vbCrLf & ex.Message & vbCrLf & "¿Desea continuar eliminando el resto de la selección?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) Then
                     Me.cargar_lista(False)
                     Me.filtrar()
@@ -1022,11 +1022,11 @@ Partial Public Class Proyectos
         Dim l_tipo As Integer = CInt(enlace(0))
         Dim l_doc_id As Integer = CInt(enlace(1))
         Select Case l_tipo
-            Case TipoDocumento.Compra, TipoDocumento.NotaCredito
+            Case TiposDocumento.FacturaCompra, TiposDocumento.NotaCreditoCompra
                 editar_gasto(l_doc_id)
-            Case TipoDocumento.RetIsrEmitida
+            Case TiposDocumento.RetencionIsrEmitida
                 editar_retencion(l_doc_id)
-            Case TipoDocumento.FacturaEspecial
+            Case TiposDocumento.FacturaEspecial
                 editar_facturas_especiales(l_doc_id)
         End Select
     End Sub
@@ -1252,13 +1252,13 @@ Partial Public Class Proyectos
                 editar_hoja(l_doc_id)
             Case Else
                 Select Case CInt(l_tipo)
-                    Case TipoDocumento.Compra, TipoDocumento.NotaCredito
+                    Case TiposDocumento.FacturaCompra, TiposDocumento.NotaCreditoCompra
                         editar_gasto(l_doc_id)
-                    Case TipoDocumento.RetIsrEmitida
+                    Case TiposDocumento.RetencionIsrEmitida
                         editar_retencion(l_doc_id)
-                    Case TipoDocumento.FacturaEspecial
+                    Case TiposDocumento.FacturaEspecial
                         editar_facturas_especiales(l_doc_id)
-                    Case TipoDocumento.BoletaSueldo
+                    Case TiposDocumento.BoletaSueldo
                         editar_boleta_sueldo(l_doc_id)
                 End Select
         End Select

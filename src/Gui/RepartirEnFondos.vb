@@ -31,7 +31,7 @@ Public Class RepartirEnFondos
         End If
         txtMonto.Formato = FormatoMoneda
 
-        lblTotal(FormatoMoneda) = 0D
+        lblTotal.moneda(FormatoMoneda) = 0D
         lblPorcentaje.porcentaje(2) = 0D
         editando = False
 
@@ -140,7 +140,7 @@ Public Class RepartirEnFondos
     End Sub
 
     Private Sub actualizar_total()
-        lblTotal(FormatoMoneda) = m.por_asignar_a_fondos
+        lblTotal.moneda(FormatoMoneda) = m.por_asignar_a_fondos
     End Sub
 
     Private Sub editar_linea()

@@ -37,10 +37,10 @@ Public Class RepartirEnProyectos
         'Establece el formato de texto a los campos
         txtMonto.Formato = FormatoMoneda
 
-        lblTotal.monto(FormatoMoneda) = 0
-        labelPresupuesto.monto(FormatoMoneda) = 0
-        labelDisponible.monto(FormatoMoneda) = 0
-        lblPorcentaje.set_porcentaje(2, 0)
+        lblTotal.moneda(FormatoMoneda) = 0
+        labelPresupuesto.moneda(FormatoMoneda) = 0
+        labelDisponible.moneda(FormatoMoneda) = 0
+        lblPorcentaje.porcentaje(2) = 0
 
         editando = False
 
@@ -187,16 +187,16 @@ Public Class RepartirEnProyectos
         End If
 
         If editando = False Then
-            lblPorcentaje.set_porcentaje(2, porc)
+            lblPorcentaje.porcentaje(2) = porc
         Else
-            lblPorcentaje.set_porcentaje(2, porc)
+            lblPorcentaje.porcentaje(2) = porc
         End If
 
         btnGuardar.Enabled = True
     End Sub
 
     Private Sub actualizar_total()
-        lblTotal.monto(FormatoMoneda) = m.por_asignar_a_proyectos
+        lblTotal.moneda(FormatoMoneda) = m.por_asignar_a_proyectos
     End Sub
 
     Private Sub editar_linea()
@@ -232,7 +232,7 @@ Public Class RepartirEnProyectos
     Private Sub limpiar()
         cbbProyecto.SelectedIndex = -1
         txtMonto.numero = 0
-        lblPorcentaje.set_porcentaje(2, 0)
+        lblPorcentaje.porcentaje(2) = 0
 
         editando = False
         lblEditando.Visible = False
@@ -296,21 +296,21 @@ Public Class RepartirEnProyectos
 
     Private Sub actualizarPresupuesto(Optional ByVal montoEditando As Decimal = Decimal.MinValue)
         If cbbProyecto.SelectedIndex = -1 Then
-            labelPresupuesto.monto(FormatoMoneda) = 0
-            labelDisponible.monto(FormatoMoneda) = 0
+            labelPresupuesto.moneda(FormatoMoneda) = 0
+            labelDisponible.moneda(FormatoMoneda) = 0
         Else
             ' Budget and executed totals come from the chosen category as of m.emision.
             Dim proyectoActual = New Proyecto(cbbProyecto.SelectedValue)
             Dim total_rubro_presupuestado = proyectoActual.total_rubro_presupuesto(cbbRubro.SelectedValue, m.emision)
             Dim total_rubro_ejecutado = proyectoActual.total_rubro_ejecutado(cbbRubro.SelectedValue, m.emision)
-            labelPresupuesto.monto(FormatoMoneda) = total_rubro_presupuestado
+            labelPresupuesto.moneda(FormatoMoneda) = total_rubro_presupuestado
             ' Decimal.MinValue means no line is being edited. When a line is being edited, its own
             ' amount is added back to the available figure. For example, with a budget of 5000,
             ' 3200 executed and a line of 400 being edited, the available amount shows 2200.
             If montoEditando > Decimal.MinValue Then
-                labelDisponible.monto(FormatoMoneda) = total_rubro_presupuestado - total_rubro_ejecutado + montoEditando
+                labelDisponible.moneda(FormatoMoneda) = total_rubro_presupuestado - total_rubro_ejecutado + montoEditando
             Else
-                labelDisponible.monto(FormatoMoneda) = total_rubro_presupuestado - total_rubro_ejecutado
+                labelDisponible.moneda(FormatoMoneda) = total_rubro_presupuestado - total_rubro_ejecutado
             End If
 
         End If

@@ -5,7 +5,7 @@ Public Class ResumenProducto
     Implements IFormHijo
 
     Public WithEvents padre As Form
-    Public Event Actualizado As IFormHijo.ActualizadoEventHandler
+    Public Event Actualizado As IFormHijo.ActualizadoEventHandler Implements IFormHijo.Actualizado
     Private _producto As Producto
     Private inicializado As Boolean = False
 
@@ -29,7 +29,7 @@ Public Class ResumenProducto
         Me.Icon = My.Resources.catalogo
     End Sub
 
-    Public Property id As Integer
+    Public Property id As Integer Implements IFormHijo.id
 
     Private Sub crearColumnas()
         With dgvIngresos

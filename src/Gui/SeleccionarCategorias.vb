@@ -16,7 +16,7 @@ Public Class SeleccionarCategorias
         Me.opcion_todas = opcionTodas
 
         If IsNothing(tablaOrigen) Then
-            Me.categorias = Gui.Categoria.listaSeleccion
+            Me.categorias = Categoria.listaSeleccion
         Else
             Me.categorias = tablaOrigen
         End If

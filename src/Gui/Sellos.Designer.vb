@@ -1,7 +1,7 @@
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Sellos
-    Inherits IFormHijo
+    Inherits Form
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

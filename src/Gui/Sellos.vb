@@ -176,8 +176,8 @@ Public Class Sellos
 
         Select Case e.KeyCode
             Case Keys.Enter
-                Dim f As New EditarCategoriaGrupo(lstCategorias.SelectedValue.ToString)
-                f.ShowDialog()
+                f_cat = New EditarCategoriaSello(lstCategorias.SelectedValue.ToString)
+                f_cat.ShowDialog()
             Case Keys.Delete
                 eliminarCategoria()
         End Select

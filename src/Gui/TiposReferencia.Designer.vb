@@ -1,7 +1,7 @@
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TiposReferencia
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     'Requerido por el Diseñador de Windows Forms
     Private components As System.ComponentModel.IContainer

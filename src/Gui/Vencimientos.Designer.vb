@@ -1,7 +1,7 @@
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Vencimientos
-    Inherits HijoPorFilaConBasesDeDatosForm
+    Inherits Form
 
     Private components As System.ComponentModel.IContainer
 

@@ -4,7 +4,7 @@ Imports DORSANIA.Dal
 
 Namespace Gui
 Public Class Vencimientos
-    Inherits HijoPorFilaConBasesDeDatosForm
+    Inherits Form
 
     Public Event Actualizado()
 

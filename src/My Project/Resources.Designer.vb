@@ -100,6 +100,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property exportar_sqlite_datos() As String
+            Get
+                Return ResourceManager.GetString("exportar_sqlite_datos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property exportar_sqlite_estructura() As String
+            Get
+                Return ResourceManager.GetString("exportar_sqlite_estructura", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property inventario() As System.Drawing.Icon
             Get
                 Return CType(ResourceManager.GetObject("inventario", resourceCulture), System.Drawing.Icon)
@@ -199,6 +211,2832 @@ Namespace My.Resources
         Friend ReadOnly Property q3() As System.Drawing.Icon
             Get
                 Return CType(ResourceManager.GetObject("q3", resourceCulture), System.Drawing.Icon)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_actualizar_cotizacion_precios_sugeridos() As String
+            Get
+                Return ResourceManager.GetString("qry_actualizar_cotizacion_precios_sugeridos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_actualizar_lineas_venta_lista_precios() As String
+            Get
+                Return ResourceManager.GetString("qry_actualizar_lineas_venta_lista_precios", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_actualizar_monto_boleta_sueldo() As String
+            Get
+                Return ResourceManager.GetString("qry_actualizar_monto_boleta_sueldo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_actualizar_monto_orden_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_actualizar_monto_orden_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ajustes_inventario() As String
+            Get
+                Return ResourceManager.GetString("qry_ajustes_inventario", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_anticipos_cliente() As String
+            Get
+                Return ResourceManager.GetString("qry_anticipos_cliente", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_anticipos_empleado() As String
+            Get
+                Return ResourceManager.GetString("qry_anticipos_empleado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_anticipos_pendientes() As String
+            Get
+                Return ResourceManager.GetString("qry_anticipos_pendientes", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_anticipos_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_anticipos_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociaciones() As String
+            Get
+                Return ResourceManager.GetString("qry_asociaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociados_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_asociados_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociados_compras_partidas() As String
+            Get
+                Return ResourceManager.GetString("qry_asociados_compras_partidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociados_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_asociados_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociar_anticipos_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_asociar_anticipos_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_asociar_cotizaciones_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_asociar_cotizaciones_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_contable_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_contable_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_interanual() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_interanual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_intermensual() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_intermensual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_proyectos_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_proyectos_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_general_trimestral() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_general_trimestral", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_proyecto_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_proyecto_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_proyecto_detallado() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_proyecto_detallado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_proyecto_detallado_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_proyecto_detallado_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_saldos() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_saldos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_balance_saldos_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_balance_saldos_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_bancos_interanual() As String
+            Get
+                Return ResourceManager.GetString("qry_bancos_interanual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_bancos_intermensual() As String
+            Get
+                Return ResourceManager.GetString("qry_bancos_intermensual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_boletas_solicitudes_cobro() As String
+            Get
+                Return ResourceManager.GetString("qry_boletas_solicitudes_cobro", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_boletas_sueldos_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_boletas_sueldos_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_auxiliar_transacciones_cobrar() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_auxiliar_transacciones_cobrar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_auxiliar_transacciones_pagar() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_auxiliar_transacciones_pagar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_compras_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_compras_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_no_asociadas_a_ordenes_de_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_no_asociadas_a_ordenes_de_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_productos() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_productos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_busqueda_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_busqueda_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_caja_total_cheque() As String
+            Get
+                Return ResourceManager.GetString("qry_caja_total_cheque", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_caja_total_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_caja_total_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_caja_total_efectivo() As String
+            Get
+                Return ResourceManager.GetString("qry_caja_total_efectivo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_caja_total_tarjeta() As String
+            Get
+                Return ResourceManager.GetString("qry_caja_total_tarjeta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cantidad_producto_hoja() As String
+            Get
+                Return ResourceManager.GetString("qry_cantidad_producto_hoja", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cantidad_producto_salida() As String
+            Get
+                Return ResourceManager.GetString("qry_cantidad_producto_salida", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_categorias_servicios() As String
+            Get
+                Return ResourceManager.GetString("qry_categorias_servicios", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_categorias_servicios_activos() As String
+            Get
+                Return ResourceManager.GetString("qry_categorias_servicios_activos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_categorias_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_categorias_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_categorias_transacciones_mantenimiento() As String
+            Get
+                Return ResourceManager.GetString("qry_categorias_transacciones_mantenimiento", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_clientes_cumple() As String
+            Get
+                Return ResourceManager.GetString("qry_clientes_cumple", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_clientes_por_categoria() As String
+            Get
+                Return ResourceManager.GetString("qry_clientes_por_categoria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_clientes_por_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_clientes_por_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_clientes_por_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_clientes_por_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_clientes_por_venta_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_clientes_por_venta_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cobros_contratos_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_cobros_contratos_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cobros_estimados() As String
+            Get
+                Return ResourceManager.GetString("qry_cobros_estimados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_codigo_de_barra() As String
+            Get
+                Return ResourceManager.GetString("qry_codigo_de_barra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_cobradas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_cobradas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_emitidas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_emitidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_supervisor_cobradas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_supervisor_cobradas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_supervisor_cobradas_proyectos_cerrados() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_supervisor_cobradas_proyectos_cerrados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_supervisor_emitidas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_supervisor_emitidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_supervisor_emitidas_proyectos_cerrados() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_supervisor_emitidas_proyectos_cerrados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_vendedor_cobradas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_vendedor_cobradas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_vendedor_cobradas_proyectos_cerrados() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_vendedor_cobradas_proyectos_cerrados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_vendedor_emitidas() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_vendedor_emitidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_comisiones_por_vendedor_emitidas_proyectos_cerrados() As String
+            Get
+                Return ResourceManager.GetString("qry_comisiones_por_vendedor_emitidas_proyectos_cerrados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compra_dolares_tiene_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_compra_dolares_tiene_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compra_tiene_proyectos_cerrados() As String
+            Get
+                Return ResourceManager.GetString("qry_compra_tiene_proyectos_cerrados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compra_tiene_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_compra_tiene_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compras_dolares_por_proveedor() As String
+            Get
+                Return ResourceManager.GetString("qry_compras_dolares_por_proveedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compras_gastos_asociados() As String
+            Get
+                Return ResourceManager.GetString("qry_compras_gastos_asociados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compras_lista_notas() As String
+            Get
+                Return ResourceManager.GetString("qry_compras_lista_notas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_compras_retenciones() As String
+            Get
+                Return ResourceManager.GetString("qry_compras_retenciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_con_sellos() As String
+            Get
+                Return ResourceManager.GetString("qry_con_sellos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_con_un_sello() As String
+            Get
+                Return ResourceManager.GetString("qry_con_un_sello", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contacto_estado_prestamos() As String
+            Get
+                Return ResourceManager.GetString("qry_contacto_estado_prestamos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contacto_estado_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_contacto_estado_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contacto_movimiento_prestamos() As String
+            Get
+                Return ResourceManager.GetString("qry_contacto_movimiento_prestamos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contacto_movimiento_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_contacto_movimiento_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contacto_por_nombres() As String
+            Get
+                Return ResourceManager.GetString("qry_contacto_por_nombres", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_contratos_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_contratos_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_control_compras_pagos() As String
+            Get
+                Return ResourceManager.GetString("qry_control_compras_pagos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_control_pedidos() As String
+            Get
+                Return ResourceManager.GetString("qry_control_pedidos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_control_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_control_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_control_ventas_cobros() As String
+            Get
+                Return ResourceManager.GetString("qry_control_ventas_cobros", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_conversiones_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_conversiones_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_conversiones_producto_cbb() As String
+            Get
+                Return ResourceManager.GetString("qry_conversiones_producto_cbb", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_corte_recibos_caja() As String
+            Get
+                Return ResourceManager.GetString("qry_corte_recibos_caja", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_costo_producto_ultimo_periodo() As String
+            Get
+                Return ResourceManager.GetString("qry_costo_producto_ultimo_periodo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_costos_ajustes() As String
+            Get
+                Return ResourceManager.GetString("qry_costos_ajustes", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_costos_ajustes_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_costos_ajustes_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_costos_salidas() As String
+            Get
+                Return ResourceManager.GetString("qry_costos_salidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_costos_salidas_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_costos_salidas_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cotizaciones_por_fecha() As String
+            Get
+                Return ResourceManager.GetString("qry_cotizaciones_por_fecha", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cotizaciones_por_fecha_entrega() As String
+            Get
+                Return ResourceManager.GetString("qry_cotizaciones_por_fecha_entrega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cotizaciones_por_liquidar() As String
+            Get
+                Return ResourceManager.GetString("qry_cotizaciones_por_liquidar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cotizaciones_por_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_cotizaciones_por_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cotizaciones_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_cotizaciones_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_crear_exportar_catalogo() As String
+            Get
+                Return ResourceManager.GetString("qry_crear_exportar_catalogo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_crear_exportar_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_crear_exportar_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_crear_exportar_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_crear_exportar_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuenta_contable_de_bancaria() As String
+            Get
+                Return ResourceManager.GetString("qry_cuenta_contable_de_bancaria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuenta_contable_de_categoria() As String
+            Get
+                Return ResourceManager.GetString("qry_cuenta_contable_de_categoria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuenta_contable_de_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_cuenta_contable_de_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_bancarias() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_bancarias", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_bancarias_actualizar_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_bancarias_actualizar_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_contables_movimiento_intermensual() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_movimiento_intermensual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_contables_reporte() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_reporte", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_contables_reporte_todas() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_reporte_todas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_contables_saldo_interanual() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_saldo_interanual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_contables_saldo_intermensual() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_saldo_intermensual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_detallado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_detallado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_detallado_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_detallado_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_entre_fechas() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_entre_fechas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_integrado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_integrado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_integrado_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_integrado_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_integrado_detalle_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_integrado_detalle_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_integrado_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_integrado_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_por_vendedor() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_por_vendedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_por_vendedor_detallado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_por_vendedor_detallado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_por_vendedor_integrado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_por_vendedor_integrado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_por_vendedor_integrado_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_por_vendedor_integrado_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_cobrar_ruta() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_cobrar_ruta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_detallado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_detallado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_detallado_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_detallado_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_entre_fechas() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_entre_fechas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_integrado() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_integrado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_integrado_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_integrado_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_integrado_detalle_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_integrado_detalle_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_cuentas_por_pagar_integrado_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_por_pagar_integrado_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_detalle_reporte_contable_personalizado() As String
+            Get
+                Return ResourceManager.GetString("qry_detalle_reporte_contable_personalizado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_detalle_ventas_productos() As String
+            Get
+                Return ResourceManager.GetString("qry_detalle_ventas_productos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_diario_mayor_general() As String
+            Get
+                Return ResourceManager.GetString("qry_diario_mayor_general", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_diario_resumido_tipo() As String
+            Get
+                Return ResourceManager.GetString("qry_diario_resumido_tipo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_diario_resumido_tipo_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_diario_resumido_tipo_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_documentos_historial_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_historial_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_documentos_no_repartidos_en_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_no_repartidos_en_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_documentos_por_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_por_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_documentos_repartidos_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_repartidos_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_documentos_sin_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_sin_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_egresos() As String
+            Get
+                Return ResourceManager.GetString("qry_egresos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_egresos_todos() As String
+            Get
+                Return ResourceManager.GetString("qry_egresos_todos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_encargados_servicios() As String
+            Get
+                Return ResourceManager.GetString("qry_encargados_servicios", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_encargados_servicios_activos() As String
+            Get
+                Return ResourceManager.GetString("qry_encargados_servicios_activos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_entregas_domicilio() As String
+            Get
+                Return ResourceManager.GetString("qry_entregas_domicilio", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_entregas_programadas_por_dia() As String
+            Get
+                Return ResourceManager.GetString("qry_entregas_programadas_por_dia", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_entregas_programadas_por_dia_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_entregas_programadas_por_dia_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_entregas_programadas_por_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_entregas_programadas_por_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_consignacion_proveedor() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_consignacion_proveedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_cuenta_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_cuenta_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_cuenta_contacto_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_cuenta_contacto_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_cuenta_contacto_vencimientos() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_cuenta_contacto_vencimientos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_isr() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_isr", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_ordenes_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_ordenes_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_resultados_interanual() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_resultados_interanual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_resultados_intermensual() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_resultados_intermensual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_resultados_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_resultados_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_resultados_trimestral() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_resultados_trimestral", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estado_vacaciones() As String
+            Get
+                Return ResourceManager.GetString("qry_estado_vacaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estructura_reporte_contable_personalizado() As String
+            Get
+                Return ResourceManager.GetString("qry_estructura_reporte_contable_personalizado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_existencias() As String
+            Get
+                Return ResourceManager.GetString("qry_existencias", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_exportar_existencias() As String
+            Get
+                Return ResourceManager.GetString("qry_exportar_existencias", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_flujo_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_flujo_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_flujo_resumen() As String
+            Get
+                Return ResourceManager.GetString("qry_flujo_resumen", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_fondos_bancos() As String
+            Get
+                Return ResourceManager.GetString("qry_fondos_bancos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_formatos() As String
+            Get
+                Return ResourceManager.GetString("qry_formatos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_gastos_fondo_por_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_gastos_fondo_por_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_gastos_por_categoria() As String
+            Get
+                Return ResourceManager.GetString("qry_gastos_por_categoria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_gastos_por_categoria_sin_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_gastos_por_categoria_sin_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_gastos_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_gastos_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_gastos_proyecto_por_fondo() As String
+            Get
+                Return ResourceManager.GetString("qry_gastos_proyecto_por_fondo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_generar_poliza_apertura() As String
+            Get
+                Return ResourceManager.GetString("qry_generar_poliza_apertura", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_contacto_con_sueldos() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_contacto_con_sueldos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_cuenta_bancaria() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_cuenta_bancaria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_egresos_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_egresos_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_fondo_bancos() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_fondo_bancos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_ingresos_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_ingresos_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_precios_compra_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_precios_compra_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_precios_venta_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_precios_venta_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_producto_resumen() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_producto_resumen", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_cotizacion() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_cotizacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_estado_cotizacion() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_estado_cotizacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_por_cliente() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_por_cliente", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_por_encargado() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_por_encargado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_por_encargado_fin_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_por_encargado_fin_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_productividad() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_productividad", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_trabajo_impresion() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_trabajo_impresion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_trabajo_por_asociar_cotizaciones() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_trabajo_por_asociar_cotizaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_hojas_trabajo_por_cobrar() As String
+            Get
+                Return ResourceManager.GetString("qry_hojas_trabajo_por_cobrar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_importar_devoluciones_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_importar_devoluciones_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_importar_lineas_compras_excel() As String
+            Get
+                Return ResourceManager.GetString("qry_importar_lineas_compras_excel", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_importar_lineas_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_importar_lineas_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_boletas() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_boletas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_conteo() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_conteo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_conteo_totales() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_conteo_totales", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_entrega() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_entrega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_lineas_devolucion_consignacion() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_lineas_devolucion_consignacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_lineas_recibo_consignacion() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_lineas_recibo_consignacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_movimiento_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_movimiento_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_orden_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_orden_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_polizas() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_polizas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_presupuesto_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_presupuesto_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_transaccion_asociados() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_transaccion_asociados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_transaccion_fondos() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_transaccion_fondos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_transaccion_partida_asociados() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_transaccion_partida_asociados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impresion_transaccion_partida_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_impresion_transaccion_partida_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_imprimir_historial_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_imprimir_historial_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_imprimir_mayor_cuenta_contable() As String
+            Get
+                Return ResourceManager.GetString("qry_imprimir_mayor_cuenta_contable", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_imprimir_nomenclatura() As String
+            Get
+                Return ResourceManager.GetString("qry_imprimir_nomenclatura", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_imprimir_recibo_prestamo() As String
+            Get
+                Return ResourceManager.GetString("qry_imprimir_recibo_prestamo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_impuestos_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_impuestos_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_informe_empleador() As String
+            Get
+                Return ResourceManager.GetString("qry_informe_empleador", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ingresos_mercaderia() As String
+            Get
+                Return ResourceManager.GetString("qry_ingresos_mercaderia", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_insumos_entregas_por_dia() As String
+            Get
+                Return ResourceManager.GetString("qry_insumos_entregas_por_dia", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_insumos_lineas_entregas_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_insumos_lineas_entregas_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_insumos_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_insumos_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_integracion_cobros_cobros() As String
+            Get
+                Return ResourceManager.GetString("qry_integracion_cobros_cobros", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_integracion_cobros_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_integracion_cobros_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_integracion_cobros_ventas_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_integracion_cobros_ventas_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_inventario_conteo() As String
+            Get
+                Return ResourceManager.GetString("qry_inventario_conteo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario_detallado() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario_detallado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario_detallado_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario_detallado_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario_resumido() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario_resumido", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_diario_resumido_fiscal() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_diario_resumido_fiscal", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libro_importaciones() As String
+            Get
+                Return ResourceManager.GetString("qry_libro_importaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libros_iva_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_libros_iva_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libros_iva_compras_inventario() As String
+            Get
+                Return ResourceManager.GetString("qry_libros_iva_compras_inventario", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libros_iva_facespecial() As String
+            Get
+                Return ResourceManager.GetString("qry_libros_iva_facespecial", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libros_iva_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_libros_iva_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_libros_por_autor() As String
+            Get
+                Return ResourceManager.GetString("qry_libros_por_autor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_licencias_igss() As String
+            Get
+                Return ResourceManager.GetString("qry_licencias_igss", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_ajuste() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_ajuste", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_boletas_sueldos() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_boletas_sueldos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_categorias_redondeo() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_categorias_redondeo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_conteo() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_conteo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_conteo_para_ajustes() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_conteo_para_ajustes", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_cotizacion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_cotizacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_cotizacion_para_movimiento() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_cotizacion_para_movimiento", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_cotizacion_presupuesto() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_cotizacion_presupuesto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_devolucion_consignacion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_devolucion_consignacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_devoluciones() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_devoluciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_entrega() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_entrega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_gasto() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_gasto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_ajuste() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_ajuste", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_nota_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_nota_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_salida_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_salida_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_salida_bodega_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_salida_bodega_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_impresion_venta_dolarizada() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_impresion_venta_dolarizada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_movimiento_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_movimiento_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_nota_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_nota_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_nota_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_nota_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_orden_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_orden_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_boleta_sueldo() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_boleta_sueldo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_compra_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_compra_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_nota_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_nota_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_nota_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_nota_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_poliza() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_poliza", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_retencion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_retencion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_partida_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_partida_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_precios_productos() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_precios_productos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_prestamo_terceros() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_prestamo_terceros", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_presupuesto_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_presupuesto_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_recibo_consignacion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_recibo_consignacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_retencion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_retencion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_retencion_emitida() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_retencion_emitida", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_salidas_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_salidas_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_venta_dolarizada() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_venta_dolarizada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_venta_dolarizada_impresion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_venta_dolarizada_impresion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_venta_impresion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_venta_impresion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lineas_ventas_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_ventas_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_liquidacion_consignacion_proveedor() As String
+            Get
+                Return ResourceManager.GetString("qry_liquidacion_consignacion_proveedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_caja() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_caja", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_codigos_proveedores() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_codigos_proveedores", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_conciliacion_bancaria() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_conciliacion_bancaria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_contactos() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_contactos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_devoluciones() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_devoluciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_entregas() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_entregas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_entregas_del_dia() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_entregas_del_dia", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_insumos() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_insumos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_presupuesto_categorias_servicio() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_presupuesto_categorias_servicio", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_categorias_servicio() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_categorias_servicio", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_entrega() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_entrega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_inventario() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_inventario", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_libros_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_libros_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_salida_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_salida_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_productos_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_productos_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_lista_ventas_cbb() As String
+            Get
+                Return ResourceManager.GetString("qry_lista_ventas_cbb", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_listado_contactos() As String
+            Get
+                Return ResourceManager.GetString("qry_listado_contactos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_listado_precios() As String
+            Get
+                Return ResourceManager.GetString("qry_listado_precios", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_listas_precios() As String
+            Get
+                Return ResourceManager.GetString("qry_listas_precios", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_listas_precios_combobox() As String
+            Get
+                Return ResourceManager.GetString("qry_listas_precios_combobox", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_mano_de_obra_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_mano_de_obra_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_materiales_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_materiales_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_materiales_proyecto_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_materiales_proyecto_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_maximo_historial_precios_compra_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_maximo_historial_precios_compra_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_maximo_historial_precios_compra_producto_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_maximo_historial_precios_compra_producto_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_maximo_historial_precios_venta_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_maximo_historial_precios_venta_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_maximo_historial_precios_venta_producto_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_maximo_historial_precios_venta_producto_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_mes_abierto_permitido() As String
+            Get
+                Return ResourceManager.GetString("qry_mes_abierto_permitido", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_meses_abiertos() As String
+            Get
+                Return ResourceManager.GetString("qry_meses_abiertos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_minimo_historial_precios_compra_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_minimo_historial_precios_compra_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_minimo_historial_precios_compra_producto_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_minimo_historial_precios_compra_producto_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_minimo_historial_precios_venta_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_minimo_historial_precios_venta_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_minimo_historial_precios_venta_producto_contacto() As String
+            Get
+                Return ResourceManager.GetString("qry_minimo_historial_precios_venta_producto_contacto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_motivos_ajustes() As String
+            Get
+                Return ResourceManager.GetString("qry_motivos_ajustes", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_motivos_ajustes_todos() As String
+            Get
+                Return ResourceManager.GetString("qry_motivos_ajustes_todos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_movimiento_cuenta_bancaria() As String
+            Get
+                Return ResourceManager.GetString("qry_movimiento_cuenta_bancaria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_movimiento_cuenta_cliente() As String
+            Get
+                Return ResourceManager.GetString("qry_movimiento_cuenta_cliente", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_movimiento_cuenta_cliente_detalle() As String
+            Get
+                Return ResourceManager.GetString("qry_movimiento_cuenta_cliente_detalle", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_movimiento_fondo_bancos() As String
+            Get
+                Return ResourceManager.GetString("qry_movimiento_fondo_bancos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_nivel_cuenta_contable() As String
+            Get
+                Return ResourceManager.GetString("qry_nivel_cuenta_contable", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_nombres_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_nombres_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_nomina() As String
+            Get
+                Return ResourceManager.GetString("qry_nomina", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_notas_compras_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_notas_compras_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_notas_ventas_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_notas_ventas_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_operacion() As String
+            Get
+                Return ResourceManager.GetString("qry_operacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ordenes_compra_por_liquidar() As String
+            Get
+                Return ResourceManager.GetString("qry_ordenes_compra_por_liquidar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_pagos_estimados() As String
+            Get
+                Return ResourceManager.GetString("qry_pagos_estimados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_partida_compras_generada() As String
+            Get
+                Return ResourceManager.GetString("qry_partida_compras_generada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_partida_ventas_generada() As String
+            Get
+                Return ResourceManager.GetString("qry_partida_ventas_generada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_pendientes_entrega_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_pendientes_entrega_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_planilla_igss() As String
+            Get
+                Return ResourceManager.GetString("qry_planilla_igss", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_polizas_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_polizas_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_precio_actual_lista() As String
+            Get
+                Return ResourceManager.GetString("qry_precio_actual_lista", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_precio_actual_lista_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_precio_actual_lista_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_prestamos_empleados() As String
+            Get
+                Return ResourceManager.GetString("qry_prestamos_empleados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_prestamos_por_desembolsar() As String
+            Get
+                Return ResourceManager.GetString("qry_prestamos_por_desembolsar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_producto_por_utilidad() As String
+            Get
+                Return ResourceManager.GetString("qry_producto_por_utilidad", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_producto_por_utilidad_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_producto_por_utilidad_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_producto_tiene_compras() As String
+            Get
+                Return ResourceManager.GetString("qry_producto_tiene_compras", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_producto_tiene_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_producto_tiene_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_bajo_minimo() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_bajo_minimo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_cobrados_por_vendedor() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_cobrados_por_vendedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_con_comision_por_vendedor() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_con_comision_por_vendedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_con_comision_por_vendedor_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_con_comision_por_vendedor_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_disponibles_entrega() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_disponibles_entrega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_disponibles_salida() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_disponibles_salida", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_exportados() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_exportados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_lineas_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_lineas_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_cobrar_hojas() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_cobrar_hojas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_cobrar_salida() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_cobrar_salida", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_fecha() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_fecha", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_fecha_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_fecha_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_vendedor() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_vendedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_por_vendedor_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_por_vendedor_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_resumen_por_grupo() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_resumen_por_grupo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_productos_resumen_por_grupo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_productos_resumen_por_grupo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_promedio_historial_precios_compra_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_promedio_historial_precios_compra_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_promedio_historial_precios_venta_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_promedio_historial_precios_venta_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_proyecto_impresion() As String
+            Get
+                Return ResourceManager.GetString("qry_proyecto_impresion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_proyecto_impresion_contratos() As String
+            Get
+                Return ResourceManager.GetString("qry_proyecto_impresion_contratos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_proyecto_impresion_presupuesto() As String
+            Get
+                Return ResourceManager.GetString("qry_proyecto_impresion_presupuesto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_proyectos_cerrados_cliente() As String
+            Get
+                Return ResourceManager.GetString("qry_proyectos_cerrados_cliente", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_proyectos_cerrados_cliente_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_proyectos_cerrados_cliente_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_quitar_asociacion_anticipo_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_quitar_asociacion_anticipo_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_quitar_asociacion_cotizacion_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_quitar_asociacion_cotizacion_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_recibo_tiene_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_recibo_tiene_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_recibos_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_recibos_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_repartidores_pendientes() As String
+            Get
+                Return ResourceManager.GetString("qry_repartidores_pendientes", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_repartidores_realizados() As String
+            Get
+                Return ResourceManager.GetString("qry_repartidores_realizados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_reporte_contable_personalizado() As String
+            Get
+                Return ResourceManager.GetString("qry_reporte_contable_personalizado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_resumen_gastos() As String
+            Get
+                Return ResourceManager.GetString("qry_resumen_gastos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_retenciones() As String
+            Get
+                Return ResourceManager.GetString("qry_retenciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_retenciones_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_retenciones_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_rubros_presupuestos() As String
+            Get
+                Return ResourceManager.GetString("qry_rubros_presupuestos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_saldo_por_pagar_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_saldo_por_pagar_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_salidas_bodega_por_cobrar() As String
+            Get
+                Return ResourceManager.GetString("qry_salidas_bodega_por_cobrar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_sellos_filtro() As String
+            Get
+                Return ResourceManager.GetString("qry_sellos_filtro", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_series_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_series_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_servicios_por_encargado() As String
+            Get
+                Return ResourceManager.GetString("qry_servicios_por_encargado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_siguiente_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_siguiente_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_siguiente_venta_general() As String
+            Get
+                Return ResourceManager.GetString("qry_siguiente_venta_general", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_siguiente_venta_hoy() As String
+            Get
+                Return ResourceManager.GetString("qry_siguiente_venta_hoy", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_sin_sellos() As String
+            Get
+                Return ResourceManager.GetString("qry_sin_sellos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_solicitudes_cobro() As String
+            Get
+                Return ResourceManager.GetString("qry_solicitudes_cobro", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_sueldos_por_pagar() As String
+            Get
+                Return ResourceManager.GetString("qry_sueldos_por_pagar", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_suspensiones_igss() As String
+            Get
+                Return ResourceManager.GetString("qry_suspensiones_igss", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_titulos_mas_vendidos() As String
+            Get
+                Return ResourceManager.GetString("qry_titulos_mas_vendidos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_abonado_compra_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_total_abonado_compra_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_anticipos_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_total_anticipos_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_anticipos_venta_dolarizada() As String
+            Get
+                Return ResourceManager.GetString("qry_total_anticipos_venta_dolarizada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_asociado_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_total_asociado_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_contratos_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_total_contratos_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_cotizacion_presupuesto() As String
+            Get
+                Return ResourceManager.GetString("qry_total_cotizacion_presupuesto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_descuento_ventas() As String
+            Get
+                Return ResourceManager.GetString("qry_total_descuento_ventas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_descuento_ventas_dolarizadas() As String
+            Get
+                Return ResourceManager.GetString("qry_total_descuento_ventas_dolarizadas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_devoluciones_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_total_devoluciones_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_devoluciones_venta_dolarizada() As String
+            Get
+                Return ResourceManager.GetString("qry_total_devoluciones_venta_dolarizada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_egresos_presupuesto_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_total_egresos_presupuesto_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_lineas_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_total_lineas_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_movimiento_cuenta_bancaria() As String
+            Get
+                Return ResourceManager.GetString("qry_total_movimiento_cuenta_bancaria", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_movimiento_fondos_bancos() As String
+            Get
+                Return ResourceManager.GetString("qry_total_movimiento_fondos_bancos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_notas_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_total_notas_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_recibo() As String
+            Get
+                Return ResourceManager.GetString("qry_total_recibo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_total_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_venta_dolarizada() As String
+            Get
+                Return ResourceManager.GetString("qry_total_venta_dolarizada", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_totales_rubros_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_totales_rubros_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_boleta_sueldo() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_boleta_sueldo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_boleta_sueldo_anticipo() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_boleta_sueldo_anticipo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_compra_dolares() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_compra_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_prestamos_terceros() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_prestamos_terceros", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_prestamos_terceros_recibos() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_prestamos_terceros_recibos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_recibo() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_recibo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_asociadas_venta() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_asociadas_venta", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_descuadradas_con_asociados() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_descuadradas_con_asociados", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_en_transito() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_en_transito", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_fondo_por_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_fondo_por_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_fondos() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_fondos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_proyecto_por_fondo() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_proyecto_por_fondo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_proyectos() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_proyectos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_transacciones_sin_asociaciones() As String
+            Get
+                Return ResourceManager.GetString("qry_transacciones_sin_asociaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultima_cuenta_contable_gasto() As String
+            Get
+                Return ResourceManager.GetString("qry_ultima_cuenta_contable_gasto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultima_cuenta_contable_nit() As String
+            Get
+                Return ResourceManager.GetString("qry_ultima_cuenta_contable_nit", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultimo_concepto_transaccion() As String
+            Get
+                Return ResourceManager.GetString("qry_ultimo_concepto_transaccion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultimo_precio_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_ultimo_precio_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultimo_precio_compra_sin_actual() As String
+            Get
+                Return ResourceManager.GetString("qry_ultimo_precio_compra_sin_actual", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ultimo_precio_compra_sin_iva() As String
+            Get
+                Return ResourceManager.GetString("qry_ultimo_precio_compra_sin_iva", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_consignacion() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_consignacion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_consignacion_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_consignacion_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_consignacion_integrado() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_consignacion_integrado", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_inventario() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_inventario", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_inventario_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_inventario_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_inventario_integracion() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_inventario_integracion", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_total() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_total", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_valor_total_resumido_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_valor_total_resumido_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_vendedores_activos() As String
+            Get
+                Return ResourceManager.GetString("qry_vendedores_activos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_vendedores_por_comision_cobradas() As String
+            Get
+                Return ResourceManager.GetString("qry_vendedores_por_comision_cobradas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_vendedores_por_comision_emitidas() As String
+            Get
+                Return ResourceManager.GetString("qry_vendedores_por_comision_emitidas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_venta_por_numero() As String
+            Get
+                Return ResourceManager.GetString("qry_venta_por_numero", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_venta_tiene_entregas() As String
+            Get
+                Return ResourceManager.GetString("qry_venta_tiene_entregas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_venta_tiene_lineas_recibo() As String
+            Get
+                Return ResourceManager.GetString("qry_venta_tiene_lineas_recibo", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_venta_tiene_transacciones() As String
+            Get
+                Return ResourceManager.GetString("qry_venta_tiene_transacciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_detalladas() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_detalladas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_entregas_recibos_depositos() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_entregas_recibos_depositos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_lista_notas() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_lista_notas", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_dia_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_dia_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_dia_bodega_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_dia_bodega_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_dia_vendedor() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_dia_vendedor", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_factura() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_factura", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_factura_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_factura_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_origen() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_origen", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_producto() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_producto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_producto_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_producto_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_producto_por_bodega() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_producto_por_bodega", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_producto_por_bodega_costeo_ultima_compra() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_producto_por_bodega_costeo_ultima_compra", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_por_sello() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_por_sello", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_producto_f3() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_producto_f3", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_productos_tilos() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_productos_tilos", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_ventas_retenciones() As String
+            Get
+                Return ResourceManager.GetString("qry_ventas_retenciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property reporte_contable_personalizado() As String
+            Get
+                Return ResourceManager.GetString("reporte_contable_personalizado", resourceCulture)
             End Get
         End Property
 

@@ -183,6 +183,12 @@ Public Class Prop
         End Set
     End Property
     ''' <summary>
+    ''' El tipo de dato, como get_typecode.
+    ''' </summary>
+    Public Function typecode() As TypeCode
+        Return get_typecode()
+    End Function
+    ''' <summary>
     ''' Regresa el tipo de dato.
     ''' </summary>
     Public Function get_typecode() As TypeCode

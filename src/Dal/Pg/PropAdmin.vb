@@ -28,6 +28,45 @@ Public Class PropAdmin
         End Set
     End Property
 
+    ''' <summary>
+    ''' Other names of the default property valor, as the classes call it.
+    ''' </summary>
+    Public Property Item(key As String) As Object
+        Get
+            Return valor(key)
+        End Get
+        Set(ByVal value As Object)
+            valor(key) = value
+        End Set
+    End Property
+
+    Public Property propiedad(key As String) As Object
+        Get
+            Return valor(key)
+        End Get
+        Set(ByVal value As Object)
+            valor(key) = value
+        End Set
+    End Property
+
+    Public Property Prop(key As String) As Object
+        Get
+            Return valor(key)
+        End Get
+        Set(ByVal value As Object)
+            valor(key) = value
+        End Set
+    End Property
+
+    Public Property data_row(key As String) As Object
+        Get
+            Return valor(key)
+        End Get
+        Set(ByVal value As Object)
+            valor(key) = value
+        End Set
+    End Property
+
     Public Property insert_devuelve_id As Boolean
         Get
             Return _insert_devuelve_id
@@ -69,13 +108,13 @@ Public Class PropAdmin
         Dim p = t.GetProperties()
         Dim attributes As Object()
         Dim attr As PropAttribute = Nothing
-        For Each item In p
+        For Each item As Reflection.PropertyInfo In p
             attributes = item.GetCustomAttributes(New PropAttribute("", "").GetType(), False)
             If attributes.Length > 0 Then
                 attr = attributes(0)
                 If Not String.IsNullOrEmpty(attr.campo) Then
                     With attr
-                        Dim prop As New Prop(item.Name, .campo, .datatype, Nothing, .pkey, .autonum, .sequence)
+                        Dim prop As New Prop(item.Name, .campo, If(String.IsNullOrEmpty(.datatype), tipo_pg(item.PropertyType), .datatype), Nothing, .pkey, .autonum, .sequence)
                         _props.Add(prop.nombre, prop)
                         If prop.autonum Then
                             insert_devuelve_id = True
@@ -85,6 +124,26 @@ Public Class PropAdmin
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' The column type of a Prop given only its column name, from the property's type.
+    ''' </summary>
+    Private Shared Function tipo_pg(tipo As Type) As String
+        Select Case Type.GetTypeCode(tipo)
+            Case TypeCode.Int16, TypeCode.Int32
+                Return "int4"
+            Case TypeCode.Decimal
+                Return "numeric"
+            Case TypeCode.Single, TypeCode.Double
+                Return "float8"
+            Case TypeCode.Boolean
+                Return "bool"
+            Case TypeCode.DateTime
+                Return "date"
+            Case Else
+                Return If(tipo Is GetType(TimeSpan), "time", "varchar")
+        End Select
+    End Function
 
     Public Function has_key(key As String) As Boolean
         Return _props.ContainsKey(key)
@@ -109,7 +168,7 @@ Public Class PropAdmin
     End Function
 
     Public Sub reset_modificado()
-        For Each item In _props.Values
+        For Each item As Prop In _props.Values
             item.modificado = False
         Next
     End Sub
@@ -131,7 +190,7 @@ Public Class PropAdmin
         End Try
         reader.Close()
         cnt = 0
-        For Each prop In _props.Values
+        For Each prop As Prop In _props.Values
             If Not prop.autonum Then
                 prop.valor = valores(cnt)
                 cnt += 1
@@ -155,7 +214,7 @@ Public Class PropAdmin
         End Try
         reader.Close()
         cnt = 0
-        For Each prop In _props.Values
+        For Each prop As Prop In _props.Values
             If Not prop.autonum Then
                 prop.valor = valores(cnt)
                 cnt += 1
@@ -306,7 +365,7 @@ Public Class PropAdmin
 
 #Region "EJECUTAR"
     Public Sub insert(ByVal c As Npgsql.NpgsqlConnection,
-                      Optional usar_transaction As Boolean = True)
+                      Optional usar_transaction As Boolean = False)
         If c.State = ConnectionState.Closed Then
             Throw New ConexionException("Conexión cerrada, 'PropAdmin.insert()', " & _tabla & "")
         End If

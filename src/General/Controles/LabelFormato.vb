@@ -18,6 +18,15 @@ Public Class LabelFormato
         End Set
     End Property
 
+    ''' <summary>
+    ''' lbl(formato) = valor writes valor in that format, like moneda(formato).
+    ''' </summary>
+    Default Public WriteOnly Property Item(formato As String) As Decimal
+        Set(value As Decimal)
+            Me.Text = value.ToString(formato)
+        End Set
+    End Property
+
     Public WriteOnly Property moneda_vacio As Decimal
         Set(value As Decimal)
             Me.Text = value.ToString(DORSANIA.Constantes.FMonedaVacio)

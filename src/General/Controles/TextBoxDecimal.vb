@@ -17,11 +17,6 @@ Public Class TextBoxDecimal
         e.Cancel = validar()
     End Sub
 
-    Public Sub set_numero(ByVal numero As Decimal)
-        _numero = numero
-        Me.Text = _numero.ToString(Me.Formato)
-    End Sub
-
     Private Function validar() As Boolean
         ' Empty text is taken as Minimo, not as zero.
         If Me.TextLength = 0 Then ' Nothing/cadena vacia.
@@ -68,10 +63,14 @@ Public Class TextBoxDecimal
         End If
     End Function
 
-    Public ReadOnly Property Numero() As Decimal
+    Public Property Numero() As Decimal
         Get
             Return _numero
         End Get
+        Set(ByVal value As Decimal)
+            _numero = value
+            Me.Text = _numero.ToString(Me.Formato)
+        End Set
     End Property
 
     <EditorBrowsable(EditorBrowsableState.Always)> _

@@ -39,15 +39,14 @@ Public Class TextBoxFecha
         End If
     End Function
 
-    Public Sub set_fecha(ByVal fecha As Date)
-        _fecha = fecha
-        Me.Text = Utilidades.fix(_fecha, False, False)
-    End Sub
-
-    Public ReadOnly Property Fecha() As Date
+    Public Property Fecha() As Date
         Get
             Return _fecha
         End Get
+        Set(ByVal value As Date)
+            _fecha = value
+            Me.Text = Utilidades.fix(_fecha, False, False)
+        End Set
     End Property
 
     Public Sub borrar()

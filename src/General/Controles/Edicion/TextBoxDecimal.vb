@@ -11,16 +11,15 @@ Public Class TextBoxDecimal
     Private _formato As String = "g"
     Private _decimales As Integer = 2
 
-    Public ReadOnly Property Numero() As Decimal
+    Public Property Numero() As Decimal
         Get
             Return Me._numero
         End Get
+        Set(ByVal value As Decimal)
+            Me._numero = value
+            Me.Text = Me._numero.ToString(Me.Formato)
+        End Set
     End Property
-
-    Public Sub set_numero(ByVal numero As Decimal)
-        Me._numero = numero
-        Me.Text = Me._numero.ToString(Me.Formato)
-    End Sub
 
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Always)> _
     Public Property Minimo() As Decimal
@@ -55,7 +54,6 @@ Public Class TextBoxDecimal
             Me._numero = Utilidades.nz_decimal(New System.Data.DataTable().Compute(formula, Nothing))
             Me.Text = Me._numero.ToString(Me.Formato)
 
-
         Catch ex As FormatException
 
             Me.SelectAll()
@@ -73,7 +71,6 @@ Public Class TextBoxDecimal
         ' Banker's rounding. With decimales 2, 2.345 becomes 2.34 and 2.355 becomes 2.36.
         Me._numero = Decimal.Round(Me._numero, Me.decimales, MidpointRounding.ToEven)
         Me.Text = Me._numero.ToString(Me.Formato)
-
 
         Return False
     End Function

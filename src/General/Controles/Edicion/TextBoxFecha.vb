@@ -37,15 +37,14 @@ Public Class TextBoxFecha
         Return False
     End Function
 
-    Public Sub set_fecha(ByVal fecha As Date)
-        Me._fecha = fecha
-        Me.Text = Utilidades.fix(Me._fecha, False, False)
-    End Sub
-
-    Public ReadOnly Property Fecha() As Date
+    Public Property Fecha() As Date
         Get
             Return Me._fecha
         End Get
+        Set(ByVal value As Date)
+            Me._fecha = value
+            Me.Text = Utilidades.fix(Me._fecha, False, False)
+        End Set
     End Property
 
 End Class

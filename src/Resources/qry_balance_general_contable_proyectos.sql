@@ -1,0 +1,13 @@
+WITH s AS (
+    SELECT r.padre AS cuenta, sum(m.debe) AS debe, sum(m.haber) AS haber
+    FROM conta.proyectos_movimientos({0}, date_trunc('year', {1}::date)::date, {1}) m
+         JOIN relaciones r ON r.hijo = m.cuenta_contable
+    GROUP BY r.padre
+)
+SELECT c.id, c.codigo, c.nombre,
+       CASE WHEN c.saldo_raiz = 'H' THEN s.haber - s.debe ELSE s.debe - s.haber END AS saldo, c.nivel,
+       CASE WHEN c.saldo_raiz = 'H' THEN {3} ELSE {2} END AS grupo
+FROM conta.cuentas c
+     JOIN s ON s.cuenta = c.id
+WHERE c.balance AND s.debe <> s.haber
+ORDER BY c.saldo_raiz = 'H', c.codigo

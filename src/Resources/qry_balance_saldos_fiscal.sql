@@ -1,0 +1,1 @@
+SELECT * FROM balance_saldos({0}, true, {1})

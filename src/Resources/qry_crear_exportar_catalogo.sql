@@ -1,0 +1,1 @@
+CREATE TABLE productos (id INTEGER, codigo TEXT, categoria TEXT, nombre TEXT, precio NUMERIC, precio_dolares NUMERIC, lleva_inventario BOOLEAN, maximo NUMERIC, minimo NUMERIC, mensaje TEXT, desactivado BOOLEAN);

@@ -1,0 +1,1 @@
+SELECT cuenta_contable FROM asociaciones_cuentas_bancarias WHERE cuenta_bancaria = {0}

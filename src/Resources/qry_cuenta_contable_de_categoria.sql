@@ -1,0 +1,1 @@
+SELECT cuenta_contable FROM asociaciones_categorias WHERE categoria = {0}

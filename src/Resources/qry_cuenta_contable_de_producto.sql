@@ -1,0 +1,1 @@
+SELECT cuenta_contable FROM asociaciones_productos WHERE producto = {0}

@@ -1,0 +1,18 @@
+-- Balance of each account at the end of year {0} (saldo1) and of the ten years before it
+-- (saldo2 to saldo11); {1} fiscal, {2} scenario.
+SELECT id, codigo, nombre, nivel,
+       saldos[1] AS saldo1,
+       saldos[2] AS saldo2,
+       saldos[3] AS saldo3,
+       saldos[4] AS saldo4,
+       saldos[5] AS saldo5,
+       saldos[6] AS saldo6,
+       saldos[7] AS saldo7,
+       saldos[8] AS saldo8,
+       saldos[9] AS saldo9,
+       saldos[10] AS saldo10,
+       saldos[11] AS saldo11
+FROM conta.saldos_en(ARRAY(SELECT make_date({0} - k, 1, 1) FROM generate_series(0, 10) AS k),
+                     ARRAY(SELECT make_date({0} - k, 12, 31) FROM generate_series(0, 10) AS k),
+                     {1}, {2})
+ORDER BY codigo

@@ -1,0 +1,6 @@
+-- Entry lines of a sale: id, codigo, nombre, descripcion, debe, haber, id_cuenta.
+SELECT l.id, c.codigo, c.nombre, l.descripcion, l.debe, l.haber, c.id AS id_cuenta
+FROM   lineas_partidas_ventas l
+       JOIN cuentas_contables c ON c.id = l.cuenta_contable
+WHERE  l.padre = {0}
+ORDER BY l.id

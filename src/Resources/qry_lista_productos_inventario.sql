@@ -1,0 +1,5 @@
+-- Products that carry stock, for the inventory document lines. arg0 = extra conditions (AND ...).
+SELECT productos.id, productos.codigo, productos.nombre, productos.categoria, productos.es_consignacion
+FROM productos
+WHERE productos.lleva_inventario AND NOT productos.es_compuesto AND NOT productos.desactivado {0}
+ORDER BY productos.codigo

@@ -1,0 +1,1 @@
+SELECT id, nombre FROM listas_precios ORDER BY id

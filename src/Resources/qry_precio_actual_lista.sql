@@ -1,0 +1,1 @@
+SELECT precio_actual FROM precios_productos WHERE tipo = 'Producto' AND id_item = ({0})::text AND id_lista = {1}

@@ -1,0 +1,1 @@
+SELECT EXISTS (SELECT 1 FROM lineas_ventas WHERE producto = {0})

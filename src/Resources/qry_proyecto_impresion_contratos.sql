@@ -1,0 +1,5 @@
+SELECT c.proyecto AS id_proyecto, c.id, c.numero, c.fecha_emision, c.descripcion, c.monto, c.monto_descontado, c.iva,
+       concat_ws('-', nullif(v.serie, ''), v.numero) AS venta_numero
+FROM contratos c LEFT JOIN ventas v ON c.venta = v.id
+WHERE c.proyecto IN {0}
+ORDER BY c.proyecto, c.fecha_emision, c.numero

@@ -1,0 +1,5 @@
+-- A sale's collection requests (SolicitudesCobro).
+SELECT s.id, s.numero, s.fecha_cobro, s.hora_cobro, s.monto
+FROM   solicitudes_cobros s
+WHERE  s.venta = {0}
+ORDER BY s.fecha_cobro, s.hora_cobro, s.id

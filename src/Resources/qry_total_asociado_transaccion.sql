@@ -1,0 +1,1 @@
+SELECT sum(monto) FROM transacciones_asociaciones WHERE transaccion = {0}

@@ -1,0 +1,1 @@
+SELECT count(*) FROM transacciones_asociaciones WHERE transaccion = {0}

@@ -1,0 +1,405 @@
+Imports System.IO
+Imports System.Reflection
+Imports Npgsql
+
+''' <summary>
+''' Search and reports: the document search (Gui.Busqueda) and what it does with the rows it
+''' finds, the report catalog (Reporte, Gui.Reportes) and the pickers other screens open. Each
+''' test makes its own documents, with the program's classes or plain INSERTs for the documents of
+''' other areas, on a day of its own.
+''' </summary>
+Public Class BusquedaTests
+
+    Private Shared ReadOnly azar As New Random()
+
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+#Region "Ayudas"
+    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
+        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            cn.Open()
+            Using cm As New NpgsqlCommand(texto, cn)
+                For i = 0 To valores.Length - 1
+                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
+                Next
+                Return cm.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>A control or field of a form, as its designer declares it.</summary>
+    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
+        Dim tipo = f.GetType()
+        Do While tipo IsNot Nothing
+            Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
+            Dim p = tipo.GetProperty(nombre, flags)
+            If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
+            Dim c = tipo.GetField(nombre, flags)
+            If c IsNot Nothing Then Return CType(c.GetValue(f), T)
+            tipo = tipo.BaseType
+        Loop
+        Throw New MissingMemberException(f.GetType().Name, nombre)
+    End Function
+
+    Private Shared Function llamar(f As Object, metodo As String, ParamArray args() As Object) As Object
+        Dim tipo = f.GetType()
+        Do While tipo IsNot Nothing
+            Dim m = tipo.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly) _
+                     .FirstOrDefault(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
+            If m IsNot Nothing Then
+                Try
+                    Return m.Invoke(f, args)
+                Catch ex As TargetInvocationException
+                    Throw ex.InnerException
+                End Try
+            End If
+            tipo = tipo.BaseType
+        Loop
+        Throw New MissingMethodException(f.GetType().Name, metodo)
+    End Function
+
+''' <summary>
+    ''' Runs accion while answering the message boxes it shows (Yes/OK, or No when si is False), and
+    ''' returns their captions and buttons (the message itself is drawn, not a control).
+    ''' </summary>
+    Private Shared Function conAvisos(accion As Action, Optional si As Boolean = True) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                                       Dim quiero = If(si, {"Yes", "OK", "Sí", "Aceptar"}, {"No", "OK", "Aceptar"})
+                                       Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) quiero.Contains(x.Text.Replace("&", "")))
+                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return textos
+    End Function
+
+    Private Shared Function abiertas(Of T As Form)() As List(Of T)
+        Return Application.OpenForms.OfType(Of T)().ToList()
+    End Function
+
+    Private Shared Sub cerrar(Of T As Form)()
+        For Each f In abiertas(Of T)()
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>A day of last year (an open month) that no other search of these tests uses.</summary>
+    Private Shared Function diaLibre() As Date
+        Do
+            Dim d = New Date(Date.Today.Year - 1, 1, 1).AddDays(azar.Next(0, 360))
+            If CLng(sql("SELECT count(*) FROM documentos_busqueda WHERE fecha = @p0", d)) = 0 Then Return d
+        Loop
+    End Function
+
+    Private Shared Function marca() As String
+        Return "BQ" & azar.Next(100000, 999999)
+    End Function
+
+    Private Shared Function serie(Optional electronica As Boolean = False) As SerieVenta
+        Dim s As New SerieVenta()
+        s.serie = "B" & azar.Next(100000, 999999)
+        s.tipo = SerieVenta.Tipos.Factura
+        s.tipo_documento = TiposDocumento.FacturaVenta
+        s.es_electronica = electronica
+        s.lineas = 50
+        s.inactiva = False
+        s.insert()
+        Return s
+    End Function
+
+    ''' <summary>A sale with one line, as EditarVenta saves it.</summary>
+    Private Shared Function nuevaVenta(fecha As Date, s As SerieVenta, nombre As String, monto As Decimal, Optional nit As String = "CF") As Venta
+        Dim v As New Venta()
+        v.tipo_documento = TiposDocumento.FacturaVenta
+        v.serie = s.serie
+        v.serie_id = s.id
+        v.numero = Venta.siguiente(fecha, v.tipo_documento, v.serie)
+        v.fecha_emision = fecha
+        v.fecha_contable = fecha
+        v.nit = nit
+        v.nombre = nombre
+        v.direccion = "CIUDAD"
+        v.tasa_dolares = 7.8D
+        v.insert()
+        Dim l As New LineaVenta()
+        l.idRelacion = v.id
+        l.descripcion = "Artículo de " & nombre
+        l.cantidad = 1
+        l.monto = monto
+        l.descuento = 0
+        l.monto_dolares = Math.Round(monto / 7.8D, 5)
+        l.descuento_dolares = 0
+        l.insert()
+        Return New Venta(v.id)
+    End Function
+
+    ''' <summary>A purchase (es_compra) or an expense, as EditarCompra and EditarGasto save them.</summary>
+    Private Shared Function nuevaCompra(fecha As Date, nombre As String, monto As Decimal, Optional esCompra As Boolean = True) As Integer
+        Return CInt(sql("INSERT INTO compras (tipo_documento, es_compra, serie, numero, nit, nombre, fecha_emision, fecha_contable, monto, usuario) " &
+                        "VALUES (4, @p0, 'C', @p1, '4455667', @p2, @p3, @p3, @p4, 'operador') RETURNING id",
+                        esCompra, CStr(azar.Next(1000, 999999)), nombre, fecha, monto))
+    End Function
+
+    ''' <summary>The search screen, searched for texto.</summary>
+    Private Shared Function buscar(texto As String) As Gui.Busqueda
+        Dim f As New Gui.Busqueda()
+        f.Show()
+        ctl(Of TextBox)(f, "txtBuscar").Text = texto
+        ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Return f
+    End Function
+
+    Private Shared Function filas(f As Gui.Busqueda) As List(Of DataGridViewRow)
+        Return ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow).ToList()
+    End Function
+
+    Private Shared Sub seleccionar(f As Gui.Busqueda, ParamArray ids() As Integer)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        grid.ClearSelection()
+        For Each r As DataGridViewRow In grid.Rows
+            If ids.Contains(CInt(r.Cells("id").Value)) Then r.Selected = True
+        Next
+    End Sub
+#End Region
+
+#Region "Búsqueda"
+    <Fact>
+    Public Sub Busqueda_busca_por_texto_fechas_y_tipo_con_totales()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim v = nuevaVenta(dia, serie(), nombre & " Cliente", 1500)
+        Dim g = nuevaCompra(dia.AddDays(1), nombre & " Proveedor", 250.5D, esCompra:=False)
+
+        Dim f = buscar(nombre)
+        Assert.Equal({g, v.id}, filas(f).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        Assert.Equal({"Gasto", "Factura"}, filas(f).Select(Function(r) CStr(r.Cells("tipo").Value)).ToArray())
+        Assert.Equal("2 documentos 1,750.50", ctl(Of ToolStripStatusLabel)(f, "labelTotales").Text)
+
+        ' The type filter applies to the rows already found, and the totals follow it.
+        ctl(Of ComboBox)(f, "cbbDocumento").SelectedItem = "Factura"
+        Assert.Equal({v.id}, filas(f).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        Assert.Equal("1 documento 1,500.00", ctl(Of ToolStripStatusLabel)(f, "labelTotales").Text)
+
+        ' A date alone is taken as that day.
+        ctl(Of ComboBox)(f, "cbbDocumento").SelectedItem = "< todos >"
+        ctl(Of General.Controles.TextBoxFecha)(f, "txtFechaDel").Fecha = dia.AddDays(1)
+        ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Assert.Equal({g}, filas(f).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+
+        ' Selecting rows totals them in the status bar; Limpiar empties the screen.
+        seleccionar(f, g)
+        Assert.Equal("1 seleccionada 250.50", ctl(Of ToolStripStatusLabel)(f, "labelSeleccion").Text)
+        ctl(Of Button)(f, "btnLimpiar").PerformClick()
+        Assert.Empty(filas(f))
+        Assert.Equal("", ctl(Of ToolStripStatusLabel)(f, "labelTotales").Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub busqueda_lista_bancos_y_sueldos_solo_con_sus_permisos()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", nombre)
+        Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, nombre)
+        sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) VALUES (@p2, 5, '1', @p0, @p1, @p1, 10)", nombre, dia, cuenta)
+        sql("INSERT INTO boletas_sueldos (tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) VALUES (24, '1', @p0, @p1, @p1, 20)", nombre, dia)
+        Dim tipos = Function(bancos As Boolean, boletas As Boolean) Dal.Pg.Query.tabla(String.Format("SELECT tipo FROM busqueda({0}, {1}, '{2}', NULL, NULL, NULL)", bancos, boletas, nombre)).
+                                                                          Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).OrderBy(Function(x) x).ToArray()
+        Assert.Empty(tipos(False, False))
+        Assert.Equal({"Cheque"}, tipos(True, False))
+        Assert.Equal({"Boleta de Pago de Sueldo", "Cheque"}, tipos(True, True))
+        ' The kinds the screen filters by are the names the search gives.
+        Assert.Equal("< todos >", Sesion.nombresDocumentos(0))
+        Assert.Contains("Cheque", Sesion.nombresDocumentos)
+        Assert.Contains("Boleta de Pago de Sueldo", Sesion.nombresDocumentos)
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_abre_el_documento_en_su_editor_una_vez()
+        Dim nombre = marca()
+        Dim v = nuevaVenta(diaLibre(), serie(), nombre, 100)
+        Dim f = buscar(nombre)
+        seleccionar(f, v.id)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, 0))
+        llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, 0))
+        ' The header row opens nothing, and a second double click brings the same editor forward.
+        llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, -1))
+        Dim editores = abiertas(Of Gui.EditarVentaOperacion)().Where(Function(e) e.id = v.id).ToList()
+        Assert.Single(editores)
+        editores(0).Close()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_elimina_uno_o_varios_documentos()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim g1 = nuevaCompra(dia, nombre & " Uno", 10, esCompra:=False)
+        Dim g2 = nuevaCompra(dia, nombre & " Dos", 20, esCompra:=False)
+        Dim g3 = nuevaCompra(dia, nombre & " Tres", 30, esCompra:=False)
+        Dim f = buscar(nombre)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+
+        seleccionar(f, g1)
+        Assert.Single(conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete))))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g1)))
+        Assert.Equal(2, filas(f).Count)
+        Assert.Equal("2 documentos 50.00", ctl(Of ToolStripStatusLabel)(f, "labelTotales").Text)
+
+        seleccionar(f, g2, g3)
+        conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM compras WHERE id IN (@p0, @p1)", g2, g3)))
+        Assert.Empty(filas(f))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_no_elimina_sin_permiso_ni_al_responder_que_no()
+        Dim nombre = marca()
+        Dim g = nuevaCompra(diaLibre(), nombre, 10, esCompra:=False)
+        Dim f = buscar(nombre)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        seleccionar(f, g)
+        conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False)
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g)))
+
+        ' An expense needs the expenses task, not the purchases one.
+        sql("DELETE FROM permisos WHERE tarea = @p0 AND usuario = (SELECT id FROM usuarios WHERE usuario = 'operador')", CInt(Tarea.Tareas.Gastos))
+        Try
+            Sesion.recargarPermisos()
+            ' Only the refusal is shown; nothing is asked.
+            Assert.Single(conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False))
+            Assert.Equal(1L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g)))
+            Assert.Single(filas(f))
+        Finally
+            sql("INSERT INTO permisos (usuario, tarea) SELECT id, @p0 FROM usuarios WHERE usuario = 'operador'", CInt(Tarea.Tareas.Gastos))
+            Sesion.recargarPermisos()
+        End Try
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_duplica_las_ventas_seleccionadas()
+        Dim nombre = marca()
+        Dim v = nuevaVenta(diaLibre(), serie(), nombre, 75)
+        Dim g = nuevaCompra(diaLibre(), nombre, 10)
+        Dim f = buscar(nombre)
+        seleccionar(f, v.id, g)
+        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "DuplicarToolStripMenuItem").PerformClick())
+        ' Only the sale is copied, with its lines, as today's next number of its series.
+        Dim copia = CInt(sql("SELECT id FROM ventas WHERE nombre = @p0 AND id <> @p1", nombre, v.id))
+        Assert.Equal(v.serie, New Venta(copia).serie)
+        Assert.Equal(Date.Today, New Venta(copia).fecha_emision)
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM lineas_ventas WHERE venta = @p0", copia)))
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM compras WHERE nombre = @p0", nombre)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_sella_filtra_por_sello_y_quita_sellos()
+        Dim nombre = marca()
+        Dim dia = diaLibre()
+        Dim a = nuevaCompra(dia, nombre & " A", 10)
+        Dim b = nuevaCompra(dia, nombre & " B", 20)
+        Dim sello As New Sello()
+        sello.nombre = "Revisado " & nombre
+        sello.categoria = "< general >"
+        sello.insert()
+
+        Dim f = buscar(nombre)
+        ctl(Of ToolStripMenuItem)(f, "SellosDeDocumentosToolStripMenuItem").PerformClick()
+        seleccionar(f, a)
+        Dim lstSellar = ctl(Of ListBox)(f, "lstSellar")
+        lstSellar.ClearSelected()
+        lstSellar.SelectedValue = sello.id
+        ctl(Of Button)(f, "btnSellar").PerformClick()
+        Assert.Equal({"Revisado " & nombre}, ctl(Of ListBox)(f, "lstSellos").Items.Cast(Of DataRowView).Select(Function(r) CStr(r("nombre"))).ToArray())
+
+        ' The filter offers "without stamp" and the stamps of the listed documents.
+        ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Dim chk = ctl(Of CheckedListBox)(f, "chklstFiltrarSellos")
+        Assert.Equal({"< sin sello >", "Revisado " & nombre}, chk.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("nombre"))).ToArray())
+        chk.SetItemChecked(1, True)
+        Application.DoEvents()
+        Assert.Equal({a}, filas(f).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        chk.SetItemChecked(1, False)
+        chk.SetItemChecked(0, True)
+        Application.DoEvents()
+        Assert.Equal({b}, filas(f).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        chk.SetItemChecked(0, False)
+        Application.DoEvents()
+
+        seleccionar(f, a)
+        Dim lstSellos = ctl(Of ListBox)(f, "lstSellos")
+        lstSellos.SelectedIndex = 0
+        ctl(Of Button)(f, "btnQuitarSellos").PerformClick()
+        Assert.Equal(0, lstSellos.Items.Count)
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE sello = @p0", sello.id)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SelloDocumento_pone_cada_sello_una_vez_y_quita_solo_los_elegidos()
+        Dim s1 As New Sello() With {.nombre = "Uno " & marca(), .categoria = "< general >"}
+        s1.insert()
+        Dim s2 As New Sello() With {.nombre = "Dos " & marca(), .categoria = "< general >"}
+        s2.insert()
+        Dim docs As New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 0), Tuple.Create(-5, 4)}
+        SelloDocumento.sellar(docs, New List(Of Integer) From {s1.id, s2.id})
+        SelloDocumento.sellar(docs, New List(Of Integer) From {s1.id})
+        Assert.Equal(4L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE documento = -5")))
+        ' The same id under another document kind is another document.
+        SelloDocumento.quitar(New List(Of Integer) From {s1.id}, New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 4)})
+        Assert.Equal({s2.nombre}, SelloDocumento.lista(New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 4)}).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))).ToArray())
+        Assert.Equal(2, SelloDocumento.lista(New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 0)}).Rows.Count)
+        Assert.Equal("(id=-5 and tipo_doc=0)", Sello.docsConSellos(New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 0), Tuple.Create(-5, 4)}, New List(Of Integer) From {s1.id}))
+        Assert.Equal("", Sello.docsSinSellos(docs))
+        ' Deleting a stamp takes it off the documents.
+        s2.delete()
+        Assert.Equal(2L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE documento = -5")))
+    End Sub
+#End Region
+
+#Region "Catálogo de reportes"
+    <Fact>
+    Public Sub Catalogo_cada_reporte_llega_a_su_funcion_de_datos_y_a_su_lista()
+        For Each r As DataRow In Reporte.lista(False).Rows
+            Dim rep As New Reporte.i(r("id"))
+            Assert.Equal(CInt(r("id")), rep.id)
+            If rep.filtro_ids Then Assert.NotNull(rep.datos_ids)
+        Next
+        ' Formato finds every report's layout under its id.
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM reportes r WHERE NOT EXISTS (SELECT 1 FROM formatos f WHERE f.tipodoc = r.id::text)")))
+    End Sub
+
+    <Fact>
+    Public Sub Catalogo_muestra_solo_los_reportes_de_las_tareas_del_usuario()
+        Dim todos = Reporte.lista(False).Rows.Count
+        Dim nomina = CInt(sql("SELECT count(*) FROM reportes WHERE tarea = 66"))
+        Assert.Equal(todos, Reporte.lista(True).Rows.Count)
+        sql("DELETE FROM permisos WHERE tarea = 66 AND usuario = (SELECT id FROM usuarios WHERE usuario = 'operador')")
+        Try
+            Sesion.recargarPermisos()
+            Assert.Equal(todos - nomina, Reporte.lista(True).Rows.Count)
+        Finally
+            sql("INSERT INTO permisos (usuario, tarea) SELECT id, 66 FROM usuarios WHERE usuario = 'operador'")
+            Sesion.recargarPermisos()
+        End Try
+    End Sub
+#End Region
+
+End Class

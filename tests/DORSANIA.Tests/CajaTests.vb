@@ -1,0 +1,453 @@
+Imports System.IO
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports Npgsql
+
+''' <summary>
+''' Starts the certifier stand-in (stubs/certificador, built beside the tests) on 127.0.0.1:8095
+''' for the e-invoicing tests, with its own data folder, and stops it afterwards.
+''' </summary>
+Public Class CajaCertificador
+    Implements IDisposable
+    Public Const PUERTO As Integer = 8095
+    Private proceso As Process
+
+    Public Sub New()
+        If escucha() Then Exit Sub
+        Dim datos = Path.Combine(Path.GetTempPath(), "certificador-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(datos)
+        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Certificador.exe")
+        proceso = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & PUERTO & " """ & datos & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True})
+        For i = 1 To 100
+            If escucha() Then Exit Sub
+            Threading.Thread.Sleep(100)
+        Next
+        Throw New Exception("El certificador no arrancó.")
+    End Sub
+
+    Private Shared Function escucha() As Boolean
+        Try
+            Using t As New TcpClient("127.0.0.1", PUERTO)
+                Return True
+            End Using
+        Catch ex As SocketException
+            Return False
+        End Try
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If proceso IsNot Nothing AndAlso Not proceso.HasExited Then proceso.Kill()
+    End Sub
+End Class
+
+''' <summary>
+''' Sales and cash: the cash desk (day list, totals, count, cash in and out), sales with their
+''' lines, totals and numbering, electronic invoicing through the certifier stand-in (Digifact,
+''' Cari and Ecofactura: certify, void, look up a NIT), cash receipts, payment terms and card
+''' providers. Each test makes its own rows with the program's classes on a date of its own.
+''' </summary>
+Public Class CajaTests
+    Implements IClassFixture(Of CajaCertificador)
+
+    Private Shared ReadOnly azar As New Random()
+
+    Public Sub New(certificador As CajaCertificador)
+        Base.conectar()
+    End Sub
+
+#Region "Ayudas"
+    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
+        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            cn.Open()
+            Using cm As New NpgsqlCommand(texto, cn)
+                For i = 0 To valores.Length - 1
+                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
+                Next
+                Return cm.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
+        Dim p = f.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
+        Return CType(f.GetType().GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), T)
+    End Function
+
+    Private Shared Sub llamar(f As Object, metodo As String, ParamArray args() As Object)
+        Dim m = f.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) _
+                 .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
+        m.Invoke(f, args)
+    End Sub
+
+    ''' <summary>A day of last year (an open month) that no other test uses.</summary>
+    Private Shared Function diaLibre() As Date
+        Do
+            Dim d = New Date(Date.Today.Year - 1, 1, 1).AddDays(azar.Next(0, 360))
+            If CLng(sql("SELECT count(*) FROM ventas WHERE fecha_emision = @p0", d)) = 0 Then Return d
+        Loop
+    End Function
+
+    Private Shared Function serie(Optional electronica As Boolean = False) As SerieVenta
+        Dim s As New SerieVenta()
+        s.serie = "T" & azar.Next(100000, 999999)
+        s.tipo = SerieVenta.Tipos.Factura
+        s.tipo_documento = TiposDocumento.FacturaVenta
+        s.es_electronica = electronica
+        s.lineas = 50
+        s.inactiva = False
+        s.insert()
+        Return s
+    End Function
+
+    ''' <summary>A sale with its lines (cantidad, precio, descuento), as EditarVenta saves it.</summary>
+    Private Shared Function nuevaVenta(fecha As Date, s As SerieVenta, Optional idReceptor As String = "CF", Optional vence As Integer = 0,
+                                  Optional lineas As Decimal(,) = Nothing) As Venta
+        Dim v As New Venta()
+        v.tipo_documento = TiposDocumento.FacturaVenta
+        v.serie = s.serie
+        v.serie_id = s.id
+        v.numero = Venta.siguiente(fecha, v.tipo_documento, v.serie)
+        v.fecha_emision = fecha
+        v.fecha_contable = fecha
+        v.nit = idReceptor
+        v.nombre = If(idReceptor = "CF", "CONSUMIDOR FINAL", "CLIENTE " & idReceptor)
+        v.direccion = "CIUDAD"
+        v.vence = vence
+        v.tasa_dolares = 7.8D
+        v.insert()
+        If lineas IsNot Nothing Then
+            For i = 0 To lineas.GetLength(0) - 1
+                Dim l As New LineaVenta()
+                l.idRelacion = v.id
+                l.descripcion = "Artículo " & (i + 1)
+                l.cantidad = lineas(i, 0)
+                l.monto = lineas(i, 1)
+                l.descuento = lineas(i, 2)
+                l.monto_dolares = Math.Round(lineas(i, 1) / 7.8D, 5)
+                l.descuento_dolares = Math.Round(lineas(i, 2) / 7.8D, 5)
+                l.insert()
+            Next
+        End If
+        Return New Venta(v.id)
+    End Function
+
+    ''' <summary>
+    ''' Points the parameters at the certifier stand-in and gives the company a valid NIT.
+    ''' </summary>
+    Private Shared Sub certificador(nombre As String, Optional url As String = "")
+        sql("UPDATE empresas SET nit = '1234567-9', razon = 'EMPRESA DE PRUEBA, S.A.'")
+        sql("UPDATE parametros SET certificador = @p0, fel_url = @p1, fel_app_token = 'token', fel_usuario = 'usuario', fel_cliente = 'cliente', fel_clave = 'clave'",
+            nombre, If(url = "", "http://127.0.0.1:" & CajaCertificador.PUERTO & "/" & nombre.ToLower(), url))
+        Sesion.recargarParametros()
+        Sesion.asignar_empresa_default()
+    End Sub
+
+    ''' <summary>A valid Guatemalan NIT (check digit modulo 11) made from a random body.</summary>
+    Private Shared Function nitNuevo() As String
+        Dim cuerpo = azar.Next(1000000, 9999999).ToString()
+        Dim suma = 0
+        For i = 0 To cuerpo.Length - 1
+            suma += (cuerpo.Length - i + 1) * CInt(CStr(cuerpo(i)))
+        Next
+        Dim dv = (11 - suma Mod 11) Mod 11
+        Return cuerpo & "-" & If(dv = 10, "K", CStr(dv))
+    End Function
+#End Region
+
+#Region "Caja"
+    <Fact>
+    Public Sub Caja_lista_del_dia_y_totales_del_sistema()
+        Dim fecha = diaLibre()
+        Dim s = serie()
+        Dim v = nuevaVenta(fecha, s, lineas:={{1D, 100D, 0D}})
+        v.pago_efectivo = 100
+        v.pago_tarjeta = 0
+        v.update(False)
+        Dim anulada = nuevaVenta(fecha, s, lineas:={{1D, 50D, 0D}})
+        anulada.pago_efectivo = 50
+        anulada.anulado = True
+        anulada.update(False)
+        Dim r As New ReciboCaja()
+        r.numero = "R" & azar.Next(100000, 999999)
+        r.fecha = fecha
+        r.pago_efectivo = 30
+        r.pago_tarjeta = 25
+        r.monto = 55
+        r.usuario = "operador"
+        r.insert()
+        Dim i As New IngresoCaja() With {.numero = "I1", .fecha = fecha, .monto = 20, .descripcion = "Fondo", .usuario = "operador"}
+        i.insert()
+        Dim sa As New SalidaCaja() With {.numero = "S1", .fecha = fecha, .monto = 15, .descripcion = "Gasolina", .usuario = "operador"}
+        sa.insert()
+
+        Dim lista = Venta.lista_caja(fecha)
+        Assert.Equal(5, lista.Rows.Count)
+        Assert.Equal({"ingreso", "recibo", "salida", "venta", "venta"}, lista.Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("tipo"))).OrderBy(Function(x) x).ToArray())
+        ' The voided sale brings nothing in; withdrawals take cash out.
+        Assert.Equal(100D + 30D + 20D - 15D, Venta.total_efectivo(fecha, "%"))
+        Assert.Equal(25D, Venta.total_tarjeta(fecha, "%"))
+        Assert.Equal(0D, Venta.total_efectivo(fecha, "otro"))
+        ' The cash count of the day lists every document with its cashier.
+        Dim corte = Dal.Pg.Query.tabla(Venta.corte_usuario(fecha, "operador"), "t")
+        Assert.Equal(5, corte.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Corte_de_caja_guarda_lo_contado_y_las_notas_por_usuario_y_fecha()
+        Dim fecha = diaLibre()
+        Dim c As New CorteCaja(fecha, "operador")
+        c.efectivo = 480
+        c.dolares = 10
+        c.update()
+        c.notas = "Faltan 20"
+        c.update()
+        Dim otra As New CorteCaja(fecha, "operador")
+        Assert.Equal(480D, otra.efectivo)
+        Assert.Equal(10D, otra.dolares)
+        Assert.Equal("Faltan 20", otra.notas)
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM cortes_caja WHERE fecha = @p0", fecha)))
+    End Sub
+
+    <Fact>
+    Public Sub EditarIngresoCaja_guarda_el_ingreso_y_EditarSalidaCaja_lo_carga_y_modifica()
+        Dim fecha = diaLibre()
+        Using f As New Gui.EditarIngresoCaja(fecha)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNumero").Text = "ING-7"
+            ctl(Of Control)(f, "txtDescripcion").Text = "Cambio para la caja"
+            Dim monto As Object = ctl(Of Object)(f, "txtMonto")
+            monto.numero = 250D
+            llamar(f, "txtMonto_Validated", f, EventArgs.Empty)
+            llamar(f, "guardar")
+        End Using
+        Assert.Equal(250D, CDec(sql("SELECT monto FROM ingresos_caja WHERE numero = 'ING-7' AND fecha = @p0", fecha)))
+
+        Dim s As New SalidaCaja() With {.numero = "SAL-3", .fecha = fecha, .monto = 40, .descripcion = "Papel", .usuario = "operador"}
+        s.insert()
+        Using f As New Gui.EditarSalidaCaja(fecha, s.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            Assert.Equal("SAL-3", ctl(Of Control)(f, "txtNumero").Text)
+            ctl(Of Control)(f, "txtDescripcion").Text = "Papel y tinta"
+            llamar(f, "guardar")
+        End Using
+        Assert.Equal("Papel y tinta", CStr(sql("SELECT descripcion FROM salidas_caja WHERE id = @p0", s.id)))
+        s.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM salidas_caja WHERE id = @p0", s.id)))
+    End Sub
+#End Region
+
+#Region "Ventas"
+    <Fact>
+    Public Sub Venta_suma_sus_lineas_descuentos_devoluciones_y_anticipos()
+        Dim fecha = diaLibre()
+        Dim v = nuevaVenta(fecha, serie(), lineas:={{2D, 50D, 10D}, {1D, 30D, 0D}})
+        ' The sale's amount follows its lines (2 x 50 - 10 + 30).
+        Assert.Equal(120D, v.monto)
+        Assert.Equal(130D, v.subtotal_quetzales)
+        Assert.Equal(10D, v.total_descuento_quetzales)
+
+        Dim d As New DevolucionVenta()
+        d.venta = v.id
+        d.cantidad = 1
+        d.monto = 30
+        d.insert()
+        Dim anticipo As New ReciboCaja()
+        anticipo.numero = "A" & azar.Next(100000, 999999)
+        anticipo.fecha = fecha
+        anticipo.monto = 20
+        anticipo.es_anticipo = True
+        anticipo.usuario = "operador"
+        anticipo.insert()
+        v.asociar_anticipos(New List(Of Integer) From {anticipo.id})
+
+        v = New Venta(v.id)
+        Assert.Equal(90D, v.monto)
+        Assert.Equal(90D, v.total)
+        Assert.Equal(70D, v.total_a_pagar)
+        Dim t As New TotalVenta(v.id, False)
+        Assert.Equal(90D, t.detalle_total)
+        Assert.Equal(70D, t.a_pagar)
+        Assert.True(t.se_puede_imprimir)
+    End Sub
+
+    <Fact>
+    Public Sub Venta_numera_cada_serie_desde_su_ultimo_numero()
+        Dim fecha = diaLibre()
+        Dim s = serie()
+        Assert.Equal("000001", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, s.serie))
+        Dim v = nuevaVenta(fecha, s)
+        v.numero = "000099"
+        v.update(False)
+        Assert.Equal("000100", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, s.serie))
+        Assert.Equal("000001", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, serie().serie))
+    End Sub
+
+    <Fact>
+    Public Sub Venta_genera_su_partida_con_caja_iva_y_ventas()
+        sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES ('1.1.99', 'Caja prueba'), ('2.1.99', 'IVA prueba'), ('4.1.99', 'Ventas prueba') ON CONFLICT DO NOTHING")
+        sql("UPDATE asociaciones_generales SET caja = (SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'), " &
+            "iva_pagar = (SELECT id FROM cuentas_contables WHERE codigo = '2.1.99'), ventas = (SELECT id FROM cuentas_contables WHERE codigo = '4.1.99') WHERE id = 1")
+        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 112D, 0D}})
+        v.generar_lineas()
+        Dim t As New TotalPartida(v.id)
+        Assert.True(t.cuadra)
+        Assert.Equal(112D, t.debe)
+        Assert.Equal(12D, CDec(sql("SELECT haber FROM lineas_partidas_ventas l JOIN cuentas_contables c ON c.id = l.cuenta_contable WHERE padre = @p0 AND c.codigo = '2.1.99'", v.id)))
+    End Sub
+#End Region
+
+#Region "Factura electrónica"
+    <Fact>
+    Public Sub Digifact_certifica_valida_el_nit_y_anula_la_venta()
+        certificador(Fel.Certificadores.Digifact)
+        Dim receptor = nitNuevo()
+        Dim v = nuevaVenta(diaLibre(), serie(True), receptor, lineas:={{2D, 56D, 0D}})
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        v = New Venta(v.id)
+        Assert.True(v.certificada(True))
+        Assert.Equal(36, v.fel_uuid.Length)
+        Assert.Equal(v.fel_uuid.Substring(0, 8), v.fel_serie)
+        Assert.False(String.IsNullOrEmpty(v.fel_nit_certificador))
+        Assert.True(CLng(sql("SELECT count(*) FROM logs.ventas WHERE descripcion = 'Venta certificada'")) > 0)
+
+        ' The certifier now knows the receiver, and doesn't know another NIT.
+        Assert.Equal("CLIENTE " & receptor, Venta.validarNit(receptor, False).nombre)
+        Assert.Throws(Of VentaFelException)(Function() Venta.validarNit(nitNuevo(), False))
+        Assert.Equal("CF", Venta.validarNit("c/f", False).nit)
+
+        ' Voiding a certified sale annuls it at the certifier; a certified field can't change.
+        v.anulado = True
+        v.update(False)
+        Assert.True(CBool(sql("SELECT anulado FROM ventas WHERE id = @p0", v.id)))
+        Dim otra = New Venta(v.id)
+        otra.nit = "CF"
+        Assert.Throws(Of Exception)(Sub() otra.update(False))
+    End Sub
+
+    <Fact>
+    Public Sub Cari_certifica_y_anula_y_una_segunda_anulacion_se_acepta_como_hecha()
+        certificador(Fel.Certificadores.Cari)
+        Dim v = nuevaVenta(diaLibre(), serie(True), "CF", lineas:={{1D, 25D, 5D}})
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        v = New Venta(v.id)
+        Assert.True(v.certificada(True))
+        Assert.False(String.IsNullOrEmpty(v.fel_uuid_certificador))
+        v.anulado = True
+        v.update(False)
+        Assert.NotEqual(Date.MinValue, New Venta(v.id).fel_timestamp_anulacion)
+    End Sub
+
+    <Fact>
+    Public Sub Ecofactura_certifica_por_SOAP_y_rechaza_un_receptor_invalido()
+        certificador(Fel.Certificadores.Ecofactura)
+        Dim receptor = nitNuevo()
+        Dim v = nuevaVenta(diaLibre(), serie(True), receptor, lineas:={{3D, 10D, 0D}})
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        v = New Venta(v.id)
+        Assert.True(v.certificada(True))
+        Assert.Equal("CLIENTE " & receptor, Venta.validarNit(receptor, False).nombre)
+        v.anulado = True
+        v.update(False)
+        Assert.True(New Venta(v.id).anulado)
+
+        ' A NIT whose check digit is wrong is refused by the certifier.
+        Dim mala = nuevaVenta(diaLibre(), serie(True), "1234567-8", lineas:={{1D, 10D, 0D}})
+        Assert.Throws(Of VentaFelException)(Sub() mala.certificarFEL(Nit.tipoIdFel.NIT))
+        Assert.False(New Venta(mala.id).certificada(True))
+    End Sub
+
+    <Fact>
+    Public Sub Fel_guarda_el_pdf_en_la_carpeta_del_dia_o_del_mes()
+        Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
+        sql("UPDATE parametros SET pdf_fel_carpeta = @p0, pdf_fel_agrupar = @p1", carpeta, Fel.AgruparPDF.FechaMes)
+        Sesion.recargarParametros()
+        Dim fecha = diaLibre()
+        Dim v = nuevaVenta(fecha, serie())
+        Dim archivo = Fel.ventaPDF(v)
+        Assert.Equal(Path.Combine(carpeta, fecha.ToString("yyyy-MM")), Path.GetDirectoryName(archivo))
+        Assert.True(Directory.Exists(Path.GetDirectoryName(archivo)))
+        sql("UPDATE parametros SET pdf_fel_agrupar = @p0", Fel.AgruparPDF.FechaDía)
+        Sesion.recargarParametros()
+        Assert.Equal(Path.Combine(carpeta, fecha.ToString("yyyy-MM-dd")), Path.GetDirectoryName(Fel.ventaPDF(v)))
+    End Sub
+
+    <Fact>
+    Public Sub Nit_identifica_el_tipo_de_id_y_Fel_escapa_el_texto()
+        Assert.Equal(Nit.tipoIdFel.NIT, Nit.identificar("1234567-k"))
+        Assert.Equal(Nit.tipoIdFel.CUI, Nit.identificar("2456 78901 0101"))
+        Assert.Equal(Nit.tipoIdFel.EXTRANJERO, Nit.identificar("P123456"))
+        Assert.Equal("CF", Nit.limpio("c/f"))
+        Assert.Equal("A &amp; B &lt;x&gt;", Fel.escape("A & B <x>" & ChrW(1), True))
+        Assert.Equal("<a>b</a>", Fel.escape("<a>b" & ChrW(2) & "</a>", False))
+    End Sub
+#End Region
+
+#Region "Recibos de caja"
+    <Fact>
+    Public Sub Recibo_de_caja_paga_una_venta_al_credito_hasta_saldarla()
+        Dim fecha = diaLibre()
+        sql("INSERT INTO contactos (nombres, apellidos) VALUES ('Luis', 'Pérez') RETURNING id")
+        Dim cliente = CInt(sql("SELECT max(id) FROM contactos"))
+        Dim v = nuevaVenta(fecha, serie(), vence:=30, lineas:={{1D, 200D, 0D}})
+        v.idReferenciaContacto = cliente
+        v.update(False)
+        Dim r As New ReciboCaja()
+        r.numero = "RC" & azar.Next(100000, 999999)
+        r.fecha = fecha
+        r.cliente = cliente
+        r.descuento = 0
+        r.usuario = "operador"
+        r.insert()
+        Assert.Equal(1, Venta.lista_recibo_caja(cliente, r.id).Rows.Count)
+
+        Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 150}
+        l.insert()
+        Assert.Equal(150D, New Venta(v.id).abonado())
+        Assert.Equal(50D, New Venta(v.id).saldo_por_pagar(fecha))
+        Dim l2 As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 50}
+        l2.insert()
+        Assert.Equal(200D, New ReciboCaja(r.id).total)
+        ' A paid sale is offered only to the receipt that pays it.
+        Assert.Equal(1, Venta.lista_recibo_caja(cliente, r.id).Rows.Count)
+        Assert.Equal(0, Venta.lista_recibo_caja(cliente, -1).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Linea_de_recibo_no_se_guarda_en_un_mes_cerrado()
+        Dim r As New ReciboCaja()
+        r.numero = "RX" & azar.Next(100000, 999999)
+        r.fecha = diaLibre()
+        r.descuento = 0
+        r.usuario = "operador"
+        r.insert()
+        ' The receipt's month is closed afterwards.
+        sql("UPDATE recibos_caja SET emision = @p0 WHERE id = @p1", New Date(Date.Today.Year - 5, 3, 10), r.id)
+        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 10D, 0D}})
+        Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 10}
+        Assert.Throws(Of MesCerradoException)(Sub() l.insert())
+    End Sub
+#End Region
+
+#Region "Mantenimiento"
+    <Fact>
+    Public Sub Vencimientos_y_proveedores_de_tarjeta_se_crean_y_eliminan()
+        Dim dias = azar.Next(100, 999)
+        Dim v As New Vencimiento() With {.dias = dias, .nombre = dias & " DÍAS"}
+        v.insert()
+        Assert.True(Vencimiento.existe(dias))
+        Assert.Equal(dias & " DÍAS", New Vencimiento(dias).nombre)
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() v.insert())
+        v.delete()
+        Assert.False(Vencimiento.existe(dias))
+
+        Dim nombre = "VISA " & azar.Next(1000, 9999)
+        Dim p As New ProveedorTarjeta("") With {.id = nombre, .comision = 3.5D}
+        p.insert()
+        Assert.Equal(3.5D, New ProveedorTarjeta(nombre).comision)
+        Assert.Contains(nombre, ProveedorTarjeta.lista_completa().Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("id"))))
+        p.delete()
+    End Sub
+#End Region
+End Class

@@ -1,0 +1,488 @@
+Imports System.Reflection
+Imports Npgsql
+
+''' <summary>
+''' Contacts and commissions: contacts (list, search, edit, merge, segments), their history and
+''' statements, employee severance, salespeople and commission rules, card providers, supplier
+''' codes, vehicles and project contracts. Each test makes its own rows with the program's classes
+''' (or plain INSERTs for the documents of other areas) in the database that .ci/db loads.
+''' </summary>
+Public Class ContactosTests
+
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+#Region "Ayudas"
+    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
+        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            cn.Open()
+            Using cm As New NpgsqlCommand(texto, cn)
+                For i = 0 To valores.Length - 1
+                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
+                Next
+                Return cm.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>A control or field of a form, as its designer declares it (Friend).</summary>
+    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
+        Dim p = f.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
+        Return CType(f.GetType().GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), T)
+    End Function
+
+    Private Shared Sub llamar(f As Object, metodo As String, ParamArray args() As Object)
+        Dim m = f.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) _
+                 .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
+        m.Invoke(f, args)
+    End Sub
+
+    Private Shared Function nuevoContacto(nombres As String, apellidos As String, Optional empresa As String = Nothing) As Contacto
+        Dim c As New Contacto()
+        c.nombres = nombres
+        c.apellidos = apellidos
+        c.empresa = empresa
+        c.segmento = Segmento.NoAsignado
+        c.vendedor = Vendedor.Ninguno
+        c.municipio = 0
+        c.insert()
+        Return c
+    End Function
+
+    Private Shared Function nuevaVenta(cliente As Integer, fecha As Date, monto As Decimal, Optional vendedor As Integer = 1,
+                                  Optional pagado As Decimal = 0, Optional iva As Decimal = 0.12D) As Integer
+        Return CInt(sql("INSERT INTO ventas (serie, numero, cliente, vendedor, fecha_emision, monto, iva, vence, pago_efectivo) " &
+                        "VALUES ('A', (SELECT count(*) + 1 FROM ventas)::text, @p0, @p1, @p2, @p3, @p4, 30, @p5) RETURNING id",
+                        cliente, vendedor, fecha, monto, iva, pagado))
+    End Function
+
+    Private Shared Sub nuevoRecibo(cliente As Integer, idVenta As Integer, fecha As Date, monto As Decimal)
+        Dim r = CInt(sql("INSERT INTO recibos_caja (numero, emision, cliente, monto) VALUES ('R' || (SELECT count(*) + 1 FROM recibos_caja), @p0, @p1, @p2) RETURNING id",
+                         fecha, cliente, monto))
+        sql("INSERT INTO lineas_recibos_caja (recibo_caja, venta, monto) VALUES (@p0, @p1, @p2)", r, idVenta, monto)
+    End Sub
+
+    Private Shared Function nuevoProducto(codigo As String) As Integer
+        Return CInt(sql("INSERT INTO productos (codigo, nombre) VALUES (@p0, @p1) RETURNING id", codigo, "Producto " & codigo))
+    End Function
+#End Region
+
+#Region "Contactos"
+    <Fact>
+    Public Sub EditarContacto_crea_y_modifica_el_contacto()
+        Dim f As New Gui.EditarContacto(Integer.MinValue, "Ana")
+        ctl(Of Control)(f, "txtApellidos").Text = "López"
+        ctl(Of Control)(f, "txtEmpresa").Text = "Ferretería Sol"
+        ctl(Of Control)(f, "txtNit").Text = "1234567-8"
+        ctl(Of Control)(f, "txtNombreFac").Text = "FERRETERIA SOL"
+        llamar(f, "guardar")
+        Dim id = f.id
+        Assert.True(id > 0)
+        f.Dispose()
+
+        Dim c As New Contacto(id)
+        Assert.Equal("Ana López (Ferretería Sol)", c.nombre_completo)
+        Assert.Equal("1234567-8", c.nit)
+        Assert.Equal(Segmento.NoAsignado, c.segmento)
+        Assert.Equal(Vendedor.Ninguno, c.vendedor)
+
+        Dim g As New Gui.EditarContacto(id, "")
+        ctl(Of Control)(g, "txtTelefono").Text = "5555-1234"
+        ctl(Of Control)(g, "txtDireccionCobros").Text = "6a avenida 1-23"
+        llamar(g, "guardar")
+        g.Dispose()
+        c = New Contacto(id)
+        Assert.Equal("5555-1234", c.telefono)
+        Assert.Equal("6a avenida 1-23", c.direccion_cobro)
+        Assert.Equal(Dal.Pg.Servidor.fecha, c.ultima_actualizacion)
+
+        c.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub EditarContacto_limpia_el_nit_y_reconoce_consumidor_final()
+        Dim f As New Gui.EditarContacto(Integer.MinValue, "Luis")
+        Dim nit = ctl(Of Control)(f, "txtNit")
+        nit.Text = " 12 345-K "
+        llamar(f, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
+        Assert.Equal("12345-K", nit.Text)
+        Assert.Equal("CIUDAD", ctl(Of Control)(f, "txtDireccionFac").Text)
+
+        nit.Text = "C/F"
+        llamar(f, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
+        Assert.Equal("CF", nit.Text)
+        Assert.Equal("CONSUMIDOR FINAL", ctl(Of Control)(f, "txtNombreFac").Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Contactos_filtra_por_tipo_segmento_y_texto()
+        Dim cliente = nuevoContacto("Marta", "Cliente Filtro")
+        nuevaVenta(cliente.id, New Date(2026, 3, 1), 100)
+        Dim proveedor = nuevoContacto(Nothing, Nothing, "Proveedora Filtro S.A.")
+        sql("INSERT INTO productos_codigos_proveedores (codigo, producto, proveedor) VALUES ('X-1', @p0, @p1)", nuevoProducto("PF-1"), proveedor.id)
+        Dim vip As New Segmento("")
+        vip.id = "Filtro VIP"
+        vip.insert()
+        sql("UPDATE contactos SET segmento = 'Filtro VIP' WHERE id = @p0", proveedor.id)
+
+        Dim f As New Gui.Contactos()
+        f.Show()
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        Dim vista = CType(grid.DataSource, DataView)
+        ctl(Of ComboBox)(f, "cbbFiltro").SelectedIndex = 1
+        ctl(Of Control)(f, "txtBuscar").Text = "Filtro"
+        Assert.Equal({cliente.id}, vista.Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToArray())
+
+        ctl(Of ComboBox)(f, "cbbFiltro").SelectedIndex = 2
+        Assert.Equal({proveedor.id}, vista.Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToArray())
+
+        ctl(Of ComboBox)(f, "cbbFiltro").SelectedIndex = 0
+        ctl(Of ComboBox)(f, "cbbSegmento").Text = "Filtro VIP"
+        llamar(f, "filtrar")
+        Assert.Equal({proveedor.id}, vista.Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToArray())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Contactos_en_busqueda_devuelve_el_contacto_elegido()
+        Dim c = nuevoContacto("Elegido", "Búsqueda")
+        Dim elegido As Object = Nothing
+        Dim f As New Gui.Contactos(True, Gui.Contactos.tipoContacto.Todos)
+        AddHandler f.Actualizado, Sub(id) elegido = id
+        f.Show()
+        ctl(Of Control)(f, "txtBuscar").Text = "Elegido Búsqueda"
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        grid.Rows(0).Selected = True
+        llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(c.id, CInt(elegido))
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Unificar_mueve_las_referencias_y_borra_los_repetidos()
+        Dim principal = nuevoContacto("Pedro", "Unificado")
+        Dim repetido = nuevoContacto("Pedro", "Unificado")
+        Dim idVenta = nuevaVenta(repetido.id, New Date(2026, 4, 1), 50)
+        sql("INSERT INTO productos_codigos_proveedores (codigo, producto, proveedor) VALUES ('U-1', @p0, @p1)", nuevoProducto("UN-1"), repetido.id)
+
+        DORSANIA.Contacto.unificar(New List(Of Integer) From {repetido.id, principal.id}, principal.id)
+
+        Assert.Equal(principal.id, CInt(sql("SELECT cliente FROM ventas WHERE id = @p0", idVenta)))
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM productos_codigos_proveedores WHERE proveedor = @p0", principal.id)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", repetido.id)))
+        Assert.Equal("Cliente, Proveedor", CStr(sql("SELECT tipo FROM lista_contactos WHERE id = @p0", principal.id)))
+    End Sub
+
+    <Fact>
+    Public Sub Segmentos_se_asignan_renombran_y_protegen()
+        Dim c = nuevoContacto("Sara", "Segmentada")
+        Dim s As New Segmento("")
+        s.id = "Mayoristas"
+        s.insert()
+        Assert.Contains("Mayoristas", Segmento.lista.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("id"))))
+        Assert.DoesNotContain(Segmento.NoAsignado, Segmento.lista.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("id"))))
+
+        Dim f As New Gui.Contactos()
+        f.Show()
+        ctl(Of Control)(f, "txtBuscar").Text = "Sara Segmentada"
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        grid.Rows(0).Selected = True
+        Segmento.segmentarContactos("Mayoristas", grid.SelectedRows)
+        f.Close()
+        Assert.Equal("Mayoristas", New Contacto(c.id).segmento)
+
+        Dim renombrar As New Segmento("Mayoristas")
+        renombrar.id = "Mayoristas GT"
+        renombrar.update()
+        Assert.Equal("Mayoristas GT", New Contacto(c.id).segmento)
+
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New Segmento("Mayoristas GT").delete())
+        Assert.ThrowsAny(Of CampoRequeridoException)(Sub() Call New Segmento("").insert())
+    End Sub
+#End Region
+
+#Region "Historial y estados de cuenta"
+    <Fact>
+    Public Sub Historial_lista_los_documentos_del_contacto()
+        Dim c = nuevoContacto("Hugo", "Historial")
+        Dim idVenta = nuevaVenta(c.id, New Date(2026, 5, 10), 300)
+        nuevoRecibo(c.id, idVenta, New Date(2026, 5, 20), 100)
+        sql("INSERT INTO boletas_sueldos (numero, fecha_emision, empleado, monto) VALUES ('B-1', '2026-05-31', @p0, 2500)", c.id)
+
+        Dim sinSueldos = DORSANIA.Contacto.documentos_asociados(c.id, New Date(2026, 5, 1), New Date(2026, 5, 31), False)
+        Dim filaVenta = sinSueldos.Select("tipo = 'Venta'").Single()
+        Assert.Equal(300D, CDec(filaVenta("monto")))
+        Assert.Equal(200D, CDec(filaVenta("saldo")))
+        Assert.Single(sinSueldos.Select("tipo = 'Recibo de Caja'"))
+        Assert.Empty(sinSueldos.Select("tipo = 'Boleta de Pago de Sueldo'"))
+
+        Dim conSueldos = DORSANIA.Contacto.documentos_asociados(c.id, New Date(2026, 5, 1), New Date(2026, 5, 31), True)
+        Assert.Single(conSueldos.Select("tipo = 'Boleta de Pago de Sueldo'"))
+        Assert.Empty(DORSANIA.Contacto.documentos_asociados(c.id, New Date(2026, 6, 1), New Date(2026, 6, 30), True).Rows)
+
+        Dim tipos = DORSANIA.Contacto.documentos_asociables(c.id, New Date(2026, 5, 1), New Date(2026, 5, 31))
+        Assert.Contains("< todos >", tipos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))))
+        Assert.Contains("Venta", tipos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))))
+    End Sub
+
+    <Fact>
+    Public Sub Estado_de_cuenta_da_el_saldo_a_la_fecha_de_corte()
+        Dim c = nuevoContacto("Elena", "Estado")
+        Dim idVenta = nuevaVenta(c.id, New Date(2026, 1, 10), 1000)
+        nuevoRecibo(c.id, idVenta, New Date(2026, 2, 15), 400)
+        Dim pagada = nuevaVenta(c.id, New Date(2026, 1, 12), 80, pagado:=80)
+        Dim ids As New List(Of String) From {c.id.ToString}
+
+        Dim ds = DORSANIA.Contacto.estado_cuenta(ids, New Date(2026, 3, 31))
+        Dim encabezado = ds.Tables("Encabezado")
+        Assert.Equal(1, encabezado.Rows.Count)
+        Assert.Equal(idVenta, CInt(encabezado.Rows(0)("id")))
+        Assert.Equal(600D, CDec(encabezado.Rows(0)("saldo")))
+        Assert.Equal(400D, CDec(encabezado.Rows(0).GetChildRows("Pagos").Single()("monto")))
+
+        Dim antes = DORSANIA.Contacto.estado_cuenta(ids, New Date(2026, 2, 1)).Tables("Encabezado")
+        Assert.Equal(1000D, CDec(antes.Rows(0)("saldo")))
+
+        Dim vencimientos = Dal.Pg.Query.tabla(String.Format(New System.Resources.ResourceManager("DORSANIA.Resources", GetType(Contacto).Assembly).GetString("qry_estado_cuenta_contacto_vencimientos"),
+                                                            Utilidades.fix(New Date(2026, 3, 31)), c.id), "tabla")
+        Assert.Equal(600D, CDec(vencimientos.Rows(0)("de_31_a_60")))
+
+        Dim movimiento = DORSANIA.Contacto.movimiento_cuenta(ids, New Date(2026, 2, 1), New Date(2026, 2, 28))
+        Dim fila = movimiento.Tables("Encabezado").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(1000D, CDec(fila("saldo_anterior")))
+        Assert.Equal(400D, CDec(fila("abonado")))
+        Assert.Equal(600D, CDec(fila("saldo")))
+        Assert.Single(fila.GetChildRows("Pagos"))
+    End Sub
+
+    <Fact>
+    Public Sub Estado_de_prestamos_descuenta_las_cuotas_pagadas_a_la_fecha()
+        Dim c = nuevoContacto("Iván", "Préstamo")
+        Dim p = CInt(sql("INSERT INTO prestamos_terceros (numero, fecha_emision, contacto, monto, cuotas) VALUES ('P-1', '2026-01-05', @p0, 1200, 3) RETURNING id", c.id))
+        Dim r = CInt(sql("INSERT INTO prestamos_terceros_recibos (numero, fecha_emision, contacto, monto) VALUES ('RP-1', '2026-02-01', @p0, 400) RETURNING id", c.id))
+        sql("INSERT INTO lineas_prestamos_terceros (prestamo_terceros, fecha, monto, recibo) VALUES (@p0, '2026-02-01', 400, @p1)", p, r)
+        sql("INSERT INTO lineas_prestamos_terceros (prestamo_terceros, fecha, monto) VALUES (@p0, '2026-03-01', 400), (@p0, '2026-04-01', 400)", p)
+
+        Assert.Equal(800D, CDec(DORSANIA.Contacto.estado_prestamos(c.id, New Date(2026, 2, 28)).Rows(0)("saldo")))
+        Assert.Equal(1200D, CDec(DORSANIA.Contacto.estado_prestamos(c.id, New Date(2026, 1, 31)).Rows(0)("saldo")))
+        Dim movimiento = DORSANIA.Contacto.movimiento_prestamos(c.id, New Date(2026, 1, 1), New Date(2026, 2, 28))
+        Assert.Equal(1200D, movimiento.Rows.Cast(Of DataRow).Sum(Function(x) CDec(x("cargo"))))
+        Assert.Equal(400D, movimiento.Rows.Cast(Of DataRow).Sum(Function(x) CDec(x("abono"))))
+    End Sub
+
+    <Fact>
+    Public Sub Liquidacion_de_consignacion_valora_lo_vendido_al_costo_consignado()
+        Dim proveedor = nuevoContacto(Nothing, Nothing, "Consignante S.A.")
+        Dim cliente = nuevoContacto("Carla", "Consignación")
+        Dim prod = nuevoProducto("CON-1")
+        Dim bodega = CInt(sql("INSERT INTO bodegas (nombre) VALUES ('Consignación') RETURNING id"))
+        Dim rc = CInt(sql("INSERT INTO consignacion_recibos (numero, contacto, bodega, fecha_emision) VALUES ('C-1', @p0, @p1, '2026-01-02') RETURNING id", proveedor.id, bodega))
+        sql("INSERT INTO consignacion_lineas_recibos (recibo, producto, cantidad, monto) VALUES (@p0, @p1, 10, 15)", rc, prod)
+        Dim v = nuevaVenta(cliente.id, New Date(2026, 1, 20), 75)
+        sql("UPDATE ventas SET bodega = @p0 WHERE id = @p1", bodega, v)
+        sql("INSERT INTO lineas_ventas (venta, producto, cantidad, monto) VALUES (@p0, @p1, 3, 25)", v, prod)
+
+        Dim t = DORSANIA.Contacto.liquidacionConsignacion(proveedor.id, New Date(2026, 1, 1), New Date(2026, 1, 31), New List(Of Integer) From {bodega})
+        Dim fila = t.Rows.Cast(Of DataRow).Single()
+        Assert.Equal(3D, CDec(fila("vendido")))
+        Assert.Equal(45D, CDec(fila("a_liquidar")))
+        Assert.Empty(DORSANIA.Contacto.liquidacionConsignacion(proveedor.id, New Date(2026, 2, 1), New Date(2026, 2, 28), New List(Of Integer)).Rows)
+    End Sub
+#End Region
+
+#Region "Empleados"
+    <Fact>
+    Public Sub Calculo_de_prestaciones_de_un_empleado()
+        Dim c = nuevoContacto("Ernesto", "Empleado")
+        sql("INSERT INTO contratos_trabajo (numero, contacto, inicio, sueldo_base) VALUES ('CT-1', @p0, '2025-01-01', 3650)", c.id)
+
+        Dim f As New Gui.EditarContacto(c.id, "")
+        llamar(f, "imprimirLiquidacion", New Date(2025, 12, 31))
+        Dim t = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(f, "ReportManager1").DataSources("Datos"), DataTable)
+        f.Dispose()
+        Dim fila = t.Rows.Cast(Of DataRow).Single()
+        Assert.Equal(365, CInt(fila("dias_laborados")))
+        Assert.Equal(4258.33D, CDec(fila("indemnizacion")))
+        Assert.Equal(310D, CDec(fila("aguinaldo")))
+        Assert.Equal(1840D, CDec(fila("bono14")))
+        Assert.Equal(CDec(fila("indemnizacion")) + CDec(fila("aguinaldo")) + CDec(fila("bono14")) + CDec(fila("vacaciones")), CDec(fila("total")))
+        Assert.Single(DORSANIA.Contacto.reporteIndemnizaciones(Nothing, Nothing, New Date(2025, 12, 31), Nothing).Select("id_empleado = " & c.id))
+    End Sub
+#End Region
+
+#Region "Comisiones"
+    <Fact>
+    Public Sub Comisiones_aplican_las_reglas()
+        Dim vd As New Vendedor()
+        vd.nombres = "Víctor"
+        vd.apellidos = "Comisiones"
+        vd.comision = 0.1D
+        vd.supervisor = Vendedor.Ninguno
+        vd.insert()
+        Dim c = nuevoContacto("Cliente", "Comisiones")
+        nuevaVenta(c.id, New Date(2026, 7, 5), 1120, vd.id, pagado:=1120)
+        nuevaVenta(c.id, New Date(2026, 7, 6), 2240, vd.id)
+
+        Dim reglas As New ReglaComision()
+        reglas.base_comision_emitida = True
+        reglas.update()
+        Dim fila = Vendedor.lista_principal(New Date(2026, 7, 1), New Date(2026, 7, 31)).Select("id = " & vd.id).Single()
+        Assert.Equal(3360D, CDec(fila("total")))
+        Assert.Equal(3360D, CDec(fila("base")))
+        Assert.Equal(336D, CDec(fila("comision")))
+
+        reglas.descontar_iva = True
+        reglas.descontar_isr = True
+        reglas.update()
+        fila = Vendedor.lista_principal(New Date(2026, 7, 1), New Date(2026, 7, 31)).Select("id = " & vd.id).Single()
+        Assert.Equal(2850D, CDec(fila("base")))
+
+        reglas.base_comision_emitida = False
+        reglas.descontar_iva = False
+        Assert.False(reglas.descontar_isr)
+        reglas.update()
+        fila = Vendedor.lista_principal(New Date(2026, 7, 1), New Date(2026, 7, 31)).Select("id = " & vd.id).Single()
+        Assert.Equal(1120D, CDec(fila("total")))
+        Assert.Equal(112D, CDec(fila("comision")))
+        Assert.False(New ReglaComision().descontar_isr)
+    End Sub
+
+    <Fact>
+    Public Sub Vendedor_con_ventas_no_se_elimina()
+        Dim vd As New Vendedor()
+        vd.nombres = "Valeria"
+        vd.apellidos = "Ventas"
+        vd.supervisor = Vendedor.Ninguno
+        vd.insert()
+        Dim cargado As New Vendedor(vd.id)
+        Assert.Equal("Valeria Ventas", cargado.nombre_completo)
+        cargado.comision = 0.05D
+        cargado.update()
+        Assert.Equal(0.05D, New Vendedor(vd.id).comision)
+
+        nuevaVenta(nuevoContacto("Con", "Vendedor").id, New Date(2026, 8, 1), 10, vd.id)
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() cargado.delete())
+
+        Dim libre As New Vendedor()
+        libre.nombres = "Sin"
+        libre.apellidos = "Ventas"
+        libre.supervisor = Vendedor.Ninguno
+        libre.insert()
+        libre.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM vendedores WHERE id = @p0", libre.id)))
+    End Sub
+#End Region
+
+#Region "Listas de otros módulos"
+    <Fact>
+    Public Sub Proveedores_de_tarjeta_se_guardan_y_renombran()
+        Dim p As New ProveedorTarjeta("")
+        p.id = "VisaNet"
+        p.comision = 0.035D
+        p.insert()
+        Dim cargado As New ProveedorTarjeta("VisaNet")
+        Assert.Equal(0.035D, cargado.comision)
+        cargado.id = "VisaNet GT"
+        cargado.update()
+        Assert.Contains("VisaNet GT", ProveedorTarjeta.lista_completa.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("id"))))
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub()
+                                                          Dim otro As New ProveedorTarjeta("")
+                                                          otro.id = "VisaNet GT"
+                                                          otro.insert()
+                                                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Codigos_de_proveedor_no_se_repiten()
+        Dim prov = nuevoContacto(Nothing, Nothing, "Códigos S.A.")
+        Dim cp As New CodigoProveedor()
+        cp.producto = nuevoProducto("CP-1")
+        cp.proveedor = prov.id
+        cp.codigo = "ABC-9"
+        cp.insert()
+        Dim fila = CodigoProveedor.lista(prov.id).Rows.Cast(Of DataRow).Single()
+        Assert.Equal("ABC-9", CStr(fila("proveedor")))
+        Assert.Equal("CP-1", CStr(fila("propio")))
+        Dim repetido As New CodigoProveedor()
+        repetido.producto = nuevoProducto("CP-2")
+        repetido.proveedor = prov.id
+        repetido.codigo = "ABC-9"
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() repetido.insert())
+    End Sub
+
+    <Fact>
+    Public Sub Vehiculos_tipos_marcas_y_lineas()
+        Dim tipo As New TipoVehiculo()
+        tipo.nombre = "Pickup"
+        tipo.insert()
+        Dim marca As New MarcaVehiculo()
+        marca.nombre = "Toyota"
+        marca.insert()
+        Dim idMarca = CInt(sql("SELECT id FROM marcas_vehiculos WHERE nombre = 'Toyota'"))
+        Dim linea As New LineaVehiculo()
+        linea.marca = idMarca
+        linea.nombre = "Hilux"
+        linea.insert()
+        Dim idLinea = CInt(sql("SELECT id FROM lineas_vehiculos WHERE nombre = 'Hilux'"))
+
+        Dim v As New Vehiculo()
+        v.placa = "P123ABC"
+        v.linea = idLinea
+        v.tipo = tipo.id
+        v.color = "Blanco"
+        v.puertas = 4
+        v.modelo = 2020
+        v.insert()
+        Assert.Equal("Toyota Hilux 2020 P123ABC", New Vehiculo(v.id).nombre_completo)
+        Assert.Contains("Toyota Hilux 2020 P123ABC", Vehiculo.lista.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))))
+
+        Dim repetido As New Vehiculo()
+        repetido.placa = "P123ABC"
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() repetido.insert())
+        Assert.ThrowsAny(Of CampoRequeridoException)(Sub() Call New TipoVehiculo().insert())
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New MarcaVehiculo(idMarca).delete())
+    End Sub
+
+    <Fact>
+    Public Sub Contratos_de_proyecto_y_sus_lineas_de_impresion()
+        Dim cliente = nuevoContacto("Pablo", "Proyecto")
+        Dim proyecto = CInt(sql("INSERT INTO proyectos (codigo, descripcion, cliente) VALUES ('PRJ-C1', 'Obra', @p0) RETURNING id", cliente.id))
+        Dim k As New Contrato()
+        k.proyecto = proyecto
+        k.numero = "001"
+        k.fecha_emision = New Date(2026, 1, 31)
+        k.monto = 500
+        k.lleva_iva(True)
+        k.insert()
+        Assert.True(k.id > 0)
+
+        Dim linea As New ContratoImpresion()
+        linea.contrato = k.id
+        linea.cantidad = 1
+        linea.codigo = "SERV"
+        linea.descripcion = "Servicio mensual"
+        linea.monto = 500
+        linea.insert()
+        Assert.Equal("SERV", CStr(Contrato.impresion(k.id).Rows(0)("codigo")))
+        Dim editada As New ContratoImpresion(linea.id)
+        editada.monto = 450
+        editada.update()
+        Assert.Equal(450D, CDec(Contrato.impresion(k.id).Rows(0)("monto")))
+
+        Dim repetido As New Contrato()
+        repetido.proyecto = proyecto
+        repetido.numero = "001"
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() repetido.insert())
+
+        Assert.Equal(500D, CDec(DORSANIA.Contacto.estado_proyectos(cliente.id, New Date(2026, 2, 28)).Rows(0)("contratado")))
+
+        k.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contratos_impresion WHERE contrato = @p0", k.id)))
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,452 @@
+Imports Npgsql
+
+''' <summary>
+''' The connection data checks of Dal.Pg.ConnString.validar, as Gui.Login uses them.
+''' </summary>
+Public Class CoreConexionTests
+    Private Function errorDe(servidor As String, db As String, usuario As String, password As String) As Dal.Exception
+        Dal.Pg.ConnString.servidor = servidor
+        Dal.Pg.ConnString.db = db
+        Dal.Pg.ConnString.usuario = usuario
+        Dal.Pg.ConnString.password = password
+        ' Gui.Login catches the base Dal.Exception and reads its id.
+        Return Assert.ThrowsAny(Of Dal.Exception)(Sub() Dal.Pg.ConnString.validar())
+    End Function
+
+    <Fact>
+    Public Sub ValidarRechazaCamposVacios()
+        Assert.Equal(1, errorDe("127.0.0.1", baseDatos, "", "operador").id)
+        Assert.Equal(2, errorDe("", baseDatos, "operador", "operador").id)
+        Assert.Equal(3, errorDe("127.0.0.1", "", "operador", "operador").id)
+    End Sub
+
+    <Fact>
+    Public Sub ValidarRechazaPasswordYBaseDesconocida()
+        Dim ex = errorDe("127.0.0.1", baseDatos, "operador", "otra")
+        Assert.IsType(Of Dal.LoginException)(ex)
+        Assert.Equal(4, ex.id)
+        ex = errorDe("127.0.0.1", "no_existe_" & baseDatos, "operador", "operador")
+        Assert.Equal(4, ex.id)
+        Assert.Contains("no existe", ex.Message)
+    End Sub
+End Class
+
+''' <summary>
+''' PropAdmin through a class of the program (Empresa): insert, load, update, delete.
+''' </summary>
+Public Class CorePropAdminTests
+    <Fact>
+    Public Sub EmpresaIdaYVuelta()
+        conectar()
+        Dim e As New Empresa()
+        e.nombre = "Sucursal O'Neil"
+        e.orden = Empresa.siguiente_orden()
+        e.nit = "1234567-8"
+        e.nacimiento_representante = New Date(1980, 5, 17)
+        e.insert()
+        Assert.True(e.id > 0)
+
+        Dim leida As New Empresa(e.id)
+        Assert.Equal("Sucursal O'Neil", leida.nombre)
+        Assert.Equal("1234567-8", leida.nit)
+        Assert.Equal(New Date(1980, 5, 17), leida.nacimiento_representante)
+
+        leida.razon = "Sucursal, S.A."
+        leida.update()
+        Assert.Equal("Sucursal, S.A.", New Empresa(e.id).razon)
+        Assert.Equal("Sucursal O'Neil", New Empresa(e.id).nombre)
+
+        leida.delete()
+        Assert.Throws(Of Dal.IdNoEncontradoException)(Sub()
+                                                          Dim x As New Empresa(e.id)
+                                                      End Sub)
+    End Sub
+End Class
+
+''' <summary>
+''' How Dal.Pg.Query turns database errors into the program's exceptions.
+''' </summary>
+Public Class CoreQueryTests
+    <Fact>
+    Public Sub QueryMapeaLosErrores()
+        conectar()
+        ' A Q3 SQLSTATE is the database telling the user something: DORSANIA.Exception with its text.
+        Dim propio = Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.non_query("DO $$ BEGIN RAISE EXCEPTION 'Mes cerrado' USING ERRCODE = 'Q3001'; END $$"))
+        Assert.Contains("Mes cerrado", propio.Message)
+        Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.scalar("DO $$ BEGIN RAISE EXCEPTION 'x' USING ERRCODE = 'Q3002'; END $$"))
+        ' A repeated key is LlaveDuplicadaException, with the database error kept.
+        Dim dup = Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() Dal.Pg.Query.non_query("INSERT INTO tareas (id, tipo, nombre) VALUES (1, 'x', 'x')"))
+        Assert.Equal("23505", DirectCast(dup.PgException, PostgresException).SqlState)
+        ' Anything else is the database's own error.
+        Dim otro = Assert.Throws(Of PostgresException)(Sub() Dal.Pg.Query.scalar("SELECT x FROM no_existe"))
+        Assert.Equal("42P01", otro.SqlState)
+    End Sub
+End Class
+
+''' <summary>
+''' Utilidades.fix writes SQL literals (the default, and what its one-argument callers build) and
+''' display text.
+''' </summary>
+Public Class CoreFixTests
+    <Fact>
+    Public Sub FixParaSql()
+        Assert.Equal("'O''Neil'", fix("O'Neil"))
+        Assert.Equal("'C:\\docs'", fix("C:\docs"))
+        Assert.Equal("NULL", fix(Nothing))
+        Assert.Equal("NULL", fix(""))
+        Assert.Equal("NULL", fix(Integer.MinValue))
+        Assert.Equal("15", fix(15))
+        Assert.Equal("'2024-03-01 00:00:00'", fix(New Date(2024, 3, 1)))
+        Assert.Equal("NULL", fix(Date.MinValue))
+    End Sub
+
+    <Fact>
+    Public Sub FixParaMostrar()
+        Assert.Equal("O'Neil", fix("O'Neil", False))
+        Assert.Equal("", fix(Nothing, False))
+        Assert.Equal("", fix(Integer.MinValue, False))
+        Assert.Equal(New Date(2024, 3, 1).ToString("dd/MM/yyyy"), fix(New Date(2024, 3, 1), False))
+        Assert.Equal(1234.5D.ToString(Constantes.FMoneda), fix(1234.5D, False))
+    End Sub
+End Class
+
+''' <summary>
+''' What the core job tests share: the controls of a form by name, and test users made the way
+''' user administration makes them (signed in as admin).
+''' </summary>
+Friend Module CoreComun
+    Public Function control(Of T As Control)(f As Control, nombre As String) As T
+        Return DirectCast(f.Controls.Find(nombre, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' Signs in as admin and creates the user (a role and its usuarios row), after removing what a
+    ''' run that stopped halfway may have left.
+    ''' </summary>
+    Public Function crearUsuario(nombre As String, clave As String) As Usuario
+        conectar("admin", "admin")
+        borrarUsuario(nombre)
+        Dim u As New Usuario()
+        u.usuario = nombre
+        u.nombre = "Prueba " & nombre
+        u.insert(clave, clave)
+        Return u
+    End Function
+
+    Public Sub borrarUsuario(nombre As String)
+        conectar("admin", "admin")
+        Using c As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            c.Open()
+            Using co As New NpgsqlCommand("DELETE FROM usuarios WHERE usuario=@u", c)
+                co.Parameters.AddWithValue("u", nombre)
+                co.ExecuteNonQuery()
+            End Using
+            Using co As New NpgsqlCommand("DROP ROLE IF EXISTS " & nombre, c)
+                co.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Public Function rol(nombre As String) As DataTable
+        Using c As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            c.Open()
+            Using co As New NpgsqlCommand("SELECT rolname, rolcanlogin FROM pg_roles WHERE rolname=@r", c)
+                co.Parameters.AddWithValue("r", nombre)
+                Dim t As New DataTable()
+                t.Load(co.ExecuteReader())
+                Return t
+            End Using
+        End Using
+    End Function
+End Module
+
+''' <summary>
+''' Sign in at Gui.Login: the four values are checked and, but for the password, remembered for
+''' the next start.
+''' </summary>
+Public Class CoreLoginTests
+    Private Class LoginPrueba
+        Inherits Gui.Login
+        Public Function firmar(usuario As String, password As String) As Boolean
+            control(Of TextBox)(Me, "txtServidor").Text = "127.0.0.1"
+            control(Of TextBox)(Me, "txtBase").Text = baseDatos
+            control(Of TextBox)(Me, "txtUsuario").Text = usuario
+            control(Of TextBox)(Me, "txtPasswd").Text = password
+            Return Guardar()
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub FirmarRecuerdaLosDatos()
+        For Each usuario In {"admin", "operador"}
+            Using f As New LoginPrueba()
+                Assert.True(f.firmar(usuario, usuario))
+            End Using
+            Using siguiente As New LoginPrueba()
+                Assert.Equal(usuario, control(Of TextBox)(siguiente, "txtUsuario").Text)
+                Assert.Equal(baseDatos, control(Of TextBox)(siguiente, "txtBase").Text)
+                Assert.Equal("127.0.0.1", control(Of TextBox)(siguiente, "txtServidor").Text)
+                Assert.Equal("", control(Of TextBox)(siguiente, "txtPasswd").Text)
+            End Using
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' User administration (as admin): a user is a role and a usuarios row; editing renames the role
+''' and (de)activates its login; its tasks are permisos rows that the main menu reads.
+''' </summary>
+Public Class CoreUsuariosTests
+    <Fact>
+    Public Sub CrearEditarYBorrarUsuario()
+        Dim u = crearUsuario("core_usu", "clave1")
+        Assert.True(u.id > 0)
+        Assert.Equal(1, rol("core_usu").Rows.Count)
+        Assert.Contains(Usuario.lista().Rows.Cast(Of DataRow), Function(r) CInt(r("id")) = u.id)
+
+        Dim editado As New Usuario(u.id)
+        editado.usuario = "core_usu2"
+        editado.desactivado = True
+        editado.update()
+        Assert.Equal(0, rol("core_usu").Rows.Count)
+        Assert.False(CBool(rol("core_usu2").Rows(0)("rolcanlogin")))
+        Assert.True(New Usuario(u.id).desactivado)
+
+        editado.delete()
+        Assert.Equal(0, rol("core_usu2").Rows.Count)
+        Assert.Equal(0, Usuario.id_por_usuario("core_usu2"))
+    End Sub
+
+    <Fact>
+    Public Sub UsuarioRechazaClavesYRepetidos()
+        conectar("admin", "admin")
+        Dim u As New Usuario()
+        u.usuario = "core_rechazo"
+        u.nombre = "Rechazo"
+        Assert.Throws(Of Usuarios.PasswordVacioException)(Sub() u.insert("", ""))
+        Assert.Throws(Of Usuarios.ConfirmacionVaciaException)(Sub() u.insert("a", ""))
+        Assert.Throws(Of Usuarios.MatchPasswordException)(Sub() u.insert("a", "b"))
+        Dim repetido As New Usuario()
+        repetido.usuario = "operador"
+        repetido.nombre = "Otro"
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() repetido.insert("x", "x"))
+    End Sub
+
+    <Fact>
+    Public Sub PermisosDarQuitarCopiar()
+        Dim u = crearUsuario("core_permisos", "clave1")
+        Dim tareas As Integer = Utilidades.nz_integer(Dal.Pg.Query.scalar("SELECT count(*) FROM tareas"))
+        Dim cuantos = Function() Utilidades.nz_integer(Dal.Pg.Query.scalar("SELECT count(*) FROM permisos WHERE usuario=" & fix(u.id)))
+
+        Permiso.get_permiso(u.id, Tarea.Tareas.ParametrosGenerales).insert()
+        Assert.True(Permiso.permitido(u.id, Tarea.Tareas.ParametrosGenerales))
+        ' The main menu shows the Parámetros button from the signed-in user's tasks.
+        conectar("core_permisos", "clave1")
+        Assert.True(Sesion.permitidos.tareaPermitida(Tarea.Tareas.ParametrosGenerales))
+        Assert.False(Sesion.permitidos.tareaPermitida(Tarea.Tareas.CatalogoProductos))
+
+        conectar("admin", "admin")
+        Permiso.get_permiso(u.id, Tarea.Tareas.ParametrosGenerales).delete()
+        Assert.False(Permiso.permitido(u.id, Tarea.Tareas.ParametrosGenerales))
+
+        Usuario.copiar_permisos(Usuario.id_por_usuario("operador"), u.id)
+        Assert.Equal(tareas, cuantos())
+        Usuario.quitar_todos_los_permisos(u.id)
+        Assert.Equal(0, cuantos())
+        Usuario.poner_todos_los_permisos(u.id)
+        Assert.Equal(tareas, cuantos())
+
+        borrarUsuario("core_permisos")
+    End Sub
+End Class
+
+''' <summary>
+''' Gui.CambiarPassword's work: one's own password, and admin's.
+''' </summary>
+Public Class CoreClaveTests
+    <Fact>
+    Public Sub CambiarLaPropiaClave()
+        crearUsuario("core_clave", "uno1")
+        conectar("core_clave", "uno1")
+        Usuario.actual().cambiar_password("dos2")
+        NpgsqlConnection.ClearAllPools()
+        conectar("core_clave", "dos2")
+        Dim ex = Assert.Throws(Of Dal.LoginException)(Sub() conectar("core_clave", "uno1"))
+        Assert.Equal(4, ex.id)
+        borrarUsuario("core_clave")
+    End Sub
+
+    <Fact>
+    Public Sub CambiarLaClaveDeAdmin()
+        ' Other sessions sign in as admin too, so its password is set to the one it has.
+        conectar("admin", "admin")
+        Usuario.cambiar_password_admin("admin")
+        NpgsqlConnection.ClearAllPools()
+        conectar("admin", "admin")
+    End Sub
+End Class
+
+''' <summary>
+''' Gui.ParametrosGenerales and Gui.EditarEmpresa: what is edited on the screens is saved to
+''' parametros and empresas and read back.
+''' </summary>
+Public Class CoreParametrosTests
+    <Fact>
+    Public Sub GuardarParametrosYEmpresa()
+        conectar()
+        Dim antes As Boolean = Sesion.parametros.requerir_existencias_al_vender
+        Using f As New Gui.ParametrosGenerales()
+            f.Show()
+            Application.DoEvents()
+            Dim chk = control(Of CheckBox)(f, "chkExistencias")
+            chk.Checked = Not chk.Checked
+            control(Of TextBox)(f, "txtServidorSmtp").Text = "smtp.prueba.local"
+            control(Of TextBox)(f, "txtRazonEmpresa").Text = "Razón O'Neil, S.A."
+            control(Of Button)(f, "btnGuardar").PerformClick()
+        End Using
+        Assert.Equal(Not antes, Sesion.parametros.requerir_existencias_al_vender)
+        Assert.Equal(Not antes, New ParametroGeneral().requerir_existencias_al_vender)
+        Assert.Equal("smtp.prueba.local", New ParametroGeneral().smtp_servidor)
+        Assert.Equal("Razón O'Neil, S.A.", New Empresa(Sesion.empresa.id).razon)
+
+        Using f As New Gui.EditarEmpresa(Sesion.empresa.id)
+            f.Show()
+            Application.DoEvents()
+            control(Of TextBox)(f, "txtRepresentante").Text = "Ana Pérez"
+            control(Of TextBox)(f, "txtCodigoIGSS").Text = "12345"
+            control(Of Button)(f, "btnGuardar").PerformClick()
+        End Using
+        Dim e As New Empresa(Sesion.empresa.id)
+        Assert.Equal("Ana Pérez", e.representante)
+        Assert.Equal("12345", e.patronal)
+    End Sub
+End Class
+
+''' <summary>
+''' Import profiles (Configurar › Perfiles de Importación): a profile, its columns and its steps,
+''' reordering, duplicating, exporting to a SQLite file and deleting.
+''' </summary>
+Public Class CorePerfilesTests
+    <Fact>
+    Public Sub PerfilColumnasAccionesYExportar()
+        conectar()
+        Dim p As New PerfilImportacion()
+        p.descripcion = "Banco de prueba"
+        p.tipo_archivo = "csv"
+        p.codificacion = "utf8"
+        p.delimitador = ";"
+        p.fila_encabezado = 1
+        p.fila_inicio_datos = 2
+        p.insert()
+        p.cargarColumnas(PerfilImportacion.Destinos.TransaccionesBancarias.ToString)
+        Dim columnas = p.lista_columnas()
+        Assert.True(columnas.Rows.Count > 0)
+        Dim col As New ColumnaPerfilImportacion(CInt(columnas.Rows(0)("id")))
+        col.columna_origen = "Fecha"
+        col.indice_columna = 1
+        col.update()
+        Assert.Equal("Fecha", New ColumnaPerfilImportacion(col.id).columna_origen)
+
+        For Each nombre In {"uno", "dos"}
+            Dim a As New AccionPerfilImportacion()
+            a.perfil = p.id
+            a.orden = PerfilImportacion.orden_ultima_accion(p.id) + 1
+            a.descripcion = nombre
+            a.comando = "SELECT 1"
+            a.insert()
+        Next
+        Dim segunda As New AccionPerfilImportacion(CInt(p.lista_acciones().Rows(1)("id")))
+        p.subirAccion(segunda)
+        Assert.Equal("dos", p.lista_acciones().Rows(0)("descripcion"))
+        ' The first step can't go further up.
+        p.subirAccion(New AccionPerfilImportacion(segunda.id))
+        Assert.Equal("dos", p.lista_acciones().Rows(0)("descripcion"))
+
+        Dim copia As New PerfilImportacion(PerfilImportacion.duplicar(p.id))
+        Assert.Equal(columnas.Rows.Count, copia.lista_columnas().Rows.Count)
+        Assert.Equal(2, copia.lista_acciones().Rows.Count)
+
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "core_perfiles.q3")
+        If IO.File.Exists(archivo) Then IO.File.Delete(archivo)
+        Dim exportar As New ExportarSqlite(archivo)
+        exportar.perfilesImportacion(New List(Of Integer) From {p.id})
+        Using c As New SQLite.SQLiteConnection("Data Source=" & archivo)
+            c.Open()
+            Dim contar = Function(sql As String) Convert.ToInt32(New SQLite.SQLiteCommand(sql, c).ExecuteScalar())
+            Assert.Equal(1, contar("SELECT count(*) FROM perfiles WHERE descripcion = 'Banco de prueba'"))
+            Assert.Equal(columnas.Rows.Count, contar("SELECT count(*) FROM perfiles_columnas"))
+            Assert.Equal(1, contar("SELECT count(*) FROM perfiles_columnas WHERE columna_origen = 'Fecha'"))
+            Assert.Equal(2, contar("SELECT count(*) FROM perfiles_acciones"))
+        End Using
+
+        copia.delete()
+        p.delete()
+        Assert.Equal(0, Utilidades.nz_integer(Dal.Pg.Query.scalar("SELECT count(*) FROM importar.perfiles_columnas WHERE perfil=" & fix(p.id))))
+        Assert.Throws(Of Dal.IdNoEncontradoException)(Sub()
+                                                          Dim x As New PerfilImportacion(p.id)
+                                                      End Sub)
+    End Sub
+End Class
+
+''' <summary>
+''' The test e-mail of Gui.ParametrosGenerales, sent through an SMTP server on this machine
+''' (aiosmtpd, with STARTTLS, as the screen always asks for it).
+''' </summary>
+Public Class CoreCorreoTests
+    Private Shared Function correr(programa As String, argumentos As String) As Process
+        Return Process.Start(New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+    End Function
+
+    <Fact>
+    Public Sub EnviarCorreoDePrueba()
+        Dim carpeta = IO.Path.Combine(IO.Path.GetTempPath(), "core_smtp")
+        IO.Directory.CreateDirectory(carpeta)
+        Dim cert = IO.Path.Combine(carpeta, "cert.pem"), llave = IO.Path.Combine(carpeta, "key.pem")
+        correr("openssl", String.Format("req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=127.0.0.1 -keyout {0} -out {1}", llave, cert)).WaitForExit()
+        Dim puerto = 8025 + New Random().Next(1000)
+        Dim servidor = correr("/usr/bin/python3", String.Format("-u -m aiosmtpd -n -l 127.0.0.1:{0} --tlscert {1} --tlskey {2}", puerto, cert, llave))
+        Dim salida As New Text.StringBuilder()
+        AddHandler servidor.OutputDataReceived, Sub(s, e)
+                                                    SyncLock salida
+                                                        salida.AppendLine(e.Data)
+                                                    End SyncLock
+                                                End Sub
+        servidor.BeginOutputReadLine()
+        Threading.Thread.Sleep(1500)
+        ' The local server's certificate is its own; the test trusts it.
+        Net.ServicePointManager.ServerCertificateValidationCallback = Function(a, b, c, d) True
+        Try
+            conectar()
+            Using f As New Gui.ParametrosGenerales()
+                f.Show()
+                Application.DoEvents()
+                control(Of TextBox)(f, "txtServidorSmtp").Text = "127.0.0.1"
+                control(Of General.Controles.Edicion.TextBoxNumero)(f, "txtPuertoSmtp").Numero = puerto
+                control(Of TextBox)(f, "txtUsuarioSmtp").Text = "ventas@dorsania.local"
+                control(Of TextBox)(f, "txtPasswordSmtp").Text = "clave"
+                control(Of TextBox)(f, "txtCCSmtp").Text = "contador@dorsania.local"
+                control(Of TextBox)(f, "txtAsuntoSmtp").Text = "Prueba de correo DORSANIA"
+                control(Of TextBox)(f, "txtMensajeSmtp").Text = "Mensaje de prueba"
+                ' The button is on its own tab, which has to be the one showing for a click.
+                Dim boton = control(Of Button)(f, "btnEnviarCorreoPrueba")
+                Dim pagina As Control = boton.Parent
+                While Not TypeOf pagina Is TabPage
+                    pagina = pagina.Parent
+                End While
+                DirectCast(pagina.Parent, TabControl).SelectedTab = DirectCast(pagina, TabPage)
+                Application.DoEvents()
+                boton.PerformClick()
+            End Using
+            Threading.Thread.Sleep(500)
+            Dim recibido As String
+            SyncLock salida
+                recibido = salida.ToString()
+            End SyncLock
+            Assert.Contains("Prueba de correo DORSANIA", recibido)
+            Assert.Contains("contador@dorsania.local", recibido)
+        Finally
+            Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+            servidor.Kill()
+        End Try
+    End Sub
+End Class
