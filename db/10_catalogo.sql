@@ -7,7 +7,8 @@ CREATE TABLE bodegas (
     id serial PRIMARY KEY,
     nombre varchar NOT NULL
 );
-INSERT INTO bodegas (nombre) VALUES ('BODEGA CENTRAL');
+-- The documents' default warehouse is 0 (EditarAjuste, EditarConteo, EditarSalidaBodega).
+INSERT INTO bodegas (id, nombre) VALUES (0, 'BODEGA PRINCIPAL');
 
 -- Category groups (CategoriaGrupo): the key is the name.
 CREATE TABLE categorias_grupos (
@@ -125,7 +126,7 @@ CREATE TABLE listas_precios (
     redondear integer NOT NULL DEFAULT 0 REFERENCES listas_precios_redondeo (id),
     mostrar_como_descuento boolean NOT NULL DEFAULT false
 );
-INSERT INTO listas_precios (nombre) VALUES ('GENERAL');
+INSERT INTO listas_precios (id, nombre) VALUES (0, 'GENERAL');
 
 -- Exceptions of a list for a category (percentage) and for a product (percentage or price).
 CREATE TABLE listas_precios_categorias (

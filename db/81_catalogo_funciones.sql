@@ -40,9 +40,10 @@ WITH mov AS (
     SELECT 'Movimiento Bodega', m.id, m.numero, m.fecha_emision, m.bodega_destino, l.producto, l.cantidad, NULL
     FROM lineas_movimientos_bodega l JOIN movimientos_bodega m ON m.id = l.movimiento_bodega
     UNION ALL
-    -- warehouse exits
+    -- warehouse exits; one tied to a sale issues what the sale already took from stock
     SELECT 'Salida Bodega', s.id, s.numero, s.fecha_emision, s.bodega, l.producto, -l.cantidad, NULL
     FROM lineas_salida_bodega l JOIN salidas_bodega s ON s.id = l.salida_bodega
+    WHERE s.venta IS NULL
     UNION ALL
     -- sales and their returns
     SELECT 'Venta', v.id, v.numero::text, v.fecha_emision, v.bodega, l.producto, -l.cantidad, NULL
@@ -250,7 +251,7 @@ FROM categorias c
 -- The state of a quantity discount on a date.
 CREATE FUNCTION motor.estado_descuento_cantidad(p_hoy date, p_inicio date, p_fin date) RETURNS text
 LANGUAGE sql IMMUTABLE AS $$
-    SELECT CASE WHEN p_inicio IS NOT NULL AND p_hoy < p_inicio THEN 'Programado'
+    SELECT CASE WHEN p_inicio IS NOT NULL AND p_hoy < p_inicio THEN 'Por Iniciar'
                 WHEN p_fin IS NOT NULL AND p_hoy > p_fin THEN 'Vencido'
                 ELSE 'Vigente' END;
 $$;

@@ -188,3 +188,16 @@ SELECT v.id, v.tipo_documento, v.fecha_emision AS fecha, coalesce(v.serie || '-'
 FROM   ventas v
 WHERE  NOT coalesce(v.anulado, false)
   AND  NOT EXISTS (SELECT 1 FROM motor.sellos_documentos sd WHERE sd.documento = v.id AND sd.tipo_doc = v.tipo_documento);
+
+-- The card provider of a sale that is not paid by card: the first of the list, which the sale
+-- and receipt editors select when nothing is paid by card (Venta starts with proveedor_tarjeta '').
+INSERT INTO proveedores_tarjeta (id, comision) VALUES ('', 0);
+
+-- The shipped layouts of the sales series (EditarSerieVenta "Bajar Original"): pre-printed
+-- invoices, receipts and credit notes with their detail, and the electronic ones.
+INSERT INTO formatos (tipodoc, nombre, formato_original, formato_detalle_original) VALUES
+('facturas_venta', 'Facturas de venta', '<Report Name="facturas_venta"/>', '<Report Name="facturas_venta_detalle"/>'),
+('facturas_fel', 'Facturas electrónicas', '<Report Name="facturas_fel"/>', NULL),
+('recibos_venta', 'Recibos de venta', '<Report Name="recibos_venta"/>', '<Report Name="recibos_venta_detalle"/>'),
+('notas_venta', 'Notas de crédito de venta', '<Report Name="notas_venta"/>', '<Report Name="notas_venta_detalle"/>'),
+('notas_fel', 'Notas de crédito electrónicas', '<Report Name="notas_fel"/>', NULL);

@@ -70,7 +70,7 @@ Public Class Ajuste
     End Property
 
     Private _numero As String
-    <Dal.Prop("numero", "varchar", True)> _
+    <Dal.Prop("numero", "varchar", False)> _
     Public Property numero() As String Implements IOperable.numero
         Get
             Return _numero

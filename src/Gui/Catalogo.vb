@@ -428,6 +428,9 @@ Public Class Catalogo
                 ' Image filters work on row visibility rather than on RowFilter. They apply on top
                 ' of what filtrar left in the view, and the status count is replaced by the rows
                 ' shown here.
+                Dim enlace = CType(BindingContext(dgvLista.DataSource), CurrencyManager)
+                ' The grid can't hide the row at the binding's position while the binding is live.
+                enlace.SuspendBinding()
                 For Each row As DataGridViewRow In dgvLista.Rows
                     row.Cells("imagen").Value = False
                     For Each archivo As String In archivos
@@ -458,6 +461,7 @@ Public Class Catalogo
                         End If
                     End If
                 Next
+                enlace.ResumeBinding()
                 ToolStripCuenta.Text = mostrados.ToString
             Case Else
                 dgvLista.Columns("minimo").Visible = False

@@ -488,7 +488,7 @@ Public Class Contactos
         ' before Contacto.unificar runs.
         For i As Integer = Me.dgvLista.SelectedRows.Count - 1 To 1 Step -1
             seleccion.Add(Me.dgvLista.SelectedRows(i).Cells("id").Value)
-            Me.dgvLista.Rows.Remove(Me.dgvLista.SelectedRows(i))
+            CType(Me.dgvLista.SelectedRows(i).DataBoundItem, DataRowView).Delete()
         Next
 
         Contacto.unificar(seleccion, principal)

@@ -540,7 +540,7 @@ Public Class EditarContratoTrabajo
         ' attach.
         Try
             Sesion.verImagen(Me.m)
-        Catch ex As InvalidOperationException
+        Catch ex As IO.FileNotFoundException
             Sesion.buscarImagen(Me.f_imagen, m, SeleccionarImagen.tipoImagen.PDF)
         End Try
     End Sub

@@ -806,7 +806,7 @@ Public Class GenerarBoletasSueldos
     ''' </summary>
     Private Sub calcularFilaTotales(lista As List(Of FilaNomina))
 
-        If Not IsNothing(lista) Then
+        If Not IsNothing(lista) AndAlso dgvBoletas.Columns.Count > 0 Then
 
             'Totalizar montos y descuentos
             Dim tSueldo, tBonificacion, tExtras, tDobles, tComisiones As Decimal

@@ -1,7 +1,7 @@
 Namespace Gui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class HistorialCuentaContable
-    Inherits System.Windows.Forms.Form
+    Inherits Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

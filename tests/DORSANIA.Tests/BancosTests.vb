@@ -79,7 +79,7 @@ Public Module BancosAyudas
         Return textos
     End Function
 
-    Public Function banco(nombre As String) As Banco
+    Public Function nuevoBanco(nombre As String) As Banco
         Dim b As New Banco()
         b.nombre = nombre
         b.abreviatura = nombre.Substring(0, 3).ToUpper()
@@ -88,9 +88,9 @@ Public Module BancosAyudas
     End Function
 
     ''' <summary>An account of a bank of its own, as EditarCuentaBancaria saves it.</summary>
-    Public Function cuenta(numero As String, Optional moneda As Integer = 1) As CuentaBancaria
+    Public Function nuevaCuenta(numero As String, Optional moneda As Integer = 1) As CuentaBancaria
         Dim c As New CuentaBancaria()
-        c.banco = banco("Banco " & numero).id
+        c.banco = nuevoBanco("Banco " & numero).id
         c.numero = numero
         c.nombre = "Cuenta " & numero
         c.moneda = moneda
@@ -101,7 +101,7 @@ Public Module BancosAyudas
     End Function
 
     ''' <summary>A transaction as EditarTransaccion saves it (tipo 5 cheque, 6 depósito, 7 débito, 8 crédito).</summary>
-    Public Function transaccion(c As CuentaBancaria, tipo As TiposDocumento, fecha As Date, monto As Decimal,
+    Public Function nuevaTransaccion(c As CuentaBancaria, tipo As TiposDocumento, fecha As Date, monto As Decimal,
                                 Optional nombre As String = "Nombre", Optional categoria As Integer = Integer.MinValue) As Transaccion
         Dim t As New Transaccion()
         t.tipo_documento = tipo
@@ -119,16 +119,16 @@ Public Module BancosAyudas
         Return t
     End Function
 
-    Public Function contacto(nombre As String) As Integer
+    Public Function nuevoContacto(nombre As String) As Integer
         Return CInt(consulta("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Prueba') RETURNING id", nombre))
     End Function
 
     ''' <summary>A project as EditarProyecto saves it.</summary>
-    Public Function proyecto(codigo As String, inicio As Date, Optional vence As Date = Nothing) As Proyecto
+    Public Function nuevoProyecto(codigo As String, inicio As Date, Optional vence As Date = Nothing) As Proyecto
         Dim p As New Proyecto()
         p.codigo = codigo
         p.descripcion = "Proyecto " & codigo
-        p.cliente = contacto("Cliente " & codigo)
+        p.cliente = nuevoContacto("Cliente " & codigo)
         p.fecha_inicio = inicio
         p.fecha_vence = vence
         p.insert()
@@ -154,12 +154,12 @@ Public Class BancosCuentasTests
     ''' </summary>
     <Fact>
     Public Sub Cuentas_muestran_saldos_y_flujos()
-        Dim c = cuenta("CS-2013")
-        Dim d = transaccion(c, TiposDocumento.Deposito, New Date(2013, 2, 3), 1000)
+        Dim c = nuevaCuenta("CS-2013")
+        Dim d = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2013, 2, 3), 1000)
         d.conciliar(True, False)
-        transaccion(c, TiposDocumento.Cheque, New Date(2013, 3, 4), 300)
-        transaccion(c, TiposDocumento.DebitoBanco, New Date(2014, 1, 5), 10)
-        Dim anulado = transaccion(c, TiposDocumento.Cheque, New Date(2013, 3, 5), 50)
+        nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2013, 3, 4), 300)
+        nuevaTransaccion(c, TiposDocumento.DebitoBanco, New Date(2014, 1, 5), 10)
+        Dim anulado = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2013, 3, 5), 50)
         anulado.anulado = True
         anulado.update()
 
@@ -171,5 +171,173 @@ Public Class BancosCuentasTests
         Assert.True(CDec(mensual.Single()("saldo3")) >= 300D)
         Dim anual = CuentaBancaria.listaInteranual(2014).Select("tipo = 'ingresos' AND nombre = 'NO ASIGNADA'").Single()
         Assert.True(CDec(anual("saldo2")) >= 1000D)
+    End Sub
+End Class
+
+''' <summary>Bancos: create, edit and delete accounts and banks; the layouts of each account.</summary>
+Public Class BancosEdicionTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2015)
+    End Sub
+
+    ''' <summary>
+    ''' Making an account fiscal carries the flag to its transactions in the same save; an account
+    ''' with transactions cannot be deleted, an empty one can.
+    ''' </summary>
+    <Fact>
+    Public Sub Cuenta_se_edita_y_solo_se_elimina_vacia()
+        Dim c = nuevaCuenta("CE-2015")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2015, 4, 1), 100)
+        Assert.False(t.fiscal)
+        c.fiscal = True
+        c.update()
+        Assert.True(New Transaccion(t.id).fiscal)
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() c.delete())
+
+        Dim vacia = nuevaCuenta("CV-2015")
+        vacia.delete()
+        Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM cuentas_bancarias WHERE id = @p0", vacia.id)))
+    End Sub
+
+    ''' <summary>EditarBanco saves what is typed and refuses a bank without a name.</summary>
+    <Fact>
+    Public Sub Banco_se_guarda_desde_su_editor()
+        Using f As New Gui.EditarBanco()
+            f.Show()
+            control(Of TextBox)(f, "txtAbreviatura").Text = "BEB"
+            Dim avisos = conAvisos(Sub() invocar(f, "guardar"))
+            Assert.Single(avisos)
+            Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM bancos WHERE abreviatura = 'BEB'")))
+            control(Of TextBox)(f, "txtNombre").Text = "Banco del Editor"
+            invocar(f, "guardar")
+        End Using
+        Dim lista = Banco.lista()
+        Assert.Equal("BEB", CStr(fila(lista, "nombre", "Banco del Editor")("abreviatura")))
+    End Sub
+
+    ''' <summary>
+    ''' Subir stores a layout file on the selected account, Bajar writes it back, Quitar removes it,
+    ''' and Bajar Original writes the document type's original layout.
+    ''' </summary>
+    <Fact>
+    Public Sub Formatos_de_cheques_se_suben_bajan_y_quitan()
+        Dim c = nuevaCuenta("CF-2015")
+        Dim archivo = Path.GetTempFileName()
+        File.WriteAllText(archivo, "<Report Name=""Cheque CF""/>")
+        Using f As New Gui.Bancos()
+            f.Show()
+            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = c.id).Selected = True
+
+            invocar(f, "subirArchivo", archivo, False)
+            Assert.Equal("<Report Name=""Cheque CF""/>", New CuentaBancaria(c.id).formato_cheques)
+            Assert.True(CBool(fila(CuentaBancaria.lista(Date.Today), "id", c.id)("tiene_formato_cheques")))
+
+            Dim copia = Path.GetTempFileName()
+            conAvisos(Sub() invocar(f, "bajarArchivo", copia, False))
+            Assert.Equal("<Report Name=""Cheque CF""/>", File.ReadAllText(copia))
+
+            conAvisos(Sub() invocar(f, "bajarArchivoOriginal", copia, False))
+            Assert.Equal(CStr(consulta("SELECT formato_original FROM formatos WHERE tipodoc = 'cheques'")), File.ReadAllText(copia))
+
+            conAvisos(Sub() invocar(f, "btnQuitar_Click", control(Of Button)(f, "btnQuitar"), EventArgs.Empty))
+            Assert.False(CBool(fila(CuentaBancaria.lista(Date.Today), "id", c.id)("tiene_formato_cheques")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>An account's history, its reconciliation, the categories and the print data.</summary>
+Public Class BancosHistorialTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2016)
+    End Sub
+
+    ''' <summary>
+    ''' Income and expenses are split by the sign of the document type and kept to the range;
+    ''' reconciling moves an amount from in-transit to the bank balance.
+    ''' </summary>
+    <Fact>
+    Public Sub Historial_separa_ingresos_y_egresos_y_concilia()
+        Dim c = nuevaCuenta("HI-2016")
+        nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2016, 1, 10), 800)
+        nuevaTransaccion(c, TiposDocumento.CreditoBanco, New Date(2016, 1, 11), 20)
+        Dim ch = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 1, 12), 300)
+        nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 2, 1), 99)
+
+        Dim del As New Date(2016, 1, 1), al As New Date(2016, 1, 31)
+        Assert.Equal(2, CuentaBancaria.historial_ingresos(c.id, del, al).Rows.Count)
+        Assert.Equal(1, CuentaBancaria.historial_egresos(c.id, del, al).Rows.Count)
+        Assert.Equal(820D, CuentaBancaria.total_movimientos_ingresos(c.id, del, al))
+        Assert.Equal(300D, CuentaBancaria.total_movimientos_egresos(c.id, del, al))
+
+        Dim antes As New CuentaBancaria.Saldo(c.id, al)
+        Assert.Equal(520D, antes.real)
+        Assert.Equal(0D, antes.banco)
+        Assert.Equal(520D, antes.en_transito)
+        Assert.Equal(antes.real, antes.banco + antes.documentos + antes.notas)
+
+        ch.conciliar(True, False)
+        Dim despues As New CuentaBancaria.Saldo(c.id, al)
+        Assert.Equal(-300D, despues.banco)
+        Assert.DoesNotContain(Transaccion.lista_conciliacion(c.id, al).Rows.Cast(Of DataRow), Function(r) CInt(r("id")) = ch.id)
+    End Sub
+
+    ''' <summary>
+    ''' The reconciliation window marks what is double-clicked or entered, and lists every type
+    ''' under "< todos >".
+    ''' </summary>
+    <Fact>
+    Public Sub Conciliacion_marca_la_seleccion()
+        Dim c = nuevaCuenta("CO-2016")
+        Dim d = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2016, 3, 1), 50)
+        nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 3, 2), 20)
+        Using f As New Gui.Conciliaciones(c.id)
+            f.Show()
+            control(Of DateTimePicker)(f, "dtFecha").Value = New Date(2016, 3, 31)
+            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            Assert.Equal(2, grid.Rows.Count)
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = d.id).Selected = True
+            invocar(f, "conciliar_seleccion")
+            Assert.True(New Transaccion(d.id).conciliada)
+            Assert.Equal(1, grid.Rows.Count)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A category with transactions cannot simply be deleted; deleting it as "no asignada" moves
+    ''' its transactions to -1 (income) or -2 (expenses) first.
+    ''' </summary>
+    <Fact>
+    Public Sub Categoria_con_transacciones_se_elimina_como_no_asignada()
+        Dim cat As New Transaccion.Categorias()
+        cat.nombre = "Viáticos 2016"
+        cat.tipo = Transaccion.CategoriaTipo.Egresos
+        cat.guardar(cat.nombre, cat.tipo)
+        Dim c = nuevaCuenta("CA-2016")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 4, 1), 10, categoria:=cat.id)
+
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Transaccion.Categorias.eliminar(cat.id))
+        Transaccion.Categorias.eliminar_y_marcar_no_asignada(cat.id)
+        Assert.Equal(CInt(Transaccion.CategoriaNoAsociada.Egresos), New Transaccion(t.id).categoria)
+        Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM categorias_transacciones WHERE id = @p0", cat.id)))
+    End Sub
+
+    ''' <summary>
+    ''' The print data of selected transactions: one row each with the amount in words in the
+    ''' account's currency, related to its journal lines and funds.
+    ''' </summary>
+    <Fact>
+    Public Sub Impresion_de_transacciones_lleva_monto_en_letras()
+        Dim c = nuevaCuenta("IM-2016")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 5, 1), 150.5D)
+        Dim ds = CuentaBancaria.imprimirTransacciones(t.id)
+        Assert.Equal(5, ds.Tables.Count)
+        Dim r = ds.Tables("Transacciones").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(spell_numero(150.5D, "QUETZAL", "QUETZALES"), CStr(r("monto_letras")))
+        Assert.Equal(4, ds.Relations.Count)
     End Sub
 End Class

@@ -60,7 +60,7 @@ Public Class BusquedaTests
         Throw New MissingMethodException(f.GetType().Name, metodo)
     End Function
 
-''' <summary>
+    ''' <summary>
     ''' Runs accion while answering the message boxes it shows (Yes/OK, or No when si is False), and
     ''' returns their captions and buttons (the message itself is drawn, not a control).
     ''' </summary>

@@ -58,7 +58,8 @@ Public Module ContaAyudas
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.GetType().Name.Contains("MessageBox") Then
-                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
                                        Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
                                        If si IsNot Nothing Then si.PerformClick() Else f.Close()
                                    End If
@@ -71,6 +72,12 @@ Public Module ContaAyudas
             t.Stop()
         End Try
         Return textos
+    End Function
+
+    ''' <summary>A query of the program's resources (My.Resources is the program's own).</summary>
+    Public Function recurso(nombre As String) As String
+        Dim t = GetType(CuentaContable).Assembly.GetType("DORSANIA.My.Resources.Resources")
+        Return CStr(t.GetProperty(nombre, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing))
     End Function
 
     ''' <summary>Every month of the year open for documents.</summary>
@@ -431,5 +438,269 @@ Public Class ContaMesesTests
         sql("DELETE FROM meses_abiertos WHERE annio = 2019 AND mes = 5")
         Assert.Throws(Of MesCerradoException)(Sub() l.delete())
         Assert.Throws(Of MesCerradoException)(Sub() p.delete())
+    End Sub
+End Class
+
+''' <summary>Payroll: configurations, the payroll run, a salary slip and its entry, advances and absences.</summary>
+Public Class ContaNominaTests
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+    Private Shared Function empleado(nombres As String, apellidos As String) As Integer
+        Return CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, dpi, codigo_igss) VALUES (@p0, @p1, '1234567-8', '1234567890101', '2000001') RETURNING id", nombres, apellidos))
+    End Function
+
+    Private Shared Function contrato(contacto As Integer, inicio As Date, sueldo As Decimal, Optional fin As Object = Nothing) As Integer
+        Return CInt(sql("INSERT INTO contratos_trabajo (numero, contacto, inicio, fin, sueldo_base, bonificacion, jornada, nombre_puesto) " &
+                        "VALUES ('C-' || @p0, @p0, @p1, @p3, @p2, 250, 1, 'Auxiliar') RETURNING id", contacto, inicio, sueldo, fin))
+    End Function
+
+    Private Shared Function configuracion(nombre As String) As ConfiguracionNomina
+        Dim c = ConfiguracionNomina.inicial()
+        c.nombre = nombre
+        c.col_sueldo = True
+        c.col_bono14 = False
+        c.col_aguinaldo = False
+        c.col_comisiones = False
+        c.insert()
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub Nomina_genera_boletas_con_anticipo_y_cuota_de_prestamo()
+        abrirAño(2021)
+        Dim ana = empleado("Ana NM", "Ruiz")
+        contrato(ana, New Date(2020, 1, 1), 3000D)
+        Dim anticipo As New BoletaSueldoAnticipo()
+        anticipo.numero = "ANT-NM"
+        anticipo.fecha = New Date(2021, 3, 10)
+        anticipo.empleado = ana
+        anticipo.monto = 500D
+        anticipo.insert()
+        Dim prestamo = CInt(sql("INSERT INTO prestamos_terceros (numero, fecha_emision, contacto, monto, cuotas, descontar_nomina) VALUES ('P-NM', '2021-01-01', @p0, 200, 2, true) RETURNING id", ana))
+        sql("INSERT INTO lineas_prestamos_terceros (prestamo_terceros, fecha, monto) VALUES (@p0, '2021-03-31', 100), (@p0, '2021-04-30', 100)", prestamo)
+        Dim conf = configuracion("Mensual NM")
+
+        Using f As New Gui.GenerarBoletasSueldos()
+            ctl(Of Object)(f, "txtDesde").fecha = New Date(2021, 3, 1)
+            ctl(Of Object)(f, "txtHasta").fecha = New Date(2021, 3, 31)
+            ctl(Of ComboBox)(f, "comboNominas").SelectedValue = conf.id
+            llamar(f, "actualizar")
+            Dim mensajes = conMensajes(Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+            Assert.Contains(mensajes, Function(m) m.Contains("boletas generadas"))
+        End Using
+
+        Dim id = CInt(sql("SELECT id FROM boletas_sueldos WHERE empleado = @p0", ana))
+        Dim b As New BoletaSueldo(id)
+        Assert.Equal(30, b.dias_trabajados)
+        Assert.Equal("Mensual NM", b.nomina)
+        Assert.Equal(3250D, b.total_percepciones())
+        Assert.Equal(144.9D, b.total_retenciones())
+        Assert.Equal(3250D - 144.9D - 100D - 500D, b.monto_pago)
+        Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipo.id)))
+        Assert.Equal(1, CInt(sql("SELECT count(*) FROM lineas_prestamos_terceros WHERE boleta_sueldo = @p0", id)))
+    End Sub
+
+    ''' <summary>
+    ''' The base figures of a run: a whole month pays 30 days, a fortnight 15, a contract that
+    ''' starts in the period pays its days, IGSS suspensions don't count as worked and vacation
+    ''' days are counted apart; the advance already on a slip isn't taken again.
+    ''' </summary>
+    <Fact>
+    Public Sub Base_de_nomina_por_periodo_contrato_y_ausencias()
+        Dim luis = empleado("Luis NB", "Paz")
+        Dim eva = empleado("Eva NB", "Sol")
+        contrato(luis, New Date(2020, 1, 1), 3000D)
+        contrato(eva, New Date(2022, 2, 15), 2800D)
+        sql("INSERT INTO boletas_ausencias (tipo, numero, empleado, desde, hasta, cantidad) VALUES ('Suspensión IGSS', 'S-NB', @p0, '2022-02-07', '2022-02-09', 3), ('Vacaciones', 'V-NB', @p0, '2022-02-21', '2022-02-22', 2)", luis)
+        Dim fila = Function(del As Date, al As Date, quien As Integer)
+                       Return Dal.Pg.Query.tabla(String.Format("SELECT * FROM generar_boletas_sueldo('{0:yyyy-MM-dd}', '{1:yyyy-MM-dd}', true, false, false, false, 0.0483, 0.1067, 0.01, 0.01, 0.0833, 0.0833, 0.0833) WHERE id_empleado = {2}", del, al, quien), "t").Rows(0)
+                   End Function
+        Dim mes = fila(New Date(2022, 2, 1), New Date(2022, 2, 28), luis)
+        Assert.Equal(27, CInt(mes("dias_trabajados")))
+        Assert.Equal(2, CInt(mes("dias_vacaciones")))
+        Assert.Equal(2700D, CDec(mes("sueldo_percibido")))
+        Assert.Equal(225D, CDec(mes("bonificacion_percibida")))
+        Assert.Equal(216D, CDec(mes("ordinarias_trabajadas")))
+        Assert.Equal(15, CInt(fila(New Date(2022, 3, 1), New Date(2022, 3, 15), luis)("dias_trabajados")))
+        Assert.Equal(15, CInt(fila(New Date(2022, 3, 16), New Date(2022, 3, 31), luis)("dias_trabajados")))
+        Dim nueva = fila(New Date(2022, 2, 1), New Date(2022, 2, 28), eva)
+        Assert.Equal(16, CInt(nueva("dias_trabajados")))
+        Assert.Equal(1493.33D, CDec(nueva("sueldo_percibido")))
+    End Sub
+
+    <Fact>
+    Public Sub Boleta_de_sueldo_con_lineas_y_partida_cuadrada()
+        abrirAño(2023)
+        Dim cuentas As New Dictionary(Of String, Integer)
+        For Each n In {"sueldos", "bonificaciones", "igss", "sueldos_por_pagar", "igss_patronal", "irtra", "intecap", "cuotas_patronales_por_pagar", "descuentos"}
+            cuentas(n) = cuenta("BP-" & n, "Nómina " & n, If(n.Contains("pagar") Or n = "igss", "H", "D"), n.Contains("pagar") Or n = "igss")
+        Next
+        Dim g As New AsociacionGeneral()
+        g.sueldos = cuentas("sueldos") : g.bonificaciones = cuentas("bonificaciones") : g.igss = cuentas("igss")
+        g.sueldos_por_pagar = cuentas("sueldos_por_pagar") : g.igss_patronal = cuentas("igss_patronal")
+        g.irtra = cuentas("irtra") : g.intecap = cuentas("intecap") : g.cuotas_patronales_por_pagar = cuentas("cuotas_patronales_por_pagar")
+        g.descuentos = cuentas("descuentos")
+        g.update()
+        Dim pedro = empleado("Pedro BP", "Gil")
+        Dim c = contrato(pedro, New Date(2020, 1, 1), 4000D)
+
+        Dim f As New Gui.EditarBoletaSueldo()
+        Dim vacia = conMensajes(Sub() llamar(f, "guardar"))
+        Assert.Contains(vacia, Function(m) m.Contains("Empleado"))
+        llamar(f, "cliente_seleccionado", CObj(pedro))
+        ctl(Of Object)(f, "txtEmision").Fecha = New Date(2023, 5, 31)
+        llamar(f, "txtEmision_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(f, "txtDesde").Fecha = New Date(2023, 5, 1)
+        llamar(f, "txtdesde_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(f, "txtHasta").Fecha = New Date(2023, 5, 31)
+        llamar(f, "txtHasta_Validated", Nothing, EventArgs.Empty)
+        conMensajes(Sub() llamar(f, "guardar"))
+        Dim b As BoletaSueldo = ctl(Of BoletaSueldo)(f, "m")
+        Assert.True(b.id > 0)
+        Assert.Equal(c, b.contrato)
+        f.Close()
+
+        For Each linea In {Tuple.Create("percepciones", "Sueldo", 4000D), Tuple.Create("percepciones", "Bonificación", 250D),
+                           Tuple.Create("retenciones", "IGSS", 193.2D), Tuple.Create("gastos", "IGSS Patronal", 426.8D),
+                           Tuple.Create("gastos", "IRTRA", 40D), Tuple.Create("gastos", "INTECAP", 40D)}
+            Dim l As New LineaBoletaSueldo()
+            l.boleta_sueldo = b.id
+            l.grupo = linea.Item2
+            l.asignarMontoPorSubtotal(linea.Item1, linea.Item3)
+            l.insert()
+        Next
+        b.actualizarMonto()
+        b.generar_lineas()
+        Assert.Equal(b.total_debe, b.total_haber)
+        Assert.Equal(4756.8D, b.total_debe)
+        Assert.Equal(4056.8D, New BoletaSueldo(b.id).monto_pago)
+        Assert.Equal(4056.8D, CDec(sql("SELECT haber FROM lineas_partidas_boletas_sueldos WHERE padre = @p0 AND cuenta_contable = @p1", b.id, cuentas("sueldos_por_pagar"))))
+    End Sub
+
+    ''' <summary>Advances and absences number by themselves; each kind of absence on its own.</summary>
+    <Fact>
+    Public Sub Anticipo_y_ausencias_se_numeran_por_tipo()
+        abrirAño(2024)
+        Dim rosa = empleado("Rosa AU", "Mar")
+        Dim v As New BoletaAusencia()
+        v.tipo = BoletaAusencia.Vacaciones
+        v.numero = BoletaAusencia.siguiente(BoletaAusencia.Vacaciones)
+        v.empleado = rosa
+        v.fecha_emision = New Date(2024, 7, 1)
+        v.desde = New Date(2024, 7, 1)
+        v.hasta = New Date(2024, 7, 5)
+        v.cantidad = 5
+        v.insert()
+        Assert.NotEqual(v.numero, BoletaAusencia.siguiente(BoletaAusencia.Vacaciones))
+        Assert.Equal(BoletaAusencia.siguiente(BoletaAusencia.LicenciaIgss), BoletaAusencia.siguiente(BoletaAusencia.SuspensionIgss))
+        Dim vacaciones = BoletaAusencia.reporteVacaciones(Nothing, New Date(2024, 1, 1), New Date(2024, 12, 31), Nothing)
+        Assert.Empty(vacaciones.Select("id = " & rosa))
+    End Sub
+End Class
+
+''' <summary>Work contracts (EditarContratoTrabajo) with their weekly schedule and print data.</summary>
+Public Class ContaContratosTests
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+    <Fact>
+    Public Sub Contrato_con_horario_se_guarda_e_imprime()
+        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo, dpi) VALUES ('Marta CT', 'Lima', 'F', '2345678901234') RETURNING id"))
+        Dim f As New Gui.EditarContratoTrabajo(New Contacto(id))
+        f.Show()
+        ctl(Of TextBox)(f, "txtPuesto").Text = "Contadora"
+        ctl(Of ComboBox)(f, "cbbFrecuenciaPago").SelectedItem = ContratoTrabajo.FrecuenciaPago.Mensual
+        ctl(Of Object)(f, "txtDiaPagoMensual").Numero = 30
+        Dim sinSueldo = conMensajes(Sub() llamar(f, "guardar"))
+        Assert.Contains(sinSueldo, Function(m) m.Contains("Debe ingresar un sueldo"))
+
+        ctl(Of Object)(f, "txtSueldo").Numero = 3500D
+        ctl(Of Object)(f, "txtDesde").Fecha = New Date(2020, 1, 1)
+        ctl(Of Object)(f, "txtLunesInicio").Hora = New TimeSpan(8, 0, 0)
+        ctl(Of Object)(f, "txtLunesFin").Hora = New TimeSpan(17, 0, 0)
+        ctl(Of Object)(f, "txtLunesDescanso").Numero = 1D
+        conMensajes(Sub() llamar(f, "guardar"))
+        Dim contrato = CInt(sql("SELECT id FROM contratos_trabajo WHERE contacto = @p0", id))
+        Assert.Equal(3500D, CDec(sql("SELECT sueldo_base FROM contratos_trabajo WHERE id = @p0", contrato)))
+        Assert.Equal(New TimeSpan(17, 0, 0), CType(sql("SELECT lunes_fin FROM horarios_contrato_trabajo WHERE contrato = @p0", contrato), TimeSpan))
+        Assert.Equal(contrato, Contacto.contratoVigente(id, Date.Today, Date.Today))
+        f.Close()
+
+        Dim guardado As New ContratoTrabajo(contrato)
+        Using rm As New PerpetuumSoft.Reporting.Components.ReportManager()
+            guardado.templateImpresion(rm, New PerpetuumSoft.Reporting.Components.InlineReportSlot())
+            Assert.Equal("Contadora", CStr(CType(rm.DataSources("Datos"), DataTable).Rows(0)("nombre_puesto")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>Files for the authorities: the IGSS monthly file, the ISR files and the employer's report.</summary>
+Public Class ContaArchivosTests
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+    Private Shared Function boleta(empleado As Integer, fecha As Date, ParamArray lineas() As Object) As Integer
+        Dim b = CInt(sql("INSERT INTO boletas_sueldos (numero, fecha_emision, fecha_contable, pago_desde, pago_hasta, empleado) VALUES ('AR-' || @p0 || '-' || @p1::date, @p1, @p1, date_trunc('month', @p1::date), @p1, @p0) RETURNING id", empleado, fecha))
+        For i = 0 To lineas.Length - 1 Step 3
+            sql("INSERT INTO lineas_boletas_sueldos (boleta_sueldo, grupo, " & CStr(lineas(i)) & ") VALUES (@p0, @p1, @p2)", b, lineas(i + 1), lineas(i + 2))
+        Next
+        Return b
+    End Function
+
+    <Fact>
+    Public Sub Archivo_IGSS_planilla_y_ausencias()
+        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, codigo_igss, nit) VALUES ('Juan Carlos', 'Mena Rios', '100200300', '555-1') RETURNING id"))
+        sql("INSERT INTO contratos_trabajo (numero, contacto, inicio, sueldo_base, jornada) VALUES ('IG-1', @p0, '2025-02-10', 3000, 1)", id)
+        boleta(id, New Date(2025, 2, 28), "percepciones", "Sueldo", 1900D, "percepciones", "Bonificación", 158.33D,
+               "retenciones", "IGSS", 91.77D, "gastos", "IGSS Patronal", 202.73D)
+        sql("INSERT INTO boletas_ausencias (tipo, numero, empleado, desde, hasta, cantidad) VALUES ('Suspensión IGSS', 'S-IG', @p0, '2025-02-20', '2025-02-22', 3)", id)
+        Using f As New Gui.GenerarArchivoIGSS()
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbMes").SelectedValue = 2
+            ctl(Of Object)(f, "txtAño").Numero = 2025
+            llamar(f, "btnLlenar_Click", Nothing, EventArgs.Empty)
+            Dim planilla = CType(ctl(Of DataGridView)(f, "dgvLineas").DataSource, DataTable)
+            Dim fila = planilla.Select("afiliacion = '100200300'").Single()
+            Assert.Equal(1900D, CDec(fila("sueldo")))
+            Assert.Equal(New Date(2025, 2, 10), CDate(fila("alta")))
+            Assert.Equal("Carlos", CStr(fila("segundo_nombre")))
+
+            Dim igs = Dal.Pg.Query.tabla(String.Format(recurso("qry_suspensiones_igss"), "'2025-02-01'", "'2025-02-28'"), "t")
+            Dim igl = Dal.Pg.Query.tabla(String.Format(recurso("qry_licencias_igss"), "'2025-02-01'", "'2025-02-28'"), "t")
+            Dim archivo As New IGSS(ctl(Of DataGridView)(f, "dgvLineas").Rows, igs, igl) With {.version = "2.1.0", .codigoPatronal = "55", .mesPlanilla = "2", .añoPlanilla = "2025"}
+            Dim texto = archivo.TransformText()
+            Assert.StartsWith("2.1.0||55|2|2025|", texto)
+            Assert.Contains("100200300|Juan|Carlos|Mena|Rios||1900.00|10/02/2025|", texto)
+            Assert.Contains("|100200300|Juan|Carlos|Mena|Rios||20/02/2025|22/02/2025", texto)
+            Assert.True(texto.IndexOf("[suspendidos]") < texto.IndexOf("|20/02/2025|"))
+        End Using
+    End Sub
+
+    ''' <summary>The ISR projection, the ISR withheld and the employer's report take the year's slips.</summary>
+    <Fact>
+    Public Sub ISR_e_informe_del_empleador()
+        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, sexo, estado_civil, dpi) VALUES ('Lucia', 'Vega', '777-7', 'F', 'Casada', '3456789012345') RETURNING id"))
+        sql("INSERT INTO contratos_trabajo (numero, contacto, inicio, sueldo_base, bonificacion, jornada) VALUES ('IS-1', @p0, '2020-01-01', 6000, 250, 1)", id)
+        boleta(id, New Date(2026, 1, 31), "percepciones", "Sueldo", 6000D, "percepciones", "Bonificación", 250D, "retenciones", "ISR", 120D)
+        boleta(id, New Date(2026, 2, 28), "percepciones", "Sueldo", 6000D, "percepciones", "Bonificación", 250D, "retenciones", "ISR", 120D)
+        Dim p = Dal.Pg.Query.tabla("SELECT * FROM proyeccion_anual_isr_empleados(2026, 2, 250, 0.0483) WHERE nit_empleado = '7777'", "t").Rows(0)
+        Assert.Equal(72000D, CDec(p("ingresos")))
+        Assert.Equal(0D, CDec(p("otros_ingresos")))
+        Assert.Equal(3477.6D, CDec(p("cuotas_igss")))
+        Dim r = Dal.Pg.Query.tabla("SELECT * FROM retenciones_isr_empleados(2026, 2) WHERE nit_empleado = '7777'", "t").Rows(0)
+        Assert.Equal(6000D, CDec(r("base_gravada")))
+        Assert.Equal(120D, CDec(r("retenido")))
+
+        Dim informe = Dal.Pg.Query.tabla(String.Format(recurso("qry_informe_empleador"), 2026), "t")
+        Assert.True(informe.Columns.Count >= 44)
+        Dim fila = informe.Select("id = " & id).Single()
+        Assert.Equal(2, CInt(fila(17)))
+        Assert.Equal(2, CInt(fila(9)))
+        Assert.Equal(12000D, CDec(fila(33)))
+        Assert.Equal(500D, CDec(fila(34)))
     End Sub
 End Class

@@ -390,7 +390,7 @@ End Class
 
 ''' <summary>
 ''' The test e-mail of Gui.ParametrosGenerales, sent through an SMTP server on this machine
-''' (aiosmtpd, with STARTTLS, as the screen always asks for it).
+''' (Debian's aiosmtpd, with STARTTLS and login, as the screen always asks for them).
 ''' </summary>
 Public Class CoreCorreoTests
     Private Shared Function correr(programa As String, argumentos As String) As Process
@@ -404,7 +404,12 @@ Public Class CoreCorreoTests
         Dim cert = IO.Path.Combine(carpeta, "cert.pem"), llave = IO.Path.Combine(carpeta, "key.pem")
         correr("openssl", String.Format("req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=127.0.0.1 -keyout {0} -out {1}", llave, cert)).WaitForExit()
         Dim puerto = 8025 + New Random().Next(1000)
-        Dim servidor = correr("/usr/bin/python3", String.Format("-u -m aiosmtpd -n -l 127.0.0.1:{0} --tlscert {1} --tlskey {2}", puerto, cert, llave))
+        ' aiosmtpd with STARTTLS, taking any user and password, printing each message it receives.
+        Dim servidor = correr("/usr/bin/python3", String.Format("-u -c ""import ssl, time; " &
+            "from aiosmtpd.controller import Controller; from aiosmtpd.smtp import AuthResult; from aiosmtpd.handlers import Debugging; " &
+            "c = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH); c.load_cert_chain('{1}', '{2}'); " &
+            "Controller(Debugging(), hostname='127.0.0.1', port={0}, tls_context=c, authenticator=lambda *a: AuthResult(success=True)).start(); time.sleep(120)""",
+            puerto, cert, llave))
         Dim salida As New Text.StringBuilder()
         AddHandler servidor.OutputDataReceived, Sub(s, e)
                                                     SyncLock salida

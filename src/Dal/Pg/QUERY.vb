@@ -78,6 +78,8 @@ Public Class Query
                 Select Case ex.SqlState
                     Case "23505"
                         Throw New LlaveDuplicadaException(ex)
+                    Case "23503"
+                        Throw New LlaveForaneaException(ex.Message)
                     Case Else
                 End Select
             End If
