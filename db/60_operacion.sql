@@ -19,7 +19,7 @@ INSERT INTO tipos_documento (id, nombre, abreviatura, saldo, modulo, orden, llev
     (2, 'Recibo', 'REC', 1, 'Ventas', 2, false),
     (3, 'Recibo', 'REC', -1, 'compras', 2, false),
     (4, 'Factura', 'FAC', -1, 'compras', 1, true),
-    (9, 'Nota de Crédito', 'NC', -1, 'Notas Ventas', 1, true),
+    (9, 'Nota de Crédito Venta', 'NC', -1, 'Notas Ventas', 1, true),
     (10, 'Póliza', 'POL', 0, 'contabilidad', 1, false),
     (11, 'Retención IVA Recibida', 'RIVA', 1, 'retenciones', 1, false),
     (12, 'Nota de Crédito', 'NCP', 1, 'Notas Proveedores', 1, true),
@@ -373,7 +373,7 @@ INSERT INTO importar.destinos_columnas (destino, columna, descripcion, orden) VA
 
 CREATE TABLE importar.perfiles (
     id serial PRIMARY KEY,
-    descripcion varchar NOT NULL,
+    descripcion varchar,
     destino varchar REFERENCES importar.destinos (codigo) ON UPDATE CASCADE,
     tipo_archivo varchar NOT NULL DEFAULT 'csv',
     codificacion varchar DEFAULT 'utf8',

@@ -529,10 +529,13 @@ LANGUAGE sql STABLE AS $$
         FROM retenciones_proyectos a JOIN retenciones d ON a.retencion = d.id LEFT JOIN tipos_documento td ON td.id = d.tipo_documento
         WHERE NOT d.anulado AND d.fecha_emision <= p_al
     )
-    SELECT b.proyecto, coalesce(r.tipo, b.defecto), coalesce(r.id, 0), coalesce(r.nombre, 'NINGUNO')::text, b.fecha, b.tipo,
-           b.tipo_documento, b.id_doc, b.documento, b.descripcion, b.cantidad, b.costo, round(b.cantidad * b.costo, 2),
+    SELECT b.proyecto, coalesce(r.tipo, b.defecto), coalesce(r.id, d.id, 0), coalesce(r.nombre, d.nombre, 'NINGUNO')::text, b.fecha,
+           b.tipo, b.tipo_documento, b.id_doc, b.documento, b.descripcion, b.cantidad, b.costo, round(b.cantidad * b.costo, 2),
            b.tipo || ',' || b.id_doc
-    FROM base b LEFT JOIN rubros_proyectos r ON r.id = b.rubro
+    FROM base b
+         LEFT JOIN rubros_proyectos r ON r.id = b.rubro AND r.tipo IS NOT NULL
+         -- A line without a heading of a kind goes to the first heading of its default kind.
+         LEFT JOIN LATERAL (SELECT x.id, x.nombre FROM rubros_proyectos x WHERE x.tipo = b.defecto ORDER BY x.orden, x.id LIMIT 1) d ON r.id IS NULL
 $$;
 
 -- What each project has earned: its contracts, what was invoiced for it and what was collected.

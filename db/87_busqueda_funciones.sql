@@ -115,3 +115,39 @@ LANGUAGE sql STABLE AS $$
       AND (p_doc IS NULL OR d.tipo = p_doc)
     ORDER BY d.fecha DESC, d.tipo, d.numero
 $$;
+
+-- The documents a bank transaction can still be linked to (BusquedaAsociablesConTransaccion): the
+-- ones that bring money in (p_cobrar) or take it out, not voided and with an amount left to link;
+-- in dollars (p_dolares) only the dollar sales and purchases, else the others. tipodoc and
+-- tipodoc_nombre find the document again (TipoDocumento.get_documento).
+CREATE FUNCTION asociables_transacciones(p_cobrar boolean, p_dolares boolean)
+RETURNS TABLE (doc integer, fecha date, tipodoc_nombre text, serie text, numero text, nombre text, total numeric,
+               usuario text, tipodoc integer, por_asociar numeric)
+LANGUAGE sql STABLE AS $$
+    SELECT d.id_doc, d.fecha,
+           CASE d.tipo_linea WHEN 'Recibo' THEN 'Recibo de Caja' WHEN 'Compra' THEN d.tipo_busqueda ELSE d.tipo_linea END,
+           coalesce(v.serie, c.serie)::text, coalesce(v.numero, c.numero, d.numero)::text, d.nombre, d.total, d.usuario,
+           CASE d.tipo_linea WHEN 'Venta' THEN v.tipo_documento WHEN 'Compra' THEN c.tipo_documento
+                             WHEN 'Compra en dólares' THEN 19 WHEN 'Boleta de Pago de Sueldo' THEN 24 ELSE 0 END,
+           d.por_asociar
+    FROM documentos_transacciones d
+         LEFT JOIN ventas v ON d.tipo_linea = 'Venta' AND v.id = d.id_doc
+         LEFT JOIN compras c ON d.tipo_linea = 'Compra' AND c.id = d.id_doc
+    WHERE d.tipo_linea <> 'Recibo Cuenta Ajena'
+      AND NOT d.anulado AND d.por_asociar > 0
+      AND (d.saldo > 0) = p_cobrar
+      AND (coalesce(v.es_dolarizada, d.tipo_linea = 'Compra en dólares')) = p_dolares
+    ORDER BY d.fecha, d.numero
+$$;
+
+-- Per side, as the picker calls them; the transaction's amount and exchange rate do not narrow
+-- the list, the user picks among every pending document.
+CREATE FUNCTION asociables_transacciones_por_cobrar(p_dolares boolean, p_monto numeric, p_tasa numeric)
+RETURNS TABLE (doc integer, fecha date, tipodoc_nombre text, serie text, numero text, nombre text, total numeric,
+               usuario text, tipodoc integer, por_asociar numeric)
+LANGUAGE sql STABLE AS $$ SELECT * FROM asociables_transacciones(true, p_dolares) $$;
+
+CREATE FUNCTION asociables_transacciones_por_pagar(p_dolares boolean, p_monto numeric, p_tasa numeric)
+RETURNS TABLE (doc integer, fecha date, tipodoc_nombre text, serie text, numero text, nombre text, total numeric,
+               usuario text, tipodoc integer, por_asociar numeric)
+LANGUAGE sql STABLE AS $$ SELECT * FROM asociables_transacciones(false, p_dolares) $$;

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Writes a sale's Fel as the SAT document (dte:GTDocumento) sent to Digifact for signing and
+''' Writes a Fel as the SAT document (dte:GTDocumento) sent to Digifact for signing and
 ''' certification. Values come already escaped from Fel.escape; amounts use the invariant
 ''' culture through ToStringHelper. CariVenta writes the same document with its own header.
 ''' </summary>
@@ -67,6 +67,13 @@ Public Class DigifactVenta
             ' A single payment for the whole total, due after the sale's term.
             Me.Write("<dte:Complementos><dte:Complemento IDComplemento=""1"" NombreComplemento=""AbonosFacturaCambiaria"" URIComplemento=""http://www.sat.gob.gt/dte/fel/CompCambiaria/0.1.0"">")
             Me.Write("<cfc:AbonosFacturaCambiaria xmlns:cfc=""http://www.sat.gob.gt/dte/fel/CompCambiaria/0.1.0"" Version=""1""><cfc:Abono><cfc:NumeroAbono>1</cfc:NumeroAbono><cfc:FechaVencimiento>" & f.fechaEmision.AddDays(Math.Max(f.venta.vence, 0)).ToString("yyyy-MM-dd") & "</cfc:FechaVencimiento><cfc:MontoAbono>" & m(f.granTotal) & "</cfc:MontoAbono></cfc:Abono></cfc:AbonosFacturaCambiaria>")
+            Me.Write("</dte:Complemento></dte:Complementos>" & vbCrLf)
+        End If
+        If f.origen IsNot Nothing Then
+            ' A credit note names the document it adjusts.
+            Dim r = f.origen
+            Me.Write("<dte:Complementos><dte:Complemento IDComplemento=""1"" NombreComplemento=""ReferenciasNota"" URIComplemento=""http://www.sat.gob.gt/face2/ComplementoReferenciaNota/0.1.0"">")
+            Me.Write("<cno:ReferenciasNota xmlns:cno=""http://www.sat.gob.gt/face2/ComplementoReferenciaNota/0.1.0"" Version=""0.0"" NumeroAutorizacionDocumentoOrigen=""" & t(r.uuid) & """ SerieDocumentoOrigen=""" & t(r.serie) & """ NumeroDocumentoOrigen=""" & t(r.numero) & """ FechaEmisionDocumentoOrigen=""" & r.fecha.ToString("yyyy-MM-dd") & """ MotivoAjuste=""" & t(r.motivo) & """/>")
             Me.Write("</dte:Complemento></dte:Complementos>" & vbCrLf)
         End If
         Me.Write("</dte:DatosEmision>" & vbCrLf & "</dte:DTE>" & vbCrLf)

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Writes a sale's Fel in the stdTWS layout that Ecofactura certifies, the layout EcofacturaNC
-''' shows for a credit note: header fields, one stdTWSDIt per item and no note block.
+''' Writes a Fel in the stdTWS layout that Ecofactura certifies, the layout EcofacturaNC shows for
+''' a credit note: header fields, one stdTWSDIt per item and, for a credit note, the note block.
 ''' </summary>
 Public Class EcofacturaVenta
     Inherits TextTransformationBase
@@ -36,7 +36,7 @@ Public Class EcofacturaVenta
         Me.Write(vbTab & "<TrnEFACECliCod>" & t(f.idReceptor) & "</TrnEFACECliCod>" & vbCrLf)
         Me.Write(vbTab & "<TrnEFACECliNom>" & t(f.nombreReceptor) & "</TrnEFACECliNom>" & vbCrLf)
         Me.Write(vbTab & "<TrnEFACECliDir>" & t(f.direccionReceptor) & "</TrnEFACECliDir>" & vbCrLf)
-        Me.Write(vbTab & "<TrnObs>" & t(f.venta.concepto) & "</TrnObs>" & vbCrLf)
+        Me.Write(vbTab & "<TrnObs>" & t(f.observaciones) & "</TrnObs>" & vbCrLf)
         Me.Write(vbTab & "<TrnEmail></TrnEmail>" & vbCrLf)
         If f.adenda Then
             Me.Write(vbTab & "<TrnCampAd01>" & t(f.serieInterna) & "</TrnCampAd01>" & vbCrLf)
@@ -58,6 +58,16 @@ Public Class EcofacturaVenta
             Me.Write(vbTab & vbTab & "</stdTWS.stdTWSCIt.stdTWSDIt>" & vbCrLf)
         Next
         Me.Write(vbTab & "</stdTWSD>" & vbCrLf)
+        If f.origen IsNot Nothing Then
+            ' A credit note names the document it adjusts, as EcofacturaNC shows.
+            Me.Write(vbTab & "<stdTWSNota>" & vbCrLf & vbTab & vbTab & "<stdTWS.stdTWSNota.stdTWSNotaIt>" & vbCrLf)
+            Me.Write(vbTab & vbTab & vbTab & "<TDFEPRegimenAntiguo>0</TDFEPRegimenAntiguo>" & vbCrLf)
+            Me.Write(vbTab & vbTab & vbTab & "<TDFEPAutorizacion>" & t(f.origen.uuid) & "</TDFEPAutorizacion>" & vbCrLf)
+            Me.Write(vbTab & vbTab & vbTab & "<TDFEPSerie>" & t(f.origen.serie) & "</TDFEPSerie>" & vbCrLf)
+            Me.Write(vbTab & vbTab & vbTab & "<TDFEPNumero>" & t(f.origen.numero) & "</TDFEPNumero>" & vbCrLf)
+            Me.Write(vbTab & vbTab & vbTab & "<TDFEPFecEmision>" & f.origen.fecha.ToString("yyyy-MM-dd") & "</TDFEPFecEmision>" & vbCrLf)
+            Me.Write(vbTab & vbTab & "</stdTWS.stdTWSNota.stdTWSNotaIt>" & vbCrLf & vbTab & "</stdTWSNota>" & vbCrLf)
+        End If
         Me.Write("</stdTWS>")
         Return Me.GenerationEnvironment.ToString()
     End Function

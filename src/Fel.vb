@@ -55,6 +55,7 @@ Public Class Fel
     End Class
 
     Public venta As Venta
+    Public observaciones As String
     Public serieInterna As String
     Public numeroInterno As String
     Public tipoDte As String
@@ -81,6 +82,19 @@ Public Class Fel
     Public granTotal As Decimal
 
     ''' <summary>
+    ''' The document a credit note (NCRE) adjusts: its authorization, SAT series and number, issue
+    ''' date, and the reason of the adjustment.
+    ''' </summary>
+    Public Class Referencia
+        Public uuid As String
+        Public serie As String
+        Public numero As String
+        Public fecha As Date
+        Public motivo As String
+    End Class
+    Public origen As Referencia
+
+    ''' <summary>
     ''' cambiaria gives an FCAM document (with its payment complement), donacion a receipt for a
     ''' donation (RDON) and frase_recibo the type 4 phrase scenario of receipts; a small taxpayer
     ''' issues FPEQ. tipoId says how the receiver's id is sent: a CUI or a foreign id go with their
@@ -91,17 +105,10 @@ Public Class Fel
         Me.adenda = adenda
         serieInterna = venta.serie
         numeroInterno = venta.numero
+        observaciones = venta.concepto
         exportacion = venta.es_exportacion
         moneda = If(venta.es_dolarizada, "USD", "GTQ")
-        fechaEmision = If(venta.fecha_emision = Nothing, Dal.Pg.Servidor.now(), venta.fecha_emision.Date + Dal.Pg.Servidor.now().TimeOfDay)
-
-        Dim par As ParametroGeneral = Sesion.parametros
-        afiliacion = If(String.IsNullOrEmpty(par.afiliacion_iva), AfiliacionIVA.General, par.afiliacion_iva)
-        nitEmisor = Nit.limpio(Sesion.empresa.nit)
-        nombreEmisor = If(String.IsNullOrEmpty(Sesion.empresa.razon), Sesion.empresa.nombre, Sesion.empresa.razon)
-        nombreComercial = Sesion.empresa.nombre
-        direccionEmisor = If(String.IsNullOrEmpty(Sesion.empresa.direccion_fiscal), "CIUDAD", Sesion.empresa.direccion_fiscal)
-        establecimiento = If(venta.establecimiento > 0, venta.establecimiento, If(Sesion.empresa.establecimiento > 0, Sesion.empresa.establecimiento, 1))
+        emisor(venta.fecha_emision, venta.establecimiento)
 
         If donacion Then
             tipoDte = "RDON"
@@ -113,16 +120,7 @@ Public Class Fel
             tipoDte = "FACT"
         End If
 
-        idReceptor = Nit.limpio(venta.nit)
-        If String.IsNullOrEmpty(idReceptor) Then idReceptor = "CF"
-        Select Case tipoId
-            Case Nit.tipoIdFel.CUI
-                tipoEspecialReceptor = "CUI"
-            Case Nit.tipoIdFel.EXTRANJERO
-                tipoEspecialReceptor = "EXT"
-        End Select
-        nombreReceptor = If(String.IsNullOrEmpty(venta.nombre), "CONSUMIDOR FINAL", venta.nombre)
-        direccionReceptor = If(String.IsNullOrEmpty(venta.direccion), "CIUDAD", venta.direccion)
+        receptor(venta.nit, venta.nombre, venta.direccion, tipoId)
 
         ' Phrases: VAT withholding scenario of the affiliation, exports, and the receipt's phrase.
         If tipoDte = "FPEQ" Then
@@ -172,11 +170,75 @@ Public Class Fel
     End Sub
 
     ''' <summary>
-    ''' True when the document carries VAT (FACT and FCAM that are not exports).
+    ''' A credit note (NCRE) of the sales its lines credit, all of one certified sale: one item a
+    ''' line for the amount credited, with the VAT the note carries, and the sale as its reference.
+    ''' </summary>
+    Public Sub New(ByVal nota As NotaVenta, ByVal tipoId As Nit.tipoIdFel)
+        serieInterna = nota.serie
+        numeroInterno = nota.numero
+        observaciones = nota.concepto
+        tipoDte = "NCRE"
+        moneda = "GTQ"
+        emisor(nota.emision, 0)
+        receptor(nota.nit, nota.nombre, nota.direccion, tipoId)
+
+        Dim ventas As New List(Of Integer)
+        Dim tasa As Decimal = If(nota.iva > 0, nota.iva, 0.12D)
+        For Each r As DataRow In nota.lineas().Rows
+            Dim v As New Venta(CInt(r("venta")))
+            If Not ventas.Contains(v.id) Then ventas.Add(v.id)
+            Dim it As New Item With {.numero = items.Count + 1, .bienOServicio = "B", .cantidad = 1,
+                .descripcion = If(String.IsNullOrEmpty(nota.concepto), "CRÉDITO A LA VENTA " & v.serie & "-" & v.numero, nota.concepto),
+                .precioUnitario = Nz_decimal(r("monto"))}
+            it.precio = Decimal.Round(it.precioUnitario, 2)
+            it.total = it.precio
+            it.montoGravable = Decimal.Round(it.total / (1 + tasa), 2)
+            it.iva = it.total - it.montoGravable
+            totalIva += it.iva
+            granTotal += it.total
+            items.Add(it)
+        Next
+        If ventas.Count <> 1 Then Throw New VentaFelException("Una nota de crédito electrónica debe acreditar una sola venta.")
+        Dim v0 As New Venta(ventas(0))
+        If String.IsNullOrEmpty(v0.fel_uuid) Then Throw New VentaFelException("La venta " & v0.serie & "-" & v0.numero & " no está certificada.")
+        origen = New Referencia With {.uuid = v0.fel_uuid, .serie = v0.fel_serie, .numero = v0.fel_numero,
+            .fecha = v0.fecha_emision, .motivo = If(String.IsNullOrEmpty(nota.concepto), "DEVOLUCIÓN", nota.concepto)}
+    End Sub
+
+    ''' <summary>
+    ''' The issuer is the current company with the parameters' VAT affiliation; the issue time is the
+    ''' document's date at the server's time of day.
+    ''' </summary>
+    Private Sub emisor(ByVal fecha As Date, ByVal establecimientoDocumento As Integer)
+        fechaEmision = If(fecha = Nothing, Dal.Pg.Servidor.now(), fecha.Date + Dal.Pg.Servidor.now().TimeOfDay)
+        Dim par As ParametroGeneral = Sesion.parametros
+        afiliacion = If(String.IsNullOrEmpty(par.afiliacion_iva), AfiliacionIVA.General, par.afiliacion_iva)
+        nitEmisor = Nit.limpio(Sesion.empresa.nit)
+        nombreEmisor = If(String.IsNullOrEmpty(Sesion.empresa.razon), Sesion.empresa.nombre, Sesion.empresa.razon)
+        nombreComercial = Sesion.empresa.nombre
+        direccionEmisor = If(String.IsNullOrEmpty(Sesion.empresa.direccion_fiscal), "CIUDAD", Sesion.empresa.direccion_fiscal)
+        establecimiento = If(establecimientoDocumento > 0, establecimientoDocumento, If(Sesion.empresa.establecimiento > 0, Sesion.empresa.establecimiento, 1))
+    End Sub
+
+    Private Sub receptor(ByVal id As String, ByVal nombre As String, ByVal direccion As String, ByVal tipoId As Nit.tipoIdFel)
+        idReceptor = Nit.limpio(id)
+        If String.IsNullOrEmpty(idReceptor) Then idReceptor = "CF"
+        Select Case tipoId
+            Case Nit.tipoIdFel.CUI
+                tipoEspecialReceptor = "CUI"
+            Case Nit.tipoIdFel.EXTRANJERO
+                tipoEspecialReceptor = "EXT"
+        End Select
+        nombreReceptor = If(String.IsNullOrEmpty(nombre), "CONSUMIDOR FINAL", nombre)
+        direccionReceptor = If(String.IsNullOrEmpty(direccion), "CIUDAD", direccion)
+    End Sub
+
+    ''' <summary>
+    ''' True when the document carries VAT (FACT, FCAM and NCRE that are not exports).
     ''' </summary>
     Public ReadOnly Property conIva As Boolean
         Get
-            Return (tipoDte = "FACT" OrElse tipoDte = "FCAM") AndAlso Not exportacion
+            Return (tipoDte = "FACT" OrElse tipoDte = "FCAM" OrElse tipoDte = "NCRE") AndAlso Not exportacion
         End Get
     End Property
 

@@ -118,7 +118,7 @@ Public Class LineaConteo
             Me.padmin.cargar(Me.c)
 
             Me.cantidad = Convert.ToDecimal(Me.padmin("cantidad"))
-            ' The conteo column is loaded through idRelacion, since no property is named conteo.
+            ' The conteo column is loaded through idRelacion, the property it is mapped to.
             Me.idRelacion = Convert.ToInt32(Me.padmin("idRelacion"))
             Me.id = Convert.ToInt32(Me.padmin("id"))
             Me.observaciones = Convert.ToString(Me.padmin("observaciones"))
@@ -132,8 +132,8 @@ Public Class LineaConteo
     End Sub
 
     ''' <summary>
-    ''' The attribute and the setter both use the column name conteo, so the property name
-    ''' idRelacion can differ from the column.
+    ''' The attribute maps the conteo column to this property; padmin keys it by the property
+    ''' name, idRelacion.
     ''' </summary>
     <Dal.Prop("conteo", "int4", False, False, "")>
     Public Property idRelacion() As Integer Implements IHijoImportableXls.idRelacion

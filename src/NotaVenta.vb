@@ -378,6 +378,81 @@ Public Class NotaVenta
         End If
     End Function
 
+    ''' <summary>
+    ''' Certifies an electronic note (NCRE) with the certifier of the parameters, as Venta
+    ''' certifies a sale: the document is logged to logs.ventas, sent, and the authorization,
+    ''' SAT series and number and the certifier are kept on the note. A refusal raises
+    ''' VentaFelException and leaves the note as it was.
+    ''' </summary>
+    Public Sub certificarFEL(ByVal tipoId As Nit.tipoIdFel)
+        Dim par As ParametroGeneral = Sesion.parametros
+        Dim f As New Fel(Me, tipoId)
+        Dim nitEmisor As String = Sesion.empresa.nit.Replace("-", "")
+        Select Case par.certificador
+            Case Fel.Certificadores.Digifact, Fel.Certificadores.Cari
+                Dim digifact As Boolean = par.certificador = Fel.Certificadores.Digifact
+                Dim xml As String = Fel.escape(If(digifact, New DigifactVenta(f), New CariVenta(f)).TransformText, False).Trim
+                Dim url As String = par.fel_url.TrimEnd("/"c) & If(digifact,
+                    String.Format("/FelRequestV2?USERNAME={0}&NIT={1}&TIPO=CERTIFICATE_DTE_XML_TOSIGN&FORMAT=XML/", nitEmisor, nitEmisor.PadLeft(12, "0"c)),
+                    "/invoice/emitirdocumento/xml")
+                Venta.log("Solicitar FEL nota de crédito", url, xml)
+                Dim client As New RestClient(url)
+                client.Encoding = System.Text.Encoding.UTF8
+                If digifact Then client.AddDefaultHeader("Authorization", par.fel_app_token) Else client.AddDefaultHeader("empresa", par.fel_usuario)
+                Dim request As New RestRequest(url, Method.POST)
+                request.AddParameter("application/xml", xml, ParameterType.RequestBody)
+                Dim response As IRestResponse = client.Execute(request)
+                If response.ResponseStatus = ResponseStatus.Error Then Throw New VentaFelException("Error al solicitar certificación: " & vbCrLf & response.ErrorMessage)
+                Dim certificado As New System.Xml.XmlDocument
+                If digifact Then
+                    Dim r As FELRespuestaSAT = Newtonsoft.Json.JsonConvert.DeserializeObject(Of FELRespuestaSAT)(response.Content)
+                    If response.StatusCode <> Net.HttpStatusCode.OK OrElse r Is Nothing Then Throw New VentaFelException("Error del certificador: " & vbCrLf & response.Content)
+                    fel_uuid = r.Autorizacion
+                    fel_serie = r.Serie
+                    fel_numero = r.NUMERO
+                    certificado.LoadXml(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(r.ResponseDATA1)))
+                    Dim ns As New System.Xml.XmlNamespaceManager(certificado.NameTable)
+                    ns.AddNamespace("dte", "http://www.sat.gob.gt/dte/fel/0.2.0")
+                    fel_nit_certificador = certificado.SelectSingleNode("//dte:NITCertificador", ns).InnerText.Trim
+                    fel_nombre_certificador = certificado.SelectSingleNode("//dte:NombreCertificador", ns).InnerText.Trim
+                    fel_timestamp_certificador = DateTime.ParseExact(certificado.SelectSingleNode("//dte:FechaHoraCertificacion", ns).InnerText.Trim, "yyyy-MM-ddTHH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo)
+                Else
+                    Dim r As FELAutorizacionFacturasGT = Newtonsoft.Json.JsonConvert.DeserializeObject(Of FELAutorizacionFacturasGT)(response.Content)
+                    If Not response.IsSuccessful OrElse r Is Nothing OrElse Not r.valid Then Throw New VentaFelException("Error del certificador: " & vbCrLf & response.Content)
+                    fel_uuid = r.sat("authorization")
+                    fel_serie = r.sat("serie")
+                    fel_numero = r.sat("no")
+                    fel_nit_certificador = r.certifier("tax_code")
+                    fel_nombre_certificador = r.certifier("name")
+                    fel_timestamp_certificador = DateTime.Parse(r.sat("certification_date"), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AssumeLocal)
+                End If
+            Case Fel.Certificadores.Ecofactura
+                Dim xml As String = Fel.escape(New EcofacturaVenta(f).TransformText, False).Trim
+                Venta.log("Solicitar FEL nota de crédito", String.Format("Nota: {0}-{1}", serie, numero), xml)
+                Dim resp As EcofacturaCertificar.ExecuteResponse
+                Try
+                    resp = New EcofacturaCertificar.DocumentoSoapPortClient().Execute(New EcofacturaCertificar.ExecuteRequest(par.fel_cliente, par.fel_usuario, par.fel_clave, nitEmisor, xml))
+                Catch e As ServiceModel.EndpointNotFoundException
+                    Throw New VentaFelException("No hay respuesta del certificador, verifique su conexión a internet.")
+                End Try
+                Dim dx As New System.Xml.XmlDocument
+                dx.LoadXml(resp.Respuesta)
+                If dx.DocumentElement.Name = "Errores" Then Throw New VentaFelException("Error" & vbCrLf & resp.Respuesta)
+                Dim dte As System.Xml.XmlNode = dx.GetElementsByTagName("DTE")(0)
+                fel_uuid = dte.Attributes("NumeroAutorizacion").Value
+                fel_serie = dte.Attributes("Serie").Value
+                fel_numero = dte.Attributes("Numero").Value
+                fel_timestamp_certificador = DateTime.Parse(dte.Attributes("FechaCertificacion").Value)
+                fel_nit_certificador = "64281167"
+                fel_nombre_certificador = "OPERADORA ECONÓMICA, S.A."
+            Case Else
+                Throw New VentaFelException("Debe configurar un certificador en parámetros generales.")
+        End Select
+        fel_timestamp_emision = Dal.Pg.Servidor.now
+        Venta.log("Nota de crédito certificada", titulo(False), fel_uuid)
+        update()
+    End Sub
+
     Public Sub borrar_lineas()
         ' Deletes item lines at once in the database, without the closed-month check that
         ' insert, update and delete apply.

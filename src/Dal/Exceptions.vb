@@ -1,10 +1,11 @@
 Namespace Dal
 ''' <summary>
 ''' Base of the data layer's exceptions: inside namespace Dal the bare name Exception means this
-''' class. id tells which datum failed (see LoginException).
+''' class. id tells which datum failed (see LoginException). It derives from DORSANIA.Exception, so
+''' the forms' Catch ex As Exception (the program's Exception) catches data-layer errors too.
 ''' </summary>
 Public Class Exception
-    Inherits Global.System.Exception
+    Inherits DORSANIA.Exception
 
     Public id As Integer
 

@@ -134,7 +134,7 @@ Partial Public Class Busqueda
         If DialogResult.No <> MessageBox.Show(msj, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             Try
                 documento.delete()
-                Me.dgvLista.Rows.Remove(dgvLista.SelectedRows(0))
+                bsource.Remove(dgvLista.SelectedRows(0).DataBoundItem)
                 actualizarTotales()
             Catch ex As MesCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -170,7 +170,7 @@ Partial Public Class Busqueda
                 Else
                     Try
                         row.delete()
-                        Me.dgvLista.Rows.Remove(grow)
+                        bsource.Remove(grow.DataBoundItem)
                     Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return

@@ -431,6 +431,11 @@ Public Class Catalogo
                 Dim enlace = CType(BindingContext(dgvLista.DataSource), CurrencyManager)
                 ' The grid can't hide the row at the binding's position while the binding is live.
                 enlace.SuspendBinding()
+                ' Rows hidden by the previous image filter are shown again, so each row below is
+                ' decided afresh.
+                For Each row As DataGridViewRow In dgvLista.Rows
+                    row.Visible = True
+                Next
                 For Each row As DataGridViewRow In dgvLista.Rows
                     row.Cells("imagen").Value = False
                     For Each archivo As String In archivos
@@ -445,6 +450,20 @@ Public Class Catalogo
                     ' A DataGridView cannot hide the row that holds the current cell, so the
                     ' current cell is cleared before each row's Visible is changed.
                     dgvLista.CurrentCell = Nothing
+                    ' Mono refuses to hide the row at the binding's position even while suspended,
+                    ' so the position first moves to another visible row; with none left, every
+                    ' row is to be hidden and the view itself shows nothing.
+                    If enlace.Position = row.Index AndAlso CBool(row.Cells("imagen").Value) = (CInt(cbbFiltro.SelectedValue) = Producto.EstadosExistencias.SinImagenes) Then
+                        Dim otra As Integer = -1
+                        For Each fila As DataGridViewRow In dgvLista.Rows
+                            If fila.Visible AndAlso fila.Index <> row.Index Then otra = fila.Index : Exit For
+                        Next
+                        If otra = -1 Then
+                            CType(dgvLista.DataSource, DataView).RowFilter = "1 = 0"
+                            Exit For
+                        End If
+                        enlace.Position = otra
+                    End If
                     If CInt(cbbFiltro.SelectedValue) = Producto.EstadosExistencias.ConImagenes Then
                         If CBool(row.Cells("imagen").Value) Then
                             dgvLista.Rows(row.Index).Visible = True

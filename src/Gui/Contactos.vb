@@ -494,7 +494,8 @@ Public Class Contactos
         Contacto.unificar(seleccion, principal)
         ' Only the tipo cell of the kept row is reread from lista_contactos. Its other cells keep
         ' the values loaded before the merge.
-        Me.dgvLista.SelectedRows(0).Cells("tipo").Value = Utilidades.nz_string(Pg.Query.scalar(String.Format("select tipo from lista_contactos where id={0}", principal)))
+        Me.cargarLista()
+        Me.filtrar()
 
         MessageBox.Show("Contactos unificados con éxito.", My.Application.Info.AssemblyName, MessageBoxButtons.OK, MessageBoxIcon.Information)
 

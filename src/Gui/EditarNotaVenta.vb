@@ -11,6 +11,8 @@ Public Class EditarNotaVenta
     Private WithEvents f_cliente As EditarContacto
     Private WithEvents f_clientes As Contactos
     Private WithEvents f_lineas_proyecto As RepartirEnProyectos
+    ' Electronic notes (EditarNotaVentaDTE, or a note of an electronic series) use the DTE series.
+    Protected electronica As Boolean
     Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
         InitializeComponent()
         Me.id = id
@@ -66,7 +68,7 @@ Public Class EditarNotaVenta
     End Sub
     Private Sub actualizar_serie()
         With cbbSerie
-            .DataSource = SerieVenta.lista_combo_sin_dte(TiposDocumento.NotaCreditoVenta)
+            .DataSource = If(electronica OrElse (m IsNot Nothing AndAlso m.es_electronica), SerieVenta.lista_combo_dte(TiposDocumento.NotaCreditoVenta), SerieVenta.lista_combo_sin_dte(TiposDocumento.NotaCreditoVenta))
             .DisplayMember = "serie"
             .ValueMember = "serie"
             If .Items.Count > 0 Then
@@ -363,6 +365,8 @@ Public Class EditarNotaVenta
             ' Electronic notes use a single FEL template on the header slot. Others fill both the
             ' header and detail slots.
             If m.es_electronica Then
+                ' An electronic note is certified before its first print.
+                If String.IsNullOrEmpty(m.fel_uuid) Then m.certificarFEL(Venta.validarNit(m.nit, False).tipo)
                 m.template_fel(ReportManager1, EncabezadoNota)
             Else
                 m.template_formato(ReportManager1, EncabezadoNota, DetalleNota)

@@ -101,6 +101,31 @@ Public Class EditarSerieVenta
         Return res
     End Function
 
+    ''' <summary>
+    ''' A new series of sales credit notes, electronic (NCRE) or pre-printed. Like the other new
+    ''' series, an electronic one has 1000 lines and no detail format.
+    ''' </summary>
+    Public Shared Function NotaCredito(ByVal electronica As Boolean) As EditarSerieVenta
+        Dim res As New EditarSerieVenta
+        res.Size = New Size(505, 370)
+        res.nuevo_registro = True
+        res.llenarCombos()
+        res.m = New SerieVenta(Integer.MinValue)
+        res.m.cambiaria = False
+        res.m.donacion = False
+        res.m.tipo = SerieVenta.Tipos.NotaCredito
+        res.m.tipo_documento = TiposDocumento.NotaCreditoVenta
+        res.m.es_electronica = electronica
+        res.m.imprimir_ticket = electronica
+        res.m.lineas = If(electronica, 1000, 100)
+        res.mostrarDetalle()
+        res.actualizarBotones()
+        res.Text = res.m(res.nuevo_registro)
+        res.Icon = My.Resources.caja
+        res.inicializado = True
+        Return res
+    End Function
+
     Public Sub New(ByVal id As Integer)
         Me.InitializeComponent()
         Me.Size = New Size(505, 370)

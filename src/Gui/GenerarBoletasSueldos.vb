@@ -781,8 +781,9 @@ Public Class GenerarBoletasSueldos
 
             ' Layout is suspended while the grid is rebound to the new list.
             dgvBoletas.SuspendLayout()
-            dgvBoletas.DataSource = bsource
+            dgvBoletas.DataSource = Nothing
             bsource.DataSource = lista
+            dgvBoletas.DataSource = bsource
             dgvBoletas.ResumeLayout()
 
         Catch ex As Exception
@@ -806,7 +807,7 @@ Public Class GenerarBoletasSueldos
     ''' </summary>
     Private Sub calcularFilaTotales(lista As List(Of FilaNomina))
 
-        If Not IsNothing(lista) AndAlso dgvBoletas.Columns.Count > 0 Then
+        If Not IsNothing(lista) AndAlso dgvBoletas.Columns.Contains("liquidoRecibir") Then
 
             'Totalizar montos y descuentos
             Dim tSueldo, tBonificacion, tExtras, tDobles, tComisiones As Decimal
@@ -961,11 +962,13 @@ Public Class GenerarBoletasSueldos
     Private Sub btnNueva_Click(sender As Object, e As EventArgs) Handles btnNueva.Click
         f_nomina = New ConfigurarNomina(Integer.MinValue)
         f_nomina.ShowDialog()
+        f_nomina.Dispose()
     End Sub
 
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
         f_nomina = New ConfigurarNomina(comboNominas.SelectedValue)
         f_nomina.ShowDialog()
+        f_nomina.Dispose()
     End Sub
 
     Private Sub btnBorrar_Click(sender As Object, e As EventArgs) Handles btnBorrar.Click

@@ -41,6 +41,7 @@ Public Class Nomenclatura
 
         _forma.ShowDialog()
         _forma.Focus()
+        _forma.Dispose()
     End Sub
 
     ''' <summary>
@@ -64,6 +65,7 @@ Public Class Nomenclatura
 
         hijos.registrar(_frm)
         _frm.ShowDialog()
+        _frm.Dispose()
     End Sub
 
     Private Sub eliminar_arbol()

@@ -41,6 +41,7 @@ Partial Class Series
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.RECIToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RDONToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NCREToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.NuevaSerieToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CotizaciónToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
@@ -196,7 +197,7 @@ Partial Class Series
         '
         'ClientesToolStripMenuItem
         '
-        Me.ClientesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FACTToolStripMenuItem, Me.FCAMBToolStripMenuItem, Me.FacturaDecreto2989ToolStripMenuItem, Me.ToolStripSeparator2, Me.RECIToolStripMenuItem, Me.RDONToolStripMenuItem})
+        Me.ClientesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FACTToolStripMenuItem, Me.FCAMBToolStripMenuItem, Me.FacturaDecreto2989ToolStripMenuItem, Me.ToolStripSeparator2, Me.RECIToolStripMenuItem, Me.RDONToolStripMenuItem, Me.NCREToolStripMenuItem})
         Me.ClientesToolStripMenuItem.Name = "ClientesToolStripMenuItem"
         Me.ClientesToolStripMenuItem.Size = New System.Drawing.Size(103, 20)
         Me.ClientesToolStripMenuItem.Text = "&Nueva Serie DTE"
@@ -229,6 +230,12 @@ Partial Class Series
         Me.RDONToolStripMenuItem.Name = "RDONToolStripMenuItem"
         Me.RDONToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
         Me.RDONToolStripMenuItem.Text = "Recibo de Donación (RDON)"
+        '
+        'NCREToolStripMenuItem
+        '
+        Me.NCREToolStripMenuItem.Name = "NCREToolStripMenuItem"
+        Me.NCREToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
+        Me.NCREToolStripMenuItem.Text = "Nota de Crédito (NCRE)"
         '
         'NuevaSerieToolStripMenuItem
         '
@@ -418,6 +425,7 @@ Partial Class Series
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents RECIToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents RDONToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NCREToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents FacturaEspecialToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents NotaDeCréditoToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ReciboToolStripMenuItem As ToolStripMenuItem

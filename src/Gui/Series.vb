@@ -151,6 +151,15 @@ Public Class Series
             frm.Show()
             frm.Focus()
 
+        ElseIf tipo = SerieVenta.Tipos.NotaCredito Then
+            Dim frm As EditarSerieVenta = DirectCast(hijosNCRE.referencia(id), EditarSerieVenta)
+            If Not Utilidades.se_puede_abrir(frm) Then
+                frm = New EditarSerieVenta(id)
+                hijosNCRE.registrar(frm)
+            End If
+            frm.Show()
+            frm.Focus()
+
         ElseIf tipo = SerieVenta.Tipos.Cotizacion Then
             Dim frm As EditarSerieCotizacion = DirectCast(hijosCOTI.referencia(id), EditarSerieCotizacion)
             If Utilidades.se_puede_abrir(frm) Then
@@ -292,6 +301,16 @@ Public Class Series
     Private Sub ReciboToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReciboToolStripMenuItem.Click
         Dim frm As New EditarSerieVenta(False, True, False, True)
         hijos.registrar(frm)
+        frm.Show()
+        frm.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Credit-note series: NCRE (electronic) from Nueva Serie DTE, pre-printed from Nueva Serie.
+    ''' </summary>
+    Private Sub NotaDeCréditoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NotaDeCréditoToolStripMenuItem.Click, NCREToolStripMenuItem.Click
+        Dim frm As EditarSerieVenta = EditarSerieVenta.NotaCredito(sender Is NCREToolStripMenuItem)
+        hijosNCRE.registrar(frm)
         frm.Show()
         frm.Focus()
     End Sub

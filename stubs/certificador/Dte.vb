@@ -1,7 +1,8 @@
 ' Stand-in for the e-invoicing certifiers: reading and checking the documents they receive. A SAT
 ' document (dte:GTDocumento, from Digifact and Cari clients) or an Ecofactura stdTWS document is
 ' read into a Dte; revisar lists what is wrong with it (amounts that don't add up, a receiver id
-' that isn't valid, a missing item); certificado writes the document back with its certification.
+' that isn't valid, a missing item, a credit note whose document isn't certified here); certificado
+' writes the document back with its certification.
 Imports System.Globalization
 Imports System.Xml
 
@@ -25,6 +26,8 @@ Public Class Dte
     Public items As New List(Of Item)
     Public granTotal As Decimal
     Public totalImpuesto As Decimal
+    ' The authorization of the document a credit note (NCRE) adjusts.
+    Public referencia As String
     Public documento As XmlDocument
 
     Private Shared Function dec(ByVal s As String) As Decimal
@@ -79,6 +82,8 @@ Public Class Dte
         d.granTotal = dec(texto(d.documento, "//dte:Totales/dte:GranTotal", ns))
         Dim ti = d.documento.SelectSingleNode("//dte:Totales/dte:TotalImpuestos/dte:TotalImpuesto", ns)
         If ti IsNot Nothing Then d.totalImpuesto = dec(ti.Attributes("TotalMontoImpuesto")?.Value)
+        Dim rn = d.documento.SelectSingleNode("//*[local-name()='ReferenciasNota']")
+        If rn IsNot Nothing Then d.referencia = rn.Attributes("NumeroAutorizacionDocumentoOrigen")?.Value
         Return d
     End Function
 
@@ -117,6 +122,7 @@ Public Class Dte
             d.granTotal += it.total
             d.totalImpuesto += it.impuesto
         Next
+        d.referencia = texto(raiz, "f:stdTWSNota/*/f:TDFEPAutorizacion", ns)
         Return d
     End Function
 
@@ -140,6 +146,16 @@ Public Class Dte
             errores.Add("El NIT del receptor no es válido: " & idReceptor)
         End If
         If items.Count = 0 Then errores.Add("El documento no tiene ítems.")
+        If tipo = "NCRE" Then
+            Dim origen = Registro.buscar(referencia)
+            If origen Is Nothing Then
+                errores.Add("La nota de crédito no hace referencia a un documento certificado: " & referencia)
+            ElseIf origen.anulado Then
+                errores.Add("El documento de origen está anulado: " & referencia)
+            ElseIf origen.nitEmisor <> Registro.limpio(nitEmisor) Then
+                errores.Add("El documento de origen no es del emisor.")
+            End If
+        End If
         Dim suma As Decimal = 0, impuestos As Decimal = 0
         For i = 0 To items.Count - 1
             Dim it = items(i)

@@ -1,4 +1,5 @@
 Imports System.IO
+Namespace Bancos
 
 ''' <summary>
 ''' Banks, funds, bank transactions, employee loans and projects. Each test works on accounts,
@@ -341,3 +342,550 @@ Public Class BancosHistorialTests
         Assert.Equal(4, ds.Relations.Count)
     End Sub
 End Class
+
+''' <summary>Funds: what each transaction assigns to them, their balances and their history.</summary>
+Public Class BancosFondosTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2017)
+    End Sub
+
+    Private Shared Function fondo(nombre As String, moneda As Integer) As FondoBanco
+        Dim f As New FondoBanco()
+        f.codigo = FondoBanco.siguiente()
+        f.nombre = nombre
+        f.contacto = nuevoContacto("Responsable " & nombre)
+        f.moneda = moneda
+        f.fecha_inicio = New Date(2017, 1, 1)
+        f.insert()
+        Return New FondoBanco(f.id)
+    End Function
+
+    ''' <summary>
+    ''' A fund's income and expenses come from the lines that assign transactions to it; closing it
+    ''' moves it to the closed list.
+    ''' </summary>
+    <Fact>
+    Public Sub Fondo_suma_sus_lineas_y_se_cierra()
+        Dim c = nuevaCuenta("FO-2017")
+        Dim f = fondo("Fondo obra 2017", 1)
+        For Each x In {(nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2017, 2, 1), 1000), 600D),
+                       (nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2017, 2, 5), 300), 100D)}
+            Dim l As New LineaFondoBanco()
+            l.fondo_bancos = f.id
+            l.transaccion = x.Item1.id
+            l.monto = x.Item2
+            l.insert()
+        Next
+        Dim abierto = fila(FondoBanco.lista(Date.Today, True), "id", f.id)
+        Assert.Equal(600D, CDec(abierto("ingresos")))
+        Assert.Equal(500D, CDec(abierto("saldo")))
+        Assert.Equal(500D, New FondoBanco.Saldo(f.id, New Date(2017, 12, 31)).real)
+        Assert.Equal(1, FondoBanco.historial_egresos(f.id, New Date(2017, 1, 1), New Date(2017, 12, 31)).Rows.Count)
+
+        f.fecha_fin = New Date(2017, 6, 30)
+        f.update()
+        Assert.DoesNotContain(FondoBanco.lista(Date.Today, True).Rows.Cast(Of DataRow), Function(r) CInt(r("id")) = f.id)
+        Assert.Contains(FondoBanco.lista(Date.Today, False).Rows.Cast(Of DataRow), Function(r) CInt(r("id")) = f.id)
+    End Sub
+
+    ''' <summary>
+    ''' RepartirEnFondos on a dollar account takes the amount in dollars and stores its local value
+    ''' at the transaction's rate; it refuses more than the transaction has left.
+    ''' </summary>
+    <Fact>
+    Public Sub Reparto_en_fondos_de_cuenta_en_dolares()
+        Dim c = nuevaCuenta("FD-2017", 2)
+        Dim t = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2017, 3, 1), 100)
+        t.tasa_dolares = 7.5D
+        t.update()
+        Dim f = fondo("Fondo dólares 2017", 2)
+        Using r As New Gui.RepartirEnFondos(New Transaccion(t.id), True)
+            r.Show()
+            Dim combo = control(Of ComboBox)(r, "cbbFondo")
+            combo.SelectedValue = f.id
+            control(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 150
+            Dim avisos = conAvisos(Sub() invocar(r, "guardar"))
+            Assert.Single(avisos)
+            combo.SelectedValue = f.id
+            control(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 40
+            conAvisos(Sub() invocar(r, "guardar"))
+        End Using
+        Dim l = CuentaBancariaFondo(t.id)
+        Assert.Equal(40D, CDec(l("monto_dolares")))
+        Assert.Equal(300D, CDec(l("monto")))
+        Assert.Equal(60D, New Transaccion(t.id).por_asignar_a_fondos)
+    End Sub
+
+    Private Shared Function CuentaBancariaFondo(transaccion As Integer) As DataRow
+        Return New Transaccion(transaccion).lineas_fondos().Rows.Cast(Of DataRow).Single()
+    End Function
+End Class
+
+''' <summary>A bank transaction: numbering, closed months, links, journal entry and splits.</summary>
+Public Class BancosTransaccionesTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2018)
+    End Sub
+
+    Private Shared Function prestamo(contacto As Integer, monto As Decimal, fecha As Date) As PrestamoTerceros
+        Dim p As New PrestamoTerceros()
+        p.numero = PrestamoTerceros.siguiente()
+        p.contacto = contacto
+        p.fecha = fecha
+        p.fecha_operacion = fecha
+        p.monto = monto
+        p.cuotas = 3
+        p.primera_cuota = fecha.AddMonths(1)
+        p.descripcion = "Préstamo de prueba"
+        p.insert()
+        Return New PrestamoTerceros(p.id)
+    End Function
+
+    ''' <summary>
+    ''' Each type and account numbers on from its last number; a month that is not open takes no
+    ''' transactions.
+    ''' </summary>
+    <Fact>
+    Public Sub Numeracion_por_tipo_y_cuenta_y_mes_cerrado()
+        Dim c = nuevaCuenta("NU-2018")
+        Assert.Equal("00001", Transaccion.siguiente(TiposDocumento.Cheque, c.id))
+        Dim t = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 1, 2), 10)
+        Assert.Equal("00001", t.numero)
+        Assert.Equal("00002", Transaccion.siguiente(TiposDocumento.Cheque, c.id))
+        Assert.Equal("00001", Transaccion.siguiente(TiposDocumento.Deposito, c.id))
+        Assert.Equal(c.ref_moneda.abreviatura, "GTQ")
+        Assert.StartsWith(New Banco(c.banco).abreviatura & "-", t.serie)
+        Assert.Throws(Of MesCerradoException)(Sub() nuevaTransaccion(c, TiposDocumento.Cheque, New Date(1990, 1, 2), 10))
+    End Sub
+
+    ''' <summary>
+    ''' Documents picked in BusquedaAuxiliar are linked for what the transaction still has to link;
+    ''' a document dated in a closed month cannot be linked.
+    ''' </summary>
+    <Fact>
+    Public Sub Transaccion_se_asocia_a_documentos()
+        Dim c = nuevaCuenta("AS-2018")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 2, 1), 500)
+        Dim p = prestamo(nuevoContacto("Empleado AS"), 800, New Date(2018, 2, 1))
+        Using f As New Gui.EditarLineasTransacciones(t, 0D, New Moneda(1), True, Nothing)
+            f.Show()
+            invocar(f, "seleccionados", New List(Of IAsociableConTransaccion) From {p})
+        End Using
+        Assert.Equal(500D, New Transaccion(t.id).total_asociado)
+        Assert.Equal(300D, New PrestamoTerceros(p.id).por_asociar)
+        Dim fila = New Transaccion(t.id).lineas()(0)
+        Assert.Equal("Préstamo a Empleado", CStr(fila("tipo_linea")))
+
+        Dim viejo = prestamo(nuevoContacto("Empleado AS2"), 100, New Date(2018, 2, 1))
+        consulta("UPDATE prestamos_terceros SET fecha_emision = '1990-01-01' WHERE id = @p0", viejo.id)
+        Dim l = New PrestamoTerceros(viejo.id).nueva_linea(100, False)
+        l.transaccion = t.id
+        Assert.Throws(Of MesCerradoException)(Sub() l.insert(t.fecha_contable, New PrestamoTerceros(viejo.id).fecha))
+    End Sub
+
+    ''' <summary>
+    ''' "Cobrar proyectos" links a deposit split into a project to the pending sales of that
+    ''' project's contracts; a cheque cannot collect.
+    ''' </summary>
+    <Fact>
+    Public Sub Deposito_cobra_contratos_del_proyecto()
+        Dim c = nuevaCuenta("CC-2018")
+        Dim p = nuevoProyecto("CC-2018", New Date(2018, 1, 1))
+        Dim venta = CInt(consulta("INSERT INTO ventas (tipo_documento, serie, numero, cliente, nombre, fecha_emision, fecha_contable, monto, anulado, es_dolarizada) " &
+                                  "VALUES (1, 'CC', '1', @p0, 'Cliente CC', '2018-03-01', '2018-03-01', 400, false, false) RETURNING id", p.cliente))
+        consulta("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto, venta) VALUES (@p0, '1', '2018-03-01', 'Contrato CC', 400, @p1)", p.id, venta)
+        Dim d = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2018, 3, 5), 1000)
+        Dim reparto As New TransaccionProyecto()
+        reparto.padre = d.id
+        reparto.proyecto = p.id
+        reparto.monto = 1000
+        reparto.insert()
+        Using f As New Gui.EditarLineasTransacciones(d, 0D, New Moneda(1), True, Nothing)
+            f.Show()
+            conAvisos(Sub() invocar(f, "btnCobrarProyectos_Click", Nothing, EventArgs.Empty))
+        End Using
+        Assert.Equal(400D, CDec(consulta("SELECT sum(monto) FROM transacciones_ventas WHERE transaccion = @p0 AND venta = @p1", d.id, venta)))
+
+        Dim ch = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 3, 6), 50)
+        Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.non_query("SELECT cobrar_contratos_proyecto(" & ch.id & ")"))
+    End Sub
+
+    ''' <summary>
+    ''' The journal entry puts the bank's account on the debit side for income and on the credit
+    ''' side for expenses.
+    ''' </summary>
+    <Fact>
+    Public Sub Partida_de_la_transaccion_usa_la_cuenta_del_banco()
+        Dim c = nuevaCuenta("PA-2018")
+        Dim contable = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('PA2018', 'Bancos PA', 'D', true, true, true) RETURNING id"))
+        Dim a As New AsociacionCuentaBancaria()
+        a.cuenta_bancaria = c.id
+        a.cuenta_contable = contable
+        a.insert()
+        Dim ch = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 4, 1), 75)
+        ch.generar_lineas()
+        Dim dep = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2018, 4, 2), 90)
+        dep.generar_lineas()
+        Assert.Equal(75D, ch.total_haber)
+        Assert.Equal(0D, ch.total_debe)
+        Assert.Equal(90D, dep.total_debe)
+        Assert.Equal(contable, CInt(consulta("SELECT cuenta_contable FROM lineas_partidas_transacciones WHERE padre = @p0", dep.id)))
+    End Sub
+
+    ''' <summary>
+    ''' A transaction is split among projects up to its amount; a closed project keeps its share.
+    ''' </summary>
+    <Fact>
+    Public Sub Reparto_en_proyectos_respeta_proyectos_cerrados()
+        Dim c = nuevaCuenta("RP-2018")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 5, 1), 500)
+        Dim p = nuevoProyecto("RP-2018", New Date(2018, 1, 1))
+        Dim l = CType(t.nueva_linea(), TransaccionProyecto)
+        l.padre = t.id
+        l.proyecto = p.id
+        l.monto = 200
+        l.insert()
+        Assert.Equal(300D, New Transaccion(t.id).por_asignar_a_proyectos)
+
+        p.fecha_fin = New Date(2018, 6, 30)
+        p.update()
+        Dim guardada = t.linea(l.id)
+        guardada.monto = 250
+        Assert.Throws(Of ProyectoCerradoException)(Sub() guardada.update())
+        Assert.Throws(Of ProyectoCerradoException)(Sub() guardada.delete())
+    End Sub
+End Class
+
+''' <summary>Employee loans: their instalments.</summary>
+Public Class BancosPrestamosTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2019)
+    End Sub
+
+    ''' <summary>
+    ''' Generating instalments shares the amount, the last one taking the rounding; the loan takes
+    ''' their number and first date; a paid instalment stops a new generation and cannot be deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Cuotas_se_generan_y_las_pagadas_se_conservan()
+        Dim p As New PrestamoTerceros()
+        p.numero = PrestamoTerceros.siguiente()
+        p.contacto = nuevoContacto("Empleado PR")
+        p.fecha = New Date(2019, 1, 15)
+        p.monto = 1000
+        p.cuotas = 3
+        p.primera_cuota = New Date(2019, 2, 28)
+        p.insert()
+        p = New PrestamoTerceros(p.id)
+        Using f As New Gui.EditarLineasPrestamoEmpleado(p)
+            f.Show()
+            invocar(f, "generar")
+            Dim montos = PrestamoTerceros.lineas(p.id).Rows.Cast(Of DataRow).Select(Function(r) CDec(r("monto"))).ToList()
+            Assert.Equal({333.33D, 333.33D, 333.34D}, montos)
+            Dim fechas = PrestamoTerceros.lineas(p.id).Rows.Cast(Of DataRow).Select(Function(r) CDate(r("fecha"))).ToList()
+            Assert.Equal(New Date(2019, 4, 28), fechas(2))
+
+            Dim primera = CInt(PrestamoTerceros.lineas(p.id).Rows(0)("id"))
+            Dim recibo As New ReciboPrestamoTerceros()
+            recibo.numero = "R-PR"
+            recibo.contacto = p.contacto
+            recibo.fecha_emision = New Date(2019, 3, 1)
+            recibo.monto = 333.33D
+            recibo.insert()
+            recibo.asociarCuota(New List(Of Integer) From {primera})
+
+            Dim avisos = conAvisos(Sub() invocar(f, "generar"))
+            Assert.Single(avisos)
+            Dim grid = control(Of DataGridView)(f, "dgvLineas")
+            grid.ClearSelection()
+            grid.Rows(0).Selected = True
+            conAvisos(Sub() invocar(f, "eliminar"))
+        End Using
+        Assert.Equal(3, PrestamoTerceros.lineas(p.id).Rows.Count)
+        Dim guardado As New PrestamoTerceros(p.id)
+        Assert.Equal(3, guardado.cuotas)
+        Assert.Equal(1000D, guardado.monto)
+    End Sub
+End Class
+
+''' <summary>Projects: their lists, rules, budget, duplicates, export, reports and work sheets.</summary>
+Public Class BancosProyectosTests
+    Public Sub New()
+        Base.conectar()
+        abrirMeses(2020)
+    End Sub
+
+    ''' <summary>A service (a product without stock) with its cost, and a person in charge.</summary>
+    Private Shared Function servicio(codigo As String, costo As Decimal) As Integer
+        Dim producto = CInt(consulta("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES (@p0, @p1, 100, @p2, false, false) RETURNING id", codigo, "Servicio " & codigo, costo))
+        Dim cs As New CategoriaServicio()
+        cs.servicio = producto
+        cs.orden = CategoriaServicio.siguiente_orden()
+        cs.insert()
+        If CLng(consulta("SELECT count(*) FROM encargados_servicios WHERE NOT desactivado")) = 0 Then
+            Dim e As New EncargadoServicio()
+            e.contacto = nuevoContacto("Encargado")
+            e.orden = EncargadoServicio.siguiente_orden()
+            e.insert()
+        End If
+        Return cs.id
+    End Function
+
+    ''' <summary>
+    ''' Open projects, closed ones (with an end date) and expired ones (due date passed and no
+    ''' following project) each have their list.
+    ''' </summary>
+    <Fact>
+    Public Sub Proyectos_se_listan_por_estado()
+        Dim abierto = nuevoProyecto("LA-2020", New Date(2020, 1, 1), New Date(2030, 1, 1))
+        Dim vencido = nuevoProyecto("LV-2020", New Date(2020, 1, 1), New Date(2020, 2, 1))
+        Dim cerrado = nuevoProyecto("LC-2020", New Date(2020, 1, 1))
+        cerrado.fecha_fin = New Date(2020, 3, 1)
+        cerrado.update()
+        Dim ids = Function(t As DataTable) t.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("id"))).ToList()
+
+        Assert.Contains(abierto.id, ids(Proyecto.lista_abiertos()))
+        Assert.DoesNotContain(cerrado.id, ids(Proyecto.lista_abiertos()))
+        Assert.Contains(cerrado.id, ids(Proyecto.lista_cerrados()))
+        Assert.Contains(vencido.id, ids(Proyecto.lista_vencidos(New Date(2020, 6, 1))))
+        Assert.DoesNotContain(abierto.id, ids(Proyecto.lista_vencidos(New Date(2020, 6, 1))))
+        Assert.Contains(abierto.id, ids(Proyecto.lista_vigentes(New Date(2020, 6, 1))))
+        Assert.Equal("Cliente LA-2020 Prueba", CStr(fila(Proyecto.lista_completa(), "id", abierto.id)("cliente")))
+    End Sub
+
+    ''' <summary>
+    ''' A project needs a start date, a code and a client; a closed project can only be saved
+    ''' again with AbrirProyectos and is never deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Proyecto_valida_sus_datos_y_su_cierre()
+        Dim p As New Proyecto()
+        p.codigo = "VA-2020"
+        p.fecha_inicio = New Date(2020, 1, 1)
+        Assert.Throws(Of Dal.CampoRequeridoException)(Sub() p.insert())
+        p.cliente = nuevoContacto("Cliente VA")
+        p.fecha_inicio = New Date(1990, 1, 1)
+        Assert.Throws(Of MesCerradoException)(Sub() p.insert())
+        p.fecha_inicio = New Date(2020, 1, 1)
+        p.insert()
+
+        p.fecha_fin = New Date(2020, 4, 1)
+        p.update()
+        Dim cerrado As New Proyecto(p.id)
+        Assert.True(cerrado.cerrado)
+        Assert.Throws(Of ProyectoCerradoException)(Sub() cerrado.delete())
+    End Sub
+
+    ''' <summary>
+    ''' The budget lines add cost times quantity by kind of heading; without an agreed price the
+    ''' gross income is marked up from the direct costs.
+    ''' </summary>
+    <Fact>
+    Public Sub Presupuesto_suma_por_rubro_y_calcula_el_precio()
+        Dim p = nuevoProyecto("PR-2020", New Date(2020, 1, 1))
+        For Each x In {(1, 10D, 50D), (2, 4D, 25D)}
+            Dim l As New LineaPresupuestoProyecto()
+            l.proyecto = p.id
+            l.rubro = x.Item1
+            l.descripcion = "Línea " & x.Item1
+            l.cantidad = x.Item2
+            l.costo = x.Item3
+            l.insert()
+        Next
+        p.utilidad_presupuesto = 0.2D
+        p.iva_presupuesto = 0.12D
+        p.update()
+        Assert.Equal(600D, p.egresos_presupuesto())
+        Assert.Equal(500D, p.egresos_presupuesto(1))
+        Dim datos As Proyecto.DatosPresupuesto
+        datos.cargarDatos(New Proyecto(p.id))
+        Assert.Equal(500D, datos.manoDeObra)
+        Assert.Equal(100D, datos.materiales)
+        Assert.Equal(750D, datos.bruta)
+        Assert.Equal(2, Proyecto.lineas(p.id).Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' DuplicarProyectos copies each project under its new code and dates, with its budget and
+    ''' contracts, and the original points to the copy.
+    ''' </summary>
+    <Fact>
+    Public Sub Duplicar_copia_presupuesto_y_contratos()
+        Dim p = nuevoProyecto("DU-2020", New Date(2020, 1, 1), New Date(2020, 12, 31))
+        consulta("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto) VALUES (@p0, '1', '2020-01-15', 'Mensualidad', 300)", p.id)
+        consulta("INSERT INTO lineas_presupuestos_proyecto (proyecto, rubro, descripcion, cantidad, costo) VALUES (@p0, 2, 'Material', 1, 80)", p.id)
+        Dim nuevo = CInt(consulta("SELECT duplicar_proyecto(@p0, 'DU-2021', 'Renovación', '2021-01-01', '2021-12-31')", p.id))
+        Dim copia As New Proyecto(nuevo)
+        Assert.Equal("Renovación", copia.descripcion)
+        Assert.Equal(New Date(2021, 1, 1), copia.fecha_inicio)
+        Assert.Equal(nuevo, New Proyecto(p.id).siguiente)
+        Assert.Equal(New Date(2021, 1, 15), CDate(consulta("SELECT fecha_emision FROM contratos WHERE proyecto = @p0", nuevo)))
+        Assert.Equal(80D, CDec(consulta("SELECT sum(costo) FROM lineas_presupuestos_proyecto WHERE proyecto = @p0", nuevo)))
+        Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.scalar(String.Format("SELECT duplicar_proyecto({0}, '', NULL, '2021-01-01', NULL)", p.id)))
+    End Sub
+
+    ''' <summary>
+    ''' A work sheet saved from EditarHojaTrabajo for a project becomes labour of that project at
+    ''' hours times the service cost, and shows in its balance.
+    ''' </summary>
+    <Fact>
+    Public Sub Hoja_de_trabajo_de_proyecto_suma_mano_de_obra()
+        Dim p = nuevoProyecto("HT-2020", Date.Today.AddDays(-1))
+        servicio("SRV-HT", 40)
+        Using f As New Gui.EditarHojaTrabajo()
+            conAvisos(Sub() f.Show())
+            Dim tipo = control(Of ComboBox)(f, "cbbTipo")
+            tipo.SelectedValue = CInt(HojaTrabajo.TipoCobro.Proyecto)
+            f.proyecto_seleccionado(New Proyecto(p.id))
+            control(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtHoras").Numero = 3
+            invocar(f, "txtHoras_Validated", Nothing, EventArgs.Empty)
+            control(Of ComboBox)(f, "cbbTipoServicio").SelectedIndex = control(Of ComboBox)(f, "cbbTipoServicio").Items.Count - 1
+            invocar(f, "guardar")
+        End Using
+        Dim mo = Proyecto.imprimir_mano_de_obra(p.id, Date.Today)
+        Assert.Equal(120D, CDec(mo.Rows.Cast(Of DataRow).Single()("monto")))
+        Dim balance = Proyecto.balance(p.id, Date.Today)
+        Assert.Equal(120D, CDec(balance.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "MANO DE OBRA")("ejecutado")))
+        Assert.Contains(Proyecto.balance_detallado(p.id, Date.Today).Rows.Cast(Of DataRow), Function(r) CStr(r("enlace")).StartsWith("HojaTrabajo,"))
+    End Sub
+
+    ''' <summary>
+    ''' A project exported to a .q3 file brings its work sheets into another project when
+    ''' imported.
+    ''' </summary>
+    <Fact>
+    Public Sub Exportar_e_importar_hojas_de_un_proyecto()
+        Dim origen = nuevoProyecto("EX-2020", New Date(2020, 1, 1))
+        Dim destino = nuevoProyecto("IM-2020", New Date(2020, 1, 1))
+        Dim cs = servicio("SRV-EX", 10)
+        Dim h As New HojaTrabajo()
+        h.numero = HojaTrabajo.siguiente()
+        h.proyecto = origen.id
+        h.servicio = cs
+        h.encargado = CInt(consulta("SELECT min(id) FROM encargados_servicios"))
+        h.fecha_emision = New Date(2020, 5, 1)
+        h.horas = 2
+        h.costo_servicio = 10
+        h.descripcion = "Hoja exportada"
+        h.insert()
+
+        Dim archivo = Path.Combine(Path.GetTempPath(), "bancos-" & Guid.NewGuid().ToString() & ".q3")
+        Using f As New Gui.Proyectos()
+            f.Show()
+            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = origen.id).Selected = True
+            Call New ExportarSqlite(archivo).proyectos(grid.SelectedRows)
+        End Using
+        Using f As New Gui.ImportarProyectos(New Proyecto(destino.id))
+            f.Show()
+            f.leer(archivo)
+            conAvisos(Sub() invocar(f, "btnImportar_Click", Nothing, EventArgs.Empty))
+        End Using
+        Assert.Equal("Hoja exportada", CStr(consulta("SELECT descripcion FROM hojas_trabajo WHERE proyecto = @p0", destino.id)))
+        Assert.Equal(20D, CDec(Proyecto.balance(destino.id, New Date(2020, 12, 31)).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "MANO DE OBRA")("ejecutado")))
+    End Sub
+
+    ''' <summary>
+    ''' The accounting reports of projects take each journal entry's lines in the share that was
+    ''' assigned to the selected projects.
+    ''' </summary>
+    <Fact>
+    Public Sub Reportes_contables_toman_la_parte_del_proyecto()
+        Dim p = nuevoProyecto("RC-2020", New Date(2020, 1, 1))
+        Dim caja = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC1', 'Caja RC', 'D', true, true, true) RETURNING id"))
+        Dim gasto = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC5', 'Gasto RC', 'D', false, true, true) RETURNING id"))
+        Dim poliza = CInt(consulta("INSERT INTO polizas (tipo_documento, numero, concepto, fecha_emision, fecha_contable, monto, anulado, fiscal) VALUES (10, 'RC-1', 'Gasto de obra', '2020-06-01', '2020-06-01', 200, false, true) RETURNING id"))
+        consulta("INSERT INTO lineas_polizas (padre, cuenta_contable, debe, haber) VALUES (@p0, @p1, 200, 0), (@p0, @p2, 0, 200)", poliza, gasto, caja)
+        Dim parte As New PolizaProyecto()
+        parte.padre = poliza
+        parte.proyecto = p.id
+        parte.monto = 50
+        parte.insert()
+
+        Dim saldos = Dal.Pg.Query.tabla(String.Format("SELECT * FROM conta.proyectos_balance_saldos(array[{0}], '2020-12-31')", p.id), "t")
+        Assert.Equal(50D, CDec(fila(saldos, "id", gasto)("debe")))
+        Assert.Equal(50D, CDec(fila(saldos, "id", caja)("haber")))
+        Dim diario = Dal.Pg.Query.tabla(String.Format("SELECT * FROM conta.proyectos_libro_diario(array[{0}], '2020-01-01', '2020-12-31')", p.id), "t")
+        Assert.Equal(2, diario.Rows.Count)
+        Assert.Equal(50D, CDec(Proyecto.balance(p.id, New Date(2020, 12, 31)).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "GASTOS")("ejecutado")))
+    End Sub
+End Class
+
+''' <summary>The online-banking payroll file.</summary>
+Public Class BancosBancaEnLineaTests
+    Public Sub New()
+        Base.conectar()
+    End Sub
+
+    ''' <summary>
+    ''' Runs accion answering the file dialog it opens with ruta, and every message box with its
+    ''' default button.
+    ''' </summary>
+    Private Shared Sub conArchivo(ruta As String, accion As Action)
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().FullName.Contains("FileDialog") Then
+                                       Dim combos = New List(Of ComboBox)
+                                       Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
+                                       Do While pendientes.Count > 0
+                                           Dim c = pendientes.Pop()
+                                           If TypeOf c Is ComboBox Then combos.Add(CType(c, ComboBox))
+                                           For Each h As Control In c.Controls
+                                               pendientes.Push(h)
+                                           Next
+                                       Loop
+                                       combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
+                                       CType(f.AcceptButton, Button).PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            conAvisos(accion)
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The file lists the chosen payroll's slips paid in the range to employees of the source
+    ''' account's bank, with the savings or monetary code of each employee's account.
+    ''' </summary>
+    <Fact>
+    Public Sub Archivo_csv_de_la_planilla()
+        Dim c = nuevaCuenta("BL-2021")
+        Dim n As New ConfiguracionNomina()
+        n.nombre = "Planilla BL"
+        n.insert()
+        Dim ana = nuevoContacto("Ana BL")
+        Dim beto = nuevoContacto("Beto BL")
+        consulta("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-1', cuenta_es_ahorro = true WHERE id = @p1", c.banco, ana)
+        consulta("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-2', cuenta_es_ahorro = false WHERE id = @p1", c.banco + 100000, beto)
+        For Each x In {(ana, "B-1", 1234.567D), (beto, "B-2", 500D)}
+            consulta("INSERT INTO boletas_sueldos (numero, nombre, fecha_emision, empleado, nomina, monto, monto_pago, pago_desde, pago_hasta, anulado) " &
+                     "VALUES (@p0, 'Boleta', '2021-01-31', @p1, 'Planilla BL', @p2, @p2, '2021-01-01', '2021-01-31', false)", x.Item2, x.Item1, x.Item3)
+        Next
+        Dim ruta = Path.Combine(Path.GetTempPath(), "banca-" & Guid.NewGuid().ToString() & ".csv")
+        Using f As New Gui.GenerarBancaEnLinea()
+            f.Show()
+            control(Of ComboBox)(f, "cbbNomina").SelectedValue = "Planilla BL"
+            control(Of ComboBox)(f, "cbbCuenta").SelectedValue = c.id
+            control(Of ComboBox)(f, "cbbTipoArchivo").SelectedIndex = 1
+            control(Of Object)(f, "txtDesde").Fecha = New Date(2021, 1, 1)
+            control(Of Object)(f, "txtHasta").Fecha = New Date(2021, 1, 31)
+            control(Of TextBox)(f, "txtAhorro").Text = "AH"
+            control(Of TextBox)(f, "txtMonetario").Text = "MO"
+            conArchivo(ruta, Sub() invocar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+        End Using
+        Dim lineas = File.ReadAllLines(ruta)
+        Assert.Equal(1, lineas.Count(Function(l) l.Contains("300-1")))
+        Assert.Contains(lineas, Function(l) l.Contains("AH") AndAlso l.Contains("1234.57"))
+        Assert.DoesNotContain(lineas, Function(l) l.Contains("300-2"))
+    End Sub
+End Class
+End Namespace

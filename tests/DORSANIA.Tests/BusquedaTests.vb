@@ -166,13 +166,26 @@ Public Class BusquedaTests
         Return ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow).ToList()
     End Function
 
+    ''' <summary>Selects the rows of these documents, as clicking them does: the first becomes the current row.</summary>
     Private Shared Sub seleccionar(f As Gui.Busqueda, ParamArray ids() As Integer)
         Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        Dim primera = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = ids(0))
+        grid.CurrentCell = primera.Cells("tipo")
         grid.ClearSelection()
         For Each r As DataGridViewRow In grid.Rows
             If ids.Contains(CInt(r.Cells("id").Value)) Then r.Selected = True
         Next
     End Sub
+
+    ''' <summary>A cheque of an account of its own that pays the purchase.</summary>
+    Private Shared Function pagar(compra As Integer, fecha As Date, monto As Decimal) As Integer
+        Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", marca())
+        Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, marca())
+        Dim t = CInt(sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) " &
+                         "VALUES (@p0, 5, @p1, 'Pago', @p2, @p2, @p3) RETURNING id", cuenta, marca(), fecha, monto))
+        sql("INSERT INTO transacciones_compras (transaccion, compra, monto) VALUES (@p0, @p1, @p2)", t, compra, monto)
+        Return t
+    End Function
 #End Region
 
 #Region "Búsqueda"
@@ -240,7 +253,7 @@ Public Class BusquedaTests
         llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, -1))
         Dim editores = abiertas(Of Gui.EditarVentaOperacion)().Where(Function(e) e.id = v.id).ToList()
         Assert.Single(editores)
-        editores(0).Close()
+        conAvisos(Sub() editores(0).Close())
         f.Close()
     End Sub
 
@@ -370,7 +383,103 @@ Public Class BusquedaTests
         Assert.Equal("", Sello.docsSinSellos(docs))
         ' Deleting a stamp takes it off the documents.
         s2.delete()
-        Assert.Equal(2L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE documento = -5")))
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE documento = -5")))
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_muestra_y_abre_las_transacciones_del_documento()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim pagada = nuevaCompra(dia, nombre & " Pagada", 100)
+        Dim pendiente = nuevaCompra(dia, nombre & " Pendiente", 50)
+        Dim cheque = pagar(pagada, dia, 100)
+        Dim f = buscar(nombre)
+
+        seleccionar(f, pendiente)
+        Assert.Single(conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
+        Assert.Empty(abiertas(Of Gui.EditarTransaccion)())
+
+        seleccionar(f, pagada)
+        Assert.Single(conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
+        Dim abierta = abiertas(Of Gui.EditarTransaccion)().Single()
+        Assert.Equal(cheque, abierta.id)
+        conAvisos(Sub() abierta.Close())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_abre_la_cuenta_corriente_de_una_compra()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim compra = nuevaCompra(dia, nombre, 100)
+        pagar(compra, dia, 60)
+        Dim v = nuevaVenta(dia, serie(), nombre & " Venta", 10)
+        Dim f = buscar(nombre)
+        ' A sale has no current account: only the purchase opens one.
+        seleccionar(f, compra, v.id)
+        ctl(Of ToolStripMenuItem)(f, "CuentaCorrienteToolStripMenuItem").PerformClick()
+        Dim cuenta = abiertas(Of Gui.AsociadosComprasVentas)().Single()
+        Assert.Equal(compra, cuenta.id)
+        Dim docs = CType(ctl(Of DataGridView)(cuenta, "dgvLista").DataSource, DataView)
+        Assert.True(docs.Count >= 1)
+        ' Asking again brings the same window forward.
+        ctl(Of ToolStripMenuItem)(f, "CuentaCorrienteToolStripMenuItem").PerformClick()
+        Assert.Single(abiertas(Of Gui.AsociadosComprasVentas)())
+        f.Close()
+        Assert.Empty(abiertas(Of Gui.AsociadosComprasVentas)())
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_genera_imprime_y_elimina_las_polizas_de_la_seleccion()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim compra = nuevaCompra(dia, nombre, 112)
+        sql("INSERT INTO lineas_compras (compra, cantidad, monto, precio) VALUES (@p0, 1, 112, 112)", compra)
+        ' The entry takes its accounts from the general associations: cash, VAT and merchandise.
+        Dim cuenta = Function(codigo As String) CInt(sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, @p0) RETURNING id", codigo & marca()))
+        sql("UPDATE asociaciones_generales SET caja = @p0, iva_cobrar = @p1, compra_mercaderia = @p2 WHERE id = 1", cuenta("CAJA"), cuenta("IVA"), cuenta("MERC"))
+        Dim f = buscar(nombre)
+        seleccionar(f, compra)
+        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
+        Dim lineas = CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra))
+        Assert.True(lineas > 0)
+        ' Generating again, when asked to overwrite, rebuilds the entry instead of adding to it.
+        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
+        Assert.Equal(lineas, CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra)))
+
+        ctl(Of ToolStripMenuItem)(f, "AbrirSelecciónToolStripMenuItem").PerformClick()
+        Dim editor = abiertas(Of Gui.EditarLineasPoliza)().Single()
+        conAvisos(Sub() editor.Close())
+
+        ctl(Of ToolStripMenuItem)(f, "ImprimirSeleccionToolStripMenuItem").PerformClick()
+        Dim vista = abiertas(Of PerpetuumSoft.Reporting.View.PreviewForm)().Single()
+        Assert.Contains(nombre, vista.ReportViewer.Document.ToString())
+        vista.Close()
+
+        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "EliminarPartidasToolStripMenuItem").PerformClick())
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_imprime_las_boletas_de_sueldo_seleccionadas()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim empleado = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Empleado') RETURNING id", nombre))
+        Dim boleta = CInt(sql("INSERT INTO boletas_sueldos (tipo_documento, serie, numero, nombre, empleado, fecha_emision, fecha_contable, monto, monto_pago) " &
+                              "VALUES (24, 'BS', '1', @p0, @p1, @p2, @p2, 3000, 2800) RETURNING id", nombre & " Empleado", empleado, dia))
+        Dim f = buscar(nombre)
+        Dim imprimir = ctl(Of ToolStripMenuItem)(f, "ImprimirToolStripMenuItem")
+        ' Printing is offered only while the list shows payslips.
+        Assert.False(imprimir.Enabled)
+        ctl(Of ComboBox)(f, "cbbDocumento").SelectedItem = "Boleta de Pago de Sueldo"
+        Assert.True(imprimir.Enabled)
+        seleccionar(f, boleta)
+        imprimir.PerformClick()
+        Dim vista = abiertas(Of PreviewReport)().Single()
+        Assert.Contains(nombre, vista.ReportViewer.Document.ToString())
+        vista.Close()
+        f.Close()
     End Sub
 #End Region
 

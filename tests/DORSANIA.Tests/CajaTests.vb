@@ -42,18 +42,75 @@ Public Class CajaCertificador
 End Class
 
 ''' <summary>
+''' Starts the SMTP stand-in (stubs/correo) on 127.0.0.1:8025 for the e-mail tests, with a mailbox
+''' folder of its own, as the program meets a mail server: STARTTLS with a certificate for
+''' localhost issued by a test authority that Mono trusts (openssl makes both once, cert-sync adds
+''' the authority to the user's Mono store), then AUTH with USUARIO and CLAVE.
+''' </summary>
+Public Class CajaCorreo
+    Implements IDisposable
+    Public Const PUERTO As Integer = 8025
+    Public Const USUARIO As String = "caja@empresa.com.gt"
+    Public Const CLAVE As String = "secreto"
+    Public ReadOnly buzon As String = Path.Combine(Path.GetTempPath(), "correo-" & Guid.NewGuid().ToString("N"))
+    Private proceso As Process
+
+    Private Shared Sub ejecutar(programa As String, argumentos As String, carpeta As String)
+        Using p = Process.Start(New ProcessStartInfo(programa, argumentos) With {.WorkingDirectory = carpeta, .UseShellExecute = False,
+                                .RedirectStandardOutput = True, .RedirectStandardError = True})
+            p.StandardOutput.ReadToEnd()
+            p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception(programa & " " & argumentos & " falló.")
+        End Using
+    End Sub
+
+    Public Sub New()
+        Dim certificados = Path.Combine(Path.GetTempPath(), "dorsania-correo")
+        Directory.CreateDirectory(certificados)
+        If Not File.Exists(Path.Combine(certificados, "localhost.pfx")) Then
+            File.WriteAllText(Path.Combine(certificados, "ext.cnf"), "subjectAltName=DNS:localhost,IP:127.0.0.1" & vbLf & "extendedKeyUsage=serverAuth" & vbLf)
+            ejecutar("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout ca.key -out ca.crt -days 3650 -subj ""/CN=DORSANIA correo de prueba""", certificados)
+            ejecutar("openssl", "req -newkey rsa:2048 -nodes -keyout localhost.key -out localhost.csr -subj ""/CN=localhost""", certificados)
+            ejecutar("openssl", "x509 -req -in localhost.csr -CA ca.crt -CAkey ca.key -CAcreateserial -out localhost.crt -days 3650 -extfile ext.cnf", certificados)
+            ejecutar("openssl", "pkcs12 -export -out localhost.pfx -inkey localhost.key -in localhost.crt -passout pass: -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1", certificados)
+        End If
+        ejecutar("cert-sync", "--user ca.crt", certificados)
+        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Correo.exe")
+        proceso = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" ""{3}"" {4} {5}", exe, PUERTO, buzon, Path.Combine(certificados, "localhost.pfx"), USUARIO, CLAVE)) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True})
+        For i = 1 To 100
+            Try
+                Using t As New TcpClient("127.0.0.1", PUERTO)
+                    Exit Sub
+                End Using
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Throw New Exception("El servidor de correo no arrancó.")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If proceso IsNot Nothing AndAlso Not proceso.HasExited Then proceso.Kill()
+    End Sub
+End Class
+
+''' <summary>
 ''' Sales and cash: the cash desk (day list, totals, count, cash in and out), sales with their
 ''' lines, totals and numbering, electronic invoicing through the certifier stand-in (Digifact,
 ''' Cari and Ecofactura: certify, void, look up a NIT), cash receipts, payment terms and card
 ''' providers. Each test makes its own rows with the program's classes on a date of its own.
 ''' </summary>
 Public Class CajaTests
-    Implements IClassFixture(Of CajaCertificador)
+    Implements IClassFixture(Of CajaCertificador), IClassFixture(Of CajaCorreo)
 
     Private Shared ReadOnly azar As New Random()
+    Private ReadOnly correo As CajaCorreo
 
-    Public Sub New(certificador As CajaCertificador)
+    Public Sub New(certificador As CajaCertificador, correo As CajaCorreo)
         Base.conectar()
+        Me.correo = correo
     End Sub
 
 #Region "Ayudas"
@@ -359,6 +416,41 @@ Public Class CajaTests
     End Sub
 
     <Fact>
+    Public Sub Venta_certificada_se_imprime_a_pdf_y_se_envia_por_correo()
+        certificador(Fel.Certificadores.Digifact)
+        Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
+        sql("UPDATE parametros SET pdf_fel_carpeta = @p0, smtp_servidor = 'localhost', smtp_puerto = @p1, smtp_usuario = @p2, smtp_password = @p3, smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'",
+            carpeta, CajaCorreo.PUERTO, CajaCorreo.USUARIO, CajaCorreo.CLAVE)
+        Sesion.recargarParametros()
+        Dim s = serie(True)
+        sql("UPDATE series SET formato = '<Report Name=""facturas_fel""/>' WHERE id = @p0", s.id)
+        Dim v = nuevaVenta(diaLibre(), s, lineas:={{1D, 75D, 0D}})
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        ' Printing the sale writes its PDF.
+        Using f As New Gui.EditarVentaOperacion(v.id, True)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "imprimir_formato", True)
+        End Using
+        Assert.True(File.Exists(Fel.ventaPDF(v)))
+
+        v = New Venta(v.id)
+        v.enviarCorreo("cliente@ejemplo.com; pagos@ejemplo.com")
+        Dim recibido = File.ReadAllText(Directory.GetFiles(correo.buzon).Single())
+        Assert.Contains("X-Envelope-To: cliente@ejemplo.com, pagos@ejemplo.com", recibido)
+        Assert.Contains("Subject: Su factura", recibido)
+        Assert.Contains("Factura " & s.serie & "-000001.pdf", recibido)
+        Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)
+
+        ' A wrong password is refused by the server, and the sale is not marked as sent.
+        sql("UPDATE parametros SET smtp_password = 'otra'")
+        Sesion.recargarParametros()
+        Dim otra = nuevaVenta(diaLibre(), s, lineas:={{1D, 5D, 0D}})
+        File.WriteAllText(Fel.ventaPDF(otra), "%PDF-1.4")
+        Assert.Throws(Of Net.Mail.SmtpException)(Sub() otra.enviarCorreo("cliente@ejemplo.com"))
+        Assert.Equal(Date.MinValue, New Venta(otra.id).enviada_por_correo)
+    End Sub
+
+    <Fact>
     Public Sub Fel_guarda_el_pdf_en_la_carpeta_del_dia_o_del_mes()
         Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
         sql("UPDATE parametros SET pdf_fel_carpeta = @p0, pdf_fel_agrupar = @p1", carpeta, Fel.AgruparPDF.FechaMes)
@@ -427,6 +519,165 @@ Public Class CajaTests
         Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 10D, 0D}})
         Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 10}
         Assert.Throws(Of MesCerradoException)(Sub() l.insert())
+    End Sub
+#End Region
+
+#Region "Punto de venta"
+    Private Shared Function producto(precio As Decimal) As String
+        Dim codigo = "PV" & azar.Next(100000, 999999)
+        sql("INSERT INTO productos (codigo, nombre, precio, precio_dolares, lleva_inventario) VALUES (@p0, @p1, @p2, 1, false)", codigo, "PRODUCTO " & codigo, precio)
+        Return codigo
+    End Function
+
+    <Fact>
+    Public Sub Pos_cobra_en_efectivo_la_venta_de_los_codigos_leidos()
+        Dim s = serie()
+        Dim a = producto(25D), b = producto(5D)
+        Dim actualizada As Object = Nothing
+        Using f As New Gui.Pos()
+            AddHandler f.Actualizado, Sub(id) actualizada = id
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = s.id
+            llamar(f, "agregar", a)
+            llamar(f, "agregar", a)
+            llamar(f, "agregar", b)
+            Dim efectivo As Object = ctl(Of Object)(f, "txtEfectivo")
+            efectivo.Numero = 100D
+            llamar(f, "cobrar")
+            Assert.Equal("Q0.00", ctl(Of Label)(f, "lblTotal").Text)
+        End Using
+        Dim v As New Venta(CInt(actualizada))
+        Assert.Equal(s.serie, v.serie)
+        Assert.Equal("000001", v.numero)
+        Assert.Equal(55D, v.monto)
+        Assert.Equal(55D, v.pago_efectivo)
+        Assert.Equal(45D, v.vuelto_efectivo)
+        Assert.Equal(2D, CDec(sql("SELECT l.cantidad FROM lineas_ventas l JOIN productos p ON p.id = l.producto WHERE l.venta = @p0 AND p.codigo = @p1", v.id, a)))
+    End Sub
+#End Region
+
+#Region "Notas de crédito"
+    <Fact>
+    Public Sub Series_de_notas_de_credito_electronicas_y_preimpresas_se_crean_desde_Series()
+        Dim nombre = "N" & azar.Next(100000, 999999)
+        Using f = Gui.EditarSerieVenta.NotaCredito(True)
+            ctl(Of Control)(f, "txtSerie").Text = nombre
+            llamar(f, "guardar")
+        End Using
+        ' The note's series is found under the note's document type, among the electronic ones.
+        Assert.True(SerieVenta.por_serie(nombre, TiposDocumento.NotaCreditoVenta).es_electronica)
+        Assert.Contains(nombre, SerieVenta.lista_combo_dte(TiposDocumento.NotaCreditoVenta).Cast(Of DataRowView)().Select(Function(r) CStr(r("serie"))))
+        Assert.DoesNotContain(nombre, SerieVenta.lista_combo_sin_dte(TiposDocumento.NotaCreditoVenta).Cast(Of DataRowView)().Select(Function(r) CStr(r("serie"))))
+        Dim n As New NotaVenta() With {.serie = nombre}
+        Assert.True(n.es_electronica)
+    End Sub
+
+    Private Shared Function notaElectronica(fecha As Date, ParamArray lineas() As Tuple(Of Integer, Decimal)) As NotaVenta
+        Dim s As New SerieVenta()
+        s.serie = "N" & azar.Next(100000, 999999)
+        s.tipo = SerieVenta.Tipos.NotaCredito
+        s.tipo_documento = TiposDocumento.NotaCreditoVenta
+        s.es_electronica = True
+        s.lineas = 1000
+        s.inactiva = False
+        s.insert()
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.serie = s.serie
+        n.numero = NotaVenta.siguiente(s.serie)
+        n.emision = fecha
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        n.concepto = "DEVOLUCIÓN DE MERCADERÍA"
+        n.insert()
+        For Each l In lineas
+            Dim ln As New LineaNotaVenta() With {.nota_venta = n.id, .venta = l.Item1, .monto = l.Item2}
+            ln.insert()
+        Next
+        Return New NotaVenta(n.id)
+    End Function
+
+    <Fact>
+    Public Sub Nota_de_credito_electronica_se_certifica_con_la_venta_que_acredita()
+        certificador(Fel.Certificadores.Digifact)
+        Dim fecha = diaLibre()
+        Dim v = nuevaVenta(fecha, serie(True), lineas:={{2D, 56D, 0D}})
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        Dim n = notaElectronica(fecha, Tuple.Create(v.id, 33.6D))
+        n.certificarFEL(Nit.tipoIdFel.NIT)
+        n = New NotaVenta(n.id)
+        Assert.Equal(36, n.fel_uuid.Length)
+        Assert.Equal(n.fel_uuid.Substring(0, 8), n.fel_serie)
+        Assert.Equal("12345678", n.fel_nit_certificador)
+
+        ' A note of a sale that wasn't certified, or of two sales, is not sent.
+        Dim sinCertificar = nuevaVenta(fecha, serie(True), lineas:={{1D, 10D, 0D}})
+        Assert.Throws(Of VentaFelException)(Sub() notaElectronica(fecha, Tuple.Create(sinCertificar.id, 5D)).certificarFEL(Nit.tipoIdFel.NIT))
+        Dim dos = notaElectronica(fecha, Tuple.Create(v.id, 1D), Tuple.Create(sinCertificar.id, 1D))
+        Assert.Throws(Of VentaFelException)(Sub() dos.certificarFEL(Nit.tipoIdFel.NIT))
+        Assert.True(String.IsNullOrEmpty(New NotaVenta(dos.id).fel_uuid))
+    End Sub
+
+    <Fact>
+    Public Sub Nota_de_credito_electronica_por_Ecofactura_y_Cari()
+        For Each c In {Fel.Certificadores.Ecofactura, Fel.Certificadores.Cari}
+            certificador(c)
+            Dim fecha = diaLibre()
+            Dim v = nuevaVenta(fecha, serie(True), lineas:={{1D, 100D, 0D}})
+            v.certificarFEL(Nit.tipoIdFel.NIT)
+            Dim n = notaElectronica(fecha, Tuple.Create(v.id, 100D))
+            n.certificarFEL(Nit.tipoIdFel.NIT)
+            Assert.False(String.IsNullOrEmpty(New NotaVenta(n.id).fel_uuid))
+        Next
+    End Sub
+#End Region
+
+#Region "Cotizaciones"
+    <Fact>
+    Public Sub Presupuesto_de_cotizacion_agrega_y_cambia_lineas_por_rubro()
+        Dim fecha = diaLibre()
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos)) RETURNING id", "C" & azar.Next(100000, 999999), fecha))
+        Dim codigo = producto(8D)
+        Dim idProducto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigo))
+        sql("UPDATE productos SET lleva_inventario = true WHERE id = @p0", idProducto)
+        Using f As New Gui.EditarLineasCotizacionPresupuesto(New Cotizacion(cot), True)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ' A product for the materials.
+            ctl(Of ComboBox)(f, "cbbRubro").SelectedValue = 2
+            ctl(Of ComboBox)(f, "cbbItem").SelectedValue = idProducto
+            Dim cantidad As Object = ctl(Of Object)(f, "txtCantidad")
+            Dim costo As Object = ctl(Of Object)(f, "txtCosto")
+            cantidad.Numero = 3D
+            costo.Numero = 10D
+            llamar(f, "guardar")
+            ' An open expense line with its own description.
+            ctl(Of ComboBox)(f, "cbbRubro").SelectedValue = 3
+            ctl(Of CheckBox)(f, "chkAbierto").Checked = True
+            ctl(Of Control)(f, "txtDescripcion").Text = "FLETE"
+            costo.Numero = 50D
+            llamar(f, "guardar")
+            Assert.Equal("Q80.00", ctl(Of Label)(f, "lblTotal").Text)
+            ' The first line is loaded and its quantity changed.
+            Dim dgv = ctl(Of DataGridView)(f, "dgvLineas")
+            dgv.Rows(0).Selected = True
+            llamar(f, "editar")
+            cantidad.Numero = 4D
+            llamar(f, "guardar")
+        End Using
+        Dim t = Cotizacion.presupuesto(cot)
+        Assert.Equal(2, t.Rows.Count)
+        Assert.Equal({"FLETE", "PRODUCTO " & codigo}, t.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("nombre"))).OrderBy(Function(x) x).ToArray())
+        Assert.Equal(90D, New Cotizacion(cot).totalPresupuesto())
+        ' Purchase orders take the product lines of the budget.
+        Using r = Cotizacion.readerLineas(cot)
+            Dim productos As New List(Of Integer)
+            While r.Read()
+                If CInt(r("id_producto")) <> 0 Then productos.Add(CInt(r("id_producto")))
+            End While
+            Assert.Equal({idProducto}, productos.ToArray())
+        End Using
     End Sub
 #End Region
 

@@ -685,7 +685,7 @@ Public Class CatalogoTests
         Dim p = nuevoProducto("SYNC-" & sufijo, 33, c.id)
         Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "catalogo-" & sufijo & ".q3")
         Dim bw As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
-        Call New ExportarSqlite(archivo).catalogo(1, bw)
+        Call New ExportarSqlite(archivo).catalogo(ListaPrecios.NoAsignada, bw)
         Assert.True(IO.File.Exists(archivo))
         ' At the branch the product changed; synchronizing brings back the central one.
         sql("UPDATE productos SET nombre = 'cambiado', precio = 1 WHERE id = @p0", p.id)
@@ -731,10 +731,24 @@ Public Class CatalogoTests
             seleccionar(ctl(Of DataGridView)(cat, "dgvLista"), "id", p.id)
             conMensajes(Sub() llamar(cat, "QuitarTextoDeSelecciónToolStripMenuItem_Click", cat, EventArgs.Empty))
             Assert.Equal(IO.File.ReadAllBytes(original), IO.File.ReadAllBytes(primera))
-            ' The "Con imágenes" state lists it.
-            ctl(Of ComboBox)(cat, "cbbFiltro").SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
-            Dim fila = ctl(Of DataGridView)(cat, "dgvLista").Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id)
+            ' The "Con imágenes" state lists it, and only it.
+            Dim filtro = ctl(Of ComboBox)(cat, "cbbFiltro")
+            Dim grilla = ctl(Of DataGridView)(cat, "dgvLista")
+            filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
+            Dim fila = grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id)
             Assert.True(fila.Visible)
+            Assert.Equal(1, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
+            Assert.Equal("1", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
+            ' With no image left, nothing is listed, and "Sin imágenes" lists every product again.
+            For Each archivo In IO.Directory.GetFiles(carpeta)
+                IO.File.Delete(archivo)
+            Next
+            filtro.SelectedValue = CInt(Producto.EstadosExistencias.Todos)
+            filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
+            Assert.Equal(0, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
+            Assert.Equal("0", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
+            filtro.SelectedValue = CInt(Producto.EstadosExistencias.SinImagenes)
+            Assert.True(grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id).Visible)
             cat.Close()
         Finally
             parametro("carpeta_imagenes_documentos", DBNull.Value)

@@ -487,6 +487,9 @@ Public Class ContaNominaTests
             ctl(Of Object)(f, "txtHasta").fecha = New Date(2021, 3, 31)
             ctl(Of ComboBox)(f, "comboNominas").SelectedValue = conf.id
             llamar(f, "actualizar")
+            llamar(f, "actualizar")
+            Dim fila = ctl(Of DataGridView)(f, "dgvBoletas").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("empleado").Value) = "Ana NM Ruiz")
+            Assert.Equal(3000D, CDec(fila.Cells("sueldo").Value))
             Dim mensajes = conMensajes(Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
             Assert.Contains(mensajes, Function(m) m.Contains("boletas generadas"))
         End Using
@@ -584,6 +587,7 @@ Public Class ContaNominaTests
     Public Sub Anticipo_y_ausencias_se_numeran_por_tipo()
         abrirAño(2024)
         Dim rosa = empleado("Rosa AU", "Mar")
+        Dim licencia = BoletaAusencia.siguiente(BoletaAusencia.LicenciaIgss)
         Dim v As New BoletaAusencia()
         v.tipo = BoletaAusencia.Vacaciones
         v.numero = BoletaAusencia.siguiente(BoletaAusencia.Vacaciones)
@@ -594,7 +598,7 @@ Public Class ContaNominaTests
         v.cantidad = 5
         v.insert()
         Assert.NotEqual(v.numero, BoletaAusencia.siguiente(BoletaAusencia.Vacaciones))
-        Assert.Equal(BoletaAusencia.siguiente(BoletaAusencia.LicenciaIgss), BoletaAusencia.siguiente(BoletaAusencia.SuspensionIgss))
+        Assert.Equal(licencia, BoletaAusencia.siguiente(BoletaAusencia.LicenciaIgss))
         Dim vacaciones = BoletaAusencia.reporteVacaciones(Nothing, New Date(2024, 1, 1), New Date(2024, 12, 31), Nothing)
         Assert.Empty(vacaciones.Select("id = " & rosa))
     End Sub

@@ -404,10 +404,11 @@ Public Class CoreCorreoTests
         Dim cert = IO.Path.Combine(carpeta, "cert.pem"), llave = IO.Path.Combine(carpeta, "key.pem")
         correr("openssl", String.Format("req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=127.0.0.1 -keyout {0} -out {1}", llave, cert)).WaitForExit()
         Dim puerto = 8025 + New Random().Next(1000)
-        ' aiosmtpd with STARTTLS, taking any user and password, printing each message it receives.
+        ' aiosmtpd with STARTTLS (at the security level Mono's TLS client reaches), taking any user
+        ' and password, printing each message it receives.
         Dim servidor = correr("/usr/bin/python3", String.Format("-u -c ""import ssl, time; " &
             "from aiosmtpd.controller import Controller; from aiosmtpd.smtp import AuthResult; from aiosmtpd.handlers import Debugging; " &
-            "c = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH); c.load_cert_chain('{1}', '{2}'); " &
+            "c = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH); c.set_ciphers('DEFAULT:@SECLEVEL=0'); c.load_cert_chain('{1}', '{2}'); " &
             "Controller(Debugging(), hostname='127.0.0.1', port={0}, tls_context=c, authenticator=lambda *a: AuthResult(success=True)).start(); time.sleep(120)""",
             puerto, cert, llave))
         Dim salida As New Text.StringBuilder()

@@ -198,7 +198,7 @@ Public Class OperacionTests
             llamar(f, "gasto_seleccionado", CObj(gasto.id))
             ' The expense's net amount is what it can still add to purchases.
             Assert.Equal(100D, ctl(Of General.Controles.TextBoxDecimal)(f, "txtMonto").Numero)
-            ctl(Of General.Controles.TextBoxDecimal)(f, "txtMonto").Text = "60"
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtMonto").Numero = 60
             llamar(f, "agregar")
         End Using
 
