@@ -401,3 +401,25 @@ CREATE TABLE importar.perfiles_acciones (
     descripcion varchar,
     comando text
 );
+
+-- The time records of the online work-sheet application, as it leaves them in this database for
+-- ImportarHojas: one row per person, project and stretch of time of a company. importar_hojas
+-- (86) turns them into work sheets and marks them with the sheet they became.
+CREATE SCHEMA IF NOT EXISTS hojas;
+
+CREATE TABLE hojas.empresas (
+    id serial PRIMARY KEY,
+    nombre varchar NOT NULL UNIQUE
+);
+
+CREATE TABLE hojas.registros (
+    id serial PRIMARY KEY,
+    empresa integer NOT NULL REFERENCES hojas.empresas ON DELETE CASCADE,
+    fecha date NOT NULL,
+    hora_inicio time NOT NULL,
+    hora_fin time NOT NULL,
+    empleado varchar NOT NULL,
+    proyecto varchar NOT NULL,
+    descripcion text,
+    hoja_trabajo integer
+);

@@ -30,6 +30,22 @@ CREATE TRIGGER lineas_ventas_monto AFTER INSERT OR UPDATE OR DELETE ON lineas_ve
 CREATE TRIGGER devoluciones_ventas_monto AFTER INSERT OR UPDATE OR DELETE ON devoluciones_ventas
     FOR EACH ROW EXECUTE FUNCTION lineas_ventas_monto();
 
+-- A quotation is worth its lines less their discounts (Cotizacion.actualizarMonto reads it back).
+CREATE FUNCTION lineas_cotizaciones_monto() RETURNS trigger LANGUAGE plpgsql AS $$
+DECLARE
+    c integer := CASE WHEN TG_OP = 'DELETE' THEN OLD.cotizacion ELSE NEW.cotizacion END;
+BEGIN
+    UPDATE cotizaciones SET
+        monto = coalesce((SELECT sum(round(coalesce(l.cantidad, 0) * coalesce(l.monto, 0) - coalesce(l.descuento, 0), 2))
+                          FROM lineas_cotizaciones l WHERE l.cotizacion = c), 0),
+        monto_dolares = coalesce((SELECT sum(round(coalesce(l.cantidad, 0) * coalesce(l.monto_dolares, 0) - coalesce(l.descuento_dolares, 0), 2))
+                                  FROM lineas_cotizaciones l WHERE l.cotizacion = c), 0)
+    WHERE id = c;
+    RETURN NULL;
+END $$;
+CREATE TRIGGER lineas_cotizaciones_monto AFTER INSERT OR UPDATE OR DELETE ON lineas_cotizaciones
+    FOR EACH ROW EXECUTE FUNCTION lineas_cotizaciones_monto();
+
 -- Totals of one sale (TotalVenta): its lines, its print detail and its advances, in quetzales
 -- and in dollars. detalle_total is what the sale is worth (lines less discounts and returns).
 CREATE FUNCTION totales_venta(p_venta integer) RETURNS TABLE (

@@ -189,3 +189,119 @@ BEGIN
     END LOOP;
     EXECUTE 'CREATE VIEW operaciones AS ' || array_to_string(partes, ' UNION ALL ');
 END $$;
+
+-- Work sheets from the online application (ImportarHojas). A record names its person by the
+-- contact's NIT or code and its project by the project's code; the person must be a service
+-- officer (encargados_servicios). importar_hojas_errores lists what stops the import of a
+-- company's records between two dates.
+CREATE FUNCTION importar_hojas_errores(p_del date, p_al date, p_empresa text)
+RETURNS TABLE (fecha date, empleado varchar, proyecto varchar, error text)
+LANGUAGE sql STABLE AS $$
+    SELECT r.fecha, r.empleado, r.proyecto, e.error
+    FROM hojas.registros r
+         JOIN hojas.empresas he ON he.id = r.empresa
+         CROSS JOIN LATERAL (
+             SELECT 'No existe el proyecto ' || r.proyecto AS error
+             WHERE NOT EXISTS (SELECT 1 FROM proyectos p WHERE p.codigo = r.proyecto)
+             UNION ALL
+             SELECT 'No hay un encargado de servicio con NIT o código ' || r.empleado
+             WHERE NOT EXISTS (SELECT 1 FROM encargados_servicios es JOIN contactos c ON c.id = es.contacto
+                               WHERE NOT es.desactivado AND r.empleado IN (c.nit, c.codigo))
+             UNION ALL
+             SELECT 'La hora final no es posterior a la inicial'
+             WHERE r.hora_fin <= r.hora_inicio) e
+    WHERE he.nombre = p_empresa AND r.fecha BETWEEN p_del AND p_al AND r.hoja_trabajo IS NULL
+    ORDER BY r.fecha, r.empleado
+$$;
+
+-- Makes a work sheet of every record not yet imported: the person's ordinary rate, or the double
+-- one on the given holidays (whose name goes to the notes), in cost heading p_rubro. Returns the
+-- sheets made.
+CREATE FUNCTION importar_hojas(p_del date, p_al date, p_empresa text, p_feriados date[], p_nombres text[], p_rubro integer)
+RETURNS SETOF integer
+LANGUAGE plpgsql AS $$
+DECLARE
+    r record;
+    hoja integer;
+    feriado integer;
+    ultimo integer;
+BEGIN
+    IF EXISTS (SELECT 1 FROM importar_hojas_errores(p_del, p_al, p_empresa)) THEN
+        RAISE EXCEPTION 'Hay registros con errores; no se importó nada.';
+    END IF;
+    SELECT COALESCE(MAX(numero::integer), 0) INTO ultimo FROM hojas_trabajo WHERE numero ~ '^[0-9]+$';
+    FOR r IN
+        SELECT h.*, p.id AS id_proyecto, p.cliente, es.id AS id_encargado, es.ordinarias, es.dobles
+        FROM hojas.registros h
+             JOIN hojas.empresas he ON he.id = h.empresa
+             JOIN proyectos p ON p.codigo = h.proyecto
+             JOIN LATERAL (SELECT es.* FROM encargados_servicios es JOIN contactos c ON c.id = es.contacto
+                           WHERE NOT es.desactivado AND h.empleado IN (c.nit, c.codigo)
+                           ORDER BY es.id LIMIT 1) es ON true
+        WHERE he.nombre = p_empresa AND h.fecha BETWEEN p_del AND p_al AND h.hoja_trabajo IS NULL
+        ORDER BY h.fecha, h.hora_inicio, h.id
+    LOOP
+        feriado := array_position(p_feriados, r.fecha);
+        ultimo := ultimo + 1;
+        INSERT INTO hojas_trabajo (numero, proyecto, rubro_proyecto, cliente, encargado, servicio, descripcion,
+                                   notas, fecha_emision, fecha_operacion, hora_inicio, hora_fin, horas,
+                                   costo_servicio, precio_servicio, usuario)
+        SELECT lpad(ultimo::text, 5, '0'), r.id_proyecto, p_rubro, r.cliente, r.id_encargado, s.id, r.descripcion,
+               CASE WHEN feriado IS NOT NULL THEN p_nombres[feriado] END, r.fecha, current_date, r.hora_inicio,
+               r.hora_fin, round(extract(epoch FROM r.hora_fin - r.hora_inicio) / 3600, 2),
+               s.costo_servicio, s.precio, current_user
+        FROM (SELECT NULL::integer AS id, NULL::numeric AS costo_servicio, NULL::numeric AS precio) x
+             LEFT JOIN productos s ON s.id = CASE WHEN feriado IS NOT NULL THEN COALESCE(r.dobles, r.ordinarias) ELSE r.ordinarias END
+        RETURNING id INTO hoja;
+        UPDATE hojas.registros SET hoja_trabajo = hoja WHERE id = r.id;
+        RETURN NEXT hoja;
+    END LOOP;
+END $$;
+
+-- One example profile for each import destination, so that each import opens with a profile to
+-- run; users copy and adjust them (PerfilesImportacion). Both read a comma-separated file with a
+-- header row, in the order of the destination's columns; dates may be yyyy-mm-dd or dd/mm/yyyy.
+WITH p AS (
+    INSERT INTO importar.perfiles (descripcion, destino, tipo_archivo, codificacion, delimitador, delimitador_texto,
+                                   fila_encabezado, fila_inicio_datos, columnas_por_fila, numero_hoja)
+    VALUES ('Documentos SAT (csv)', 'DocumentosSAT', 'csv', 'utf8', ',', '"', 1, 2, 5, 1)
+    RETURNING id
+), c AS (
+    INSERT INTO importar.perfiles_columnas (perfil, columna_destino, columna_destino_descripcion, indice_columna)
+    SELECT p.id, dc.columna, dc.descripcion, dc.orden FROM p, importar.destinos_columnas dc
+    WHERE dc.destino = 'DocumentosSAT'
+)
+INSERT INTO importar.perfiles_acciones (perfil, orden, descripcion, comando)
+SELECT p.id, 1, 'Gastos de los documentos recibidos', $c$INSERT INTO compras (tipo_documento, es_compra, serie, numero, nit, nombre, fecha_emision, fecha_contable, fecha_operacion, concepto, egreso, libro_iva, monto, iva, fiscal, vence, empresa, usuario)
+SELECT 4, false, NULLIF(d.serie, ''), d.numero, d.nit_emisor, d.nombre_emisor, f.fecha, f.fecha, current_date, 'DTE ' || COALESCE(d.autorizacion, ''), 0,
+       CASE WHEN d.tipo_dte ILIKE 'FPEQ%' THEN 7 ELSE 3 END, replace(d.monto, ',', '')::numeric,
+       CASE WHEN d.tipo_dte ILIKE 'FPEQ%' THEN 0 ELSE (SELECT tasa_iva FROM parametros LIMIT 1) END, true, 0, (SELECT min(id) FROM empresas), current_user
+FROM importar_datos d
+     CROSS JOIN LATERAL (SELECT CASE WHEN d.fecha_emision ~ '^[0-9]{4}-' THEN left(d.fecha_emision, 10)::date
+                                     ELSE to_date(left(d.fecha_emision, 10), 'DD/MM/YYYY') END AS fecha) f
+WHERE COALESCE(d.estado, '') NOT ILIKE 'anulad%' AND COALESCE(d.tipo_dte, '') NOT ILIKE 'NCRE%'
+  AND NOT EXISTS (SELECT 1 FROM compras c WHERE c.nit = d.nit_emisor AND c.tipo_documento = 4
+                  AND COALESCE(c.serie, '') = COALESCE(d.serie, '') AND c.numero = d.numero)$c$
+FROM p;
+
+WITH p AS (
+    INSERT INTO importar.perfiles (descripcion, destino, tipo_archivo, codificacion, delimitador, delimitador_texto,
+                                   fila_encabezado, fila_inicio_datos, columnas_por_fila, numero_hoja)
+    VALUES ('Estado de cuenta (csv)', 'TransaccionesBancarias', 'csv', 'utf8', ',', '"', 1, 2, 3, 1)
+    RETURNING id
+), c AS (
+    INSERT INTO importar.perfiles_columnas (perfil, columna_destino, columna_destino_descripcion, indice_columna)
+    SELECT p.id, dc.columna, dc.descripcion, dc.orden FROM p, importar.destinos_columnas dc
+    WHERE dc.destino = 'TransaccionesBancarias'
+)
+INSERT INTO importar.perfiles_acciones (perfil, orden, descripcion, comando)
+SELECT p.id, 1, 'Débitos y créditos en la primera cuenta bancaria', $c$INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, fecha_emision, fecha_contable, fecha_operacion, nombre, concepto, monto, categoria, usuario)
+SELECT (SELECT min(id) FROM cuentas_bancarias), CASE WHEN m.debito <> 0 THEN 7 ELSE 8 END, d.numero, f.fecha, f.fecha, current_date,
+       d.descripcion, 'Importado del estado de cuenta', abs(m.debito - m.credito), CASE WHEN m.debito <> 0 THEN -2 ELSE -1 END, current_user
+FROM importar_datos d
+     CROSS JOIN LATERAL (SELECT COALESCE(NULLIF(replace(d.debito, ',', ''), '')::numeric, 0) AS debito,
+                                COALESCE(NULLIF(replace(d.credito, ',', ''), '')::numeric, 0) AS credito) m
+     CROSS JOIN LATERAL (SELECT CASE WHEN d.fecha ~ '^[0-9]{4}-' THEN left(d.fecha, 10)::date
+                                     ELSE to_date(left(d.fecha, 10), 'DD/MM/YYYY') END AS fecha) f
+WHERE (SELECT min(id) FROM cuentas_bancarias) IS NOT NULL AND m.debito - m.credito <> 0$c$
+FROM p;

@@ -151,3 +151,81 @@ CREATE FUNCTION asociables_transacciones_por_pagar(p_dolares boolean, p_monto nu
 RETURNS TABLE (doc integer, fecha date, tipodoc_nombre text, serie text, numero text, nombre text, total numeric,
                usuario text, tipodoc integer, por_asociar numeric)
 LANGUAGE sql STABLE AS $$ SELECT * FROM asociables_transacciones(false, p_dolares) $$;
+
+-- The VAT books of the report catalog (LibroIva): every sale or purchase document of the company
+-- in p_del..p_al with its amount split by kind and its VAT; credit notes count against. A voided
+-- document stays in the book with zero amounts.
+CREATE OR REPLACE FUNCTION libro_iva_ventas(p_del date, p_al date, p_empresa integer)
+RETURNS TABLE (fecha date, documento text, serie text, numero text, nit text, nombre text, bienes numeric,
+               servicios numeric, exento numeric, iva numeric, total numeric, anulado boolean)
+LANGUAGE sql STABLE AS $$
+    SELECT d.fecha, d.documento, d.serie, d.numero, d.nit, d.nombre,
+           CASE WHEN d.libro IN (2, 8) OR d.anulado THEN 0 ELSE round(d.total / (1 + d.tasa), 2) END,
+           CASE WHEN d.libro = 2 AND NOT d.anulado THEN round(d.total / (1 + d.tasa), 2) ELSE 0 END,
+           CASE WHEN d.libro = 8 AND NOT d.anulado THEN d.total ELSE 0 END,
+           CASE WHEN d.libro = 8 OR d.anulado THEN 0 ELSE d.total - round(d.total / (1 + d.tasa), 2) END,
+           CASE WHEN d.anulado THEN 0 ELSE d.total END, d.anulado
+    FROM (SELECT v.fecha_emision AS fecha, td.abreviatura::text AS documento, coalesce(v.fel_serie, v.serie)::text AS serie,
+                 coalesce(v.fel_numero, v.numero)::text AS numero, v.nit::text AS nit, v.nombre::text AS nombre, v.libro_iva AS libro,
+                 coalesce(v.iva, 0) AS tasa, coalesce(v.monto, 0) AS total, coalesce(v.anulado, false) AS anulado
+          FROM ventas v LEFT JOIN tipos_documento td ON td.id = v.tipo_documento
+          WHERE v.fecha_emision BETWEEN p_del AND p_al AND (v.empresa = p_empresa OR v.empresa IS NULL) AND coalesce(v.fiscal, true)
+          UNION ALL
+          SELECT n.fecha_emision, 'NC', coalesce(n.fel_serie, n.serie), coalesce(n.fel_numero, n.numero), n.nit, n.nombre, n.libro_iva,
+                 coalesce(n.iva, 0), -coalesce(n.monto, 0), coalesce(n.anulado, false)
+          FROM notas_ventas n
+          WHERE n.fecha_emision BETWEEN p_del AND p_al AND (n.empresa = p_empresa OR n.empresa IS NULL) AND coalesce(n.fiscal, true)) d
+    ORDER BY d.fecha, d.serie, d.numero
+$$;
+
+CREATE OR REPLACE FUNCTION libro_iva_ventas_por_dia(p_del date, p_al date, p_empresa integer)
+RETURNS TABLE (fecha date, documentos bigint, bienes numeric, servicios numeric, exento numeric, iva numeric, total numeric)
+LANGUAGE sql STABLE AS $$
+    SELECT fecha, count(*), sum(bienes), sum(servicios), sum(exento), sum(iva), sum(total)
+    FROM libro_iva_ventas(p_del, p_al, p_empresa)
+    GROUP BY fecha ORDER BY fecha
+$$;
+
+CREATE OR REPLACE FUNCTION libro_iva_compras(p_del date, p_al date, p_empresa integer)
+RETURNS TABLE (fecha date, documento text, serie text, numero text, nit text, nombre text, bienes numeric,
+               servicios numeric, combustible numeric, importaciones numeric, pequeno_contribuyente numeric,
+               exento numeric, iva numeric, total numeric, anulado boolean)
+LANGUAGE sql STABLE AS $$
+    SELECT d.fecha, d.documento, d.serie, d.numero, d.nit, d.nombre,
+           round(d.bienes / (1 + d.tasa), 2), round(d.servicios / (1 + d.tasa), 2), round(d.combustible / (1 + d.tasa), 2),
+           round(d.importaciones / (1 + d.tasa), 2), d.peqcontrib, d.exento,
+           (d.bienes + d.servicios + d.combustible + d.importaciones)
+             - round(d.bienes / (1 + d.tasa), 2) - round(d.servicios / (1 + d.tasa), 2)
+             - round(d.combustible / (1 + d.tasa), 2) - round(d.importaciones / (1 + d.tasa), 2),
+           d.bienes + d.servicios + d.combustible + d.importaciones + d.peqcontrib + d.exento, d.anulado
+    FROM (SELECT c.fecha_emision AS fecha, td.abreviatura::text AS documento, c.serie::text AS serie, c.numero::text AS numero,
+                 c.nit::text AS nit, c.nombre::text AS nombre, coalesce(c.iva, 0) AS tasa, coalesce(c.anulado, false) AS anulado,
+                 CASE WHEN c.anulado THEN 0 WHEN c.bienes + c.servicios + c.combustible + c.importaciones + c.peqcontrib + c.exento = 0
+                      THEN CASE WHEN c.libro_iva IN (4, 5, 6, 7) THEN 0 ELSE coalesce(c.monto, 0) END ELSE coalesce(c.bienes, 0) END AS bienes,
+                 CASE WHEN c.anulado THEN 0 WHEN c.bienes + c.servicios + c.combustible + c.importaciones + c.peqcontrib + c.exento = 0
+                      THEN CASE WHEN c.libro_iva = 4 THEN coalesce(c.monto, 0) ELSE 0 END ELSE coalesce(c.servicios, 0) END AS servicios,
+                 CASE WHEN c.anulado THEN 0 WHEN c.bienes + c.servicios + c.combustible + c.importaciones + c.peqcontrib + c.exento = 0
+                      THEN CASE WHEN c.libro_iva = 6 THEN coalesce(c.monto, 0) ELSE 0 END ELSE coalesce(c.combustible, 0) END AS combustible,
+                 CASE WHEN c.anulado THEN 0 WHEN c.bienes + c.servicios + c.combustible + c.importaciones + c.peqcontrib + c.exento = 0
+                      THEN CASE WHEN c.libro_iva = 5 THEN coalesce(c.monto, 0) ELSE 0 END ELSE coalesce(c.importaciones, 0) END AS importaciones,
+                 CASE WHEN c.anulado THEN 0 WHEN c.bienes + c.servicios + c.combustible + c.importaciones + c.peqcontrib + c.exento = 0
+                      THEN CASE WHEN c.libro_iva = 7 THEN coalesce(c.monto, 0) ELSE 0 END ELSE coalesce(c.peqcontrib, 0) END AS peqcontrib,
+                 CASE WHEN c.anulado THEN 0 ELSE coalesce(c.exento, 0) END AS exento
+          FROM compras c LEFT JOIN tipos_documento td ON td.id = c.tipo_documento
+          WHERE c.fecha_emision BETWEEN p_del AND p_al AND (c.empresa = p_empresa OR c.empresa IS NULL) AND coalesce(c.fiscal, true)
+          UNION ALL
+          SELECT n.fecha_emision, td.abreviatura, n.serie, n.numero, n.nit, n.nombre, coalesce(n.iva, 0), coalesce(n.anulado, false),
+                 CASE WHEN n.anulado THEN 0 WHEN n.tipo_documento = 12 THEN -coalesce(n.monto, 0) ELSE coalesce(n.monto, 0) END, 0, 0, 0, 0, 0
+          FROM notas_compras n LEFT JOIN tipos_documento td ON td.id = n.tipo_documento
+          WHERE n.fecha_emision BETWEEN p_del AND p_al AND (n.empresa = p_empresa OR n.empresa IS NULL) AND coalesce(n.fiscal, true)) d
+    ORDER BY d.fecha, d.serie, d.numero
+$$;
+
+CREATE OR REPLACE FUNCTION libro_iva_compras_proveedores(p_del date, p_al date, p_empresa integer)
+RETURNS TABLE (nit text, nombre text, documentos bigint, iva numeric, total numeric)
+LANGUAGE sql STABLE AS $$
+    SELECT nit, max(nombre), count(*), sum(iva), sum(total)
+    FROM libro_iva_compras(p_del, p_al, p_empresa)
+    WHERE NOT anulado
+    GROUP BY nit ORDER BY sum(total) DESC
+$$;

@@ -620,7 +620,8 @@ Public Class Cotizacion
 
     Public ReadOnly Property ref_serie() As SerieVenta
         Get
-            Return New SerieVenta(serie_id)
+            ' The editor keeps the series by its text (serie); serie_id is never set.
+            Return SerieVenta.por_serie(serie, TiposDocumento.Cotizacion)
         End Get
     End Property
 
@@ -716,7 +717,7 @@ Public Class Cotizacion
             Throw New MesCerradoException
         End If
 
-        ' ref_serie loads the series by serie_id each time it is read.
+        ' ref_serie loads the series by its text each time it is read.
         If Me.ref_serie.inactiva Then
             Throw New Exception("No se puede modificar la cotización porque la serie está inactiva.")
         End If
@@ -1409,6 +1410,10 @@ Public Class Cotizacion
             tipo_documento = 15
             monto = 0D
             vendedor = 1
+            ' No client, project or sale yet: the editor checks these against Integer.MinValue.
+            cliente = Integer.MinValue
+            proyecto = Integer.MinValue
+            venta = Integer.MinValue
         End If
 
     End Sub

@@ -221,7 +221,7 @@ Public Class ReciboPrestamoTerceros
     Public ReadOnly Property tiene_transacciones As Boolean Implements IAsociableConTransaccion.tiene_transacciones
         Get
             Return Utilidades.nz_boolean(DORSANIA.Dal.Pg.Query.scalar(
-                                               String.Format("SELECT prestamos_terceros_recibos FROM transacciones_prestamos_terceros_recibos WHERE recibo = {0} LIMIT 1", id)))
+                                               String.Format("SELECT recibo FROM transacciones_prestamos_terceros_recibos WHERE recibo = {0} LIMIT 1", id)))
         End Get
     End Property
 

@@ -22,6 +22,7 @@ Public Class TransaccionBoletaSueldo
     ''' </summary>
     Public Sub New(Optional ID As Integer = Integer.MinValue)
         padmin = New Dal.Pg.PropAdmin(Me, "transacciones_boletas_sueldos", "public")
+        c = New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
 
         If ID <> Integer.MinValue Then
             Try

@@ -257,7 +257,7 @@ Partial Public Class Busqueda
             MessageBox.Show("Exportado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As System.IO.IOException
             MessageBox.Show("No se pudo accesar el archivo." & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Catch ex As Exception
+        Catch ex As System.Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Cursors.Default

@@ -163,6 +163,8 @@ Public Class EditarSerieCotizacion
                 Else
                     tipodoc = "notas_fel"
                 End If
+            Case SerieVenta.Tipos.Cotizacion
+                tipodoc = "cotizaciones"
 
         End Select
         If Not detalle Then

@@ -1,4 +1,3 @@
-Imports System.IO
 Namespace Bancos
 
 ''' <summary>
@@ -829,7 +828,7 @@ Public Class BancosBancaEnLineaTests
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().FullName.Contains("FileDialog") Then
+                                   If f.GetType().FullName.Contains("CommonDialog") Then
                                        Dim combos = New List(Of ComboBox)
                                        Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
                                        Do While pendientes.Count > 0
@@ -880,7 +879,14 @@ Public Class BancosBancaEnLineaTests
             control(Of Object)(f, "txtHasta").Fecha = New Date(2021, 1, 31)
             control(Of TextBox)(f, "txtAhorro").Text = "AH"
             control(Of TextBox)(f, "txtMonetario").Text = "MO"
-            conArchivo(ruta, Sub() invocar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+            ' After writing the file the form opens it with the program the desktop has for .csv;
+            ' where there is none, Process.Start fails, and that is not what is tested here.
+            conArchivo(ruta, Sub()
+                                 Try
+                                     invocar(f, "btnGenerar_Click", Nothing, EventArgs.Empty)
+                                 Catch ex As ComponentModel.Win32Exception
+                                 End Try
+                             End Sub)
         End Using
         Dim lineas = File.ReadAllLines(ruta)
         Assert.Equal(1, lineas.Count(Function(l) l.Contains("300-1")))

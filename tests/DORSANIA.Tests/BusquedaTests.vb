@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports Npgsql
-
 ''' <summary>
 ''' Search and reports: the document search (Gui.Busqueda) and what it does with the rows it
 ''' finds, the report catalog (Reporte, Gui.Reportes) and the pickers other screens open. Each
@@ -133,6 +129,9 @@ Public Class BusquedaTests
         v.nombre = nombre
         v.direccion = "CIUDAD"
         v.tasa_dolares = 7.8D
+        v.origen = 1
+        v.libro_iva = 1
+        v.empresa = Sesion.empresa.id
         v.insert()
         Dim l As New LineaVenta()
         l.idRelacion = v.id
@@ -481,9 +480,159 @@ Public Class BusquedaTests
         vista.Close()
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub Busqueda_exporta_ventas_que_Operacion_importa_de_nuevo()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, empresa, direccion) VALUES (@p0, 'Exportado', 'Export S.A.', 'Zona 1') RETURNING id", nombre))
+        Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto exportado', '< no asignada >') RETURNING id", nombre))
+        Dim v = nuevaVenta(dia, serie(), nombre, 300)
+        sql("UPDATE ventas SET cliente = @p0 WHERE id = @p1", cliente, v.id)
+        sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, v.id)
+        Dim g = nuevaCompra(dia, nombre, 10)
+        Dim f = buscar(nombre)
+        seleccionar(f, v.id, g)
+        Dim archivo = Path.Combine(Path.GetTempPath(), nombre & ".q3")
+        ' What Exportar does once the file is chosen: only the sales go to the file.
+        Call New ExportarSqlite(archivo).ventas(ctl(Of DataGridView)(f, "dgvLista").SelectedRows)
+        f.Close()
+
+        ' The sale is gone from this database, its client and product are still there.
+        sql("DELETE FROM lineas_ventas WHERE venta = @p0", v.id)
+        sql("DELETE FROM ventas WHERE id = @p0", v.id)
+        Dim importar As New ImportarSqlite()
+        Dim trabajo As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        Using cn As New SQLite.SQLiteConnection("Data Source=" & archivo)
+            cn.Open()
+            importar.leer_archivo(cn, trabajo)
+        End Using
+        Assert.Equal(1, importar.total_ventas_detectadas)
+        Assert.Single(importar.ventas_nuevas)
+        Assert.Single(importar.clientes_existentes)
+        Assert.Single(importar.productos_existentes)
+        importar.archivo = archivo
+        importar.bodegaOrigen = CInt(sql("SELECT min(id) FROM bodegas"))
+        importar.vendedor = CInt(sql("SELECT min(id) FROM vendedores"))
+        importar.importar(trabajo)
+
+        Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie = @p0 AND numero = @p1", v.serie, v.numero))
+        Assert.Equal(cliente, CInt(sql("SELECT cliente FROM ventas WHERE id = @p0", nueva)))
+        Assert.Equal(300D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", nueva, producto)))
+        File.Delete(archivo)
+    End Sub
 #End Region
 
 #Region "Catálogo de reportes"
+    ''' <summary>
+    ''' Runs accion while the filter dialogs it opens are answered: dates from del to al, the first
+    ''' of each list, and OK.
+    ''' </summary>
+    Private Shared Sub conFiltros(del As Date, al As Date, accion As Action)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If TypeOf f Is Gui.SeleccionarRango Then
+                                       ctl(Of DateTimePicker)(f, "dtDel").Value = del
+                                       ctl(Of DateTimePicker)(f, "dtAl").Value = al
+                                       ctl(Of Button)(f, "btnAceptar").PerformClick()
+                                   ElseIf TypeOf f Is Gui.SeleccionarFecha Then
+                                       ctl(Of DateTimePicker)(f, "dtAl").Value = al
+                                       ctl(Of Button)(f, "btnAceptar").PerformClick()
+                                   ElseIf TypeOf f Is General.Controles.InputBoxNumero OrElse TypeOf f Is Gui.SeleccionarCategorias OrElse
+                                          TypeOf f Is Gui.SeleccionarIds OrElse TypeOf f Is Gui.SeleccionarTextoCertificacionContador Then
+                                       ctl(Of Button)(f, "btnAceptar").PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    Private Shared Sub verReporte(f As Gui.Reportes, id As Integer)
+        Dim lista = ctl(Of ListBox)(f, "Lista")
+        lista.SelectedValue = id
+        llamar(f, "Lista_KeyDown", lista, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub Reportes_ejecuta_un_reporte_con_sus_filtros_y_lo_muestra()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        nuevaVenta(dia, serie(), nombre & " Reporte", 560)
+        Dim f As New Gui.Reportes()
+        f.Show()
+        ' The word search narrows the list on every word, in any order.
+        ctl(Of TextBox)(f, "txtBuscar").Text = "cliente ventas"
+        Dim vista = CType(ctl(Of ListBox)(f, "Lista").DataSource, DataView)
+        Assert.Contains("Ventas por cliente", vista.Cast(Of DataRowView).Select(Function(r) CStr(r("nombre"))))
+        Assert.DoesNotContain("Libro diario", vista.Cast(Of DataRowView).Select(Function(r) CStr(r("nombre"))))
+        ctl(Of TextBox)(f, "txtBuscar").Text = ""
+
+        Dim id = CInt(sql("SELECT id FROM reportes WHERE funcion = 'clientes_por_venta'"))
+        conFiltros(dia, dia, Sub() verReporte(f, id))
+        Dim vistaPrevia = abiertas(Of PreviewReport)().Single()
+        Dim texto = vistaPrevia.ReportViewer.Document.ToString()
+        Assert.Contains("Ventas por cliente", texto)
+        Assert.Contains(nombre & " Reporte", texto)
+        Assert.Contains("560.00", texto)
+        vistaPrevia.Close()
+
+        ' A range without data shows no preview.
+        Assert.Single(conAvisos(Sub() conFiltros(dia.AddDays(-400), dia.AddDays(-399), Sub() verReporte(f, id))))
+        Assert.Empty(abiertas(Of PreviewReport)())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Reportes_pide_rango_y_folio_y_arma_el_libro_con_dos_fuentes()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim compra = nuevaCompra(dia, nombre & " Libro", 112)
+        sql("UPDATE compras SET iva = 0.12, libro_iva = 3, empresa = @p1 WHERE id = @p0", compra, Sesion.empresa.id)
+        Dim f As New Gui.Reportes()
+        f.Show()
+        ' Libro de IVA compras: a range, the scenario when there are scenarios, and the first folio.
+        conFiltros(dia, dia, Sub() verReporte(f, 135))
+        Dim vistaPrevia = abiertas(Of PreviewReport)().Single()
+        Dim texto = vistaPrevia.ReportViewer.Document.ToString()
+        Assert.Contains(nombre & " Libro", texto)
+        ' The supplier summary goes as a second source of the same report.
+        Assert.Contains("Datos2", texto)
+        vistaPrevia.Close()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Reportes_abre_el_documento_de_un_vinculo()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim v = nuevaVenta(dia, serie(), nombre, 10)
+        Dim oc = CInt(sql("INSERT INTO ordenes_compra (tipo_documento, serie, numero, fecha_emision, monto) VALUES (23, 'OC', @p0, @p1, 5) RETURNING id", nombre, dia))
+        Dim f As New Gui.Reportes()
+        f.Show()
+        ' A sales report links "tipo,id"; the purchase-order status links "OC/id".
+        Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CInt(TiposDocumento.FacturaVenta) & "," & v.id)
+        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(243), e)
+        Assert.True(e.Handled)
+        Assert.Single(abiertas(Of Gui.EditarVentaOperacion)().Where(Function(x) x.id = v.id))
+        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("OC/" & oc)
+        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(223), e)
+        Assert.Single(abiertas(Of Gui.EditarOrdenCompra)().Where(Function(x) x.id = oc))
+        ' Reports without links of their own leave the click alone.
+        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("1,1")
+        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(131), e)
+        Assert.False(e.Handled)
+        For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)().Cast(Of Form).Concat(abiertas(Of Gui.EditarOrdenCompra)())
+            conAvisos(Sub() x.Close())
+        Next
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub Catalogo_cada_reporte_llega_a_su_funcion_de_datos_y_a_su_lista()
         For Each r As DataRow In Reporte.lista(False).Rows
@@ -493,6 +642,25 @@ Public Class BusquedaTests
         Next
         ' Formato finds every report's layout under its id.
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM reportes r WHERE NOT EXISTS (SELECT 1 FROM formatos f WHERE f.tipodoc = r.id::text)")))
+    End Sub
+
+    <Fact>
+    Public Sub Catalogo_cada_reporte_devuelve_sus_datos()
+        Dim fallas As New List(Of String)
+        For Each r As DataRow In Reporte.lista(False).Rows
+            Dim rep As New Reporte.i(r("id"))
+            Dim ids As New List(Of Integer)
+            ' A report that needs an id gets the first one offered.
+            If rep.filtro_ids AndAlso Not rep.opcion_todos_ids AndAlso rep.datos_ids.Rows.Count > 0 Then ids.Add(CInt(rep.datos_ids.Rows(0)(0)))
+            Try
+                If rep.datos(New List(Of String), New Date(2025, 1, 1), New Date(2025, 12, 31), ids) Is Nothing Then
+                    Assert.NotNull(rep.dataset(New List(Of String), New Date(2025, 1, 1), New Date(2025, 12, 31), ids))
+                End If
+            Catch ex As System.Exception
+                fallas.Add(rep.id & " " & rep.nombre & ": " & ex.Message)
+            End Try
+        Next
+        Assert.True(fallas.Count = 0, String.Join(vbLf, fallas))
     End Sub
 
     <Fact>
@@ -511,4 +679,118 @@ Public Class BusquedaTests
     End Sub
 #End Region
 
+End Class
+
+''' <summary>
+''' The search's jobs on sales that go to outside services: certifying them (the certifier
+''' stand-in) and e-mailing their PDFs (the mail stand-in), both of the sales tests.
+''' </summary>
+Public Class BusquedaVentasTests
+    Implements IClassFixture(Of CajaCertificador), IClassFixture(Of CajaCorreo)
+
+    Private ReadOnly correo As CajaCorreo
+
+    Public Sub New(certificador As CajaCertificador, correo As CajaCorreo)
+        Me.correo = correo
+        Base.conectar()
+        Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
+        ejecutar("UPDATE empresas SET nit = '1234567-9', razon = 'EMPRESA DE PRUEBA, S.A.'")
+        ejecutar("UPDATE parametros SET certificador = 'Digifact', fel_url = 'http://127.0.0.1:" & CajaCertificador.PUERTO & "/digifact', " &
+                 "fel_app_token = 'token', fel_usuario = 'usuario', fel_cliente = 'cliente', fel_clave = 'clave', pdf_fel_carpeta = '" & carpeta & "', " &
+                 "smtp_servidor = 'localhost', smtp_puerto = " & CajaCorreo.PUERTO & ", smtp_usuario = '" & CajaCorreo.USUARIO & "', " &
+                 "smtp_password = '" & CajaCorreo.CLAVE & "', smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'")
+        Sesion.recargarParametros()
+        Sesion.asignar_empresa_default()
+    End Sub
+
+    Private Shared Sub ejecutar(texto As String)
+        Dal.Pg.Query.non_query(texto)
+    End Sub
+
+    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
+        Return CType(f.GetType().GetField("_" & nombre, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), T)
+    End Function
+
+    Private Shared Function conAvisos(accion As Action) As Integer
+        Dim cuenta = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       cuenta += 1
+                                       Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) {"Yes", "OK"}.Contains(x.Text.Replace("&", "")))
+                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return cuenta
+    End Function
+
+    ''' <summary>A sale of an electronic series for a client with an e-mail address.</summary>
+    Private Shared Function venta(nombre As String, correo As String) As Venta
+        Dim s As New SerieVenta() With {.serie = "E" & New Random().Next(100000, 999999), .tipo = SerieVenta.Tipos.Factura,
+            .tipo_documento = TiposDocumento.FacturaVenta, .es_electronica = True, .lineas = 50, .inactiva = False}
+        s.insert()
+        ejecutar(String.Format("UPDATE series SET formato = '<Report Name=""facturas_fel""/>' WHERE id = {0}", s.id))
+        Dim cliente As New Contacto() With {.nombres = nombre, .apellidos = "Cliente", .email = correo, .segmento = Segmento.NoAsignado, .vendedor = Vendedor.Ninguno, .municipio = 0}
+        cliente.insert()
+        Dim fecha = New Date(Date.Today.Year - 1, 6, 1).AddDays(New Random().Next(0, 150))
+        Dim v As New Venta() With {.tipo_documento = TiposDocumento.FacturaVenta, .serie = s.serie, .serie_id = s.id, .fecha_emision = fecha,
+            .fecha_contable = fecha, .nit = "CF", .nombre = nombre, .direccion = "CIUDAD", .tasa_dolares = 7.8D, .origen = 1, .libro_iva = 1,
+            .empresa = Sesion.empresa.id, .idReferenciaContacto = cliente.id}
+        v.numero = Venta.siguiente(fecha, v.tipo_documento, v.serie)
+        v.insert()
+        Dim l As New LineaVenta() With {.idRelacion = v.id, .descripcion = "Servicio", .cantidad = 1, .monto = 112, .descuento = 0, .monto_dolares = 14.35897D, .descuento_dolares = 0}
+        l.insert()
+        Return New Venta(v.id)
+    End Function
+
+    Private Shared Function buscar(texto As String) As Gui.Busqueda
+        Dim f As New Gui.Busqueda()
+        f.Show()
+        ctl(Of TextBox)(f, "txtBuscar").Text = texto
+        ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        grid.CurrentCell = grid.Rows(0).Cells("tipo")
+        grid.SelectAll()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Busqueda_certifica_las_ventas_y_guarda_su_pdf()
+        Dim nombre = "BQF" & New Random().Next(100000, 999999)
+        Dim v = venta(nombre, "")
+        Dim f = buscar(nombre)
+        ' One summary at the end, nothing to ask on the way.
+        Assert.Equal(1, conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "CertificarVentasToolStripMenuItem").PerformClick()))
+        v = New Venta(v.id)
+        Assert.True(v.certificada(True))
+        Assert.True(v.impresa)
+        Assert.True(File.Exists(Fel.ventaPDF(v)))
+        ' The row shows the certified series and number before the internal ones.
+        Assert.Equal(v.fel_serie & "/" & v.serie, CStr(ctl(Of DataGridView)(f, "dgvLista").Rows(0).Cells("serie").Value))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Busqueda_envia_por_correo_las_ventas_certificadas()
+        Dim nombre = "BQM" & New Random().Next(100000, 999999)
+        Dim v = venta(nombre, "cliente." & nombre.ToLower() & "@ejemplo.com")
+        Dim sinCertificar = venta(nombre, "otro@ejemplo.com")
+        v.certificarFEL(Nit.tipoIdFel.NIT)
+        Dim f = buscar(nombre)
+        ' The uncertified sale is reported and skipped; then the summary.
+        Assert.Equal(2, conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()))
+        Dim recibido = Directory.GetFiles(correo.buzon).Select(Function(a) File.ReadAllText(a)).Single(Function(m) m.Contains(nombre.ToLower()))
+        Assert.Contains("Subject: Su factura", recibido)
+        Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)
+        Assert.Equal(Date.MinValue, New Venta(sinCertificar.id).enviada_por_correo)
+        f.Close()
+    End Sub
 End Class

@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports Npgsql
-
 ''' <summary>
 ''' Starts the certifier stand-in (stubs/certificador, built beside the tests) on 127.0.0.1:8095
 ''' for the e-invoicing tests, with its own data folder, and stops it afterwards.
@@ -635,6 +630,48 @@ Public Class CajaTests
 #End Region
 
 #Region "Cotizaciones"
+    <Fact>
+    Public Sub Cotizacion_se_guarda_con_su_cliente_y_crea_la_venta_con_sus_lineas()
+        Dim s As New SerieVenta()
+        s.serie = "C" & azar.Next(100000, 999999)
+        s.tipo = SerieVenta.Tipos.Cotizacion
+        s.tipo_documento = TiposDocumento.Cotizacion
+        s.es_electronica = False
+        s.lineas = 100
+        s.inactiva = False
+        s.insert()
+        Dim factura = serie()
+        Sesion.ultimaSerieVenta = factura.id
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, nombre_factura) VALUES ('ANA', 'LOPEZ', 'CF', 'ANA LOPEZ') RETURNING id"))
+        Dim idProducto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", producto(12.5D)))
+        Dim cot As Integer
+        Using f As New Gui.EditarCotizacion()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = s.serie
+            ' Without a client the quotation isn't saved.
+            Assert.True(ctl(Of Cotizacion)(f, "m").cliente < 0)
+            llamar(f, "clienteSeleccionado", cliente)
+            llamar(f, "guardar")
+            cot = ctl(Of Cotizacion)(f, "m").id
+            Assert.Equal(cliente, CInt(sql("SELECT cliente FROM cotizaciones WHERE id = @p0", cot)))
+            Dim l As New LineaCotizacion()
+            l.idRelacion = cot
+            l.producto = idProducto
+            l.cantidad = 4
+            l.monto = 12.5D
+            l.descuento = 5
+            l.insert()
+            ' The quotation is worth its lines.
+            Assert.Equal(45D, CDec(sql("SELECT monto FROM cotizaciones WHERE id = @p0", cot)))
+            llamar(f, "VentaToolStripMenuItem_Click", f, EventArgs.Empty)
+        End Using
+        Dim venta = CInt(sql("SELECT venta FROM cotizaciones WHERE id = @p0", cot))
+        Dim v As New Venta(venta)
+        Assert.Equal(factura.serie, v.serie)
+        Assert.Equal(cliente, v.idReferenciaContacto)
+        Assert.Equal(45D, v.monto)
+    End Sub
+
     <Fact>
     Public Sub Presupuesto_de_cotizacion_agrega_y_cambia_lineas_por_rubro()
         Dim fecha = diaLibre()

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Npgsql
-
 ''' <summary>
 ''' Accounting and payroll. Each test keeps its documents in a year of its own (the books run by
 ''' calendar year), so that the balances it reads hold only its own rows.

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Npgsql
-
 ''' <summary>
 ''' Contacts and commissions: contacts (list, search, edit, merge, segments), their history and
 ''' statements, employee severance, salespeople and commission rules, card providers, supplier

@@ -1,4 +1,4 @@
-Imports Npgsql
+Namespace Core
 
 ''' <summary>
 ''' The connection data checks of Dal.Pg.ConnString.validar, as Gui.Login uses them.
@@ -146,6 +146,41 @@ Friend Module CoreComun
             End Using
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Runs accion answering the file dialog it opens with ruta, and every message box with its
+    ''' default button; returns the texts of the message boxes.
+    ''' </summary>
+    Public Function conArchivo(ruta As String, accion As Action) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().FullName.Contains("FileDialog") Then
+                                       Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
+                                       Do While pendientes.Count > 0
+                                           Dim c = pendientes.Pop()
+                                           If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = ruta
+                                           For Each h As Control In c.Controls
+                                               pendientes.Push(h)
+                                           Next
+                                       Loop
+                                       CType(f.AcceptButton, Button).PerformClick()
+                                   ElseIf f.GetType().Name.Contains("MessageBox") Then
+                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return textos
+    End Function
 
     Public Function rol(nombre As String) As DataTable
         Using c As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
@@ -324,7 +359,7 @@ End Class
 
 ''' <summary>
 ''' Import profiles (Configurar › Perfiles de Importación): a profile, its columns and its steps,
-''' reordering, duplicating, exporting to a SQLite file and deleting.
+''' reordering, duplicating, exporting to a SQLite file, importing it back and deleting.
 ''' </summary>
 Public Class CorePerfilesTests
     <Fact>
@@ -378,6 +413,24 @@ Public Class CorePerfilesTests
             Assert.Equal(1, contar("SELECT count(*) FROM perfiles_columnas WHERE columna_origen = 'Fecha'"))
             Assert.Equal(2, contar("SELECT count(*) FROM perfiles_acciones"))
         End Using
+
+        ' Importar (named Button2 by its designer), in the list the parameters screen opens, reads
+        ' the file back as new profiles.
+        Dim antes = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos).Rows.Count
+        Using lista As New Gui.PerfilesImportacion()
+            lista.Show()
+            Dim avisos = conArchivo(archivo, Sub() control(Of Button)(lista, "Button2").PerformClick())
+            Assert.Contains(avisos, Function(a) a.Contains("Importado con éxito"))
+        End Using
+        Dim perfiles = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos)
+        Assert.Equal(antes + 1, perfiles.Rows.Count)
+        Dim importado As New PerfilImportacion(perfiles.Rows.Cast(Of DataRow).Max(Function(r) CInt(r("id"))))
+        Assert.Equal("Banco de prueba", importado.descripcion)
+        Assert.Equal(";", importado.delimitador)
+        Assert.Equal(columnas.Rows.Count, importado.lista_columnas().Rows.Count)
+        Assert.Contains(importado.lista_columnas().Rows.Cast(Of DataRow), Function(r) nz_string(r("columna_origen")) = "Fecha")
+        Assert.Equal("dos", importado.lista_acciones().Rows(0)("descripcion"))
+        importado.delete()
 
         copia.delete()
         p.delete()
@@ -456,3 +509,5 @@ Public Class CoreCorreoTests
         End Try
     End Sub
 End Class
+
+End Namespace
