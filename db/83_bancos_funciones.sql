@@ -1,8 +1,10 @@
 -- Banks and projects: views, functions, foreign keys and the seed rows that sit in other areas'
 -- tables. Loaded after every table exists.
 
--- The bank document types: the sign in saldo tells income (+1) from expense (-1).
+-- The bank document types: the sign in saldo tells income (+1) from expense (-1). A transaction
+-- being typed has no type yet (TiposDocumento.Ninguno, 0) while EditarTransaccion loads.
 INSERT INTO tipos_documento (id, nombre, abreviatura, saldo, modulo, orden, lleva_iva) VALUES
+    (0, 'Ninguno', '', 0, '', 0, false),
     (5, 'Cheque', 'CH', -1, 'bancos', 1, false),
     (6, 'Depósito', 'DP', 1, 'bancos', 2, false),
     (7, 'Débito', 'ND', -1, 'bancos', 3, false),

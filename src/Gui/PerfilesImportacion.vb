@@ -190,7 +190,7 @@ Public Class PerfilesImportacion
 
             Me.Cursor = Cursors.WaitCursor
 
-            Dim con_sqlite As New SQLite.SQLiteConnection("Datasource=" + path)
+            Dim con_sqlite As New SQLite.SQLiteConnection("Data Source=" + path)
             con_sqlite.Open()
 
             ' Maps each profile id in the file to the id that PostgreSQL assigns to it. Columns

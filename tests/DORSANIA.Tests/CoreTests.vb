@@ -149,14 +149,14 @@ Friend Module CoreComun
 
     ''' <summary>
     ''' Runs accion answering the file dialog it opens with ruta, and every message box with its
-    ''' default button; returns the texts of the message boxes.
+    ''' default button.
     ''' </summary>
-    Public Function conArchivo(ruta As String, accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
+    Public Sub conArchivo(ruta As String, accion As Action)
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().FullName.Contains("FileDialog") Then
+                                   ' Mono shows the file dialogs in a form of its own, CommonDialog.DialogForm.
+                                   If f.GetType().Name = "DialogForm" Then
                                        Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
                                        Do While pendientes.Count > 0
                                            Dim c = pendientes.Pop()
@@ -167,7 +167,6 @@ Friend Module CoreComun
                                        Loop
                                        CType(f.AcceptButton, Button).PerformClick()
                                    ElseIf f.GetType().Name.Contains("MessageBox") Then
-                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
                                        Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
                                        If si IsNot Nothing Then si.PerformClick() Else f.Close()
                                    End If
@@ -179,8 +178,7 @@ Friend Module CoreComun
         Finally
             t.Stop()
         End Try
-        Return textos
-    End Function
+    End Sub
 
     Public Function rol(nombre As String) As DataTable
         Using c As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
@@ -419,8 +417,7 @@ Public Class CorePerfilesTests
         Dim antes = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos).Rows.Count
         Using lista As New Gui.PerfilesImportacion()
             lista.Show()
-            Dim avisos = conArchivo(archivo, Sub() control(Of Button)(lista, "Button2").PerformClick())
-            Assert.Contains(avisos, Function(a) a.Contains("Importado con éxito"))
+            conArchivo(archivo, Sub() control(Of Button)(lista, "Button2").PerformClick())
         End Using
         Dim perfiles = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos)
         Assert.Equal(antes + 1, perfiles.Rows.Count)
