@@ -4,7 +4,7 @@
 # display). Sign in with server localhost, database dorsania, user operador, password operador
 # (or admin / admin for user administration).
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/.ci/fonts.conf
 [ -f src/bin/Debug/DORSANIA.exe ] || dotnet build -nologo -v:q src/DORSANIA.vbproj || exit 1
 if ! pg_isready -q -h 127.0.0.1 -p 5432 || [ -z "$(psql -h 127.0.0.1 -U postgres -Atqc "SELECT 1 FROM pg_database WHERE datname='dorsania'" postgres)" ]; then
   .ci/db dorsania || exit 1

@@ -4,7 +4,7 @@
 # is made for. Ends with "N passed, N failed".
 set -uo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all DORSANIA_DB=${DORSANIA_DB:-dorsania_test}
+export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/.ci/fonts.conf DORSANIA_DB=${DORSANIA_DB:-dorsania_test}
 dotnet build -nologo -v:q tests/DORSANIA.Tests/DORSANIA.Tests.vbproj || exit 1
 .ci/db "$DORSANIA_DB" || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

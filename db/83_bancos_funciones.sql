@@ -209,6 +209,33 @@ CREATE VIEW documentos_transacciones AS
 
 -- Projects ---------------------------------------------------------------------------------------
 
+-- Order of the cost headings. RubrosProyectos moves a heading up or down by writing orden +/- 1
+-- alone, so the heading that held that place takes the one left free; a new heading goes last and
+-- a deleted one closes its gap. NINGUNO (0) stays out of the numbering.
+CREATE OR REPLACE FUNCTION rubros_proyectos_orden() RETURNS trigger LANGUAGE plpgsql AS $$
+BEGIN
+    IF TG_OP = 'INSERT' THEN
+        IF NEW.orden IS NULL THEN
+            NEW.orden := coalesce((SELECT max(orden) FROM rubros_proyectos WHERE id > 0), 0) + 1;
+        END IF;
+        RETURN NEW;
+    ELSIF TG_OP = 'UPDATE' THEN
+        IF pg_trigger_depth() = 1 AND NEW.id > 0 AND NEW.orden IS DISTINCT FROM OLD.orden THEN
+            UPDATE rubros_proyectos SET orden = OLD.orden WHERE orden = NEW.orden AND id <> NEW.id AND id > 0;
+        END IF;
+        RETURN NEW;
+    ELSE
+        IF pg_trigger_depth() = 1 AND OLD.id > 0 THEN
+            UPDATE rubros_proyectos SET orden = orden - 1 WHERE orden > OLD.orden AND id > 0;
+        END IF;
+        RETURN OLD;
+    END IF;
+END $$;
+CREATE TRIGGER rubros_proyectos_orden_nuevo BEFORE INSERT ON rubros_proyectos
+    FOR EACH ROW EXECUTE FUNCTION rubros_proyectos_orden();
+CREATE TRIGGER rubros_proyectos_orden_cambio AFTER UPDATE OF orden OR DELETE ON rubros_proyectos
+    FOR EACH ROW EXECUTE FUNCTION rubros_proyectos_orden();
+
 -- The reference types (TipoReferencia) that work-sheet codes belong to, where no area made them.
 CREATE TABLE IF NOT EXISTS referencias.tipos (
     id serial PRIMARY KEY, codigo text, descripcion text, singular_codigos text, plural_codigos text,

@@ -46,6 +46,18 @@ END $$;
 CREATE TRIGGER lineas_cotizaciones_monto AFTER INSERT OR UPDATE OR DELETE ON lineas_cotizaciones
     FOR EACH ROW EXECUTE FUNCTION lineas_cotizaciones_monto();
 
+-- A consignment receipt is worth its lines (each line's monto is its total).
+CREATE FUNCTION consignacion_lineas_recibos_monto() RETURNS trigger LANGUAGE plpgsql AS $$
+DECLARE
+    r integer := CASE WHEN TG_OP = 'DELETE' THEN OLD.recibo ELSE NEW.recibo END;
+BEGIN
+    UPDATE consignacion_recibos SET monto = coalesce((SELECT sum(l.monto) FROM consignacion_lineas_recibos l WHERE l.recibo = r), 0)
+    WHERE id = r;
+    RETURN NULL;
+END $$;
+CREATE TRIGGER consignacion_lineas_recibos_monto AFTER INSERT OR UPDATE OR DELETE ON consignacion_lineas_recibos
+    FOR EACH ROW EXECUTE FUNCTION consignacion_lineas_recibos_monto();
+
 -- Totals of one sale (TotalVenta): its lines, its print detail and its advances, in quetzales
 -- and in dollars. detalle_total is what the sale is worth (lines less discounts and returns).
 CREATE FUNCTION totales_venta(p_venta integer) RETURNS TABLE (

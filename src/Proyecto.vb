@@ -935,6 +935,16 @@ Public Class Proyecto
         End If
     End Function
 
+    ''' <summary>
+    ''' A budget rate as the editor works with it: a row written without one (by a plain insert,
+    ''' an import) holds no rate, which counts as 0 instead of Decimal.MinValue.
+    ''' </summary>
+    Private Shared Function tasa(valor As Object) As Decimal
+        Dim d As Decimal = [Convert].ToDecimal(valor)
+        If d = Decimal.MinValue Then Return 0D
+        Return d
+    End Function
+
     Sub New(Optional ByVal id As Integer = Integer.MinValue)
         Me.padmin = New Pg.PropAdmin(Me, "proyectos", "public")
 
@@ -954,7 +964,7 @@ Public Class Proyecto
                 padmin.cargar(c)
                 Me.cliente = [Convert].ToInt32(padmin("cliente"))
                 Me.codigo = [Convert].ToString(padmin("codigo"))
-                Me.comision_presupuesto = [Convert].ToDecimal(padmin("comision_presupuesto"))
+                Me.comision_presupuesto = tasa(padmin("comision_presupuesto"))
                 Me.comision_supervisor = [Convert].ToDecimal(padmin("comision_supervisor"))
                 Me.comision_vendedor = [Convert].ToDecimal(padmin("comision_vendedor"))
                 Me.datos_aseguradora = [Convert].ToString(padmin("datos_aseguradora"))
@@ -965,17 +975,17 @@ Public Class Proyecto
                 Me.fecha_fin_trabajo = [Convert].ToDateTime(padmin("fecha_fin_trabajo"))
                 Me.fecha_inicio = [Convert].ToDateTime(padmin("fecha_inicio"))
                 Me.fecha_vence = [Convert].ToDateTime(padmin("fecha_vence"))
-                Me.fijos_presupuesto = [Convert].ToDecimal(padmin("fijos_presupuesto"))
+                Me.fijos_presupuesto = tasa(padmin("fijos_presupuesto"))
                 Me.id = [Convert].ToInt32(padmin("id"))
-                Me.isr_presupuesto = [Convert].ToDecimal(padmin("isr_presupuesto"))
-                Me.iva_presupuesto = [Convert].ToDecimal(padmin("iva_presupuesto"))
+                Me.isr_presupuesto = tasa(padmin("isr_presupuesto"))
+                Me.iva_presupuesto = tasa(padmin("iva_presupuesto"))
                 Me.nombre_contacto = [Convert].ToString(padmin("nombre_contacto"))
                 Me.notas = [Convert].ToString(padmin("notas"))
                 Me.precio_presupuesto = [Convert].ToDecimal(padmin("precio_presupuesto"))
                 Me.recorrido = [Convert].ToString(padmin("recorrido"))
                 Me.siguiente = [Convert].ToInt32(padmin("siguiente"))
                 Me.supervisor = [Convert].ToInt32(padmin("supervisor"))
-                Me.utilidad_presupuesto = [Convert].ToDecimal(padmin("utilidad_presupuesto"))
+                Me.utilidad_presupuesto = tasa(padmin("utilidad_presupuesto"))
                 Me.vehiculo = [Convert].ToInt32(padmin("vehiculo"))
                 Me.vendedor = [Convert].ToInt32(padmin("vendedor"))
                 ' Starts cerrado from the stored closing date.

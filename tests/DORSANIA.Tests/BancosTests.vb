@@ -708,6 +708,51 @@ Public Class BancosProyectosTests
     End Sub
 
     ''' <summary>
+    ''' A project written without budget rates (a plain insert, an import) opens in the budget
+    ''' editor with rates of 0 and a price of 0, not with the empty-value marker.
+    ''' </summary>
+    <Fact>
+    Public Sub Presupuesto_de_proyecto_sin_tasas()
+        Dim id = CInt(consulta("INSERT INTO proyectos (codigo, descripcion, cliente, fecha_inicio) VALUES ('ST-2020', 'Sin tasas', @p0, '2020-01-01') RETURNING id", nuevoContacto("Sin tasas")))
+        Dim p As New Proyecto(id)
+        Assert.Equal(0D, p.utilidad_presupuesto)
+        Assert.Equal(0D, p.iva_presupuesto)
+        Dim datos As Proyecto.DatosPresupuesto
+        datos.cargarDatos(p)
+        Assert.Equal(0D, datos.precioMinimo)
+    End Sub
+
+    ''' <summary>
+    ''' RubrosProyectos moves a heading by writing orden +/- 1 alone: the heading that held that
+    ''' place takes the one left free, a new heading goes last and a deleted one closes its gap.
+    ''' </summary>
+    <Fact>
+    Public Sub Rubros_se_ordenan_al_subir_y_bajar()
+        Dim nuevo = Function(nombre As String)
+                        Dim r As New RubroProyecto()
+                        r.nombre = nombre
+                        r.tipo = RubroProyecto.Tipos.Gastos
+                        r.insert()
+                        Return New RubroProyecto(r.id)
+                    End Function
+        Dim a = nuevo("Orden A")
+        Dim b = nuevo("Orden B")
+        Assert.Equal(a.orden + 1, b.orden)
+        Dim ordenA = a.orden
+        b.orden -= 1
+        b.update()
+        Assert.Equal(ordenA, New RubroProyecto(b.id).orden)
+        Assert.Equal(ordenA + 1, New RubroProyecto(a.id).orden)
+        Dim c = nuevo("Orden C")
+        Assert.Equal(ordenA + 2, c.orden)
+        Call New RubroProyecto(b.id).delete()
+        Assert.Equal(ordenA, New RubroProyecto(a.id).orden)
+        Assert.Equal(ordenA + 1, New RubroProyecto(c.id).orden)
+        Call New RubroProyecto(a.id).delete()
+        Call New RubroProyecto(c.id).delete()
+    End Sub
+
+    ''' <summary>
     ''' DuplicarProyectos copies each project under its new code and dates, with its budget and
     ''' contracts, and the original points to the copy.
     ''' </summary>

@@ -718,6 +718,36 @@ Public Class CajaTests
     End Sub
 #End Region
 
+#Region "Consignación"
+    <Fact>
+    Public Sub Recibo_de_consignacion_vale_sus_lineas_y_muestra_su_precio_unitario()
+        Dim proveedor = CInt(sql("INSERT INTO contactos (empresa, nit) VALUES ('DISTRIBUIDORA', '1234567-9') RETURNING id"))
+        Dim codigo = producto(80D)
+        Dim idProducto = CInt(sql("UPDATE productos SET es_consignacion = true WHERE codigo = @p0 RETURNING id", codigo))
+        Dim r As New ReciboConsignacion()
+        r.serie = "RC"
+        r.numero = CStr(azar.Next(100000, 999999))
+        r.contacto = proveedor
+        r.bodega = 0
+        r.fecha_emision = diaLibre()
+        r.insert()
+        Using f As New Gui.EditarLineasReciboConsignacion(New ReciboConsignacion(r.id), False, False)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = idProducto
+            Dim cantidad As Object = ctl(Of Object)(f, "txtCantidad")
+            Dim subtotal As Object = ctl(Of Object)(f, "txtSubtotal")
+            cantidad.Numero = 10D
+            subtotal.Numero = 500D
+            llamar(f, "guardar")
+        End Using
+        ' A line's monto is its total: the receipt is worth it, the unit price is worked back.
+        Assert.Equal(500D, New ReciboConsignacion(r.id).monto)
+        Dim linea = ReciboConsignacion.lineas(r.id).Rows(0)
+        Assert.Equal(50D, CDec(linea("precio_consignacion")))
+        Assert.Equal(500D, CDec(linea("subtotal")))
+    End Sub
+#End Region
+
 #Region "Mantenimiento"
     <Fact>
     Public Sub Vencimientos_y_proveedores_de_tarjeta_se_crean_y_eliminan()
