@@ -19,9 +19,10 @@ Public Class Conciliaciones
         crear_columnas()
         ' Columns must exist before binding, because AutoGenerateColumns is off.
         cargar_lista()
-        ' Changing the date raises dtFecha_ValueChanged, which reloads the list, title and totals
-        ' for that date. The explicit calls below cover the case where the value does not change.
-        dtFecha.Value = Utilidades.ultimo_dia_mes(Date.Today.AddMonths(-1).Month, Date.Today.Year)
+        ' The end of last month (in January, of December of the year before). Changing the date
+        ' raises dtFecha_ValueChanged, which reloads the list, title and totals for that date.
+        ' The explicit calls below cover the case where the value does not change.
+        dtFecha.Value = Utilidades.ultimo_dia_mes(Date.Today.AddMonths(-1).Month, Date.Today.AddMonths(-1).Year)
         calcular_totales()
         actualizar_titulo()
         ' The types must be loaded before filtrar, which reads cbbTipo.SelectedValue.

@@ -429,6 +429,7 @@ Public Class EditarLineasPresupuestoProyecto
         txtCantidad.Numero = 1
         txtDescripcion.Clear()
         txtCosto.Numero = 0
+        calcular_subtotal()
         txtFecha.Focus()
     End Sub
 
@@ -687,7 +688,11 @@ Public Class EditarLineasPresupuestoProyecto
         modo_abierto = chkAbierto.Checked
         modo_agregar = True
         txtDescripcion.Text = String.Empty
-        If cbbCodigo.Items.Count > 0 Then
+        If inicializado Then
+            ' cargar_detalle decides again whether entry is possible: a heading with an empty list
+            ' can still take a free-text line in open mode, and not once open mode is left.
+            cargar_detalle(cbbRubro.SelectedValue, listaRubro())
+        ElseIf cbbCodigo.Items.Count > 0 Then
             cbbCodigo.SelectedIndex = 0
         End If
         calcular_subtotal()

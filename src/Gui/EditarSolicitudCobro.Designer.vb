@@ -181,7 +181,7 @@ Partial Class EditarSolicitudCobro
     '
     'txtHoraCobro
     '
-    Me.txtHoraCobro.Formato = "HH:mm"
+    Me.txtHoraCobro.Formato = "hh\:mm"
     Me.txtHoraCobro.Hora = System.TimeSpan.Parse("00:00:00")
     Me.txtHoraCobro.Location = New System.Drawing.Point(108, 125)
     Me.txtHoraCobro.MaxLength = 20

@@ -555,8 +555,8 @@ Public Class BusquedaTests
 
     Private Shared Sub verReporte(f As Gui.Reportes, id As Integer)
         Dim lista = ctl(Of ListBox)(f, "Lista")
-        lista.SelectedValue = id
-        Console.WriteLine("DBG reporte {0} -> {1}", id, CType(lista.SelectedItem, DataRowView)("nombre"))
+        Dim filas = CType(lista.DataSource, DataView).Cast(Of DataRowView).ToList()
+        lista.SelectedIndex = filas.FindIndex(Function(r) CInt(r("id")) = id)
         llamar(f, "Lista_KeyDown", lista, New KeyEventArgs(Keys.Enter))
     End Sub
 

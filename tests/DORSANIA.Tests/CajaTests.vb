@@ -337,6 +337,42 @@ Public Class CajaTests
     End Sub
 
     <Fact>
+    Public Sub Venta_duplicada_toma_el_siguiente_numero_con_sus_lineas()
+        Dim s = serie()
+        Dim v = nuevaVenta(diaLibre(), s, lineas:={{3D, 20D, 0D}})
+        v.crear_siguiente(True)
+        Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie_id = @p0 AND numero = '000002'", s.id))
+        Assert.Equal(60D, New Venta(nueva).monto)
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM lineas_ventas WHERE venta = @p0", nueva)))
+    End Sub
+
+    ''' <summary>
+    ''' Every report of the sales area (the catalog rows of reportes for its classes) runs on a day
+    ''' with a sale, a receipt, a delivery and a quotation, as Gui.Reportes runs it.
+    ''' </summary>
+    <Fact>
+    Public Sub Reportes_de_ventas_se_generan_con_los_documentos_del_dia()
+        Dim fecha = diaLibre()
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit) VALUES ('EVA', 'RUIZ', 'CF') RETURNING id"))
+        Dim v = nuevaVenta(fecha, serie(), vence:=30, lineas:={{2D, 40D, 0D}})
+        v.idReferenciaContacto = cliente
+        v.update(False)
+        Dim r0 As New ReciboCaja() With {.numero = "R" & azar.Next(100000, 999999), .fecha = fecha, .cliente = cliente, .monto = 15, .pago_efectivo = 15, .es_anticipo = True, .usuario = "operador", .descuento = 0}
+        r0.insert()
+        sql("INSERT INTO entregas_ventas (venta, numero, fecha_entrega, hora_entrega, tipo) VALUES (@p0, '1', @p1, '10:00', 2)", v.id, fecha)
+        sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, fecha_entrega, cliente, monto) VALUES ('Q1', @p0, @p0, @p0, @p1, 99)", fecha, cliente)
+        Dim ids = CType(sql("SELECT string_agg(id::text, ',') FROM reportes WHERE clase IN ('Venta', 'EntregaVenta', 'Cotizacion', 'ReciboCaja', 'SolicitudCobro')"), String).Split(","c)
+        For Each id In ids
+            Dim r As New Reporte.i(CInt(id))
+            Dim t = r.datos(New List(Of String), fecha, fecha, New List(Of Integer))
+            If t Is Nothing Then r.dataset(New List(Of String), fecha, fecha, New List(Of Integer))
+        Next
+        ' The sale is found under its client.
+        Dim porCliente = New Reporte.i(137).datos(New List(Of String), fecha, fecha, New List(Of Integer))
+        Assert.Equal(80D, porCliente.Rows.Cast(Of DataRow)().Where(Function(x) CStr(x(0)).Contains("EVA")).Sum(Function(x) CDec(x("total"))))
+    End Sub
+
+    <Fact>
     Public Sub Venta_genera_su_partida_con_caja_iva_y_ventas()
         sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES ('1.1.99', 'Caja prueba'), ('2.1.99', 'IVA prueba'), ('4.1.99', 'Ventas prueba') ON CONFLICT DO NOTHING")
         sql("UPDATE asociaciones_generales SET caja = (SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'), " &
@@ -670,6 +706,43 @@ Public Class CajaTests
         Assert.Equal(factura.serie, v.serie)
         Assert.Equal(cliente, v.idReferenciaContacto)
         Assert.Equal(45D, v.monto)
+    End Sub
+
+    <Fact>
+    Public Sub Lineas_de_cotizacion_se_importan_de_Excel_por_codigo_o_abiertas()
+        Dim codigo = producto(12D)
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente, tasa) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos), 8) RETURNING id", "X" & azar.Next(100000, 999999), diaLibre()))
+        ' A sheet with titles: quantity, code, open description, price.
+        Dim archivo = Path.Combine(Path.GetTempPath(), "cotizacion-" & Guid.NewGuid().ToString("N") & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Lineas")
+        Dim filas = {New Object() {"Cantidad", "Codigo", "Descripcion", "Precio"}, New Object() {2.0, codigo, "", 0.0}, New Object() {1.0, "", "INSTALACION", 150.0}}
+        For i = 0 To filas.Length - 1
+            Dim fila = hoja.CreateRow(i)
+            For j = 0 To 3
+                If TypeOf filas(i)(j) Is Double Then fila.CreateCell(j).SetCellValue(CDbl(filas(i)(j))) Else fila.CreateCell(j).SetCellValue(CStr(filas(i)(j)))
+            Next
+        Next
+        Using fs = File.Create(archivo)
+            libro.Write(fs)
+        End Using
+        Using f As New Gui.ImportarExcelLineasCotizacion(New Cotizacion(cot))
+            ctl(Of Control)(f, "txtArchivo").Text = archivo
+            llamar(f, "leerArchivo")
+            Dim importar As Object = ctl(Of Object)(f, "m_importar")
+            importar.getColumna("cantidad").Index = 0
+            importar.getColumna("producto").Index = 1
+            importar.getColumna("abierto").Index = 2
+            importar.getColumna("precio").Index = 3
+            Dim lineas = f.crearLineas().Cast(Of LineaCotizacion)().ToList()
+            Assert.Equal(2, lineas.Count)
+            ' The product takes its catalog price when the sheet gives none; the open line keeps
+            ' its description and price.
+            Assert.Equal(CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigo)), lineas(0).producto)
+            Assert.Equal(12D, lineas(0).monto)
+            Assert.Equal("INSTALACION", lineas(1).descripcion)
+            Assert.Equal(150D, lineas(1).monto)
+        End Using
     End Sub
 
     <Fact>

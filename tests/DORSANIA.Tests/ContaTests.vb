@@ -1,3 +1,5 @@
+Namespace Conta
+
 ''' <summary>
 ''' Accounting and payroll. Each test keeps its documents in a year of its own (the books run by
 ''' calendar year), so that the balances it reads hold only its own rows.
@@ -705,3 +707,5 @@ Public Class ContaArchivosTests
         Assert.Equal(500D, CDec(fila(34)))
     End Sub
 End Class
+
+End Namespace

@@ -232,10 +232,14 @@ End Class
 Public Class CoreUsuariosTests
     <Fact>
     Public Sub CrearEditarYBorrarUsuario()
+        ' The list as the admin screen holds it: cached, reloaded when the table's counts move.
+        conectar("admin", "admin")
+        Dim nombres = Function() Usuario.lista().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))).ToList()
+        nombres()
         Dim u = crearUsuario("core_usu", "clave1")
         Assert.True(u.id > 0)
         Assert.Equal(1, rol("core_usu").Rows.Count)
-        Assert.Contains(Usuario.lista().Rows.Cast(Of DataRow), Function(r) CInt(r("id")) = u.id)
+        Assert.Contains("Prueba core_usu (core_usu)", nombres())
 
         Dim editado As New Usuario(u.id)
         editado.usuario = "core_usu2"
@@ -244,10 +248,12 @@ Public Class CoreUsuariosTests
         Assert.Equal(0, rol("core_usu").Rows.Count)
         Assert.False(CBool(rol("core_usu2").Rows(0)("rolcanlogin")))
         Assert.True(New Usuario(u.id).desactivado)
+        Assert.Contains("Prueba core_usu (core_usu2)", nombres())
 
         editado.delete()
         Assert.Equal(0, rol("core_usu2").Rows.Count)
         Assert.Equal(0, Usuario.id_por_usuario("core_usu2"))
+        Assert.DoesNotContain("Prueba core_usu (core_usu2)", nombres())
     End Sub
 
     <Fact>

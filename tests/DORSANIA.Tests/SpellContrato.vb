@@ -1,3 +1,5 @@
+Namespace Conta
+
 Public Class SpellContrato
 
     ''' <summary>
@@ -37,3 +39,5 @@ Public Class SpellContrato
     End Sub
 
 End Class
+
+End Namespace
