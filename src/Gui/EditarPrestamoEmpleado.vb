@@ -42,7 +42,8 @@ Public Class EditarPrestamoEmpleado
             .usuario = Dal.Pg.ConnString.usuario
             .monto = 0D
             txtMonto.Text = .monto.ToString(Constantes.FMoneda)
-            .primera_cuota = New Date(.fecha.Year, .fecha.AddMonths(1).Month, 1)
+            ' The first of next month; from December that is January of the next year.
+            .primera_cuota = New Date(.fecha.AddMonths(1).Year, .fecha.AddMonths(1).Month, 1)
             txtPrimerPago.Fecha = .primera_cuota
             .cuotas = 3
             txtCuotas.Numero = .cuotas

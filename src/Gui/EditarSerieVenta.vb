@@ -126,6 +126,31 @@ Public Class EditarSerieVenta
         Return res
     End Function
 
+    ''' <summary>
+    ''' A new series of special invoices (purchases, tipo 21), printed with its own layout
+    ''' (Compra.template); like the other pre-printed series it has 100 lines.
+    ''' </summary>
+    Public Shared Function FacturaEspecial() As EditarSerieVenta
+        Dim res As New EditarSerieVenta
+        res.Size = New Size(505, 370)
+        res.nuevo_registro = True
+        res.llenarCombos()
+        res.m = New SerieVenta(Integer.MinValue)
+        res.m.cambiaria = False
+        res.m.donacion = False
+        res.m.tipo = SerieVenta.Tipos.FacturaEspecial
+        res.m.tipo_documento = TiposDocumento.FacturaEspecial
+        res.m.es_electronica = False
+        res.m.imprimir_ticket = False
+        res.m.lineas = 100
+        res.mostrarDetalle()
+        res.actualizarBotones()
+        res.Text = res.m(res.nuevo_registro)
+        res.Icon = My.Resources.caja
+        res.inicializado = True
+        Return res
+    End Function
+
     Public Sub New(ByVal id As Integer)
         Me.InitializeComponent()
         Me.Size = New Size(505, 370)

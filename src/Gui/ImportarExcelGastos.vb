@@ -160,7 +160,7 @@ Public Class ImportarExcelGastos
 
             .concepto = nz_string(m_importar.valor(Columnas.concepto, fila))
 
-            .monto = 0
+            .monto = nz_decimal(m_importar.valor(Columnas.monto, fila))
             .iva = Sesion.iva
 
             ' With a chosen period, a document issued inside that month keeps its emission date;

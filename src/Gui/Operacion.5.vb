@@ -535,7 +535,12 @@ Partial Public Class Operacion
         ' Each list gets its own Sello.lista() call. If both were bound to the same object, the
         ' form's BindingContext would tie their current item together.
         With chklstFiltrarSellos
-            .DataSource = Sello.lista()
+            ' Item 0 is "no stamp" for chklstFiltrarSellos_ItemCheck, as in the search's stamp filter.
+            Dim sellos = Sello.lista()
+            Dim sinSello = sellos.NewRow()
+            sinSello("id") = 0 : sinSello("nombre") = "< sin sello >"
+            sellos.Rows.InsertAt(sinSello, 0)
+            .DataSource = sellos
             .DisplayMember = "nombre"
             .ValueMember = "id"
         End With

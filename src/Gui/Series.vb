@@ -160,6 +160,15 @@ Public Class Series
             frm.Show()
             frm.Focus()
 
+        ElseIf tipo = SerieVenta.Tipos.FacturaEspecial Then
+            Dim frm As EditarSerieVenta = DirectCast(hijosFESP.referencia(id), EditarSerieVenta)
+            If Not Utilidades.se_puede_abrir(frm) Then
+                frm = New EditarSerieVenta(id)
+                hijosFESP.registrar(frm)
+            End If
+            frm.Show()
+            frm.Focus()
+
         ElseIf tipo = SerieVenta.Tipos.Cotizacion Then
             Dim frm As EditarSerieCotizacion = DirectCast(hijosCOTI.referencia(id), EditarSerieCotizacion)
             If Utilidades.se_puede_abrir(frm) Then
@@ -311,6 +320,13 @@ Public Class Series
     Private Sub NotaDeCréditoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NotaDeCréditoToolStripMenuItem.Click, NCREToolStripMenuItem.Click
         Dim frm As EditarSerieVenta = EditarSerieVenta.NotaCredito(sender Is NCREToolStripMenuItem)
         hijosNCRE.registrar(frm)
+        frm.Show()
+        frm.Focus()
+    End Sub
+
+    Private Sub FacturaEspecialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FacturaEspecialToolStripMenuItem.Click
+        Dim frm As EditarSerieVenta = EditarSerieVenta.FacturaEspecial()
+        hijosFESP.registrar(frm)
         frm.Show()
         frm.Focus()
     End Sub

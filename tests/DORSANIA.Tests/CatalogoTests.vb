@@ -1,3 +1,5 @@
+Namespace Catalogo
+
 ''' <summary>
 ''' Catalog and inventory: products and their editors, history, categories, price lists, quantity
 ''' discounts and limits, supplier codes, export and import, images and labels, the product search,
@@ -391,6 +393,8 @@ Public Class CatalogoTests
         Assert.Equal(500D, Producto.valorInicial(p.id, Hoy.AddDays(-1)))
         Dim integracion = Producto.integracion_costo(p.id, Hoy.AddDays(-5), Hoy)
         Assert.Equal(New String() {"Compra", "Venta", "Ajuste", "Compra"}, integracion.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("tipo"))).ToArray())
+        Sesion.rango_del = Hoy.AddDays(-5)
+        Sesion.rango_al = Hoy
         Dim f As New Gui.IntegracionCostoProducto(p.id)
         Assert.Equal(4, ctl(Of DataGridView)(f, "dgvLista").Rows.Count)
         f.Close()
@@ -954,3 +958,4 @@ Public Class CatalogoTests
 #End Region
 
 End Class
+End Namespace

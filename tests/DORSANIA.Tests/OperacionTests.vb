@@ -1,3 +1,5 @@
+Namespace Operacion
+
 ''' <summary>
 ''' Operations and purchases: the day's operations (Operacion), purchases, expenses, special
 ''' invoices, purchases in dollars, supplier notes, purchase orders, expense categories,
@@ -35,6 +37,41 @@ Public Class OperacionTests
                  .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
         Return m.Invoke(f, args)
     End Function
+
+    ''' <summary>
+    ''' Runs accion while answering every message box it shows with its default button (OK, or Yes
+    ''' for a question), and returns how many there were.
+    ''' </summary>
+    Private Shared Function conAvisos(accion As Action) As Integer
+        Dim avisos = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       avisos += 1
+                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return avisos
+    End Function
+
+    ''' <summary>Lets the windows' background work and messages run until listo holds.</summary>
+    Private Shared Sub esperar(listo As Func(Of Boolean))
+        Dim hasta = Date.Now.AddSeconds(60)
+        Do Until listo()
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+            If Date.Now > hasta Then Throw New TimeoutException()
+        Loop
+    End Sub
 
     Private Shared ReadOnly hoy As Date = New Date(2026, 3, 10)
     Private Shared contador As Integer = 0
@@ -131,6 +168,56 @@ Public Class OperacionTests
         ' What a row's Del does: the document that the row's tipo and tipo_doc name deletes itself.
         TipoDocumento.get_documento(mia.id, "Compra", 4).delete()
         Assert.Null(sql("SELECT id FROM compras WHERE id = @p0", mia.id))
+    End Sub
+
+    <Fact>
+    Public Sub Operacion_sella_la_seleccion_filtra_por_sello_y_quita_el_sello()
+        Dim sellada = nuevaCompra()
+        Dim libre = nuevaCompra(es_compra:=False)
+        Dim sello As New Sello()
+        sello.nombre = unico("Revisado ")
+        sello.categoria = "< general >"
+        sello.insert()
+
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of DateTimePicker)(f, "dtFiltro").Value = hoy
+            llamar(f, "cargar_lista")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+            Dim ids = Function() grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("id").Value)).ToList()
+            Dim seleccionar = Sub(id As Integer)
+                                  grid.ClearSelection()
+                                  grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id").Value) = id).Selected = True
+                              End Sub
+            Dim indice = Function(lista As ListBox) lista.Items.Cast(Of DataRowView)().ToList().FindIndex(Function(r) CInt(r("id")) = sello.id)
+
+            seleccionar(sellada.id)
+            Dim sellar = ctl(Of ListBox)(f, "lstSellar")
+            sellar.SetSelected(indice(sellar), True)
+            ctl(Of Button)(f, "btnSellar").PerformClick()
+            Assert.Equal(1L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE sello = @p0 AND documento = @p1 AND tipo_doc = 4", sello.id, sellada.id)))
+            Dim sellos = ctl(Of ListBox)(f, "lstSellos")
+            Assert.Equal(sello.nombre, CStr(CType(sellos.Items(0), DataRowView)("nombre")))
+
+            ' Checking the stamp keeps the documents that carry it; item 0 keeps those without any.
+            Dim filtro = ctl(Of CheckedListBox)(f, "chklstFiltrarSellos")
+            filtro.SetItemChecked(indice(filtro), True)
+            esperar(Function() Not ids().Contains(libre.id))
+            Assert.Contains(sellada.id, ids())
+            filtro.SetItemChecked(0, True)
+            esperar(Function() Not ids().Contains(sellada.id))
+            Assert.Contains(libre.id, ids())
+            Assert.Equal(1, filtro.CheckedIndices.Count)
+            filtro.SetItemChecked(0, False)
+            esperar(Function() ids().Contains(sellada.id))
+
+            seleccionar(sellada.id)
+            llamar(f, "mostrarSellosSeleccion")
+            sellos.SetSelected(0, True)
+            ctl(Of Button)(f, "btnQuitarSellos").PerformClick()
+            Assert.Equal(0L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE documento = @p0", sellada.id)))
+            Assert.Equal(0, sellos.Items.Count)
+        End Using
     End Sub
 #End Region
 
@@ -287,6 +374,41 @@ Public Class OperacionTests
         ' EditarFacturaEspecial saves through the checked update.
         Assert.Throws(Of ImpresoException)(Sub() impresa.update(False, False))
         Assert.Throws(Of ImpresoException)(Sub() impresa.delete())
+    End Sub
+
+    <Fact>
+    Public Sub Factura_especial_se_imprime_con_el_formato_de_su_serie()
+        Dim serie = unico("FE")
+        Dim fe = nuevaCompra(es_compra:=False, tipo:=21, monto:=560)
+        sql("UPDATE compras SET serie = @p0, isr = 0.05 WHERE id = @p1", serie, fe.id)
+        ' Without a series of special invoices of that name there is no layout, and nothing prints.
+        Using ed As New Gui.EditarFacturaEspecial(fe.id)
+            ed.Show()
+            Assert.Equal(1, conAvisos(Sub() llamar(ed, "imprimir")))
+        End Using
+        Assert.False(CBool(sql("SELECT impresa FROM compras WHERE id = @p0", fe.id)))
+
+        ' Mantenimiento > Series > Nueva Serie > Factura Especial; its layout is uploaded once saved.
+        Using series As New Gui.Series()
+            series.Show()
+            ctl(Of ToolStripMenuItem)(series, "FacturaEspecialToolStripMenuItem").PerformClick()
+            Dim ed = Application.OpenForms.OfType(Of Gui.EditarSerieVenta)().Last()
+            ctl(Of Control)(ed, "txtSerie").Text = serie
+            llamar(ed, "guardar")
+            Dim formato = archivo(".rst", "<Report>Factura especial</Report>")
+            conAvisos(Sub() llamar(ed, "subirArchivo", formato, False))
+            ed.Close()
+        End Using
+        Assert.Equal(CInt(TiposDocumento.FacturaEspecial), CInt(sql("SELECT tipo_documento FROM series WHERE serie = @p0", serie)))
+
+        Using ed As New Gui.EditarFacturaEspecial(fe.id)
+            ed.Show()
+            llamar(ed, "imprimir")
+            Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
+            Assert.Contains(fe.nombre, vista.ReportViewer.Document.ToString())
+            vista.Close()
+        End Using
+        Assert.True(CBool(sql("SELECT impresa FROM compras WHERE id = @p0", fe.id)))
     End Sub
 
     <Fact>
@@ -565,7 +687,7 @@ Public Class OperacionTests
             {"Fecha", "Concepto", "Tipo", "Serie", "Numero", "NIT", "Nombre", "Moneda", "Monto", "Estado"},
             {"2026-03-04", "Compra de papel", "FACT", "A", "11", nit, "LIBRERIA", "GTQ", "224", "No"},
             {"2026-03-04", "Taxi", "FPEQ", "B", "12", nit, "TAXI", "GTQ", "40", "No"},
-            {"2026-03-04", "Devolución", "NCRE", "C", "13", nit, "LIBRERIA", "GTQ", "0", "No"},
+            {"2026-03-04", "Devolución", "NCRE", "C", "13", nit, "LIBRERIA", "GTQ", "56", "No"},
             {"2026-03-04", "Error", "FACT", "A", "14", nit, "LIBRERIA", "GTQ", "99", "Si"}}
         For i = 0 To filas.GetLength(0) - 1
             Dim r = hoja.CreateRow(i)
@@ -594,8 +716,221 @@ Public Class OperacionTests
 
         Assert.Equal(224D, CDec(sql("SELECT monto FROM compras WHERE nit = @p0 AND numero = '11'", nit)))
         Assert.Equal(7, CInt(sql("SELECT libro_iva FROM compras WHERE nit = @p0 AND numero = '12'", nit)))
-        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM notas_compras WHERE nit = @p0", nit)))
+        ' A credit note takes its amount from the row, as the other documents do.
+        Assert.Equal(56D, CDec(sql("SELECT monto FROM notas_compras WHERE nit = @p0", nit)))
         Assert.Null(sql("SELECT id FROM compras WHERE nit = @p0 AND numero = '14'", nit))
+    End Sub
+
+    ''' <summary>A sales series of its own, as the Series screen saves it.</summary>
+    Private Shared Function serieVentas() As SerieVenta
+        Dim s As New SerieVenta()
+        s.serie = unico("V")
+        s.tipo = SerieVenta.Tipos.Factura
+        s.tipo_documento = TiposDocumento.FacturaVenta
+        s.lineas = 50
+        s.inactiva = False
+        s.insert()
+        Return s
+    End Function
+
+    ''' <summary>A sale with one line, as EditarVenta saves it.</summary>
+    Private Shared Function nuevaVenta(s As SerieVenta, nombre As String, monto As Decimal, Optional idProducto As Integer = Integer.MinValue) As Venta
+        Dim v As New Venta()
+        v.tipo_documento = TiposDocumento.FacturaVenta
+        v.serie = s.serie
+        v.serie_id = s.id
+        v.numero = Venta.siguiente(hoy, v.tipo_documento, v.serie)
+        v.fecha_emision = hoy
+        v.fecha_contable = hoy
+        v.nit = "CF"
+        v.nombre = nombre
+        v.tasa_dolares = 7.8D
+        v.origen = 1
+        v.libro_iva = 1
+        v.bodega = 1
+        v.empresa = Sesion.empresa.id
+        v.insert()
+        Dim l As New LineaVenta()
+        l.idRelacion = v.id
+        l.descripcion = "Artículo de " & nombre
+        If idProducto <> Integer.MinValue Then l.producto = idProducto
+        l.cantidad = 1
+        l.monto = monto
+        l.descuento = 0
+        l.monto_dolares = Math.Round(monto / 7.8D, 5)
+        l.descuento_dolares = 0
+        l.insert()
+        Return New Venta(v.id)
+    End Function
+
+    ''' <summary>An Excel 97-2003 book whose first sheet holds filas (text or numbers).</summary>
+    Private Shared Function libroXls(ParamArray filas()() As Object) As String
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Hoja1")
+        For i = 0 To filas.Length - 1
+            Dim r = hoja.CreateRow(i)
+            For j = 0 To filas(i).Length - 1
+                If TypeOf filas(i)(j) Is String Then
+                    r.CreateCell(j).SetCellValue(CStr(filas(i)(j)))
+                Else
+                    r.CreateCell(j).SetCellValue(CDbl(filas(i)(j)))
+                End If
+            Next
+        Next
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), unico("xls-") & ".xls")
+        Using fs = IO.File.Create(ruta)
+            libro.Write(fs)
+        End Using
+        Return ruta
+    End Function
+
+    <Fact>
+    Public Sub Archivo_q3_de_otra_instalacion_importa_las_ventas_que_no_estan()
+        ' The import's background work reports to the window through this thread's messages.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim s = serieVentas()
+        Dim nombre = unico("Cliente ")
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, empresa, direccion) VALUES (@p0, 'Q3', 'Q3 S.A.', 'Zona 4') RETURNING id", nombre))
+        Dim p = producto(unico("Q"))
+        Dim v = nuevaVenta(s, nombre, 250, p)
+        sql("UPDATE ventas SET cliente = @p0 WHERE id = @p1", cliente, v.id)
+        ' The other installation's Búsqueda exports its selected sales to the file.
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), unico("ventas-") & ".q3")
+        Using g As New Form()
+            Dim grid As New DataGridView With {.Parent = g, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
+            grid.Columns.Add("id", "id")
+            grid.Columns.Add("tipo_doc", "tipo_doc")
+            grid.Rows.Add(v.id, CInt(TiposDocumento.FacturaVenta))
+            g.Show()
+            grid.Rows(0).Selected = True
+            Call New ExportarSqlite(archivo).ventas(grid.SelectedRows)
+        End Using
+
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of ToolStripMenuItem)(f, "ImportarToolStripMenuItem").PerformClick()
+            Dim imp = Application.OpenForms.OfType(Of Gui.ImportarVentas)().Last()
+            Dim comprobar = ctl(Of Button)(imp, "btnComprobar")
+            Dim importar = ctl(Of Button)(imp, "btnImportar")
+            ' What the file button leaves once the file is chosen.
+            ctl(Of TextBox)(imp, "txtArchivo").Text = archivo
+
+            ' While the sale is still here it is listed as existing, and Importar does nothing.
+            comprobar.PerformClick()
+            esperar(Function() comprobar.Enabled)
+            Assert.Equal("1", ctl(Of Control)(imp, "lblVentasExistentes").Text)
+            Assert.Equal("0", ctl(Of Control)(imp, "lblVentasImportar").Text)
+            importar.PerformClick()
+            Assert.True(importar.Enabled)
+
+            sql("DELETE FROM lineas_ventas WHERE venta = @p0", v.id)
+            sql("DELETE FROM ventas WHERE id = @p0", v.id)
+            comprobar.PerformClick()
+            esperar(Function() comprobar.Enabled)
+            Assert.Equal("1", ctl(Of Control)(imp, "lblVentasImportar").Text)
+            Assert.Equal("1", ctl(Of Control)(imp, "lblClientesExistentes").Text)
+            Assert.Equal("1", ctl(Of Control)(imp, "lblProductosExistentes").Text)
+            Dim avisos = conAvisos(Sub()
+                                       importar.PerformClick()
+                                       esperar(Function() importar.Enabled AndAlso CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)) > 0)
+                                   End Sub)
+            imp.Close()
+        End Using
+
+        Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie = @p0 AND numero = @p1", s.serie, v.numero))
+        Assert.Equal(cliente, CInt(sql("SELECT cliente FROM ventas WHERE id = @p0", nueva)))
+        Assert.Equal(250D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", nueva, p)))
+        Assert.Equal("operador", CStr(sql("SELECT usuario FROM ventas WHERE id = @p0", nueva)))
+        IO.File.Delete(archivo)
+    End Sub
+
+    ''' <summary>
+    ''' Opens Excel de Ventas from Operacion's Importar menu on the book and maps its columns in order:
+    ''' serie, número, emisión, nombre, NIT, monto, tipo, then bienes and servicios.
+    ''' </summary>
+    Private Shared Function importarVentasExcel(ruta As String) As Integer
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of ToolStripMenuItem)(f, "ExcelToolStripMenuItem").PerformClick()
+            Dim imp = Application.OpenForms.OfType(Of Gui.ImportarExcelVentas)().Last()
+            ctl(Of TextBox)(imp, "txtArchivo").Text = ruta
+            llamar(imp, "leerArchivo")
+            Dim i = 1
+            For Each nombre In {"cbbOpcionSerie", "cbbOpcionNumero", "cbbOpcionEmision", "cbbOpcionNombre", "cbbOpcionNit",
+                                "cbbOpcionMonto", "cbbOpcionTipo", "cbbOpcionLibroBienes", "cbbOpcionLibroServicios"}
+                ctl(Of ComboBox)(imp, nombre).SelectedIndex = i
+                i += 1
+            Next
+            ctl(Of ComboBox)(imp, "cbbMoneda").SelectedIndex = 0
+            Dim avisos = conAvisos(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick())
+            imp.Close()
+            Return avisos
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Excel_de_ventas_crea_las_ventas_y_el_cliente_nuevo()
+        Dim s = serieVentas()
+        Dim nit = unico("EV")
+        Dim conocido = CInt(sql("INSERT INTO contactos (nombres, nit, nombre_factura, direccion_cobro) VALUES ('Rosa', @p0, 'ROSA', 'Zona 10') RETURNING id", nit & "R"))
+        Dim ruta = libroXls({"Serie", "Numero", "Fecha", "Nombre", "NIT", "Monto", "Tipo", "Bienes", "Servicios"},
+                            {s.serie, "101", hoy.ToOADate(), "ROSA", nit & "R", 112, 1, 100, 0},
+                            {s.serie, "102", hoy.ToOADate(), "PEDRO NUEVO", nit & "P", 56, 1, 0, 50})
+        importarVentasExcel(ruta)
+
+        Assert.Equal(112D, CDec(sql("SELECT monto FROM ventas WHERE serie = @p0 AND numero = '101'", s.serie)))
+        ' A known NIT takes that client and its billing address; the books follow the amounts given.
+        Assert.Equal(conocido, CInt(sql("SELECT cliente FROM ventas WHERE serie = @p0 AND numero = '101'", s.serie)))
+        Assert.Equal("Zona 10", CStr(sql("SELECT direccion FROM ventas WHERE serie = @p0 AND numero = '101'", s.serie)))
+        Assert.Equal(1, CInt(sql("SELECT libro_iva FROM ventas WHERE serie = @p0 AND numero = '101'", s.serie)))
+        Assert.Equal(2, CInt(sql("SELECT libro_iva FROM ventas WHERE serie = @p0 AND numero = '102'", s.serie)))
+        ' An unknown NIT becomes a new client with the sale.
+        Dim nuevo = CInt(sql("SELECT id FROM contactos WHERE nit = @p0", nit & "P"))
+        Assert.Equal(nuevo, CInt(sql("SELECT cliente FROM ventas WHERE serie = @p0 AND numero = '102'", s.serie)))
+    End Sub
+
+    <Fact>
+    Public Sub Excel_de_ventas_con_monto_en_bienes_y_servicios_no_importa_nada()
+        Dim s = serieVentas()
+        Dim ruta = libroXls({"Serie", "Numero", "Fecha", "Nombre", "NIT", "Monto", "Tipo", "Bienes", "Servicios"},
+                            {s.serie, "201", hoy.ToOADate(), "ANA", "CF", 10, 1, 0, 0},
+                            {s.serie, "202", hoy.ToOADate(), "LUIS", "CF", 20, 1, 10, 10})
+        Assert.Equal(1, importarVentasExcel(ruta))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)))
+    End Sub
+
+    <Fact>
+    Public Sub Excel_de_detalle_agrega_lineas_a_las_ventas_y_rechaza_un_codigo_que_no_existe()
+        Dim s = serieVentas()
+        Dim v = nuevaVenta(s, unico("Detalle "), 100)
+        Dim codigo = unico("DV")
+        Dim p = producto(codigo)
+        sql("UPDATE productos SET lleva_inventario = false WHERE id = @p0", p)
+        Dim importar = Function(filas()() As Object) As Integer
+                           Using f As New Gui.Operacion()
+                               f.Show()
+                               ctl(Of ToolStripMenuItem)(f, "ExcelDeDetalleDeVentasToolStripMenuItem").PerformClick()
+                               Dim imp = Application.OpenForms.OfType(Of Gui.ImportarExcelDetalleVentas)().Last()
+                               ctl(Of TextBox)(imp, "txtArchivo").Text = libroXls(filas)
+                               llamar(imp, "leerArchivo")
+                               ctl(Of ComboBox)(imp, "cbbOpcionSerie").SelectedIndex = 1
+                               ctl(Of ComboBox)(imp, "cbbOpcionNumero").SelectedIndex = 2
+                               ctl(Of ComboBox)(imp, "cbbOpcionCodigo").SelectedIndex = 3
+                               ctl(Of ComboBox)(imp, "cbbOpcionCantidad").SelectedIndex = 4
+                               ctl(Of ComboBox)(imp, "cbbOpcionPrecio").SelectedIndex = 5
+                               Dim avisos = conAvisos(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick())
+                               imp.Close()
+                               Return avisos
+                           End Using
+                       End Function
+        Dim titulos As Object() = {"Serie", "Numero", "Codigo", "Cantidad", "Precio"}
+
+        importar({titulos, New Object() {s.serie, v.numero, codigo, 3, 15}, New Object() {s.serie, v.numero, "NO-EXISTE", 1, 5}})
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM lineas_ventas WHERE venta = @p0", v.id)))
+
+        importar({titulos, New Object() {s.serie, v.numero, codigo, 3, 15}})
+        Assert.Equal(3D, CDec(sql("SELECT cantidad FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", v.id, p)))
+        Assert.Equal(15D, CDec(sql("SELECT monto FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", v.id, p)))
     End Sub
 
     <Fact>
@@ -625,3 +960,5 @@ Public Class OperacionTests
 #End Region
 
 End Class
+
+End Namespace
