@@ -72,7 +72,7 @@ CREATE TABLE transacciones (
     categoria integer,
     fiscal boolean NOT NULL DEFAULT false,
     usuario varchar DEFAULT current_user,
-    tasa_dolares numeric(12,6),
+    tasa_dolares numeric(12,6) DEFAULT 1,
     rubro_proyecto integer
 );
 

@@ -282,3 +282,41 @@ END
 $$;
 CREATE TRIGGER vendedores_antes_de_eliminar BEFORE DELETE ON vendedores
     FOR EACH ROW EXECUTE FUNCTION vendedores_antes_de_eliminar();
+
+-- Copies a project contract as the next one (EditarContratos' "Duplicar"): the number's trailing
+-- digits go up by one keeping their width ("009" gives "010"), the date moves a month (the last
+-- day of a month goes to the last day of the next), the sale link is left off, and the detail and
+-- printing lines are copied. An existing number fails as the unique key does (23505).
+CREATE FUNCTION duplicar_contrato_proyectos(p_contrato integer) RETURNS integer
+LANGUAGE plpgsql AS $$
+DECLARE
+    k contratos%ROWTYPE;
+    digitos text;
+    siguiente text;
+    nuevo integer;
+BEGIN
+    SELECT * INTO k FROM contratos WHERE id = p_contrato;
+    digitos := substring(k.numero FROM '[0-9]+$');
+    IF digitos IS NULL THEN
+        siguiente := k.numero || '1';
+    ELSE
+        siguiente := (digitos::numeric + 1)::text;
+        siguiente := left(k.numero, length(k.numero) - length(digitos))
+                     || lpad(siguiente, greatest(length(digitos), length(siguiente)), '0');
+    END IF;
+    INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, iva, monto, monto_descontado, descuento_aplicado)
+    VALUES (k.proyecto, siguiente,
+            CASE WHEN k.fecha_emision = (date_trunc('month', k.fecha_emision) + interval '1 month - 1 day')::date
+                 THEN (date_trunc('month', k.fecha_emision) + interval '2 month - 1 day')::date
+                 ELSE (k.fecha_emision + interval '1 month')::date END,
+            k.descripcion, k.iva, k.monto, k.monto_descontado, false)
+    RETURNING id INTO nuevo;
+    INSERT INTO contratos_detalle (contrato, producto, cantidad, descripcion, monto, monto_descontado)
+    SELECT nuevo, producto, cantidad, descripcion, monto, monto_descontado
+    FROM contratos_detalle WHERE contrato = p_contrato ORDER BY id;
+    INSERT INTO contratos_impresion (contrato, cantidad, codigo, descripcion, monto, monto_descontado)
+    SELECT nuevo, cantidad, codigo, descripcion, monto, monto_descontado
+    FROM contratos_impresion WHERE contrato = p_contrato ORDER BY orden, id;
+    RETURN nuevo;
+END
+$$;

@@ -537,6 +537,8 @@ Partial Public Class BoletaSueldo
                 insertar_linea(linea, aso.descuentos, 0, nz_decimal(r(2)))
             Next
         End If
+        'Insertando el anticipo, descontado del total a pagar como las cuotas de préstamos
+        If anticipo > 0 Then insertar_linea(linea, aso.descuentos, 0, ref_anticipo.monto)
         'Insertando deducciones
         If total_deducciones() <> 0 Then
             insertarHaber(linea, aso.descuentos, LineaBoletaSueldo.Subtotales.Deducciones, LineaBoletaSueldo.Grupos.Descuento)
@@ -578,14 +580,14 @@ Partial Public Class BoletaSueldo
             Dim total_aguinaldo As Decimal = insertarDebe(linea, aso.provision_aguinaldo, LineaBoletaSueldo.Subtotales.Gastos, LineaBoletaSueldo.Grupos.ProvisionAguinaldo)
 
             If total_aguinaldo <> 0 Then
-                insertar_linea(linea, aso.provisiones_bono14, 0, total_aguinaldo)
+                insertar_linea(linea, aso.provisiones_aguinaldo, 0, total_aguinaldo)
             End If
 
             'POLIZAS DE BONOS 14
             Dim total_bono14 As Decimal = insertarDebe(linea, aso.provision_bono14, LineaBoletaSueldo.Subtotales.Gastos, LineaBoletaSueldo.Grupos.ProvisionBono14)
 
             If total_bono14 <> 0 Then
-                insertar_linea(linea, aso.provisiones_aguinaldo, 0, total_bono14)
+                insertar_linea(linea, aso.provisiones_bono14, 0, total_bono14)
             End If
         End If
     End Sub

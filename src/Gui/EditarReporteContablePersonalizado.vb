@@ -360,7 +360,6 @@ Public Class EditarReporteContablePersonalizado
             ' encabezado_actualizado.
             Me.f_encabezado.ShowDialog()
             Me.f_encabezado.Focus()
-            Me.f_encabezado.Dispose()
         End If
     End Sub
 
@@ -369,7 +368,6 @@ Public Class EditarReporteContablePersonalizado
         Me.f_encabezado = New EditarTituloReporteContablePersonalizado(m.id, Integer.MinValue)
         Me.f_encabezado.ShowDialog()
         Me.f_encabezado.Focus()
-        Me.f_encabezado.Dispose()
     End Sub
 
     'Abrir las página de filtros :
@@ -378,16 +376,12 @@ Public Class EditarReporteContablePersonalizado
         ' fecha_inicial and fecha_final in rango_seleccionado.
         f_rango = New SeleccionarRango("Seleccione el rango de fechas para el reporte", True)
 
-        Dim rango = f_rango.ShowDialog()
-        f_rango.Dispose()
-        If DialogResult.OK = rango Then
+        If DialogResult.OK = f_rango.ShowDialog() Then
             ' Scenarios are asked for only when any exist; otherwise seleccion_escenarios keeps
             ' its last value, an empty list at first. Cancelling this dialog cancels the preview.
             If ReportesContables.listaEscenariosFiltro.Count > 0 Then
                 f_escenarios = New SeleccionarCategorias("Seleccione el escenario contable", False, ReportesContables.listaEscenariosReportes)
-                Dim respuesta = f_escenarios.ShowDialog()
-                f_escenarios.Dispose()
-                If DialogResult.OK <> respuesta Then
+                If DialogResult.OK <> f_escenarios.ShowDialog() Then
                     Exit Sub
                 End If
             End If

@@ -251,8 +251,9 @@ Public Class EditarTransaccion
         With total_partida
             lblDebe.Moneda = total_partida.debe
             lblHaber.Moneda = total_partida.haber
-            ' Saldo comes from m, while debe, haber and the line count come from total_partida.
-            lblSaldo.Moneda = m.saldo
+            ' The journal's balance, as in the other editors; m.saldo is the sign of the document
+            ' type, not an amount.
+            lblSaldo.Moneda = .debe - .haber
             lblLineasPartida.numero = total_partida.lineas
         End With
     End Sub

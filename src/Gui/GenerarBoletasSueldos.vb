@@ -962,13 +962,11 @@ Public Class GenerarBoletasSueldos
     Private Sub btnNueva_Click(sender As Object, e As EventArgs) Handles btnNueva.Click
         f_nomina = New ConfigurarNomina(Integer.MinValue)
         f_nomina.ShowDialog()
-        f_nomina.Dispose()
     End Sub
 
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
         f_nomina = New ConfigurarNomina(comboNominas.SelectedValue)
         f_nomina.ShowDialog()
-        f_nomina.Dispose()
     End Sub
 
     Private Sub btnBorrar_Click(sender As Object, e As EventArgs) Handles btnBorrar.Click

@@ -76,7 +76,7 @@ Public Class HistorialCuentaContable
         Try
             dtAl.Value = al
         Catch ex As ArgumentOutOfRangeException
-            dtAl.MinDate = New Date(al.Year, 1, 1)
+            Me.ajustar_fecha()
             dtAl.Value = al
         End Try
 

@@ -41,7 +41,6 @@ Public Class Nomenclatura
 
         _forma.ShowDialog()
         _forma.Focus()
-        _forma.Dispose()
     End Sub
 
     ''' <summary>
@@ -65,7 +64,6 @@ Public Class Nomenclatura
 
         hijos.registrar(_frm)
         _frm.ShowDialog()
-        _frm.Dispose()
     End Sub
 
     Private Sub eliminar_arbol()

@@ -257,6 +257,27 @@ Public Class BusquedaTests
     End Sub
 
     <Fact>
+    Public Sub Busqueda_abre_compra_y_gasto_cada_uno_en_su_editor()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim compra = nuevaCompra(dia, nombre & " Compra", 10)
+        Dim gasto = nuevaCompra(dia, nombre & " Gasto", 20, esCompra:=False)
+        Dim f = buscar(nombre)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        ' Both are purchase invoices (tipo_doc 4); the kind's name tells the editor.
+        seleccionar(f, compra)
+        conAvisos(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
+        seleccionar(f, gasto)
+        conAvisos(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
+        Assert.Single(abiertas(Of Gui.EditarCompra)().Where(Function(x) x.id = compra))
+        Assert.Single(abiertas(Of Gui.EditarGasto)().Where(Function(x) x.id = gasto))
+        ' These editors belong to the search screen and close with it.
+        conAvisos(Sub() f.Close())
+        Assert.Empty(abiertas(Of Gui.EditarCompra)())
+        Assert.Empty(abiertas(Of Gui.EditarGasto)())
+    End Sub
+
+    <Fact>
     Public Sub Busqueda_elimina_uno_o_varios_documentos()
         Dim dia = diaLibre()
         Dim nombre = marca()
@@ -362,6 +383,34 @@ Public Class BusquedaTests
         Assert.Equal(0, lstSellos.Items.Count)
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM motor.sellos_documentos WHERE sello = @p0", sello.id)))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Categorias_de_sellos_se_crean_renombran_y_al_borrarse_pasan_sus_sellos_a_general()
+        Dim nombre = marca()
+        Dim f As New Gui.EditarCategoriaSello("")
+        ctl(Of TextBox)(f, "txtCategoria").Text = nombre
+        llamar(f, "guardar")
+        f.Close()
+        Assert.Contains(nombre, CategoriaSello.lista().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("id"))))
+
+        Dim es As New Gui.EditarSello()
+        es.Show()
+        ctl(Of TextBox)(es, "txtNombre").Text = "Sello " & nombre
+        ctl(Of ComboBox)(es, "cbbCategoria").SelectedValue = nombre
+        llamar(es, "guardar")
+        es.Close()
+        Dim idSello = CInt(sql("SELECT id FROM motor.sellos WHERE nombre = @p0", "Sello " & nombre))
+        Assert.Equal(nombre, New Sello(idSello).categoria)
+
+        ' Renaming the category takes its stamps along; deleting it leaves them in < general >.
+        Dim renombrar As New Gui.EditarCategoriaSello(nombre)
+        ctl(Of TextBox)(renombrar, "txtCategoria").Text = nombre & "2"
+        llamar(renombrar, "guardar")
+        renombrar.Close()
+        Assert.Equal(nombre & "2", New Sello(idSello).categoria)
+        Call New CategoriaSello(nombre & "2").delete()
+        Assert.Equal("< general >", New Sello(idSello).categoria)
     End Sub
 
     <Fact>
@@ -523,6 +572,117 @@ Public Class BusquedaTests
     End Sub
 #End Region
 
+#Region "Selectores"
+    ''' <summary>Filters a picker's list with texto and returns the ids it shows (first column).</summary>
+    Private Shared Function filtrar(f As Form, texto As String) As Integer()
+        ctl(Of TextBox)(f, "txtBuscar").Text = texto
+        Return ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray()
+    End Function
+
+    ''' <summary>Chooses the first row shown with Enter, as the user does.</summary>
+    Private Shared Sub elegir(f As Form)
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+        grid.Rows(0).Selected = True
+        llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaCuentasContables_filtra_y_devuelve_la_cuenta()
+        Dim codigo = marca()
+        Dim id = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, 'Cuenta de prueba') RETURNING id", codigo))
+        sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, 'Otra cuenta') RETURNING id", marca())
+        ' The account list is cached until the table's change counters move; they are published
+        ' when the inserting session goes idle.
+        sql("SELECT pg_stat_force_next_flush()")
+        Threading.Thread.Sleep(300)
+        Dim elegida As CuentaContable = Nothing
+        Dim f As New Gui.BusquedaCuentasContables()
+        AddHandler f.seleccionado, Sub(c) elegida = c
+        f.Show()
+        Assert.Equal({id}, filtrar(f, codigo))
+        elegir(f)
+        Assert.Equal(id, elegida.id)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaProyectos_lista_los_abiertos_y_devuelve_el_proyecto()
+        Dim codigo = marca()
+        Dim abierto = CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, 'Proyecto abierto') RETURNING id", codigo))
+        Dim otro = CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, 'Otro proyecto') RETURNING id", codigo & "X"))
+        Dim elegidos As List(Of Proyecto) = Nothing
+        ' The project being edited is left out of its own list.
+        Dim f As New Gui.BusquedaProyectos(otro)
+        AddHandler f.seleccionados, Sub(l) elegidos = l
+        f.Show()
+        Assert.Equal({abierto}, filtrar(f, codigo))
+        elegir(f)
+        Assert.Equal(abierto, elegidos.Single().id)
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaHojasTrabajo_y_SalidasBodega_dan_lo_pendiente_de_cobro_del_cliente()
+        Dim nombre = marca()
+        Dim cliente As New Contacto() With {.nombres = nombre, .apellidos = "Cobro", .segmento = Segmento.NoAsignado, .vendedor = Vendedor.Ninguno, .municipio = 0}
+        cliente.insert()
+        Dim hoja = CInt(sql("INSERT INTO hojas_trabajo (numero, cliente, descripcion, fecha_emision, cobrada) VALUES (@p0, @p1, 'Revisión', current_date, true) RETURNING id", nombre, cliente.id))
+        sql("INSERT INTO hojas_trabajo (numero, cliente, descripcion, fecha_emision, cobrada) VALUES (@p0, @p1, 'Sin cobro', current_date, false)", nombre & "N", cliente.id)
+        Dim hojaElegida As HojaTrabajo = Nothing
+        Dim fh As New Gui.BusquedaHojasTrabajo(cliente)
+        AddHandler fh.seleccionado, Sub(h) hojaElegida = h
+        fh.Show()
+        Assert.Equal({hoja}, filtrar(fh, ""))
+        elegir(fh)
+        Assert.Equal(hoja, hojaElegida.id)
+
+        Dim bodega = CInt(sql("SELECT min(id) FROM bodegas"))
+        Dim salida = CInt(sql("INSERT INTO salidas_bodega (numero, bodega, contacto, cobrada, descripcion) VALUES (@p0, @p1, @p2, true, 'Material') RETURNING id", nombre, bodega, cliente.id))
+        Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Material', '< no asignada >') RETURNING id", nombre))
+        sql("INSERT INTO lineas_salida_bodega (salida_bodega, producto, cantidad) VALUES (@p0, @p1, 2)", salida, producto)
+        Dim salidaElegida As SalidaBodega = Nothing
+        Dim fs As New Gui.BusquedaSalidasBodega(cliente)
+        AddHandler fs.seleccionado, Sub(s) salidaElegida = s
+        fs.Show()
+        Assert.Equal({salida}, filtrar(fs, nombre))
+        Assert.Empty(filtrar(fs, "no existe"))
+        filtrar(fs, "")
+        elegir(fs)
+        Assert.Equal(salida, salidaElegida.id)
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaAsociablesConTransaccion_da_los_documentos_por_asociar_y_su_saldo()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim v = nuevaVenta(dia, serie(), nombre, 200)
+        sql("UPDATE ventas SET monto = 200 WHERE id = @p0", v.id)
+        Dim compra = nuevaCompra(dia, nombre, 90)
+        Dim elegido As IAsociableConTransaccion = Nothing
+        Dim saldo As Decimal
+        ' A deposit looks for what is to be collected: the sale, not the purchase.
+        Dim f As New Gui.BusquedaAsociablesConTransaccion(True, False, 200, 1)
+        AddHandler f.seleccionado, Sub(d, s)
+                                       elegido = d
+                                       saldo = s
+                                   End Sub
+        f.Show()
+        ctl(Of TextBox)(f, "txtBuscar").Text = nombre
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        Assert.Equal({v.id}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        elegir(f)
+        Assert.IsType(Of Venta)(elegido)
+        Assert.Equal(v.id, CType(elegido, Venta).id)
+        Assert.Equal(200D, saldo)
+
+        Dim pagar As New Gui.BusquedaAsociablesConTransaccion(False, False, 90, 1)
+        pagar.Show()
+        ctl(Of TextBox)(pagar, "txtBuscar").Text = nombre
+        Assert.Equal({compra}, ctl(Of DataGridView)(pagar, "dgvLista").Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        pagar.Close()
+    End Sub
+#End Region
+
 #Region "Catálogo de reportes"
     ''' <summary>
     ''' Runs accion while the filter dialogs it opens are answered: dates from del to al, the first
@@ -555,8 +715,8 @@ Public Class BusquedaTests
 
     Private Shared Sub verReporte(f As Gui.Reportes, id As Integer)
         Dim lista = ctl(Of ListBox)(f, "Lista")
-        Dim filas = CType(lista.DataSource, DataView).Cast(Of DataRowView).ToList()
-        lista.SelectedIndex = filas.FindIndex(Function(r) CInt(r("id")) = id)
+        ' The list is sorted by name, so the item is found among the list's own items.
+        lista.SelectedItem = lista.Items.Cast(Of DataRowView).First(Function(r) CInt(r("id")) = id)
         llamar(f, "Lista_KeyDown", lista, New KeyEventArgs(Keys.Enter))
     End Sub
 
@@ -609,26 +769,63 @@ Public Class BusquedaTests
     End Sub
 
     <Fact>
+    Public Sub Reportes_exporta_los_datos_a_excel_y_texto_que_se_leen_de_nuevo()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        nuevaVenta(dia, serie(), nombre & " Hoja", 1234.5D)
+        Dim f As New Gui.Reportes()
+        f.Show()
+        conFiltros(dia, dia, Sub() verReporte(f, CInt(sql("SELECT id FROM reportes WHERE funcion = 'clientes_por_venta'"))))
+        abiertas(Of PreviewReport)().Single().Close()
+        ' What the preview's Export does once the file is chosen: the report's data, as is.
+        Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(f, "ReportManager1").DataSources("Datos"), DataTable)
+        f.Close()
+        Dim carpeta = Path.Combine(Path.GetTempPath(), nombre)
+        Directory.CreateDirectory(carpeta)
+
+        Call New ExportarExcel(Path.Combine(carpeta, "r.xlsx"), datos, True).exportarXlsx()
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(Path.Combine(carpeta, "r.xlsx")))
+            Dim hoja = p.Workbook.Worksheets(1)
+            Assert.Equal("cliente", CStr(hoja.Cells(1, 1).Value))
+            Assert.Equal(nombre & " Hoja", CStr(hoja.Cells(2, 1).Value))
+            Assert.Equal(1234.5D, CDec(hoja.Cells(2, datos.Columns.IndexOf("total") + 1).Value))
+        End Using
+
+        ' The legacy workbook is what the Excel imports read.
+        Call New ExportarExcel(Path.Combine(carpeta, "r.xls"), datos, True).exportarXls()
+        Dim leido As New ImportarXls(Path.Combine(carpeta, "r.xls"), True, Nothing, "prueba-busqueda")
+        Assert.Equal("cliente", leido.columnas(0).ColumnName)
+        Assert.Equal(nombre & " Hoja", CStr(leido.filas(0)(0)))
+        Assert.Equal(1234.5D, CDec(leido.filas(0)("total")))
+
+        Call New ExportarTexto(Path.Combine(carpeta, "r.csv"), datos, True, ",").exportar()
+        Dim lineas = File.ReadAllLines(Path.Combine(carpeta, "r.csv"))
+        Assert.Equal(String.Join(",", datos.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)), lineas(0))
+        Assert.StartsWith(nombre & " Hoja,1,", lineas(1))
+        Directory.Delete(carpeta, True)
+    End Sub
+
+    <Fact>
     Public Sub Reportes_abre_el_documento_de_un_vinculo()
         Dim dia = diaLibre()
         Dim nombre = marca()
         Dim v = nuevaVenta(dia, serie(), nombre, 10)
-        Dim oc = CInt(sql("INSERT INTO ordenes_compra (tipo_documento, serie, numero, fecha_emision, monto) VALUES (23, 'OC', @p0, @p1, 5) RETURNING id", nombre, dia))
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Vinculo') RETURNING id", nombre))
         Dim f As New Gui.Reportes()
         f.Show()
-        ' A sales report links "tipo,id"; the purchase-order status links "OC/id".
+        ' A sales report links "tipo,id"; clients by category link the contact's id.
         Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CInt(TiposDocumento.FacturaVenta) & "," & v.id)
         llamar(f, "Reportes_HyperlinkClick", New Reporte.i(243), e)
         Assert.True(e.Handled)
         Assert.Single(abiertas(Of Gui.EditarVentaOperacion)().Where(Function(x) x.id = v.id))
-        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("OC/" & oc)
-        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(223), e)
-        Assert.Single(abiertas(Of Gui.EditarOrdenCompra)().Where(Function(x) x.id = oc))
+        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CStr(cliente))
+        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(161), e)
+        Assert.Single(abiertas(Of Gui.EditarContacto)().Where(Function(x) x.id = cliente))
         ' Reports without links of their own leave the click alone.
         e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("1,1")
         llamar(f, "Reportes_HyperlinkClick", New Reporte.i(131), e)
         Assert.False(e.Handled)
-        For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)().Cast(Of Form).Concat(abiertas(Of Gui.EditarOrdenCompra)())
+        For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)().Cast(Of Form).Concat(abiertas(Of Gui.EditarContacto)())
             conAvisos(Sub() x.Close())
         Next
         f.Close()
@@ -687,19 +884,19 @@ End Class
 ''' stand-in) and e-mailing their PDFs (the mail stand-in), both of the sales tests.
 ''' </summary>
 Public Class BusquedaVentasTests
-    Implements IClassFixture(Of CajaCertificador), IClassFixture(Of CajaCorreo)
+    Implements IClassFixture(Of Caja.CajaCertificador), IClassFixture(Of ServidorCorreo)
 
-    Private ReadOnly correo As CajaCorreo
+    Private ReadOnly correo As ServidorCorreo
 
-    Public Sub New(certificador As CajaCertificador, correo As CajaCorreo)
+    Public Sub New(certificador As Caja.CajaCertificador, correo As ServidorCorreo)
         Me.correo = correo
         Base.conectar()
         Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
         ejecutar("UPDATE empresas SET nit = '1234567-9', razon = 'EMPRESA DE PRUEBA, S.A.'")
-        ejecutar("UPDATE parametros SET certificador = 'Digifact', fel_url = 'http://127.0.0.1:" & CajaCertificador.PUERTO & "/digifact', " &
+        ejecutar("UPDATE parametros SET certificador = 'Digifact', fel_url = 'http://127.0.0.1:" & Caja.CajaCertificador.PUERTO & "/digifact', " &
                  "fel_app_token = 'token', fel_usuario = 'usuario', fel_cliente = 'cliente', fel_clave = 'clave', pdf_fel_carpeta = '" & carpeta & "', " &
-                 "smtp_servidor = 'localhost', smtp_puerto = " & CajaCorreo.PUERTO & ", smtp_usuario = '" & CajaCorreo.USUARIO & "', " &
-                 "smtp_password = '" & CajaCorreo.CLAVE & "', smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'")
+                 "smtp_servidor = '127.0.0.1', smtp_puerto = " & correo.puerto & ", smtp_usuario = '" & ServidorCorreo.USUARIO & "', " &
+                 "smtp_password = '" & ServidorCorreo.CLAVE & "', smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'")
         Sesion.recargarParametros()
         Sesion.asignar_empresa_default()
     End Sub
@@ -788,7 +985,7 @@ Public Class BusquedaVentasTests
         Dim f = buscar(nombre)
         ' The uncertified sale is reported and skipped; then the summary.
         Assert.Equal(2, conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()))
-        Dim recibido = Directory.GetFiles(correo.buzon).Select(Function(a) File.ReadAllText(a)).Single(Function(m) m.Contains(nombre.ToLower()))
+        Dim recibido = correo.mensajes().Single(Function(m) m.Contains(nombre.ToLower()))
         Assert.Contains("Subject: Su factura", recibido)
         Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)
         Assert.Equal(Date.MinValue, New Venta(sinCertificar.id).enviada_por_correo)

@@ -1,3 +1,5 @@
+Namespace Caja
+
 ''' <summary>
 ''' Starts the certifier stand-in (stubs/certificador, built beside the tests) on 127.0.0.1:8095
 ''' for the e-invoicing tests, with its own data folder, and stops it afterwards.
@@ -37,73 +39,18 @@ Public Class CajaCertificador
 End Class
 
 ''' <summary>
-''' Starts the SMTP stand-in (stubs/correo) on 127.0.0.1:8025 for the e-mail tests, with a mailbox
-''' folder of its own, as the program meets a mail server: STARTTLS with a certificate for
-''' localhost issued by a test authority that Mono trusts (openssl makes both once, cert-sync adds
-''' the authority to the user's Mono store), then AUTH with USUARIO and CLAVE.
-''' </summary>
-Public Class CajaCorreo
-    Implements IDisposable
-    Public Const PUERTO As Integer = 8025
-    Public Const USUARIO As String = "caja@empresa.com.gt"
-    Public Const CLAVE As String = "secreto"
-    Public ReadOnly buzon As String = Path.Combine(Path.GetTempPath(), "correo-" & Guid.NewGuid().ToString("N"))
-    Private proceso As Process
-
-    Private Shared Sub ejecutar(programa As String, argumentos As String, carpeta As String)
-        Using p = Process.Start(New ProcessStartInfo(programa, argumentos) With {.WorkingDirectory = carpeta, .UseShellExecute = False,
-                                .RedirectStandardOutput = True, .RedirectStandardError = True})
-            p.StandardOutput.ReadToEnd()
-            p.StandardError.ReadToEnd()
-            p.WaitForExit()
-            If p.ExitCode <> 0 Then Throw New Exception(programa & " " & argumentos & " falló.")
-        End Using
-    End Sub
-
-    Public Sub New()
-        Dim certificados = Path.Combine(Path.GetTempPath(), "dorsania-correo")
-        Directory.CreateDirectory(certificados)
-        If Not File.Exists(Path.Combine(certificados, "localhost.pfx")) Then
-            File.WriteAllText(Path.Combine(certificados, "ext.cnf"), "subjectAltName=DNS:localhost,IP:127.0.0.1" & vbLf & "extendedKeyUsage=serverAuth" & vbLf)
-            ejecutar("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout ca.key -out ca.crt -days 3650 -subj ""/CN=DORSANIA correo de prueba""", certificados)
-            ejecutar("openssl", "req -newkey rsa:2048 -nodes -keyout localhost.key -out localhost.csr -subj ""/CN=localhost""", certificados)
-            ejecutar("openssl", "x509 -req -in localhost.csr -CA ca.crt -CAkey ca.key -CAcreateserial -out localhost.crt -days 3650 -extfile ext.cnf", certificados)
-            ejecutar("openssl", "pkcs12 -export -out localhost.pfx -inkey localhost.key -in localhost.crt -passout pass: -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1", certificados)
-        End If
-        ejecutar("cert-sync", "--user ca.crt", certificados)
-        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Correo.exe")
-        proceso = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}"" ""{3}"" {4} {5}", exe, PUERTO, buzon, Path.Combine(certificados, "localhost.pfx"), USUARIO, CLAVE)) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True})
-        For i = 1 To 100
-            Try
-                Using t As New TcpClient("127.0.0.1", PUERTO)
-                    Exit Sub
-                End Using
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
-        Throw New Exception("El servidor de correo no arrancó.")
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If proceso IsNot Nothing AndAlso Not proceso.HasExited Then proceso.Kill()
-    End Sub
-End Class
-
-''' <summary>
 ''' Sales and cash: the cash desk (day list, totals, count, cash in and out), sales with their
 ''' lines, totals and numbering, electronic invoicing through the certifier stand-in (Digifact,
 ''' Cari and Ecofactura: certify, void, look up a NIT), cash receipts, payment terms and card
 ''' providers. Each test makes its own rows with the program's classes on a date of its own.
 ''' </summary>
 Public Class CajaTests
-    Implements IClassFixture(Of CajaCertificador), IClassFixture(Of CajaCorreo)
+    Implements IClassFixture(Of CajaCertificador), IClassFixture(Of ServidorCorreo)
 
     Private Shared ReadOnly azar As New Random()
-    Private ReadOnly correo As CajaCorreo
+    Private ReadOnly correo As ServidorCorreo
 
-    Public Sub New(certificador As CajaCertificador, correo As CajaCorreo)
+    Public Sub New(certificador As CajaCertificador, correo As ServidorCorreo)
         Base.conectar()
         Me.correo = correo
     End Sub
@@ -450,8 +397,8 @@ Public Class CajaTests
     Public Sub Venta_certificada_se_imprime_a_pdf_y_se_envia_por_correo()
         certificador(Fel.Certificadores.Digifact)
         Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
-        sql("UPDATE parametros SET pdf_fel_carpeta = @p0, smtp_servidor = 'localhost', smtp_puerto = @p1, smtp_usuario = @p2, smtp_password = @p3, smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'",
-            carpeta, CajaCorreo.PUERTO, CajaCorreo.USUARIO, CajaCorreo.CLAVE)
+        sql("UPDATE parametros SET pdf_fel_carpeta = @p0, smtp_servidor = '127.0.0.1', smtp_puerto = @p1, smtp_usuario = @p2, smtp_password = @p3, smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'",
+            carpeta, correo.puerto, ServidorCorreo.USUARIO, ServidorCorreo.CLAVE)
         Sesion.recargarParametros()
         Dim s = serie(True)
         sql("UPDATE series SET formato = '<Report Name=""facturas_fel""/>' WHERE id = @p0", s.id)
@@ -466,8 +413,8 @@ Public Class CajaTests
 
         v = New Venta(v.id)
         v.enviarCorreo("cliente@ejemplo.com; pagos@ejemplo.com")
-        Dim recibido = File.ReadAllText(Directory.GetFiles(correo.buzon).Single())
-        Assert.Contains("X-Envelope-To: cliente@ejemplo.com, pagos@ejemplo.com", recibido)
+        Dim recibido = correo.mensajes().Single()
+        Assert.Contains("X-RcptTo: cliente@ejemplo.com, pagos@ejemplo.com", recibido)
         Assert.Contains("Subject: Su factura", recibido)
         Assert.Contains("Factura " & s.serie & "-000001.pdf", recibido)
         Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)
@@ -842,3 +789,5 @@ Public Class CajaTests
     End Sub
 #End Region
 End Class
+
+End Namespace

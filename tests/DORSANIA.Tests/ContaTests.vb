@@ -224,6 +224,8 @@ Public Class ContaMayorTests
     <Fact>
     Public Sub Mayor_muestra_debe_haber_y_saldo_y_elimina_el_documento()
         Dim l As New Libros("MY", 2014)
+        ' The range another screen left in the session starts in an earlier year than the ledger's.
+        Sesion.rango_del = New Date(2013, 6, 1)
         Using f As New Gui.HistorialCuentaContable(New CuentaContable(l.activo), New Date(2014, 12, 31))
             ctl(Of DateTimePicker)(f, "dtDel").Value = New Date(2014, 1, 1)
             Dim debe = CType(ctl(Of DataGridView)(f, "dgvDebe").DataSource, DataView)
@@ -532,11 +534,16 @@ Public Class ContaNominaTests
         Assert.Equal(1493.33D, CDec(nueva("sueldo_percibido")))
     End Sub
 
+    ''' <summary>
+    ''' The entry of a slip balances: the advance taken from the pay is credited like the loan
+    ''' instalments, and each provision goes to its own provisioned account.
+    ''' </summary>
     <Fact>
     Public Sub Boleta_de_sueldo_con_lineas_y_partida_cuadrada()
         abrirAño(2023)
         Dim cuentas As New Dictionary(Of String, Integer)
-        For Each n In {"sueldos", "bonificaciones", "igss", "sueldos_por_pagar", "igss_patronal", "irtra", "intecap", "cuotas_patronales_por_pagar", "descuentos"}
+        For Each n In {"sueldos", "bonificaciones", "igss", "sueldos_por_pagar", "igss_patronal", "irtra", "intecap", "cuotas_patronales_por_pagar", "descuentos",
+                       "provision_aguinaldo", "provision_bono14", "provisiones_aguinaldo", "provisiones_bono14"}
             cuentas(n) = cuenta("BP-" & n, "Nómina " & n, If(n.Contains("pagar") Or n = "igss", "H", "D"), n.Contains("pagar") Or n = "igss")
         Next
         Dim g As New AsociacionGeneral()
@@ -544,9 +551,17 @@ Public Class ContaNominaTests
         g.sueldos_por_pagar = cuentas("sueldos_por_pagar") : g.igss_patronal = cuentas("igss_patronal")
         g.irtra = cuentas("irtra") : g.intecap = cuentas("intecap") : g.cuotas_patronales_por_pagar = cuentas("cuotas_patronales_por_pagar")
         g.descuentos = cuentas("descuentos")
+        g.provision_aguinaldo = cuentas("provision_aguinaldo") : g.provision_bono14 = cuentas("provision_bono14")
+        g.provisiones_aguinaldo = cuentas("provisiones_aguinaldo") : g.provisiones_bono14 = cuentas("provisiones_bono14")
         g.update()
         Dim pedro = empleado("Pedro BP", "Gil")
         Dim c = contrato(pedro, New Date(2020, 1, 1), 4000D)
+        Dim anticipo As New BoletaSueldoAnticipo()
+        anticipo.numero = "ANT-BP"
+        anticipo.fecha = New Date(2023, 5, 15)
+        anticipo.empleado = pedro
+        anticipo.monto = 500D
+        anticipo.insert()
 
         Dim f As New Gui.EditarBoletaSueldo()
         Dim vacia = conMensajes(Sub() llamar(f, "guardar"))
@@ -558,6 +573,7 @@ Public Class ContaNominaTests
         llamar(f, "txtdesde_Validated", Nothing, EventArgs.Empty)
         ctl(Of Object)(f, "txtHasta").Fecha = New Date(2023, 5, 31)
         llamar(f, "txtHasta_Validated", Nothing, EventArgs.Empty)
+        llamar(f, "anticipo_seleccionado", New List(Of Integer) From {anticipo.id})
         conMensajes(Sub() llamar(f, "guardar"))
         Dim b As BoletaSueldo = ctl(Of BoletaSueldo)(f, "m")
         Assert.True(b.id > 0)
@@ -566,7 +582,8 @@ Public Class ContaNominaTests
 
         For Each linea In {Tuple.Create("percepciones", "Sueldo", 4000D), Tuple.Create("percepciones", "Bonificación", 250D),
                            Tuple.Create("retenciones", "IGSS", 193.2D), Tuple.Create("gastos", "IGSS Patronal", 426.8D),
-                           Tuple.Create("gastos", "IRTRA", 40D), Tuple.Create("gastos", "INTECAP", 40D)}
+                           Tuple.Create("gastos", "IRTRA", 40D), Tuple.Create("gastos", "INTECAP", 40D),
+                           Tuple.Create("gastos", "Provisión Aguinaldo", 333.2D), Tuple.Create("gastos", "Provisión Bono 14", 300D)}
             Dim l As New LineaBoletaSueldo()
             l.boleta_sueldo = b.id
             l.grupo = linea.Item2
@@ -575,10 +592,14 @@ Public Class ContaNominaTests
         Next
         b.actualizarMonto()
         b.generar_lineas()
+        Assert.Equal(5390D, b.total_debe)
         Assert.Equal(b.total_debe, b.total_haber)
-        Assert.Equal(4756.8D, b.total_debe)
-        Assert.Equal(4056.8D, New BoletaSueldo(b.id).monto_pago)
-        Assert.Equal(4056.8D, CDec(sql("SELECT haber FROM lineas_partidas_boletas_sueldos WHERE padre = @p0 AND cuenta_contable = @p1", b.id, cuentas("sueldos_por_pagar"))))
+        Assert.Equal(3556.8D, New BoletaSueldo(b.id).monto_pago)
+        Dim haber = Function(n As String) CDec(sql("SELECT sum(haber) FROM lineas_partidas_boletas_sueldos WHERE padre = @p0 AND cuenta_contable = @p1", b.id, cuentas(n)))
+        Assert.Equal(3556.8D, haber("sueldos_por_pagar"))
+        Assert.Equal(500D, haber("descuentos"))
+        Assert.Equal(333.2D, haber("provisiones_aguinaldo"))
+        Assert.Equal(300D, haber("provisiones_bono14"))
     End Sub
 
     ''' <summary>Advances and absences number by themselves; each kind of absence on its own.</summary>

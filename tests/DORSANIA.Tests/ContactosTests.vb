@@ -477,6 +477,12 @@ Public Class ContactosTests
 
         Assert.Equal(500D, CDec(DORSANIA.Contacto.estado_proyectos(cliente.id, New Date(2026, 2, 28)).Rows(0)("contratado")))
 
+        Dim copia = Contrato.duplicar(k.id)
+        Assert.Equal("002", copia.numero)
+        Assert.Equal(New Date(2026, 2, 28), copia.fecha_emision)
+        Assert.Equal(450D, CDec(Contrato.impresion(copia.id).Rows(0)("monto")))
+        Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() Contrato.duplicar(k.id))
+
         k.delete()
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contratos_impresion WHERE contrato = @p0", k.id)))
     End Sub

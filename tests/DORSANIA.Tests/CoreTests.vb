@@ -445,71 +445,43 @@ Public Class CorePerfilesTests
 End Class
 
 ''' <summary>
-''' The test e-mail of Gui.ParametrosGenerales, sent through an SMTP server on this machine
-''' (Debian's aiosmtpd, with STARTTLS and login, as the screen always asks for them).
+''' The test e-mail of Gui.ParametrosGenerales, sent through the SMTP server on this machine
+''' (ServidorCorreo: STARTTLS and login, as the screen always asks for them).
 ''' </summary>
 Public Class CoreCorreoTests
-    Private Shared Function correr(programa As String, argumentos As String) As Process
-        Return Process.Start(New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-    End Function
+    Implements IClassFixture(Of ServidorCorreo)
+    Private ReadOnly correo As ServidorCorreo
+
+    Public Sub New(correo As ServidorCorreo)
+        Me.correo = correo
+    End Sub
 
     <Fact>
     Public Sub EnviarCorreoDePrueba()
-        Dim carpeta = IO.Path.Combine(IO.Path.GetTempPath(), "core_smtp")
-        IO.Directory.CreateDirectory(carpeta)
-        Dim cert = IO.Path.Combine(carpeta, "cert.pem"), llave = IO.Path.Combine(carpeta, "key.pem")
-        correr("openssl", String.Format("req -x509 -newkey rsa:2048 -nodes -days 1 -subj /CN=127.0.0.1 -keyout {0} -out {1}", llave, cert)).WaitForExit()
-        Dim puerto = 8025 + New Random().Next(1000)
-        ' aiosmtpd with STARTTLS (at the security level Mono's TLS client reaches), taking any user
-        ' and password, printing each message it receives.
-        Dim servidor = correr("/usr/bin/python3", String.Format("-u -c ""import ssl, time; " &
-            "from aiosmtpd.controller import Controller; from aiosmtpd.smtp import AuthResult; from aiosmtpd.handlers import Debugging; " &
-            "c = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH); c.set_ciphers('DEFAULT:@SECLEVEL=0'); c.load_cert_chain('{1}', '{2}'); " &
-            "Controller(Debugging(), hostname='127.0.0.1', port={0}, tls_context=c, authenticator=lambda *a: AuthResult(success=True)).start(); time.sleep(120)""",
-            puerto, cert, llave))
-        Dim salida As New Text.StringBuilder()
-        AddHandler servidor.OutputDataReceived, Sub(s, e)
-                                                    SyncLock salida
-                                                        salida.AppendLine(e.Data)
-                                                    End SyncLock
-                                                End Sub
-        servidor.BeginOutputReadLine()
-        Threading.Thread.Sleep(1500)
-        ' The local server's certificate is its own; the test trusts it.
-        Net.ServicePointManager.ServerCertificateValidationCallback = Function(a, b, c, d) True
-        Try
-            conectar()
-            Using f As New Gui.ParametrosGenerales()
-                f.Show()
-                Application.DoEvents()
-                control(Of TextBox)(f, "txtServidorSmtp").Text = "127.0.0.1"
-                control(Of General.Controles.Edicion.TextBoxNumero)(f, "txtPuertoSmtp").Numero = puerto
-                control(Of TextBox)(f, "txtUsuarioSmtp").Text = "ventas@dorsania.local"
-                control(Of TextBox)(f, "txtPasswordSmtp").Text = "clave"
-                control(Of TextBox)(f, "txtCCSmtp").Text = "contador@dorsania.local"
-                control(Of TextBox)(f, "txtAsuntoSmtp").Text = "Prueba de correo DORSANIA"
-                control(Of TextBox)(f, "txtMensajeSmtp").Text = "Mensaje de prueba"
-                ' The button is on its own tab, which has to be the one showing for a click.
-                Dim boton = control(Of Button)(f, "btnEnviarCorreoPrueba")
-                Dim pagina As Control = boton.Parent
-                While Not TypeOf pagina Is TabPage
-                    pagina = pagina.Parent
-                End While
-                DirectCast(pagina.Parent, TabControl).SelectedTab = DirectCast(pagina, TabPage)
-                Application.DoEvents()
-                boton.PerformClick()
-            End Using
-            Threading.Thread.Sleep(500)
-            Dim recibido As String
-            SyncLock salida
-                recibido = salida.ToString()
-            End SyncLock
-            Assert.Contains("Prueba de correo DORSANIA", recibido)
-            Assert.Contains("contador@dorsania.local", recibido)
-        Finally
-            Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
-            servidor.Kill()
-        End Try
+        conectar()
+        Using f As New Gui.ParametrosGenerales()
+            f.Show()
+            Application.DoEvents()
+            control(Of TextBox)(f, "txtServidorSmtp").Text = "127.0.0.1"
+            control(Of General.Controles.Edicion.TextBoxNumero)(f, "txtPuertoSmtp").Numero = correo.puerto
+            control(Of TextBox)(f, "txtUsuarioSmtp").Text = ServidorCorreo.USUARIO
+            control(Of TextBox)(f, "txtPasswordSmtp").Text = ServidorCorreo.CLAVE
+            control(Of TextBox)(f, "txtCCSmtp").Text = "contador@dorsania.local"
+            control(Of TextBox)(f, "txtAsuntoSmtp").Text = "Prueba de correo DORSANIA"
+            control(Of TextBox)(f, "txtMensajeSmtp").Text = "Mensaje de prueba"
+            ' The button is on its own tab, which has to be the one showing for a click.
+            Dim boton = control(Of Button)(f, "btnEnviarCorreoPrueba")
+            Dim pagina As Control = boton.Parent
+            While Not TypeOf pagina Is TabPage
+                pagina = pagina.Parent
+            End While
+            DirectCast(pagina.Parent, TabControl).SelectedTab = DirectCast(pagina, TabPage)
+            Application.DoEvents()
+            boton.PerformClick()
+        End Using
+        Dim recibido = correo.mensajes().Single()
+        Assert.Contains("Prueba de correo DORSANIA", recibido)
+        Assert.Contains("contador@dorsania.local", recibido)
     End Sub
 End Class
 

@@ -830,10 +830,10 @@ Public Class OperacionTests
             Assert.Equal("1", ctl(Of Control)(imp, "lblVentasImportar").Text)
             Assert.Equal("1", ctl(Of Control)(imp, "lblClientesExistentes").Text)
             Assert.Equal("1", ctl(Of Control)(imp, "lblProductosExistentes").Text)
-            Dim avisos = conAvisos(Sub()
-                                       importar.PerformClick()
-                                       esperar(Function() importar.Enabled AndAlso CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)) > 0)
-                                   End Sub)
+            conAvisos(Sub()
+                          importar.PerformClick()
+                          esperar(Function() importar.Enabled AndAlso CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)) > 0)
+                      End Sub)
             imp.Close()
         End Using
 
