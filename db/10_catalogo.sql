@@ -247,7 +247,7 @@ CREATE TABLE insumos_lineas_salida_bodega (
 CREATE SCHEMA IF NOT EXISTS motor;
 CREATE TABLE motor.descuentos_cantidad (
     id serial PRIMARY KEY,
-    descripcion text NOT NULL,
+    descripcion text,
     fecha_inicio date,
     fecha_fin date,
     por_cada numeric DEFAULT 0,

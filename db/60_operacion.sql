@@ -66,6 +66,11 @@ CREATE TABLE egresos (
 );
 INSERT INTO egresos (id, nombre) VALUES (-1, 'COMPRA DE INVENTARIO'), (0, '< NO ASIGNADA >');
 
+-- The series 0 (SerieVenta.NO_ASIGNADA) that a document without one refers to: a purchase made
+-- in its editor keeps serie_id 0, and Compra.update checks that its series is active. The series
+-- lists skip it (id > 0).
+INSERT INTO series (id, serie, nombre) VALUES (0, '< no asignada >', 'NO ASIGNADA');
+
 -- Purchases (es_compra), expenses and special invoices (tipo_documento 21). monto, bienes,
 -- combustible and importaciones of a purchase follow its lines (trigger in 86).
 CREATE TABLE compras (

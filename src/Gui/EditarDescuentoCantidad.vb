@@ -103,6 +103,7 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
     Protected Overrides Sub guardar()
         Try
             If nuevoRegistro Then m.insert() Else m.update()
+            nuevoRegistro = False
             OnActualizado(m.id)
             reset(btnSeleccionarProductos)
             cargarCalcular()

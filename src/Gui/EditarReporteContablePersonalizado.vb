@@ -222,6 +222,7 @@ Public Class EditarReporteContablePersonalizado
 
         If nuevo_registro Then
             Me.m.insert()
+            nuevo_registro = False
             ' The insert gave m a real id, so headings can now be attached.
             Me.btnAgregarTitulo.Enabled = True
         Else

@@ -29,6 +29,7 @@ Public Class EditarTituloReporteContablePersonalizado
         If nuevo_registro Then
             m_encabezado = New ReporteTitulo(Integer.MinValue)
             m_encabezado.reporte = idReporte
+            m_encabezado.orden = txtOrden.Numero
         Else
             Me.m_encabezado = New ReporteTitulo(id)
             txtNombre.Text = m_encabezado.nombre
@@ -53,6 +54,7 @@ Public Class EditarTituloReporteContablePersonalizado
         Try
             If (Me.nuevo_registro) Then
                 m_encabezado.insert()
+                Me.nuevo_registro = False
             Else
                 m_encabezado.update()
             End If

@@ -157,6 +157,7 @@ Namespace Gui
                 Try
                     If nuevo_registro Then
                         m_venta.insert(False)
+                        id = m_venta.id
                     Else
                         m_venta.update(False)
                         ' Prices are recalculated only for an existing sale that already has

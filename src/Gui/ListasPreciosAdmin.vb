@@ -451,6 +451,7 @@ Public Class ListasPreciosAdmin
     End Sub
 
     Private Sub cambioRedondeo(id As Integer) Handles f_redondeo.Seleccion
+        If id = -1 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Dim conn As New NpgsqlConnection(ConnString.ConString)
         conn.Open()

@@ -266,7 +266,7 @@ Public Class RepartirEnProyectos
         ' When editing, the entered amount replaces the line's previous amount instead of adding
         ' to the total, so this branch applies its own limit.
         If m.validar_contra_total And editando = True Then
-            If txtMonto.Numero > (m.monto - total_asignado_actual + txtMonto.Numero) Then
+            If txtMonto.Numero > (m.monto - total_asignado_actual + m.linea(CInt(dgvLineas.SelectedRows(0).Cells(0).Value)).monto) Then
                 MessageBox.Show("El monto no puede ser mayor al total por repartir.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtMonto.Focus()
                 txtMonto.SelectAll()

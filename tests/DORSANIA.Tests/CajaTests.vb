@@ -424,7 +424,7 @@ Public Class CajaTests
         Sesion.recargarParametros()
         Dim otra = nuevaVenta(diaLibre(), s, lineas:={{1D, 5D, 0D}})
         File.WriteAllText(Fel.ventaPDF(otra), "%PDF-1.4")
-        Assert.Throws(Of Net.Mail.SmtpException)(Sub() otra.enviarCorreo("cliente@ejemplo.com"))
+        Assert.Contains("535", Assert.Throws(Of Net.Mail.SmtpException)(Sub() otra.enviarCorreo("cliente@ejemplo.com")).Message)
         Assert.Equal(Date.MinValue, New Venta(otra.id).enviada_por_correo)
     End Sub
 

@@ -543,6 +543,17 @@ Public Class CatalogoTests
         Assert.Equal(0.5D, CDec(sql("SELECT porcentaje FROM listas_precios_categorias WHERE categoria = @p0 AND lista_precios = @p1", c.id, lista)))
         ' The product's own exception wins over its category's; removing it leaves the category's.
         Assert.Equal(175D, Producto.precio_actual(p.id, lista))
+        ' A rounding picked for the selection is stored; cancelling the choice leaves it.
+        Dim redondeo = Function() CInt(sql("SELECT redondeo FROM listas_precios_productos WHERE producto = @p0 AND lista_precios = @p1", p.id, lista))
+        seleccionar(dgv, "id_item", p.id)
+        llamar(f, "CambiarredondeoToolStripMenuItem_Click", f, EventArgs.Empty)
+        ctl(Of ComboBox)(ctl(Of Form)(f, "f_redondeo"), "comboSeleccion").SelectedValue = 2
+        ctl(Of Button)(ctl(Of Form)(f, "f_redondeo"), "btnAceptar").PerformClick()
+        Assert.Equal(2, redondeo())
+        seleccionar(dgv, "id_item", p.id)
+        llamar(f, "CambiarredondeoToolStripMenuItem_Click", f, EventArgs.Empty)
+        ctl(Of Button)(ctl(Of Form)(f, "f_redondeo"), "btnCancelar").PerformClick()
+        Assert.Equal(2, redondeo())
         seleccionar(dgv, "id_item", p.id)
         conMensajes(Sub() llamar(f, "QuitarListaToolStripMenuItem_Click", f, EventArgs.Empty))
         Assert.Equal(100D, Producto.precio_actual(p.id, lista))
@@ -587,6 +598,19 @@ Public Class CatalogoTests
         Assert.Equal(20D, CDec(tres("total")))
         Dim seis = calculo.Cast(Of DataRowView).First(Function(r) CDec(r("cantidad")) = 6)
         Assert.Equal(40D, CDec(seis("total")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Catalogo_EditarDescuentoCantidad_guarda_una_vez_y_despues_actualiza()
+        Dim nombre = "Descuento " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim f As New Gui.EditarDescuentoCantidad()
+        ctl(Of TextBox)(f, "txtDescripcion").Text = nombre
+        llamar(f, "guardar")
+        ctl(Of TextBox)(f, "txtDescripcion").Text = nombre & " editado"
+        llamar(f, "guardar")
+        Assert.Equal(1L, sql("SELECT count(*) FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%"))
+        Assert.Equal(nombre & " editado", sql("SELECT descripcion FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%"))
         f.Close()
     End Sub
 

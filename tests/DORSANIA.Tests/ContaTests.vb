@@ -59,7 +59,7 @@ Public Module ContaAyudas
                                    If f.GetType().Name.Contains("MessageBox") Then
                                        Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                        textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                                       Dim si = If(f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK), TryCast(f.AcceptButton, Button))
                                        If si IsNot Nothing Then si.PerformClick() Else f.Close()
                                    End If
                                Next
@@ -72,6 +72,27 @@ Public Module ContaAyudas
         End Try
         Return textos
     End Function
+
+    ''' <summary>
+    ''' Runs accion while handing each modal window of type T that it opens, once, to enDialogo
+    ''' (which must close it).
+    ''' </summary>
+    Public Sub conDialogo(Of T As Form)(accion As Action, enDialogo As Action(Of T))
+        Dim vistos As New List(Of Form)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each d In Application.OpenForms.OfType(Of T).Where(Function(x) x.Modal AndAlso Not vistos.Contains(x)).ToList()
+                                    vistos.Add(d)
+                                    enDialogo(d)
+                                Next
+                            End Sub
+        tm.Start()
+        Try
+            accion()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
 
     ''' <summary>A query of the program's resources (My.Resources is the program's own).</summary>
     Public Function recurso(nombre As String) As String
@@ -358,6 +379,61 @@ Public Class ContaReportesPersonalizadosTests
         Assert.Equal("Ingresos del 01/01/2017 al 31/12/2017", CStr(datos.Rows(0)("grupo")))
         Assert.Equal(500D, CDec(datos.Rows(0)("saldo")))
         Assert.Equal(300D, CDec(datos.Select("orden = 3").Single()("saldo")))
+    End Sub
+
+    ''' <summary>
+    ''' The list's jobs: a new report saved twice stays one report, a heading added through its
+    ''' dialog keeps the order it shows and is saved once, an account goes under it, the preview
+    ''' gets the computed rows, and Del deletes the report.
+    ''' </summary>
+    <Fact>
+    Public Sub Lista_de_reportes_nuevo_titulo_cuenta_ver_y_eliminar()
+        Dim l As New Libros("RL", 2010)
+        Using lista As New Gui.ListaReportesContablesPersonalizados()
+            lista.Show()
+            llamar(lista, "btnNuevo_Click", Nothing, EventArgs.Empty)
+            Dim f = Application.OpenForms.OfType(Of Gui.EditarReporteContablePersonalizado)().Single()
+            ctl(Of TextBox)(f, "txtNombre").Text = "Caja RL"
+            llamar(f, "btnGuardar_Click", Nothing, EventArgs.Empty)
+            ctl(Of TextBox)(f, "txtDescripcion").Text = "Saldo de caja"
+            llamar(f, "btnGuardar_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(1, CInt(sql("SELECT count(*) FROM conta.reportes WHERE nombre = 'Caja RL'")))
+            Dim id = CInt(sql("SELECT id FROM conta.reportes WHERE nombre = 'Caja RL' AND descripcion = 'Saldo de caja'"))
+
+            conDialogo(Of Gui.EditarTituloReporteContablePersonalizado)(
+                Sub() llamar(f, "btnAgregarTitulo_Click", Nothing, EventArgs.Empty),
+                Sub(d)
+                    ctl(Of TextBox)(d, "txtNombre").Text = "Caja"
+                    llamar(d, "guardar")
+                    ctl(Of TextBox)(d, "txtNombre").Text = "Caja al {al}"
+                    llamar(d, "guardar")
+                    d.Close()
+                End Sub)
+            Assert.Equal(1, CInt(sql("SELECT count(*) FROM conta.reportes_titulos WHERE reporte = @p0", id)))
+            Assert.Equal(1, CInt(sql("SELECT orden FROM conta.reportes_titulos WHERE reporte = @p0 AND nombre = 'Caja al {al}'", id)))
+            ctl(Of ComboBox)(f, "cbbCuentas").SelectedValue = l.caja
+            llamar(f, "btnAgregar_Click", Nothing, EventArgs.Empty)
+
+            conDialogo(Of Gui.SeleccionarRango)(
+                Sub() llamar(f, "btnVer_Click", Nothing, EventArgs.Empty),
+                Sub(d)
+                    ctl(Of DateTimePicker)(d, "dtDel").Value = New Date(2010, 1, 1)
+                    ctl(Of DateTimePicker)(d, "dtAl").Value = New Date(2010, 12, 31)
+                    CType(d.AcceptButton, Button).PerformClick()
+                End Sub)
+            Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(f, "ReportManager1").DataSources("Datos"), DataTable)
+            Assert.Equal(800D, CDec(datos.Select("grupo = 'Caja al 31/12/2010' AND id IS NULL").Single()("saldo")))
+            For Each v In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "PreviewReport").ToList()
+                v.Close()
+            Next
+            f.Close()
+
+            Dim lst = ctl(Of ListBox)(lista, "lstReportes")
+            lst.SelectedValue = id
+            Dim mensajes = conMensajes(Sub() llamar(lista, "lstBancos_KeyDown", lst, New KeyEventArgs(Keys.Delete)))
+            Assert.Contains(mensajes, Function(m) m.Contains("Desea eliminar el reporte 'Caja RL'"))
+            Assert.Equal(0, CInt(sql("SELECT count(*) FROM conta.reportes WHERE id = @p0", id)))
+        End Using
     End Sub
 
     ''' <summary>

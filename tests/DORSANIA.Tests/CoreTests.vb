@@ -300,6 +300,53 @@ Public Class CoreUsuariosTests
 End Class
 
 ''' <summary>
+''' F7 in a window of the program (Gui.Form) opens Gui.EmpresaActual only when there is more than
+''' one company; the chosen one becomes Sesion.empresa and the window hears Actualizado, on which
+''' Caja and Operacion retitle.
+''' </summary>
+Public Class CoreEmpresaActualTests
+    Private Class Ventana
+        Inherits Gui.Form
+        Public avisos As Integer
+        Public Sub tecla(k As Keys)
+            Form_KeyDown(Me, New KeyEventArgs(k))
+        End Sub
+        Private Sub cambio() Handles f_empresa.Actualizado
+            avisos += 1
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub F7CambiaLaEmpresaActiva()
+        conectar()
+        Dim abiertas = Function() Application.OpenForms.OfType(Of Gui.EmpresaActual)().ToList()
+        Using v As New Ventana()
+            v.Show()
+            Assert.True(Empresa.unica())
+            v.tecla(Keys.F7)
+            Assert.Empty(abiertas())
+
+            Dim otra As New Empresa()
+            otra.nombre = "Sucursal F7"
+            otra.orden = Empresa.siguiente_orden()
+            otra.insert()
+            Try
+                v.tecla(Keys.F7)
+                Dim f = abiertas().Single()
+                control(Of ComboBox)(f, "comboEmpresas").SelectedValue = otra.id
+                control(Of Button)(f, "btnAceptar").PerformClick()
+                Assert.Equal("Sucursal F7", Sesion.empresa.nombre)
+                Assert.Equal(1, v.avisos)
+                Assert.Empty(abiertas())
+            Finally
+                otra.delete()
+                Sesion.asignar_empresa_default()
+            End Try
+        End Using
+    End Sub
+End Class
+
+''' <summary>
 ''' Gui.CambiarPassword's work: one's own password, and admin's.
 ''' </summary>
 Public Class CoreClaveTests

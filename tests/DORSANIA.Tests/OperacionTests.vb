@@ -379,36 +379,43 @@ Public Class OperacionTests
     <Fact>
     Public Sub Factura_especial_se_imprime_con_el_formato_de_su_serie()
         Dim serie = unico("FE")
-        Dim fe = nuevaCompra(es_compra:=False, tipo:=21, monto:=560)
-        sql("UPDATE compras SET serie = @p0, isr = 0.05 WHERE id = @p1", serie, fe.id)
-        ' Without a series of special invoices of that name there is no layout, and nothing prints.
-        Using ed As New Gui.EditarFacturaEspecial(fe.id)
+        Dim nombre = unico("PROVEEDOR FE ")
+        Using ed As New Gui.EditarFacturaEspecial()
             ed.Show()
-            Assert.Equal(1, conAvisos(Sub() llamar(ed, "imprimir")))
-        End Using
-        Assert.False(CBool(sql("SELECT impresa FROM compras WHERE id = @p0", fe.id)))
-
-        ' Mantenimiento > Series > Nueva Serie > Factura Especial; its layout is uploaded once saved.
-        Using series As New Gui.Series()
-            series.Show()
-            ctl(Of ToolStripMenuItem)(series, "FacturaEspecialToolStripMenuItem").PerformClick()
-            Dim ed = Application.OpenForms.OfType(Of Gui.EditarSerieVenta)().Last()
+            ctl(Of Control)(ed, "txtNit").Text = unico("NIT")
+            ' Leaving the NIT box looks it up; an unknown one leaves the name to be typed.
+            llamar(ed, "txtNit_Validating", ed, New ComponentModel.CancelEventArgs())
+            ctl(Of Control)(ed, "txtNombre").Text = nombre
             ctl(Of Control)(ed, "txtSerie").Text = serie
+            ctl(Of Control)(ed, "txtNumero").Text = "1"
+            ' What the amount box hands on once it is left.
+            ctl(Of Compra)(ed, "m").monto = 1120
             llamar(ed, "guardar")
-            Dim formato = archivo(".rst", "<Report>Factura especial</Report>")
-            conAvisos(Sub() llamar(ed, "subirArchivo", formato, False))
-            ed.Close()
-        End Using
-        Assert.Equal(CInt(TiposDocumento.FacturaEspecial), CInt(sql("SELECT tipo_documento FROM series WHERE serie = @p0", serie)))
+            ' Without a series of special invoices of that name there is no layout, and nothing prints.
+            Assert.Equal(1, conAvisos(Sub() llamar(ed, "imprimir")))
+            Assert.False(CBool(sql("SELECT impresa FROM compras WHERE serie = @p0", serie)))
 
-        Using ed As New Gui.EditarFacturaEspecial(fe.id)
-            ed.Show()
-            llamar(ed, "imprimir")
+            ' Mantenimiento > Series > Nueva Serie > Factura Especial; its layout is uploaded once saved.
+            Using series As New Gui.Series()
+                series.Show()
+                ctl(Of ToolStripMenuItem)(series, "FacturaEspecialToolStripMenuItem").PerformClick()
+                Dim es = Application.OpenForms.OfType(Of Gui.EditarSerieVenta)().Last()
+                ctl(Of Control)(es, "txtSerie").Text = serie
+                llamar(es, "guardar")
+                Dim formato = archivo(".rst", "<Report>Factura especial</Report>")
+                conAvisos(Sub() llamar(es, "subirArchivo", formato, False))
+                es.Close()
+            End Using
+            Assert.Equal(CInt(TiposDocumento.FacturaEspecial), CInt(sql("SELECT tipo_documento FROM series WHERE serie = @p0", serie)))
+
+            ' Printed from the same window the invoice was typed in, it is marked as printed.
+            Assert.Equal(0, conAvisos(Sub() llamar(ed, "imprimir")))
             Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
-            Assert.Contains(fe.nombre, vista.ReportViewer.Document.ToString())
+            Assert.Contains(nombre, vista.ReportViewer.Document.ToString())
+            Assert.Contains("950", vista.ReportViewer.Document.ToString())
             vista.Close()
         End Using
-        Assert.True(CBool(sql("SELECT impresa FROM compras WHERE id = @p0", fe.id)))
+        Assert.True(CBool(sql("SELECT impresa FROM compras WHERE serie = @p0", serie)))
     End Sub
 
     <Fact>

@@ -36,7 +36,7 @@ Public Class ServidorCorreo
             "from aiosmtpd.controller import Controller; from aiosmtpd.smtp import AuthResult; from aiosmtpd.handlers import Mailbox; " &
             "c = ssl.create_default_context(ssl.Purpose.CLIENT_AUTH); c.set_ciphers('DEFAULT:@SECLEVEL=0'); c.load_cert_chain('{1}', '{2}'); " &
             "s = Controller(Mailbox('{3}'), hostname='127.0.0.1', port={0}, tls_context=c, " &
-            "authenticator=lambda servidor, sesion, sobre, mecanismo, datos: AuthResult(success=(datos.login, datos.password) == (b'{4}', b'{5}'))); " &
+            "authenticator=lambda servidor, sesion, sobre, mecanismo, datos: AuthResult(success=(datos.login, datos.password) == (b'{4}', b'{5}'), handled=False)); " &
             "s.start(); sys.stdin.read(); s.stop()""", puerto, cert, llave, Path.Combine(carpeta, "buzon"), USUARIO, CLAVE)) With {
             .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True})
         For i = 1 To 100
