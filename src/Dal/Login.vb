@@ -124,6 +124,9 @@ Public Module ConnString
         Catch ex As IOException
             ' Network I/O failures are reported as ConexionException with the original message.
             Throw New ConexionException(ex.Message)
+        Catch ex As Net.Sockets.SocketException
+            ' Npgsql 4 throws a server name that can't be resolved as a bare SocketException.
+            Throw New ConexionException(ex.Message)
         Catch ex As PostgresException
             Dim mensaje As String
             If IsNothing(ex.InnerException) Then

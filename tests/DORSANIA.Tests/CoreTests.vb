@@ -28,6 +28,8 @@ Public Class CoreConexionTests
         ex = errorDe("127.0.0.1", "no_existe_" & baseDatos, "operador", "operador")
         Assert.Equal(4, ex.id)
         Assert.Contains("no existe", ex.Message)
+        ' A server name that doesn't resolve is a connection error, not a crash.
+        Assert.IsType(Of Dal.ConexionException)(errorDe("servidor.invalid", baseDatos, "operador", "operador"))
     End Sub
 End Class
 
