@@ -4,7 +4,8 @@
 ' raises GetReportParameter (every parameter asked for exists), lays the parameters and the data
 ' sources the program handed to the ReportManager out as plain text pages, and raises
 ' RenderCompleted; PreviewForm shows those pages, prints them, and PdfExportFilter writes them as a
-' simple PDF.
+' simple PDF. A data row with a "hyperlink" column is a link: double-clicking its line in the
+' preview raises HyperlinkClick with that text.
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text
@@ -56,6 +57,8 @@ Namespace PerpetuumSoft.Reporting.DOM
         Public Const LineasPorPagina As Integer = 60
         Public Property Title As String
         Public ReadOnly Property Lines As New List(Of String)
+        ''' <summary>The link of a line, by its index in Lines.</summary>
+        Public ReadOnly Property Links As New Dictionary(Of Integer, String)
 
         Public Function Pages() As List(Of List(Of String))
             Dim paginas As New List(Of List(Of String))
@@ -207,7 +210,7 @@ Namespace PerpetuumSoft.Reporting.Components
             If Manager IsNot Nothing Then
                 For Each nombre In Manager.DataSources.Names()
                     d.Lines.Add("")
-                    Texto.agregar(d.Lines, nombre, Manager.DataSources(nombre))
+                    Texto.agregar(d, nombre, Manager.DataSources(nombre))
                 Next
             End If
             _document = d
@@ -308,29 +311,36 @@ Namespace PerpetuumSoft.Reporting.Components
             Return v.ToString()
         End Function
 
-        Sub agregar(lineas As List(Of String), nombre As String, fuente As Object)
+        Sub agregar(d As DOM.Document, nombre As String, fuente As Object)
             If TypeOf fuente Is DataSet Then
                 For Each t As DataTable In DirectCast(fuente, DataSet).Tables
-                    agregar(lineas, nombre & "." & t.TableName, t)
+                    agregar(d, nombre & "." & t.TableName, t)
                 Next
                 Return
             End If
-            lineas.Add(nombre)
+            d.Lines.Add(nombre)
             If TypeOf fuente Is DataTable Then
-                tabla(lineas, DirectCast(fuente, DataTable).DefaultView)
+                tabla(d, DirectCast(fuente, DataTable).DefaultView)
             ElseIf TypeOf fuente Is DataView Then
-                tabla(lineas, DirectCast(fuente, DataView))
+                tabla(d, DirectCast(fuente, DataView))
             ElseIf TypeOf fuente Is String OrElse Not TypeOf fuente Is IEnumerable Then
-                lineas.Add(valor(fuente))
+                d.Lines.Add(valor(fuente))
             Else
-                objetos(lineas, DirectCast(fuente, IEnumerable))
+                objetos(d.Lines, DirectCast(fuente, IEnumerable))
             End If
         End Sub
 
-        Private Sub tabla(lineas As List(Of String), vista As DataView)
+        Private Sub tabla(d As DOM.Document, vista As DataView)
             Dim columnas = vista.Table.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName).ToList()
             Dim filas = vista.Cast(Of DataRowView)().Select(Function(r) columnas.Select(Function(c) valor(r(c))).ToList()).ToList()
-            cuadricula(lineas, columnas, filas)
+            Dim enlace = columnas.FindIndex(Function(c) String.Equals(c, "hyperlink", StringComparison.OrdinalIgnoreCase))
+            ' The rows follow the header and its rule.
+            Dim primera = d.Lines.Count + 2
+            cuadricula(d.Lines, columnas, filas)
+            If enlace < 0 Then Return
+            For i = 0 To filas.Count - 1
+                If filas(i)(enlace) <> "" Then d.Links(primera + i) = filas(i)(enlace)
+            Next
         End Sub
 
         Private Sub objetos(lineas As List(Of String), lista As IEnumerable)
@@ -502,10 +512,13 @@ Namespace PerpetuumSoft.Reporting.Windows.Forms
             .WordWrap = False, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9)}
         Private WithEvents barra As New ToolStrip With {.Dock = DockStyle.Top}
         Private unaPagina As Boolean
+        ''' <summary>The document line shown on each line of the text box (-1 between pages).</summary>
+        Private ReadOnly lineasMostradas As New List(Of Integer)
 
         Public Sub New()
             Controls.Add(texto)
             Controls.Add(barra)
+            AddHandler texto.DoubleClick, AddressOf seguirEnlace
             Actions.Add(New Action("Print", AddressOf PrintReport))
             Actions.Add(New Action("Export", AddressOf exportar))
             Actions.Add(New Action("SinglePage", Sub() unaPagina = True))
@@ -527,10 +540,30 @@ Namespace PerpetuumSoft.Reporting.Windows.Forms
         Public Sub RefreshReport()
             barra.Items("Exportar").Visible = ShowExport
             Dim d = Document
+            lineasMostradas.Clear()
             If d Is Nothing Then
                 texto.Text = ""
-            Else
-                texto.Text = String.Join(Environment.NewLine & New String("-"c, 20) & Environment.NewLine, d.Pages().Select(Function(p) String.Join(Environment.NewLine, p)))
+                Return
+            End If
+            Dim salida As New List(Of String)
+            For i = 0 To d.Lines.Count - 1
+                If i > 0 AndAlso i Mod DOM.Document.LineasPorPagina = 0 Then
+                    salida.Add(New String("-"c, 20))
+                    lineasMostradas.Add(-1)
+                End If
+                salida.Add(d.Lines(i))
+                lineasMostradas.Add(i)
+            Next
+            texto.Text = String.Join(Environment.NewLine, salida)
+        End Sub
+
+        ''' <summary>Raises the source's HyperlinkClick with the link of the line double-clicked.</summary>
+        Private Sub seguirEnlace(sender As Object, e As EventArgs)
+            Dim fila = texto.GetLineFromCharIndex(texto.SelectionStart)
+            Dim enlace As String = Nothing
+            If fila < 0 OrElse fila >= lineasMostradas.Count OrElse Document Is Nothing Then Return
+            If Document.Links.TryGetValue(lineasMostradas(fila), enlace) AndAlso TypeOf Source Is Components.ReportSlot Then
+                DirectCast(Source, Components.ReportSlot).OnHyperlinkClick(enlace)
             End If
         End Sub
 
