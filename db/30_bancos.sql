@@ -54,8 +54,9 @@ INSERT INTO categorias_transacciones (id, nombre, tipo) VALUES
     (-2, 'NO ASIGNADA', 'egresos');
 
 -- tipo_documento 5 cheque, 6 depósito, 7 débito, 8 crédito (tipos_documento.saldo gives the sign).
+-- Their id comes from documentos_id_seq (set in 83), shared by every document with entry lines.
 CREATE TABLE transacciones (
-    id serial PRIMARY KEY,
+    id integer PRIMARY KEY,
     cuenta_bancaria integer NOT NULL,
     tipo_documento integer NOT NULL,
     serie varchar,

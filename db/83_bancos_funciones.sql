@@ -15,6 +15,9 @@ ON CONFLICT (id) DO NOTHING;
 -- Journal lines share the id sequence of the other document line tables.
 CREATE SEQUENCE IF NOT EXISTS lineas_id_seq;
 ALTER TABLE lineas_partidas_transacciones ALTER id SET DEFAULT nextval('lineas_id_seq');
+-- A transaction is a document: its id comes from the sequence of the others, so that the padre
+-- of its entry lines names it alone.
+ALTER TABLE transacciones ALTER id SET DEFAULT nextval('documentos_id_seq');
 
 -- Link tables between a transaction and the document it pays or collects (AsociacionTransaccion).
 -- Made here only where the area that owns the document has not made them.
@@ -131,7 +134,7 @@ $$;
 CREATE VIEW transacciones_sin_fondo AS
     SELECT t.id, t.fecha_emision, td.abreviatura || ' ' || coalesce(t.numero, '') AS documento,
            b.abreviatura || ' ' || cb.numero AS cuenta, descripcion_transaccion(t.nombre, t.concepto) AS descripcion,
-           t.monto, t.monto - coalesce(a.asignado, 0) AS por_asignar
+           t.monto, t.monto - coalesce(a.asignado, 0) AS por_asignar, t.id::text AS hyperlink
     FROM transacciones t
          JOIN tipos_documento td ON t.tipo_documento = td.id
          JOIN cuentas_bancarias cb ON t.cuenta_bancaria = cb.id
@@ -436,10 +439,10 @@ LANGUAGE sql STABLE AS $$
 $$;
 
 -- One line per journal line, with the running balance of its account and the link "tipo,id" that
--- opens the document.
+-- opens the document (the report's "hyperlink" column).
 CREATE OR REPLACE FUNCTION conta.proyectos_mayor_general_detallado(p_proyectos integer[], p_del date, p_al date)
 RETURNS TABLE (id_cuenta integer, codigo varchar, cuenta varchar, fecha date, documento text, descripcion text,
-               debe numeric, haber numeric, saldo numeric, enlace text)
+               debe numeric, haber numeric, saldo numeric, hyperlink text)
 LANGUAGE sql STABLE AS $$
     SELECT c.id, c.codigo, c.nombre, m.fecha, concat_ws(' ', td.abreviatura, m.numero),
            coalesce(nullif(m.descripcion, ''), nullif(m.concepto, ''), m.nombre)::text, m.debe, m.haber,
@@ -464,7 +467,7 @@ $$;
 
 CREATE OR REPLACE FUNCTION conta.proyectos_libro_diario_detallado(p_proyectos integer[], p_del date, p_al date)
 RETURNS TABLE (fecha date, documento text, nombre varchar, concepto text, codigo varchar, cuenta varchar, descripcion text,
-               debe numeric, haber numeric, enlace text)
+               debe numeric, haber numeric, hyperlink text)
 LANGUAGE sql STABLE AS $$
     SELECT m.fecha, concat_ws(' ', td.abreviatura, m.numero), m.nombre, m.concepto::text, c.codigo, c.nombre, m.descripcion,
            m.debe, m.haber, m.tipo_documento || ',' || m.padre

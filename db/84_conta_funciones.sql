@@ -441,7 +441,9 @@ $$;
 -- days are counted apart. The monthly salary and the bonus are paid for days worked out of 30 (a
 -- whole month pays them whole); ordinary hours are the days by the contract's daily hours. The
 -- bono 14 (July to June) and the aguinaldo (December to November) are paid, when the payroll
--- pays them, for the days of their year the employee worked, out of 365. The advance not yet on a
+-- pays them, for the days the employee worked of the year that runs up to the period's start (a
+-- July payroll pays the bono 14 of the year ended in June, a December one the aguinaldo of the
+-- year ended in November), out of 365. The advance not yet on a
 -- slip and the instalments of loans deducted from payroll that fall due by hasta are deducted.
 -- The rates are those of the payroll configuration; the screen applies them.
 CREATE FUNCTION generar_boletas_sueldo(p_desde date, p_hasta date, p_bonificacion boolean, p_comisiones boolean,
@@ -483,12 +485,12 @@ LANGUAGE sql STABLE AS $$
            0::numeric,
            CASE WHEN p_bonificacion THEN round(coalesce(b.bonificacion, 0) * b.trabajados / 30, 2) ELSE 0 END,
            CASE WHEN p_bono14 THEN round(coalesce(b.sueldo_base, 0)
-                * conta.dias_en(make_date(extract(year FROM p_hasta - interval '6 months')::integer, 7, 1),
-                                make_date(extract(year FROM p_hasta - interval '6 months')::integer + 1, 6, 30),
+                * conta.dias_en(make_date(extract(year FROM p_desde - interval '1 day' - interval '6 months')::integer, 7, 1),
+                                make_date(extract(year FROM p_desde - interval '1 day' - interval '6 months')::integer + 1, 6, 30),
                                 b.alta, least(b.fin, p_hasta)) / 365, 2) ELSE 0 END,
            CASE WHEN p_aguinaldo THEN round(coalesce(b.sueldo_base, 0)
-                * conta.dias_en(make_date(extract(year FROM p_hasta - interval '11 months')::integer, 12, 1),
-                                make_date(extract(year FROM p_hasta - interval '11 months')::integer + 1, 11, 30),
+                * conta.dias_en(make_date(extract(year FROM p_desde - interval '1 day' - interval '11 months')::integer, 12, 1),
+                                make_date(extract(year FROM p_desde - interval '1 day' - interval '11 months')::integer + 1, 11, 30),
                                 b.alta, least(b.fin, p_hasta)) / 365, 2) ELSE 0 END,
            an.id, coalesce(an.monto, 0),
            coalesce((SELECT sum(q.monto) FROM cuotas_prestamos q
@@ -667,7 +669,8 @@ $$;
 
 -- Documents of the accounting types that have no entry lines.
 CREATE VIEW documentos_sin_partida AS
-SELECT d.id, d.tipo_documento, d.tabla, d.serie, d.numero, d.nombre, d.concepto, d.fecha
+SELECT d.id, d.tipo_documento, d.tabla, d.serie, d.numero, d.nombre, d.concepto, d.fecha,
+       d.tipo_documento || ',' || d.id AS hyperlink
 FROM documentos d
 WHERE NOT d.anulado
   AND NOT EXISTS (SELECT 1 FROM lineas_documentos l WHERE l.padre = d.id AND l.tabla = d.tabla);

@@ -222,12 +222,14 @@ Public Class NotaCompra
     End Property
 
     ''' <summary>
-    ''' Integer.MinValue builds a new, unsaved note; any other id loads that row.
+    ''' Integer.MinValue builds a new, unsaved credit note (the import of the tax portal's NCRE rows
+    ''' sets no type); any other id loads that row.
     ''' </summary>
     Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
         padmin = New Dal.Pg.PropAdmin(Me, "notas_compras", "public")
         If id = Integer.MinValue Then
             monto = 0
+            tipo_documento = TiposDocumento.NotaCreditoCompra
             Return
         End If
         Try

@@ -15,7 +15,7 @@ Public Class NotaVenta
     Private _rubro_proyecto As Integer
     Private _anulado As Boolean
     Private _apertura As Boolean
-    Private _cliente As Integer
+    Private _cliente As Integer = Integer.MinValue
     Private _concepto As String
     Private _direccion As String
     Private _empresa As Integer

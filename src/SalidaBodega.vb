@@ -352,7 +352,7 @@ Public Class SalidaBodega : Implements IOperable
         End If
     End Function
 
-    Private _venta As Integer
+    Private _venta As Integer = Integer.MinValue
     <Prop("venta", "int4")>
     Property venta As Integer
         Get
@@ -365,7 +365,7 @@ Public Class SalidaBodega : Implements IOperable
     End Property
 
 
-    Private _contacto As Integer
+    Private _contacto As Integer = Integer.MinValue
     <Prop("contacto", "int4")>
     Property contacto As Integer
         Get
@@ -508,7 +508,7 @@ Public Class SalidaBodega : Implements IOperable
         End Set
     End Property
 
-    Private _proyecto As Integer
+    Private _proyecto As Integer = Integer.MinValue
     <Prop("proyecto", "int4")>
     Property proyecto As Integer
         Get

@@ -253,7 +253,7 @@ Public Class Transaccion
 		End Set
 	End Property
 
-	<Prop("id", "int4", True, True, "transacciones_id_seq")>
+	<Prop("id", "int4", True, True, "documentos_id_seq")>
 	Public Property id() As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id
 		Get
 			Return _id

@@ -559,7 +559,8 @@ Namespace PerpetuumSoft.Reporting.Windows.Forms
 
         ''' <summary>Raises the source's HyperlinkClick with the link of the line double-clicked.</summary>
         Private Sub seguirEnlace(sender As Object, e As EventArgs)
-            Dim fila = texto.GetLineFromCharIndex(texto.SelectionStart)
+            ' Counted from the text: Mono's GetLineFromCharIndex does not number lines from 0.
+            Dim fila = texto.Text.Substring(0, Math.Min(texto.SelectionStart, texto.Text.Length)).Count(Function(c) c = ControlChars.Lf)
             Dim enlace As String = Nothing
             If fila < 0 OrElse fila >= lineasMostradas.Count OrElse Document Is Nothing Then Return
             If Document.Links.TryGetValue(lineasMostradas(fila), enlace) AndAlso TypeOf Source Is Components.ReportSlot Then

@@ -38,7 +38,7 @@ Partial Class EditarCamposAdicionalesProducto
         '
         Me.TableLayoutPanel1.ColumnCount = 1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.pnlMensaje, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.pnlMensaje, 0, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.dgvLista, 0, 0)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)

@@ -189,7 +189,7 @@ Public Class EditarNotaVenta
                 btnImprimir.Enabled = True
                 btnLineasProyectos.Enabled = True
                 If Utilidades.se_puede_abrir(f_lineas_proyecto) Then
-                    f_lineas.lblTotal.moneda = m.por_asignar_a_proyectos
+                    f_lineas_proyecto.lblTotal.moneda = m.por_asignar_a_proyectos
                 End If
                 ' Offers an entry review only when entries already exist and the note was changed.
                 If m.cantidad_lineas > 0 And modificado Then

@@ -203,7 +203,7 @@ Namespace Gui
                     Return
                 End Try
                 If se_puede_abrir(f_lineas_proyecto) Then
-                    f_lineas.lblTotal.moneda = m_venta.por_asignar_a_proyectos
+                    f_lineas_proyecto.lblTotal.moneda = m_venta.por_asignar_a_proyectos
                 End If
                 ' These steps run only after a successful save, since every catch above returns
                 ' early.

@@ -107,7 +107,7 @@ Partial Class HistorialCuentaContable
         Me.tlpListas.ColumnCount = 2
         Me.tlpListas.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpListas.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.tlpListas.Controls.Add(Me.dgvHaber, 0, 0)
+        Me.tlpListas.Controls.Add(Me.dgvHaber, 1, 0)
         Me.tlpListas.Controls.Add(Me.dgvDebe, 0, 0)
         Me.tlpListas.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tlpListas.Location = New System.Drawing.Point(3, 143)

@@ -160,7 +160,7 @@ Public Class ImportarExcelGastos
 
             .concepto = nz_string(m_importar.valor(Columnas.concepto, fila))
 
-            .monto = nz_decimal(m_importar.valor(Columnas.monto, fila))
+            .monto = 0
             .iva = Sesion.iva
 
             ' With a chosen period, a document issued inside that month keeps its emission date;

@@ -682,7 +682,8 @@ Partial Public Class Operacion
     ''' is the same.
     ''' </summary>
     Private Sub importado() Handles f_importar.Actualizado, f_importar_excel.Actualizado,
-        f_importar_excel_fe.Actualizado, f_importar_excel_dv.Actualizado, f_generar_boletas.Actualizado, f_importar_excel_gt.Actualizado
+        f_importar_excel_fe.Actualizado, f_importar_excel_dv.Actualizado, f_generar_boletas.Actualizado, f_importar_excel_gt.Actualizado,
+        f_importar_hojas.Actualizado
         cargar_lista()
         filtrar()
     End Sub

@@ -1,4 +1,4 @@
-SELECT c.grupo, c.nombre_rubro AS rubro, c.fecha, c.tipo, c.documento, c.descripcion, c.cantidad, c.costo, c.monto, c.enlace
+SELECT c.grupo, c.nombre_rubro AS rubro, c.fecha, c.tipo, c.documento, c.descripcion, c.cantidad, c.costo, c.monto, c.enlace AS hyperlink
 FROM proyectos_costos({1}, true) c
 WHERE c.proyecto = {0}
 UNION ALL

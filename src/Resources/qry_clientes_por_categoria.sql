@@ -1,5 +1,6 @@
 -- Customers of each category between two dates.
-SELECT categoria, (SELECT trim(COALESCE(c.nombres, '') || ' ' || COALESCE(c.apellidos, '')) FROM contactos c WHERE c.id = productos_por_venta.cliente) AS cliente, SUM(cantidad) AS cantidad, SUM(total) AS total FROM (
+SELECT categoria, (SELECT trim(COALESCE(c.nombres, '') || ' ' || COALESCE(c.apellidos, '')) FROM contactos c WHERE c.id = productos_por_venta.cliente) AS cliente, SUM(cantidad) AS cantidad, SUM(total) AS total,
+       coalesce(productos_por_venta.cliente, 0)::text AS hyperlink FROM (
     SELECT v.id AS venta, v.numero, v.fecha_emision AS fecha, v.bodega, v.vendedor, v.cliente,
            p.id AS producto, p.codigo, p.nombre, p.categoria, cg.grupo,
            l.cantidad, round(l.cantidad * l.monto - l.descuento, 2) AS total,

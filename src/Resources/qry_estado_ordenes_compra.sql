@@ -9,7 +9,7 @@ SELECT o.id, COALESCE(o.serie || '-', '') || COALESCE(o.numero, '') AS numero, o
             WHEN o.fecha_envio IS NOT NULL THEN 'Enviada'
             WHEN o.fecha_aprobacion IS NOT NULL THEN 'Aprobada'
             ELSE 'Emitida' END AS estado,
-       COALESCE(cp.serie || '-', '') || COALESCE(cp.numero, '') AS compra
+       COALESCE(cp.serie || '-', '') || COALESCE(cp.numero, '') AS compra, 'OC/' || o.id AS hyperlink
 FROM ordenes_compra o
      LEFT JOIN contactos c ON c.id = o.proveedor
      LEFT JOIN compras cp ON cp.id = o.compra

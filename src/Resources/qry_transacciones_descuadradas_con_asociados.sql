@@ -1,5 +1,6 @@
 SELECT b.abreviatura || ' ' || cb.numero AS cuenta, t.fecha_emision AS fecha, td.abreviatura || ' ' || coalesce(t.numero, '') AS documento,
-       descripcion_transaccion(t.nombre, t.concepto) AS descripcion, t.monto, x.asociado, t.monto - x.asociado AS diferencia, t.id
+       descripcion_transaccion(t.nombre, t.concepto) AS descripcion, t.monto, x.asociado, t.monto - x.asociado AS diferencia, t.id,
+       t.tipo_documento || ',' || t.id AS hyperlink
 FROM transacciones t
      JOIN tipos_documento td ON t.tipo_documento = td.id
      JOIN cuentas_bancarias cb ON t.cuenta_bancaria = cb.id

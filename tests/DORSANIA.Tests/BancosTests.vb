@@ -534,6 +534,43 @@ Public Class BancosTransaccionesTests
     End Sub
 
     ''' <summary>
+    ''' A transaction takes its id from the sequence of the other documents, so that removing its
+    ''' entry lines by padre (the Pólizas menu's DELETE FROM lineas) leaves a journal entry's alone.
+    ''' </summary>
+    <Fact>
+    Public Sub Transaccion_y_poliza_no_comparten_id()
+        Dim c = nuevaCuenta("ID-2018")
+        Dim a As New AsociacionCuentaBancaria()
+        a.cuenta_bancaria = c.id
+        a.cuenta_contable = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('ID2018', 'Bancos ID', 'D', true, true, true) RETURNING id"))
+        a.insert()
+        Dim asiento = Function()
+                         Dim p As New Poliza()
+                         p.emision = New Date(2018, 7, 1)
+                         p.concepto = "Póliza ID"
+                         p.numero = Poliza.siguiente(Nothing)
+                         p.tipo_documento = TiposDocumento.Poliza
+                         p.insert()
+                         Dim l = p.new_linea()
+                         l.padre = p.id
+                         l.cuenta_contable = a.cuenta_contable
+                         l.debe = 10
+                         l.insert()
+                         Return p
+                     End Function
+        Dim antes = asiento()
+        Dim t = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2018, 7, 2), 10)
+        t.generar_lineas()
+        Dim despues = asiento()
+        Assert.InRange(t.id, antes.id + 1, despues.id - 1)
+
+        Dal.Pg.Query.non_query(String.Format("DELETE FROM lineas WHERE padre={0}", Utilidades.fix(t.id, True, False)))
+        Assert.Equal(0, t.cantidad_lineas)
+        Assert.Equal(1, antes.cantidad_lineas)
+        Assert.Equal(1, despues.cantidad_lineas)
+    End Sub
+
+    ''' <summary>
     ''' A transaction is split among projects up to its amount; a closed project keeps its share.
     ''' </summary>
     <Fact>
@@ -793,7 +830,40 @@ Public Class BancosProyectosTests
         Assert.Equal(120D, CDec(mo.Rows.Cast(Of DataRow).Single()("monto")))
         Dim balance = Proyecto.balance(p.id, Date.Today)
         Assert.Equal(120D, CDec(balance.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "MANO DE OBRA")("ejecutado")))
-        Assert.Contains(Proyecto.balance_detallado(p.id, Date.Today).Rows.Cast(Of DataRow), Function(r) CStr(r("enlace")).StartsWith("HojaTrabajo,"))
+    End Sub
+
+    ''' <summary>
+    ''' Double-clicking a document's line in the Balance detallado preview opens that document's
+    ''' editor (Reportes_HyperLinkClicked).
+    ''' </summary>
+    <Fact>
+    Public Sub Balance_detallado_abre_el_documento_de_la_linea()
+        Dim p = nuevoProyecto("BD-2020", New Date(2020, 1, 1))
+        Dim h As New HojaTrabajo()
+        h.numero = HojaTrabajo.siguiente()
+        h.proyecto = p.id
+        h.servicio = servicio("SRV-BD", 15)
+        h.encargado = CInt(consulta("SELECT min(id) FROM encargados_servicios"))
+        h.fecha_emision = New Date(2020, 7, 1)
+        h.horas = 1
+        h.costo_servicio = 15
+        h.descripcion = "Hoja del balance"
+        h.insert()
+        Using f As New Gui.Proyectos()
+            f.Show()
+            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = p.id).Selected = True
+            invocar(f, "imprimir", Proyecto.balance_detallado(p.id, New Date(2020, 12, 31)), control(Of Object)(f, "BalanceDetallado"))
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Last()
+            Dim texto = vista.ReportViewer.Controls.OfType(Of TextBox)().Single()
+            texto.SelectionStart = texto.GetFirstCharIndexFromLine(Array.FindIndex(texto.Lines, Function(l) l.Contains("Hoja del balance")))
+            conAvisos(Sub() invocar(texto, "OnDoubleClick", EventArgs.Empty))
+            Dim hoja = Application.OpenForms.OfType(Of Gui.EditarHojaTrabajo)().Single()
+            Assert.Equal(h.id, hoja.id)
+            hoja.Close()
+            vista.Close()
+        End Using
     End Sub
 
     ''' <summary>

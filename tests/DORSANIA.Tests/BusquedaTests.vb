@@ -1,3 +1,5 @@
+Namespace Busqueda
+
 ''' <summary>
 ''' Search and reports: the document search (Gui.Busqueda) and what it does with the rows it
 ''' finds, the report catalog (Reporte, Gui.Reportes) and the pickers other screens open. Each
@@ -26,7 +28,7 @@ Public Class BusquedaTests
     End Function
 
     ''' <summary>A control or field of a form, as its designer declares it.</summary>
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
+    Friend Shared Function ctl(Of T)(f As Object, nombre As String) As T
         Dim tipo = f.GetType()
         Do While tipo IsNot Nothing
             Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
@@ -60,7 +62,7 @@ Public Class BusquedaTests
     ''' Runs accion while answering the message boxes it shows (Yes/OK, or No when si is False), and
     ''' returns their captions and buttons (the message itself is drawn, not a control).
     ''' </summary>
-    Private Shared Function conAvisos(accion As Action, Optional si As Boolean = True) As List(Of String)
+    Friend Shared Function conAvisos(accion As Action, Optional si As Boolean = True) As List(Of String)
         Dim textos As New List(Of String)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
@@ -810,25 +812,76 @@ Public Class BusquedaTests
         Dim dia = diaLibre()
         Dim nombre = marca()
         Dim v = nuevaVenta(dia, serie(), nombre, 10)
-        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Vinculo') RETURNING id", nombre))
         Dim f As New Gui.Reportes()
         f.Show()
-        ' A sales report links "tipo,id"; clients by category link the contact's id.
-        Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CInt(TiposDocumento.FacturaVenta) & "," & v.id)
-        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(243), e)
-        Assert.True(e.Handled)
+        ' Control de cobros links each sale; double-clicking its line in the preview opens it.
+        conFiltros(dia, dia, Sub() verReporte(f, 243))
+        Dim vista = abiertas(Of PreviewReport)().Single()
+        Dim linea = vista.ReportViewer.Document.Links.Single(Function(l) l.Value = CInt(TiposDocumento.FacturaVenta) & "," & v.id).Key
+        Dim texto = ctl(Of TextBox)(vista.ReportViewer, "texto")
+        ' The preview puts a rule between pages.
+        texto.SelectionStart = texto.GetFirstCharIndexFromLine(linea + linea \ PerpetuumSoft.Reporting.DOM.Document.LineasPorPagina)
+        llamar(texto, "OnDoubleClick", EventArgs.Empty)
         Assert.Single(abiertas(Of Gui.EditarVentaOperacion)().Where(Function(x) x.id = v.id))
-        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CStr(cliente))
-        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(161), e)
-        Assert.Single(abiertas(Of Gui.EditarContacto)().Where(Function(x) x.id = cliente))
-        ' Reports without links of their own leave the click alone.
-        e = New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("1,1")
-        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(131), e)
-        Assert.False(e.Handled)
-        For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)().Cast(Of Form).Concat(abiertas(Of Gui.EditarContacto)())
+        vista.Close()
+        For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)()
             conAvisos(Sub() x.Close())
         Next
         f.Close()
+    End Sub
+
+    ''' <summary>Follows the link of the report's row that cumple, as a double click in its preview does.</summary>
+    Private Shared Function seguir(f As Gui.Reportes, id As Integer, del As Date, al As Date, cumple As Func(Of DataRow, Boolean)) As List(Of String)
+        Dim rep As New Reporte.i(id)
+        Dim fila = rep.datos(New List(Of String), del, al, New List(Of Integer)).Rows.Cast(Of DataRow).Single(cumple)
+        Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CStr(fila("hyperlink")))
+        Dim avisos = conAvisos(Sub() llamar(f, "Reportes_HyperlinkClick", rep, e))
+        Assert.True(e.Handled)
+        Return avisos
+    End Function
+
+    <Fact>
+    Public Sub Reportes_cada_vinculo_abre_el_editor_de_su_documento()
+        Dim dia = diaLibre()
+        Dim nombre = marca()
+        Dim compra = nuevaCompra(dia, nombre & " Compra", 100)
+        Dim gasto = nuevaCompra(dia, nombre & " Gasto", 50, esCompra:=False)
+        Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", nombre)
+        Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, nombre)
+        Dim deposito = CInt(sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) " &
+                                "VALUES (@p0, 6, @p1, @p1, @p2, @p2, 75) RETURNING id", cuenta, nombre, dia))
+        Dim proveedor = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Proveedor') RETURNING id", nombre))
+        Dim orden = CInt(sql("INSERT INTO ordenes_compra (numero, proveedor, fecha_emision, monto) VALUES (@p0, @p1, @p2, 30) RETURNING id", nombre, proveedor, dia))
+        Dim f As New Gui.Reportes()
+        f.Show()
+
+        ' Documents without transaction: a purchase opens its editor, an expense its own.
+        seguir(f, 150, dia, dia, Function(r) CInt(r("id")) = compra AndAlso CStr(r("tipo")) = "Compra")
+        seguir(f, 150, dia, dia, Function(r) CInt(r("id")) = gasto AndAlso CStr(r("tipo")) = "Compra")
+        Assert.Single(abiertas(Of Gui.EditarCompra)().Where(Function(x) x.id = compra))
+        Assert.Single(abiertas(Of Gui.EditarGasto)().Where(Function(x) x.id = gasto))
+        ' Transactions without documents, and without fund (a bare id), open the transaction once.
+        seguir(f, 226, dia, dia, Function(r) CInt(r("id")) = deposito)
+        seguir(f, 158, dia, dia, Function(r) CInt(r("id")) = deposito)
+        Assert.Single(abiertas(Of Gui.EditarTransaccion)().Where(Function(x) x.id = deposito))
+        ' A document without entry opens by its type; a purchase order by its "OC/" prefix.
+        seguir(f, 262, dia, dia, Function(r) CInt(r("id")) = gasto AndAlso CStr(r("tabla")) = "compras")
+        Assert.Single(abiertas(Of Gui.EditarGasto)().Where(Function(x) x.id = gasto))
+        seguir(f, 223, dia, dia, Function(r) CInt(r("id")) = orden)
+        Assert.Single(abiertas(Of Gui.EditarOrdenCompra)().Where(Function(x) x.id = orden))
+
+        ' Clients by category link the client; a sale without one only says so.
+        Dim sinCliente = nuevaVenta(dia, serie(), nombre, 10)
+        Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto', '< no asignada >') RETURNING id", nombre))
+        sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, sinCliente.id)
+        Assert.Single(seguir(f, 161, dia, dia, Function(r) CStr(r("hyperlink")) = "0"))
+        Assert.Empty(abiertas(Of Gui.EditarContacto)())
+        ' Reports without links of their own leave the click alone.
+        Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("1,1")
+        llamar(f, "Reportes_HyperlinkClick", New Reporte.i(131), e)
+        Assert.False(e.Handled)
+        conAvisos(Sub() f.Close())
+        Assert.Empty(abiertas(Of Gui.EditarCompra)())
     End Sub
 
     <Fact>
@@ -905,31 +958,6 @@ Public Class BusquedaVentasTests
         Dal.Pg.Query.non_query(texto)
     End Sub
 
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Return CType(f.GetType().GetField("_" & nombre, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), T)
-    End Function
-
-    Private Shared Function conAvisos(accion As Action) As Integer
-        Dim cuenta = 0
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       cuenta += 1
-                                       Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) {"Yes", "OK"}.Contains(x.Text.Replace("&", "")))
-                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return cuenta
-    End Function
-
     ''' <summary>A sale of an electronic series for a client with an e-mail address.</summary>
     Private Shared Function venta(nombre As String, correo As String) As Venta
         Dim s As New SerieVenta() With {.serie = "E" & New Random().Next(100000, 999999), .tipo = SerieVenta.Tipos.Factura,
@@ -952,9 +980,9 @@ Public Class BusquedaVentasTests
     Private Shared Function buscar(texto As String) As Gui.Busqueda
         Dim f As New Gui.Busqueda()
         f.Show()
-        ctl(Of TextBox)(f, "txtBuscar").Text = texto
-        ctl(Of Button)(f, "btnBuscar").PerformClick()
-        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        BusquedaTests.ctl(Of TextBox)(f, "txtBuscar").Text = texto
+        BusquedaTests.ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Dim grid = BusquedaTests.ctl(Of DataGridView)(f, "dgvLista")
         grid.CurrentCell = grid.Rows(0).Cells("tipo")
         grid.SelectAll()
         Return f
@@ -966,13 +994,13 @@ Public Class BusquedaVentasTests
         Dim v = venta(nombre, "")
         Dim f = buscar(nombre)
         ' One summary at the end, nothing to ask on the way.
-        Assert.Equal(1, conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "CertificarVentasToolStripMenuItem").PerformClick()))
+        Assert.Equal(1, BusquedaTests.conAvisos(Sub() BusquedaTests.ctl(Of ToolStripMenuItem)(f, "CertificarVentasToolStripMenuItem").PerformClick()).Count)
         v = New Venta(v.id)
         Assert.True(v.certificada(True))
         Assert.True(v.impresa)
         Assert.True(File.Exists(Fel.ventaPDF(v)))
         ' The row shows the certified series and number before the internal ones.
-        Assert.Equal(v.fel_serie & "/" & v.serie, CStr(ctl(Of DataGridView)(f, "dgvLista").Rows(0).Cells("serie").Value))
+        Assert.Equal(v.fel_serie & "/" & v.serie, CStr(BusquedaTests.ctl(Of DataGridView)(f, "dgvLista").Rows(0).Cells("serie").Value))
         f.Close()
     End Sub
 
@@ -984,7 +1012,7 @@ Public Class BusquedaVentasTests
         v.certificarFEL(Nit.tipoIdFel.NIT)
         Dim f = buscar(nombre)
         ' The uncertified sale is reported and skipped; then the summary.
-        Assert.Equal(2, conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()))
+        Assert.Equal(2, BusquedaTests.conAvisos(Sub() BusquedaTests.ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()).Count)
         Dim recibido = correo.mensajes().Single(Function(m) m.Contains(nombre.ToLower()))
         Assert.Contains("Subject: Su factura", recibido)
         Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)
@@ -992,3 +1020,5 @@ Public Class BusquedaVentasTests
         f.Close()
     End Sub
 End Class
+
+End Namespace

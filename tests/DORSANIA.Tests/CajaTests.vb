@@ -153,6 +153,41 @@ Public Class CajaTests
         Dim dv = (11 - suma Mod 11) Mod 11
         Return cuerpo & "-" & If(dv = 10, "K", CStr(dv))
     End Function
+
+    ''' <summary>
+    ''' Runs accion answering each message box with its default button (OK, or Yes for a question),
+    ''' and returns their texts.
+    ''' </summary>
+    Private Shared Function conMensajes(accion As Action) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
+                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
+                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return textos
+    End Function
+
+    ''' <summary>A client (contact) and a project of its own, for the documents that need them.</summary>
+    Private Shared Function nuevoCliente(nombre As String) As Integer
+        Return CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, nombre_factura, direccion_factura) VALUES (@p0, 'PRUEBA', 'CF', @p0, 'CIUDAD') RETURNING id", nombre))
+    End Function
+
+    Private Shared Function nuevoProyecto(descripcion As String) As Integer
+        Return CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, @p1) RETURNING id", "PR" & azar.Next(100000, 999999), descripcion))
+    End Function
 #End Region
 
 #Region "Caja"
@@ -330,6 +365,147 @@ Public Class CajaTests
         Assert.True(t.cuadra)
         Assert.Equal(112D, t.debe)
         Assert.Equal(12D, CDec(sql("SELECT haber FROM lineas_partidas_ventas l JOIN cuentas_contables c ON c.id = l.cuenta_contable WHERE padre = @p0 AND c.codigo = '2.1.99'", v.id)))
+    End Sub
+
+    ''' <summary>
+    ''' Editar → Detalle Proyectos of a sale: each line takes at most what is left of the sale, also
+    ''' when a line is edited; the sale can be saved while the window is open.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_se_reparte_en_proyectos_hasta_su_monto()
+        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 100D, 0D}})
+        Dim norte = nuevoProyecto("NORTE"), sur = nuevoProyecto("SUR")
+        Using f As New Gui.EditarVentaOperacion(v.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "ver_lineas_proyecto")
+            Dim r = ctl(Of Gui.RepartirEnProyectos)(f, "f_lineas_proyecto")
+            Dim proyecto = ctl(Of ComboBox)(r, "cbbProyecto")
+            Dim monto As Object = ctl(Of Object)(r, "txtMonto")
+            Dim agregar = Function(id As Integer, valor As Decimal)
+                              proyecto.SelectedValue = id
+                              monto.Numero = valor
+                              Return conMensajes(Sub() llamar(r, "guardar"))
+                          End Function
+            Assert.Empty(agregar(norte, 60D))
+            Assert.Contains("no puede ser mayor", agregar(sur, 50D).Single())
+            ' A line being edited may take its own amount plus what is left, no more.
+            Dim lineas = ctl(Of DataGridView)(r, "dgvLineas")
+            lineas.Rows(0).Selected = True
+            llamar(r, "editar_linea")
+            monto.Numero = 90D
+            Assert.Contains("no puede ser mayor", conMensajes(Sub() llamar(r, "guardar")).Single())
+            Assert.Empty(agregar(sur, 40D))
+            ' Saving the sale with the window open shows what is left to split there.
+            conMensajes(Sub() llamar(f, "guardar"))
+            Assert.Equal(0D.ToString(Constantes.FMoneda), ctl(Of Control)(r, "lblTotal").Text)
+            r.Close()
+        End Using
+        Assert.Equal(60D, CDec(sql("SELECT monto FROM lineas_ventas_proyectos WHERE venta = @p0 AND proyecto = @p1", v.id, norte)))
+        Assert.Equal(40D, CDec(sql("SELECT monto FROM lineas_ventas_proyectos WHERE venta = @p0 AND proyecto = @p1", v.id, sur)))
+    End Sub
+
+    ''' <summary>
+    ''' A sale made in EditarVentaOperacion opens its journal entry (F4) generated from the
+    ''' associations; a line added there shows in the sale's entry totals.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_nueva_abre_su_partida_y_muestra_sus_totales()
+        sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES ('1.1.99', 'Caja prueba'), ('2.1.99', 'IVA prueba'), ('4.1.99', 'Ventas prueba') ON CONFLICT DO NOTHING")
+        sql("UPDATE asociaciones_generales SET caja = (SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'), " &
+            "iva_pagar = (SELECT id FROM cuentas_contables WHERE codigo = '2.1.99'), ventas = (SELECT id FROM cuentas_contables WHERE codigo = '4.1.99') WHERE id = 1")
+        Dim s = serie()
+        Sesion.ultimaSerieVenta = s.id
+        Dim fecha = diaLibre()
+        Using f As New Gui.EditarVentaOperacion()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "LUISA MARTINEZ"
+            ctl(Of Control)(f, "txtDireccion").Text = "CIUDAD"
+            conMensajes(Sub() llamar(f, "guardar"))
+            Dim v = ctl(Of Venta)(f, "m_venta")
+            Assert.Equal(s.serie, v.serie)
+            Dim l As New LineaVenta() With {.idRelacion = v.id, .descripcion = "SERVICIO", .cantidad = 1, .monto = 112, .descuento = 0, .monto_dolares = 14.35897D, .descuento_dolares = 0}
+            l.insert()
+            llamar(f, "ver_lineas_partida")
+            Dim partida = ctl(Of Gui.EditarLineasPoliza)(f, "f_partida")
+            Assert.Equal(3, ctl(Of DataGridView)(partida, "dgvLineas").Rows.Count)
+            Assert.Equal(112D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblDebe").Text)
+            ' A line added in the entry leaves it unbalanced, on both windows.
+            ctl(Of ComboBox)(partida, "cbbCodigo").SelectedValue = CInt(sql("SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'"))
+            Dim debe As Object = ctl(Of Object)(partida, "txtDebe")
+            Dim haber As Object = ctl(Of Object)(partida, "txtHaber")
+            debe.Numero = 5D
+            haber.Numero = 0D
+            ctl(Of Button)(partida, "btnGuardar").PerformClick()
+            Assert.Equal(117D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblDebe").Text)
+            Assert.Equal(5D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblSaldo").Text)
+            Assert.Contains("no cuadra", conMensajes(Sub() partida.Close()).Single())
+            Assert.Equal(4L, CLng(sql("SELECT count(*) FROM lineas_partidas_ventas WHERE padre = @p0", v.id)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Editar → Anticipos (F10) of a sale: F1 lists the client's advance receipts not yet applied;
+    ''' the one chosen pays part of the sale until its line is deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Anticipo_del_cliente_se_aplica_a_la_venta_y_se_quita()
+        Dim idCliente = nuevoCliente("ROSA")
+        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 100D, 0D}})
+        v.idReferenciaContacto = idCliente
+        v.update(False)
+        Dim anticipo As New ReciboCaja() With {.numero = "A" & azar.Next(100000, 999999), .fecha = v.fecha_emision, .cliente = idCliente, .monto = 30,
+            .pago_efectivo = 30, .es_anticipo = True, .usuario = "operador", .descuento = 0}
+        anticipo.insert()
+        Using f As New Gui.EditarVentaOperacion(v.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "ver_anticipos")
+            Dim anticipos = ctl(Of Form)(f, "f_anticipos")
+            llamar(anticipos, "buscar_documentos")
+            Dim busqueda = ctl(Of Form)(anticipos, "f_buscar")
+            Dim lista = ctl(Of DataGridView)(busqueda, "dgvLista")
+            Assert.Equal({anticipo.numero}, lista.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells(1).Value)).ToArray())
+            lista.Rows(0).Selected = True
+            llamar(busqueda, "dgvLista_CellDoubleClick", lista, New DataGridViewCellEventArgs(1, 0))
+            Assert.Equal(v.id, CInt(sql("SELECT venta FROM recibos_caja WHERE id = @p0", anticipo.id)))
+            Assert.Equal(70D, New Venta(v.id).total_a_pagar)
+            Dim lineas = ctl(Of DataGridView)(anticipos, "dgvLineas")
+            lineas.Rows(0).Selected = True
+            conMensajes(Sub() llamar(anticipos, "dgvLineas_KeyDown", lineas, New KeyEventArgs(Keys.Delete)))
+            anticipos.Close()
+        End Using
+        Assert.IsType(Of DBNull)(sql("SELECT venta FROM recibos_caja WHERE id = @p0", anticipo.id))
+    End Sub
+
+    ''' <summary>
+    ''' A collection request of a credit sale needs an address and is printed with it and the
+    ''' sale it collects.
+    ''' </summary>
+    <Fact>
+    Public Sub Solicitud_de_cobro_pide_direccion_y_se_imprime()
+        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 80D, 0D}})
+        v.idReferenciaContacto = nuevoCliente("PABLO")
+        v.update(False)
+        Dim id As Integer
+        Using f As New Gui.EditarSolicitudCobro(v.id)
+            f.Show()
+            ctl(Of Control)(f, "txtDireccion").Text = ""
+            Assert.Contains("Dirección", conMensajes(Sub() llamar(f, "guardar")).Single())
+            ctl(Of Control)(f, "txtDireccion").Text = "6 AVENIDA 5-10 ZONA 4"
+            ctl(Of Control)(f, "txtObservaciones").Text = "COBRAR EN LA MAÑANA"
+            llamar(f, "guardar")
+            id = CInt(sql("SELECT id FROM solicitudes_cobros WHERE venta = @p0", v.id))
+        End Using
+        Assert.Equal(80D, CDec(sql("SELECT monto FROM solicitudes_cobros WHERE id = @p0", id)))
+        Using f As New Gui.EditarSolicitudCobro(v.id, id)
+            f.Show()
+            llamar(f, "imprimir_entrega")
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Single()
+            Dim texto = vista.ReportViewer.Document.ToString()
+            vista.Close()
+            Assert.Contains("6 AVENIDA 5-10 ZONA 4", texto)
+            Assert.Contains(v.numero_y_fecha, texto)
+        End Using
     End Sub
 #End Region
 
@@ -610,6 +786,57 @@ Public Class CajaTests
             Assert.False(String.IsNullOrEmpty(New NotaVenta(n.id).fel_uuid))
         Next
     End Sub
+
+    ''' <summary>
+    ''' Notas de Crédito de Venta → Preimpresa: the note needs a client, credits the client's sales
+    ''' (F1), is split across projects (F4) and is printed (Ctrl+P) with the series layout and its
+    ''' own data.
+    ''' </summary>
+    <Fact>
+    Public Sub Nota_de_credito_preimpresa_pide_cliente_acredita_ventas_y_se_imprime()
+        Dim s As New SerieVenta() With {.serie = "P" & azar.Next(100000, 999999), .tipo = SerieVenta.Tipos.NotaCredito,
+            .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
+        s.insert()
+        sql("UPDATE series SET formato = '<Report Name=""nota""/>', formato_detalle = '<Report Name=""detalle""/>' WHERE id = @p0", s.id)
+        Dim idCliente = nuevoCliente("ELENA")
+        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 100D, 0D}})
+        v.idReferenciaContacto = idCliente
+        v.update(False)
+        Dim obra = nuevoProyecto("OBRA NOTA")
+        Using f As New Gui.EditarNotaVenta()
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = s.serie
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "ELENA PRUEBA"
+            Assert.Contains("Cliente", conMensajes(Sub() llamar(f, "guardar")).Single())
+            Assert.Equal(0L, CLng(sql("SELECT count(*) FROM notas_ventas WHERE serie = @p0", s.serie)))
+            llamar(f, "actualiza", idCliente)
+            conMensajes(Sub() llamar(f, "guardar"))
+            Dim n = ctl(Of NotaVenta)(f, "m")
+            Assert.Equal(idCliente, CInt(sql("SELECT cliente FROM notas_ventas WHERE id = @p0", n.id)))
+
+            llamar(f, "ver_lineas")
+            Dim lineas = ctl(Of Form)(f, "f_lineas")
+            ctl(Of ComboBox)(lineas, "cbbCodigo").SelectedValue = v.id
+            Dim pago As Object = ctl(Of Object)(lineas, "txtPago")
+            pago.Numero = 33.6D
+            conMensajes(Sub() llamar(lineas, "guardar"))
+            Assert.Equal(33.6D, CDec(sql("SELECT monto FROM notas_ventas WHERE id = @p0", n.id)))
+
+            llamar(f, "ver_lineas_proyecto")
+            Dim r = ctl(Of Gui.RepartirEnProyectos)(f, "f_lineas_proyecto")
+            ctl(Of ComboBox)(r, "cbbProyecto").SelectedValue = obra
+            conMensajes(Sub() llamar(r, "guardar"))
+            Assert.Equal(33.6D, CDec(sql("SELECT monto FROM notas_ventas_proyectos WHERE nota_venta = @p0 AND proyecto = @p1", n.id, obra)))
+
+            conMensajes(Sub() llamar(f, "imprimir"))
+            Dim texto As String = ctl(Of Object)(f, "EncabezadoNota").Document.ToString()
+            Assert.Contains("ELENA", texto)
+            Assert.Contains(33.6D.ToString(), texto)
+            r.Close()
+            lineas.Close()
+        End Using
+    End Sub
 #End Region
 
 #Region "Cotizaciones"
@@ -735,6 +962,58 @@ Public Class CajaTests
             End While
             Assert.Equal({idProducto}, productos.ToArray())
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Crear → Movimiento de Bodega of a quotation: when stock is required to sell, a product the
+    ''' origin warehouse lacks is listed as a shortage and nothing moves; with enough stock the
+    ''' transfer is saved with the quotation's inventory products and opened.
+    ''' </summary>
+    <Fact>
+    Public Sub Cotizacion_crea_el_movimiento_de_bodega_si_alcanzan_las_existencias()
+        Dim a = producto(25D), b = producto(5D), servicio = producto(100D)
+        sql("UPDATE productos SET lleva_inventario = true WHERE codigo IN (@p0, @p1)", a, b)
+        Dim destino = CInt(sql("INSERT INTO bodegas (nombre) VALUES (@p0) RETURNING id", "BODEGA " & a))
+        sql("INSERT INTO ajustes (numero, fecha, bodega, motivo) VALUES (@p0, current_date - 1, 0, (SELECT min(id) FROM motivos_ajustes WHERE saldo > 0))", "AJ" & a)
+        sql("INSERT INTO lineas_ajustes (ajuste, producto, cantidad) SELECT currval('ajustes_id_seq'), id, 20 FROM productos WHERE codigo IN (@p0, @p1)", a, b)
+        Dim numero = "M" & azar.Next(100000, 999999)
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, current_date, current_date, @p1) RETURNING id", numero, nuevoCliente("TOMAS")))
+        Dim lineaB As LineaCotizacion = Nothing
+        For Each l In {Tuple.Create(a, 10D), Tuple.Create(b, 30D), Tuple.Create(servicio, 1D)}
+            Dim linea As New LineaCotizacion() With {.idRelacion = cot, .producto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", l.Item1)), .cantidad = l.Item2, .monto = 1, .descuento = 0}
+            linea.insert()
+            If l.Item1 = b Then lineaB = linea
+        Next
+        Dim movimientos = Function() CLng(sql("SELECT count(*) FROM movimientos_bodega WHERE descripcion LIKE @p0", "%cotización " & numero & " %"))
+        sql("UPDATE parametros SET requerir_existencias_al_vender = true")
+        Try
+            Using f As New Gui.EditarCotizacion(cot)
+                llamar(f, "OnLoad", EventArgs.Empty)
+                Dim mover = Sub()
+                                llamar(f, "MovimientoDeBodegaToolStripMenuItem_Click", f, EventArgs.Empty)
+                                Dim bodegas = ctl(Of Form)(f, "f_bodegas")
+                                ctl(Of ComboBox)(bodegas, "comboOrigen").SelectedValue = 0
+                                ctl(Of ComboBox)(bodegas, "comboDestino").SelectedValue = destino
+                                ctl(Of Button)(bodegas, "btnAceptar").PerformClick()
+                            End Sub
+                mover()
+                Dim faltan = ctl(Of List(Of Cotizacion.faltanteMovimiento))(ctl(Of Form)(f, "f_faltantes"), "lista")
+                Assert.Equal(b, faltan.Single().codigo)
+                Assert.Equal(10D, faltan.Single().faltante)
+                Assert.Equal(0L, movimientos())
+
+                lineaB.cantidad = 15
+                lineaB.update()
+                mover()
+                Assert.Equal(1L, movimientos())
+                Dim mov = CInt(sql("SELECT id FROM movimientos_bodega WHERE descripcion LIKE @p0", "%cotización " & numero & " %"))
+                Assert.Equal(destino, CInt(sql("SELECT bodega_destino FROM movimientos_bodega WHERE id = @p0", mov)))
+                Assert.Equal({10D, 15D}, Dal.Pg.Query.tabla("SELECT cantidad FROM lineas_movimientos_bodega WHERE movimiento_bodega = " & mov & " ORDER BY cantidad", "t").Rows.Cast(Of DataRow)().Select(Function(x) CDec(x(0))).ToArray())
+                ctl(Of Form)(f, "f_movimiento").Close()
+            End Using
+        Finally
+            sql("UPDATE parametros SET requerir_existencias_al_vender = false")
+        End Try
     End Sub
 #End Region
 

@@ -979,6 +979,20 @@ Public Class CatalogoTests
         Assert.Equal(5D, existencia(p.id, b))
         Assert.Equal(0D, New Producto(p.id).disponibles_salida(idVenta))
     End Sub
+
+    <Fact>
+    Public Sub Catalogo_EditarSalidaBodega_nueva_exige_el_contacto_de_su_tipo()
+        Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES ('Cliente', 'Editor salida') RETURNING id"))
+        Dim f As New Gui.EditarSalidaBodega()
+        Dim numero = ctl(Of TextBox)(f, "txtNumero").Text
+        Dim mensajes = conMensajes(Sub() llamar(f, "guardar"))
+        Assert.NotEmpty(mensajes)
+        Assert.Equal(0L, sql("SELECT count(*) FROM salidas_bodega WHERE numero = @p0", numero))
+        llamar(f, "cliente_seleccionado", cliente)
+        conMensajes(Sub() llamar(f, "guardar"))
+        Assert.Equal(cliente, CInt(sql("SELECT contacto FROM salidas_bodega WHERE numero = @p0", numero)))
+        f.Close()
+    End Sub
 #End Region
 
 End Class

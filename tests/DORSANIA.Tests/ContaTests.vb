@@ -94,6 +94,33 @@ Public Module ContaAyudas
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs accion answering the save dialog it opens with ruta (Mono shows it as a form of its
+    ''' own) and every message box with its default button; returns the boxes' texts. After
+    ''' writing a file the forms open it with the desktop's program for it; where there is none,
+    ''' Process.Start fails, and that is not what the tests look at.
+    ''' </summary>
+    Public Function conArchivo(ruta As String, accion As Action) As List(Of String)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                    f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
+                                    CType(f.AcceptButton, Button).PerformClick()
+                                Next
+                            End Sub
+        tm.Start()
+        Try
+            Return conMensajes(Sub()
+                                   Try
+                                       accion()
+                                   Catch ex As ComponentModel.Win32Exception
+                                   End Try
+                               End Sub)
+        Finally
+            tm.Stop()
+        End Try
+    End Function
+
     ''' <summary>A query of the program's resources (My.Resources is the program's own).</summary>
     Public Function recurso(nombre As String) As String
         Dim t = GetType(CuentaContable).Assembly.GetType("DORSANIA.My.Resources.Resources")
@@ -202,6 +229,33 @@ Public Class ContaCuentasContablesTests
             Dim intermensual = filas(f).Cast(Of DataRowView).Single(Function(r) CInt(r("id")) = l.caja)
             Assert.Equal(1000D, CDec(intermensual("saldo2")))
             Assert.Equal(800D, CDec(intermensual("saldo3")))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The view as filtered goes to the preview, and the preview's Export writes the same rows to
+    ''' the file chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub Contabilidad_imprime_y_exporta_la_vista()
+        Dim l As New Libros("CX", 2009)
+        Dim ruta = Path.Combine(Path.GetTempPath(), "saldos-" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using f As New Gui.CuentasContables()
+            ctl(Of DateTimePicker)(f, "dtFecha").Value = New Date(2009, 12, 31)
+            ctl(Of TextBox)(f, "txtBuscar").Text = "CX"
+            llamar(f, "ImprimirToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
+            Assert.Contains("Caja CX", vista.ReportViewer.Document.ToString())
+            conArchivo(ruta, Sub() vista.ReportViewer.Actions("Export").ExecuteAction())
+            vista.Close()
+        End Using
+        Using ep As New OfficeOpenXml.ExcelPackage(New FileInfo(ruta))
+            Dim ws = ep.Workbook.Worksheets(1)
+            Dim columnas = Enumerable.Range(1, ws.Dimension.End.Column).ToDictionary(Function(c) CStr(ws.Cells(1, c).Value), Function(c) c)
+            Dim filas = Enumerable.Range(2, ws.Dimension.End.Row - 1).ToList()
+            Assert.All(filas, Sub(n) Assert.StartsWith("CX", CStr(ws.Cells(n, columnas("codigo")).Value)))
+            Dim caja = filas.Single(Function(n) CStr(ws.Cells(n, columnas("codigo")).Value) = "CX11")
+            Assert.Equal(800D, Convert.ToDecimal(ws.Cells(caja, columnas("debe")).Value))
         End Using
     End Sub
 
@@ -585,7 +639,9 @@ Public Class ContaNominaTests
     ''' <summary>
     ''' The base figures of a run: a whole month pays 30 days, a fortnight 15, a contract that
     ''' starts in the period pays its days, IGSS suspensions don't count as worked and vacation
-    ''' days are counted apart; the advance already on a slip isn't taken again.
+    ''' days are counted apart; the advance already on a slip isn't taken again. A July run pays
+    ''' the bono 14 of the year ended in June and a December run the aguinaldo of the year ended in
+    ''' November, for the days of it the employee worked.
     ''' </summary>
     <Fact>
     Public Sub Base_de_nomina_por_periodo_contrato_y_ausencias()
@@ -608,6 +664,13 @@ Public Class ContaNominaTests
         Dim nueva = fila(New Date(2022, 2, 1), New Date(2022, 2, 28), eva)
         Assert.Equal(16, CInt(nueva("dias_trabajados")))
         Assert.Equal(1493.33D, CDec(nueva("sueldo_percibido")))
+
+        Dim prestaciones = Function(del As Date, al As Date, quien As Integer)
+                               Return Dal.Pg.Query.tabla(String.Format("SELECT * FROM generar_boletas_sueldo('{0:yyyy-MM-dd}', '{1:yyyy-MM-dd}', true, false, true, true, 0.0483, 0.1067, 0.01, 0.01, 0.0833, 0.0833, 0.0833) WHERE id_empleado = {2}", del, al, quien), "t").Rows(0)
+                           End Function
+        Assert.Equal(3000D, CDec(prestaciones(New Date(2022, 7, 1), New Date(2022, 7, 15), luis)("bono14_percibido")))
+        Assert.Equal(3000D, CDec(prestaciones(New Date(2022, 12, 1), New Date(2022, 12, 15), luis)("aguinaldo_percibido")))
+        Assert.Equal(1043.29D, CDec(prestaciones(New Date(2022, 7, 1), New Date(2022, 7, 15), eva)("bono14_percibido")))
     End Sub
 
     ''' <summary>
@@ -769,39 +832,66 @@ Public Class ContaArchivosTests
             Assert.Equal(New Date(2025, 2, 10), CDate(fila("alta")))
             Assert.Equal("Carlos", CStr(fila("segundo_nombre")))
 
-            Dim igs = Dal.Pg.Query.tabla(String.Format(recurso("qry_suspensiones_igss"), "'2025-02-01'", "'2025-02-28'"), "t")
-            Dim igl = Dal.Pg.Query.tabla(String.Format(recurso("qry_licencias_igss"), "'2025-02-01'", "'2025-02-28'"), "t")
-            Dim archivo As New IGSS(ctl(Of DataGridView)(f, "dgvLineas").Rows, igs, igl) With {.version = "2.1.0", .codigoPatronal = "55", .mesPlanilla = "2", .añoPlanilla = "2025"}
-            Dim texto = archivo.TransformText()
-            Assert.StartsWith("2.1.0||55|2|2025|", texto)
+            ctl(Of TextBox)(f, "txtVersion").Text = "2.1.0"
+            ctl(Of Object)(f, "txtEmision").Fecha = New Date(2025, 3, 5)
+            Sesion.empresa.patronal = "55"
+            Dim ruta = Path.Combine(Path.GetTempPath(), "igss-" & Guid.NewGuid().ToString("N") & ".txt")
+            Dim avisos = conArchivo(ruta, Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+            Assert.Contains(avisos, Function(m) m.Contains("Archivo generado"))
+            Dim texto = File.ReadAllText(ruta)
+            Assert.StartsWith("2.1.0|05/03/2025|55|2|2025|", texto)
             Assert.Contains("100200300|Juan|Carlos|Mena|Rios||1900.00|10/02/2025|", texto)
             Assert.Contains("|100200300|Juan|Carlos|Mena|Rios||20/02/2025|22/02/2025", texto)
             Assert.True(texto.IndexOf("[suspendidos]") < texto.IndexOf("|20/02/2025|"))
         End Using
     End Sub
 
-    ''' <summary>The ISR projection, the ISR withheld and the employer's report take the year's slips.</summary>
+    ''' <summary>
+    ''' The ISR projection and the ISR withheld (.xls) and the employer's report (.xlsx), written
+    ''' by their screens to the file chosen, take the year's slips.
+    ''' </summary>
     <Fact>
     Public Sub ISR_e_informe_del_empleador()
         Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, sexo, estado_civil, dpi) VALUES ('Lucia', 'Vega', '777-7', 'F', 'Casada', '3456789012345') RETURNING id"))
         sql("INSERT INTO contratos_trabajo (numero, contacto, inicio, sueldo_base, bonificacion, jornada) VALUES ('IS-1', @p0, '2020-01-01', 6000, 250, 1)", id)
         boleta(id, New Date(2026, 1, 31), "percepciones", "Sueldo", 6000D, "percepciones", "Bonificación", 250D, "retenciones", "ISR", 120D)
         boleta(id, New Date(2026, 2, 28), "percepciones", "Sueldo", 6000D, "percepciones", "Bonificación", 250D, "retenciones", "ISR", 120D)
-        Dim p = Dal.Pg.Query.tabla("SELECT * FROM proyeccion_anual_isr_empleados(2026, 2, 250, 0.0483) WHERE nit_empleado = '7777'", "t").Rows(0)
-        Assert.Equal(72000D, CDec(p("ingresos")))
-        Assert.Equal(0D, CDec(p("otros_ingresos")))
-        Assert.Equal(3477.6D, CDec(p("cuotas_igss")))
-        Dim r = Dal.Pg.Query.tabla("SELECT * FROM retenciones_isr_empleados(2026, 2) WHERE nit_empleado = '7777'", "t").Rows(0)
-        Assert.Equal(6000D, CDec(r("base_gravada")))
-        Assert.Equal(120D, CDec(r("retenido")))
+        Dim hoja = Function(tipo As Gui.GenerarISREmpleados.Tipo)
+                       Dim ruta = Path.Combine(Path.GetTempPath(), "isr-" & Guid.NewGuid().ToString("N") & ".xls")
+                       Using f As New Gui.GenerarISREmpleados(tipo)
+                           f.Show()
+                           ctl(Of Object)(f, "txtAño").Numero = 2026
+                           ctl(Of ComboBox)(f, "cbbMes").SelectedValue = 2
+                           conArchivo(ruta, Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+                       End Using
+                       Using archivo = File.OpenRead(ruta)
+                           Dim h = New NPOI.HSSF.UserModel.HSSFWorkbook(archivo).GetSheetAt(0)
+                           Return Enumerable.Range(1, h.LastRowNum).Select(Function(n) h.GetRow(n)).Single(Function(x) x.GetCell(0).StringCellValue = "7777")
+                       End Using
+                   End Function
+        Dim p = hoja(Gui.GenerarISREmpleados.Tipo.Proyeccion)
+        Assert.Equal(72000.0, p.GetCell(3).NumericCellValue)
+        Assert.Equal(0.0, p.GetCell(36).NumericCellValue)
+        Assert.Equal(3477.6, p.GetCell(39).NumericCellValue, 2)
+        Dim r = hoja(Gui.GenerarISREmpleados.Tipo.Retenciones)
+        Assert.Equal(6000.0, r.GetCell(1).NumericCellValue)
+        Assert.Equal(120.0, r.GetCell(2).NumericCellValue)
 
-        Dim informe = Dal.Pg.Query.tabla(String.Format(recurso("qry_informe_empleador"), 2026), "t")
-        Assert.True(informe.Columns.Count >= 44)
-        Dim fila = informe.Select("id = " & id).Single()
-        Assert.Equal(2, CInt(fila(17)))
-        Assert.Equal(2, CInt(fila(9)))
-        Assert.Equal(12000D, CDec(fila(33)))
-        Assert.Equal(500D, CDec(fila(34)))
+        Dim xlsx = Path.Combine(Path.GetTempPath(), "informe-" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using f As New Gui.GenerarInformeEmpleador()
+            f.Show()
+            Dim años = ctl(Of ComboBox)(f, "cbbAño")
+            años.SelectedIndex = años.Items.Cast(Of DataRowView).ToList().FindIndex(Function(x) CInt(x("periodo")) = 2026)
+            conArchivo(xlsx, Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+        End Using
+        Using ep As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            Dim ws = ep.Workbook.Worksheets(1)
+            Dim fila = Enumerable.Range(2, ws.Dimension.End.Row - 1).Single(Function(n) Convert.ToInt32(ws.Cells(n, 1).Value) = id)
+            Assert.Equal(2, Convert.ToInt32(ws.Cells("R" & fila).Value))
+            Assert.Equal(2, Convert.ToInt32(ws.Cells("J" & fila).Value))
+            Assert.Equal(12000D, Convert.ToDecimal(ws.Cells("AH" & fila).Value))
+            Assert.Equal(500D, Convert.ToDecimal(ws.Cells("AI" & fila).Value))
+        End Using
     End Sub
 End Class
 

@@ -723,8 +723,9 @@ Public Class OperacionTests
 
         Assert.Equal(224D, CDec(sql("SELECT monto FROM compras WHERE nit = @p0 AND numero = '11'", nit)))
         Assert.Equal(7, CInt(sql("SELECT libro_iva FROM compras WHERE nit = @p0 AND numero = '12'", nit)))
-        ' A credit note takes its amount from the row, as the other documents do.
-        Assert.Equal(56D, CDec(sql("SELECT monto FROM notas_compras WHERE nit = @p0", nit)))
+        ' A credit note's amount is that of the purchases it is then linked to (EditarLineasNotaCompra).
+        Assert.Equal(0D, CDec(sql("SELECT monto FROM notas_compras WHERE nit = @p0", nit)))
+        Assert.Equal(CInt(TiposDocumento.NotaCreditoCompra), CInt(sql("SELECT tipo_documento FROM notas_compras WHERE nit = @p0", nit)))
         Assert.Null(sql("SELECT id FROM compras WHERE nit = @p0 AND numero = '14'", nit))
     End Sub
 
@@ -954,15 +955,34 @@ Public Class OperacionTests
         sql("INSERT INTO hojas.registros (empresa, fecha, hora_inicio, hora_fin, empleado, proyecto) VALUES (@p0, '2026-03-02', '08:00', '12:00', @p1, @p2)", idEmpresa, nit, codigo)
         sql("INSERT INTO hojas.registros (empresa, fecha, hora_inicio, hora_fin, empleado, proyecto) VALUES (@p0, '2026-03-03', '08:00', '10:00', @p1, 'NO-EXISTE')", idEmpresa, nit)
 
-        Dim consulta = String.Format("SELECT * FROM importar_hojas_errores({0}, {1}, {2})", fix(New Date(2026, 3, 1)), fix(New Date(2026, 3, 31)), fix(empresa))
-        Assert.Equal(1, Dal.Pg.Query.tabla(consulta, "tabla").Rows.Count)
-        Assert.ThrowsAny(Of System.Exception)(Sub() sql("SELECT count(*) FROM importar_hojas('2026-03-01', '2026-03-31', @p0, NULL, NULL, 0)", empresa))
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of ToolStripMenuItem)(f, "ImportarHojasDeTrabajoToolStripMenuItem").PerformClick()
+            Dim imp = Application.OpenForms.OfType(Of ImportarHojas)().Last()
+            ctl(Of ComboBox)(imp, "comboEmpresa").SelectedItem = empresa
+            ctl(Of General.Controles.TextBoxFecha)(imp, "txtDesde").Fecha = New Date(2026, 3, 1)
+            ctl(Of General.Controles.TextBoxFecha)(imp, "txtHasta").Fecha = New Date(2026, 3, 31)
+            ctl(Of DataGridView)(imp, "dgvLista").Rows.Add(New Date(2026, 3, 3), "Feriado")
+            Dim importar = ctl(Of Button)(imp, "btnImportar")
 
-        sql("UPDATE hojas.registros SET proyecto = @p0 WHERE empresa = @p1", codigo, idEmpresa)
-        Dal.Pg.Query.non_query(String.Format("SELECT * FROM importar_hojas({0}, {1}, {2}, '{{2026-03-03}}', '{{Feriado}}', 0)",
-                                             fix(New Date(2026, 3, 1)), fix(New Date(2026, 3, 31)), fix(empresa)))
+            ' A record whose project does not exist stops the import and is listed.
+            importar.PerformClick()
+            Dim errores = Application.OpenForms.OfType(Of ImportarHojasErrores)().Last()
+            Assert.Equal(1, ctl(Of DataGridView)(errores, "dgvErrores").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+            errores.Close()
+            Assert.Equal(0L, CLng(sql("SELECT count(*) FROM hojas.registros WHERE empresa = @p0 AND hoja_trabajo IS NOT NULL", idEmpresa)))
+
+            sql("UPDATE hojas.registros SET proyecto = @p0 WHERE empresa = @p1", codigo, idEmpresa)
+            Assert.Equal(1, conAvisos(Sub() importar.PerformClick()))
+            imp.Close()
+            ' The day's operations now list the sheets made.
+            Dim hojas = ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells("tipo").Value) = "Hoja de Trabajo").Select(Function(r) CInt(r.Cells("id").Value)).ToList()
+            Assert.Contains(CInt(sql("SELECT hoja_trabajo FROM hojas.registros WHERE empresa = @p0 AND fecha = '2026-03-02'", idEmpresa)), hojas)
+        End Using
         Assert.Equal(4D, CDec(sql("SELECT h.horas FROM hojas_trabajo h JOIN hojas.registros r ON r.hoja_trabajo = h.id WHERE r.empresa = @p0 AND r.fecha = '2026-03-02'", idEmpresa)))
+        ' On a holiday of the list the double rate applies, and the holiday's name goes to the notes.
         Assert.Equal(doble, CInt(sql("SELECT h.servicio FROM hojas_trabajo h JOIN hojas.registros r ON r.hoja_trabajo = h.id WHERE r.empresa = @p0 AND r.fecha = '2026-03-03'", idEmpresa)))
+        Assert.Equal("Feriado", CStr(sql("SELECT h.notas FROM hojas_trabajo h JOIN hojas.registros r ON r.hoja_trabajo = h.id WHERE r.empresa = @p0 AND r.fecha = '2026-03-03'", idEmpresa)))
     End Sub
 #End Region
 
