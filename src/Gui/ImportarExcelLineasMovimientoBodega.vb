@@ -30,7 +30,7 @@ Public Class ImportarExcelLineasMovimientoBodega
         listaColumnas.Add(New ColumnaXls(Columnas.producto, True, -1))
         listaColumnas.Add(New ColumnaXls(Columnas.cantidad, True, -1))
         Try
-            m_importar = New ImportarXls(txtArchivo.Text, Not chkTitulos.Checked, listaColumnas, "lineas-movimientos-bodega")
+            m_importar = New ImportarXls(txtArchivo.Text, chkTitulos.Checked, listaColumnas, "lineas-movimientos-bodega")
         Catch ex As ImportarXlsException
             ' Clearing the path keeps the buttons that check it from using the missing importer.
             m_importar = Nothing

@@ -46,7 +46,7 @@ Public Class ImportarExcelProductos
         lista_columnas.Add(New ColumnaXls(Columnas.costo, False, -1))
 
         Try
-            m_importar = New ImportarXls(txtArchivo.Text, Not chkTitulos.Checked, lista_columnas, "productos")
+            m_importar = New ImportarXls(txtArchivo.Text, chkTitulos.Checked, lista_columnas, "productos")
         Catch ex As ImportarXlsException
             ' Clearing both means btnReleer, chkTitulos and btnImportar do nothing, and btnRepetir
             ' returns, until another file is read.

@@ -384,6 +384,24 @@ Public Class IntegracionCostoProducto
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Ctrl+P prints the rows the grid shows; the preview's Export goes to exportar_excel.
+    ''' </summary>
+    Private Sub Imprimir_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.Control AndAlso e.KeyCode = Keys.P Then
+            ReportManager1.DataSources("Datos") = dgvLista.DataSource
+            Historial.Prepare()
+        End If
+    End Sub
+
+    Private Sub Historial_RenderCompleted(sender As Object, e As EventArgs) Handles Historial.RenderCompleted
+        Dim vista As New PreviewReport(Historial)
+        AddHandler vista.ReportViewer.Actions("Export").Executing, AddressOf exportar_excel
+        vista.Icon = My.Resources.catalogo
+        vista.Text = Text
+        vista.Show(Me)
+    End Sub
+
     Private Sub exportar_excel(sender As Object, e As PerpetuumSoft.Reporting.Windows.Forms.ExecutingEventArgs)
         ' Handled stops the report tool's default action, and the "Datos" source is exported
         ' instead.

@@ -392,7 +392,7 @@ Public Class CajaTests
             Dim lineas = ctl(Of DataGridView)(r, "dgvLineas")
             lineas.Rows(0).Selected = True
             llamar(r, "editar_linea")
-            monto.Numero = 90D
+            monto.Numero = 110D
             Assert.Contains("no puede ser mayor", conMensajes(Sub() llamar(r, "guardar")).Single())
             Assert.Empty(agregar(sur, 40D))
             ' Saving the sale with the window open shows what is left to split there.
@@ -441,6 +441,7 @@ Public Class CajaTests
             Assert.Equal(5D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblSaldo").Text)
             Assert.Contains("no cuadra", conMensajes(Sub() partida.Close()).Single())
             Assert.Equal(4L, CLng(sql("SELECT count(*) FROM lineas_partidas_ventas WHERE padre = @p0", v.id)))
+            ctl(Of Form)(f, "f_lineas").Close()
         End Using
     End Sub
 
@@ -497,10 +498,22 @@ Public Class CajaTests
             id = CInt(sql("SELECT id FROM solicitudes_cobros WHERE venta = @p0", v.id))
         End Using
         Assert.Equal(80D, CDec(sql("SELECT monto FROM solicitudes_cobros WHERE id = @p0", id)))
+        ' The layout ships beside the program (StartupPath\formatos); under the test runner that is
+        ' the runner's folder.
+        Dim formato = Path.Combine(Application.StartupPath, "formatos", "impresion_solicitud.rst")
+        Dim copiado = Not File.Exists(formato)
+        If copiado Then
+            Directory.CreateDirectory(Path.GetDirectoryName(formato))
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "formatos", "impresion_solicitud.rst"), formato)
+        End If
         Using f As New Gui.EditarSolicitudCobro(v.id, id)
             f.Show()
-            llamar(f, "imprimir_entrega")
-            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Single()
+            Try
+                Assert.Empty(conMensajes(Sub() llamar(f, "imprimir_entrega")))
+            Finally
+                If copiado Then File.Delete(formato)
+            End Try
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Last()
             Dim texto = vista.ReportViewer.Document.ToString()
             vista.Close()
             Assert.Contains("6 AVENIDA 5-10 ZONA 4", texto)
@@ -1001,6 +1014,7 @@ Public Class CajaTests
                 Assert.Equal(b, faltan.Single().codigo)
                 Assert.Equal(10D, faltan.Single().faltante)
                 Assert.Equal(0L, movimientos())
+                ctl(Of Form)(f, "f_faltantes").Close()
 
                 lineaB.cantidad = 15
                 lineaB.update()

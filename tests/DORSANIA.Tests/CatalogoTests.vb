@@ -216,7 +216,8 @@ Public Class CatalogoTests
     <Fact>
     Public Sub Catalogo_EditarProducto_exige_nombre_y_maximo_no_menor_al_minimo()
         Dim f As New Gui.EditarProducto(Integer.MinValue)
-        Dim codigo = ctl(Of TextBox)(f, "txtCodigo").Text
+        Dim codigo = "EXIGE-" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        ctl(Of TextBox)(f, "txtCodigo").Text = codigo
         ' Without a name the form warns and saves nothing.
         Assert.Single(conMensajes(Sub() llamar(f, "guardar")))
         Assert.Equal(0L, sql("SELECT count(*) FROM productos WHERE codigo = @p0", codigo))
@@ -424,6 +425,10 @@ Public Class CatalogoTests
         Assert.Equal(120D, Producto.precio_maximo_compra(p.id, Hoy.AddDays(-10), Hoy))
         Dim h As New Gui.HistorialPreciosProducto(p.id)
         Assert.Equal(2, ctl(Of DataGridView)(h, "dgvLista").Rows.Count)
+        ' Ctrl+P previews the rows shown, and the preview's Export reads that same source.
+        llamar(h, "Imprimir_KeyDown", h, New KeyEventArgs(Keys.Control Or Keys.P))
+        Assert.Same(ctl(Of DataGridView)(h, "dgvLista").DataSource, ctl(Of Object)(h, "ReportManager1").DataSources("Datos"))
+        Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(x) TypeOf x Is PreviewReport)
         h.Close()
     End Sub
 #End Region
@@ -689,6 +694,8 @@ Public Class CatalogoTests
         End Using
 
         Dim f As New Gui.ImportarExcelProductos()
+        ' "Ignorar primera fila": the titles row is not imported.
+        ctl(Of CheckBox)(f, "chkTitulos").Checked = True
         ctl(Of TextBox)(f, "txtArchivo").Text = archivo
         conMensajes(Sub() llamar(f, "leerArchivo"))
         ctl(Of ComboBox)(f, "cbbOpcionCategoria").SelectedIndex = 1
@@ -697,6 +704,7 @@ Public Class CatalogoTests
         ctl(Of ComboBox)(f, "cbbOpcionPrecio").SelectedIndex = 4
         conMensajes(Sub() llamar(f, "btnImportar_Click", f, EventArgs.Empty))
         Assert.NotNull(Categoria.por_nombre("PINTURAS " & sufijo))
+        Assert.Null(Categoria.por_nombre("CATEGORIA"))
         Dim p1 = Producto.por_codigo("IMP1-" & sufijo)
         Assert.Equal("Pintura roja", p1.nombre)
         Assert.Equal(45.5D, p1.precio)
@@ -938,6 +946,28 @@ Public Class CatalogoTests
             Assert.Equal(2D, existencia(p.id, origen))
             Assert.Equal(3D, existencia(p.id, destino))
             lf.Close()
+
+            ' The lines can come from a sheet; "Ignorar primera fila" skips its titles row.
+            Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "movimiento-" & origen & ".xls")
+            Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+            Dim hoja = libro.CreateSheet("Lineas")
+            hoja.CreateRow(0).CreateCell(0).SetCellValue("codigo")
+            hoja.GetRow(0).CreateCell(1).SetCellValue("cantidad")
+            hoja.CreateRow(1).CreateCell(0).SetCellValue(p.codigo)
+            hoja.GetRow(1).CreateCell(1).SetCellValue(2)
+            Using fs As New IO.FileStream(archivo, IO.FileMode.Create)
+                libro.Write(fs)
+            End Using
+            Dim fx As New Gui.ImportarExcelLineasMovimientoBodega(m)
+            ctl(Of CheckBox)(fx, "chkTitulos").Checked = True
+            ctl(Of TextBox)(fx, "txtArchivo").Text = archivo
+            llamar(fx, "leerArchivo")
+            ctl(Of ComboBox)(fx, "cbbOpcionCodigo").SelectedIndex = 1
+            ctl(Of ComboBox)(fx, "cbbOpcionCantidad").SelectedIndex = 2
+            conMensajes(Sub() llamar(fx, "btnImportar_Click", fx, EventArgs.Empty))
+            Assert.Equal(0D, existencia(p.id, origen))
+            Assert.Equal(5D, existencia(p.id, destino))
+            fx.Close()
         Finally
             parametro("requerir_existencias_al_vender", False)
         End Try
