@@ -78,7 +78,8 @@ CREATE VIEW documentos_busqueda AS
            h.precio_servicio, false, 0, ct.telefono, false, false
     FROM hojas_trabajo h LEFT JOIN contactos ct ON ct.id = h.cliente
     UNION ALL
-    SELECT b.id, 'Boleta de Pago de Sueldo', b.serie, b.numero, b.fecha_emision, ct.nit, b.nombre, b.monto, coalesce(b.anulado, false), 24,
+    SELECT b.id, 'Boleta de Pago de Sueldo', b.serie, b.numero, b.fecha_emision, ct.nit,
+           coalesce(nullif(b.nombre, ''), nombre_cliente(ct.nombres, ct.apellidos, ct.empresa)), b.monto, coalesce(b.anulado, false), 24,
            ct.telefono, false, true
     FROM boletas_sueldos b LEFT JOIN contactos ct ON ct.id = b.empleado
     UNION ALL

@@ -394,6 +394,7 @@ Public Class CajaTests
             llamar(r, "editar_linea")
             monto.Numero = 110D
             Assert.Contains("no puede ser mayor", conMensajes(Sub() llamar(r, "guardar")).Single())
+            llamar(r, "Form_KeyDown", r, New KeyEventArgs(Keys.Escape))
             Assert.Empty(agregar(sur, 40D))
             ' Saving the sale with the window open shows what is left to split there.
             conMensajes(Sub() llamar(f, "guardar"))
@@ -819,6 +820,8 @@ Public Class CajaTests
         Using f As New Gui.EditarNotaVenta()
             f.Show()
             ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = s.serie
+            ' As the user types.
+            f.modificado = True
             ctl(Of Control)(f, "txtNit").Text = "CF"
             ctl(Of Control)(f, "txtNombre").Text = "ELENA PRUEBA"
             Assert.Contains("Cliente", conMensajes(Sub() llamar(f, "guardar")).Single())
@@ -987,8 +990,8 @@ Public Class CajaTests
         Dim a = producto(25D), b = producto(5D), servicio = producto(100D)
         sql("UPDATE productos SET lleva_inventario = true WHERE codigo IN (@p0, @p1)", a, b)
         Dim destino = CInt(sql("INSERT INTO bodegas (nombre) VALUES (@p0) RETURNING id", "BODEGA " & a))
-        sql("INSERT INTO ajustes (numero, fecha, bodega, motivo) VALUES (@p0, current_date - 1, 0, (SELECT min(id) FROM motivos_ajustes WHERE saldo > 0))", "AJ" & a)
-        sql("INSERT INTO lineas_ajustes (ajuste, producto, cantidad) SELECT currval('ajustes_id_seq'), id, 20 FROM productos WHERE codigo IN (@p0, @p1)", a, b)
+        Dim ajuste = CInt(sql("INSERT INTO ajustes (numero, fecha, bodega, motivo) VALUES (@p0, current_date - 1, 0, (SELECT min(id) FROM motivos_ajustes WHERE saldo > 0)) RETURNING id", "AJ" & a))
+        sql("INSERT INTO lineas_ajustes (ajuste, producto, cantidad) SELECT @p0, id, 20 FROM productos WHERE codigo IN (@p1, @p2)", ajuste, a, b)
         Dim numero = "M" & azar.Next(100000, 999999)
         Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, current_date, current_date, @p1) RETURNING id", numero, nuevoCliente("TOMAS")))
         Dim lineaB As LineaCotizacion = Nothing

@@ -1,3 +1,40 @@
+Namespace Contactos
+
+''' <summary>
+''' Starts the certifier stand-in (stubs/certificador, built beside the tests) on 127.0.0.1:8096
+''' with a data folder whose contribuyentes.txt names one taxpayer, and stops it when disposed.
+''' </summary>
+Public Class ContactosCertificador
+    Implements IDisposable
+    Public Const PUERTO As Integer = 8096
+    Public Const NIT As String = "7654321-8"
+    Public Const NOMBRE As String = "DISTRIBUIDORA REGISTRADA, S.A."
+    Private ReadOnly proceso As Process
+
+    Public Sub New()
+        Dim datos = Path.Combine(Path.GetTempPath(), "certificador-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(datos)
+        File.WriteAllText(Path.Combine(datos, "contribuyentes.txt"), NIT & "|" & NOMBRE & vbLf)
+        Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Certificador.exe")
+        proceso = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & PUERTO & " """ & datos & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True})
+        For i = 1 To 100
+            Try
+                Using t As New TcpClient("127.0.0.1", PUERTO)
+                    Exit Sub
+                End Using
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Throw New Exception("El certificador no arrancó.")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not proceso.HasExited Then proceso.Kill()
+    End Sub
+End Class
+
 ''' <summary>
 ''' Contacts and commissions: contacts (list, search, edit, merge, segments), their history and
 ''' statements, employee severance, salespeople and commission rules, card providers, supplier
@@ -113,6 +150,41 @@ Public Class ContactosTests
         Assert.Equal("CF", nit.Text)
         Assert.Equal("CONSUMIDOR FINAL", ctl(Of Control)(f, "txtNombreFac").Text)
         f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub EditarContacto_busca_el_nit_en_el_certificador_o_entre_los_contactos()
+        ' Without a certifier the NIT is looked up among the contacts' billing data.
+        Dim conocido = nuevoContacto("Rosa", "Facturada")
+        sql("UPDATE contactos SET nit = '4444444-1', nombre_factura = 'ROSA FACTURADA', direccion_factura = '3a calle 4-5' WHERE id = @p0", conocido.id)
+        Dim f As New Gui.EditarContacto(Integer.MinValue, "Otra")
+        Dim nit = ctl(Of Control)(f, "txtNit")
+        nit.Text = "4444444-1"
+        llamar(f, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
+        Assert.Equal("ROSA FACTURADA", ctl(Of Control)(f, "txtNombreFac").Text)
+        Assert.Equal("3a calle 4-5", ctl(Of Control)(f, "txtDireccionFac").Text)
+        f.Dispose()
+
+        ' With a certifier configured, the name it registers replaces the one typed.
+        Using servidor As New ContactosCertificador()
+            sql("UPDATE empresas SET nit = '1234567-9'")
+            sql("UPDATE parametros SET certificador = 'Digifact', fel_url = @p0, fel_app_token = 'token'", "http://127.0.0.1:" & ContactosCertificador.PUERTO & "/digifact")
+            Sesion.recargarParametros()
+            Sesion.asignar_empresa_default()
+            Try
+                Dim g As New Gui.EditarContacto(Integer.MinValue, "Nueva")
+                nit = ctl(Of Control)(g, "txtNit")
+                ctl(Of Control)(g, "txtNombreFac").Text = "NOMBRE ESCRITO"
+                nit.Text = ContactosCertificador.NIT
+                llamar(g, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
+                Assert.Equal(ContactosCertificador.NOMBRE, ctl(Of Control)(g, "txtNombreFac").Text)
+                Assert.Equal("CIUDAD", ctl(Of Control)(g, "txtDireccionFac").Text)
+                g.Dispose()
+            Finally
+                sql("UPDATE parametros SET fel_url = NULL")
+                Sesion.recargarParametros()
+            End Try
+        End Using
     End Sub
 
     <Fact>
@@ -489,3 +561,5 @@ Public Class ContactosTests
 #End Region
 
 End Class
+
+End Namespace
