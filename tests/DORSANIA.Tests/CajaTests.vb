@@ -992,8 +992,11 @@ Public Class CajaTests
         Dim destino = CInt(sql("INSERT INTO bodegas (nombre) VALUES (@p0) RETURNING id", "BODEGA " & a))
         Dim ajuste = CInt(sql("INSERT INTO ajustes (numero, fecha, bodega, motivo) VALUES (@p0, current_date - 1, 0, (SELECT min(id) FROM motivos_ajustes WHERE saldo > 0)) RETURNING id", "AJ" & a))
         sql("INSERT INTO lineas_ajustes (ajuste, producto, cantidad) SELECT @p0, id, 20 FROM productos WHERE codigo IN (@p1, @p2)", ajuste, a, b)
+        Dim s As New SerieVenta() With {.serie = "C" & azar.Next(100000, 999999), .tipo = SerieVenta.Tipos.Cotizacion, .tipo_documento = TiposDocumento.Cotizacion,
+            .es_electronica = False, .lineas = 100, .inactiva = False}
+        s.insert()
         Dim numero = "M" & azar.Next(100000, 999999)
-        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, current_date, current_date, @p1) RETURNING id", numero, nuevoCliente("TOMAS")))
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (serie, numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, @p1, current_date, current_date, @p2) RETURNING id", s.serie, numero, nuevoCliente("TOMAS")))
         Dim lineaB As LineaCotizacion = Nothing
         For Each l In {Tuple.Create(a, 10D), Tuple.Create(b, 30D), Tuple.Create(servicio, 1D)}
             Dim linea As New LineaCotizacion() With {.idRelacion = cot, .producto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", l.Item1)), .cantidad = l.Item2, .monto = 1, .descuento = 0}
