@@ -97,6 +97,7 @@ Public Class EditarNotaVenta
             txtNumero.Text = .numero
             .emision = txtEmision.Fecha
             .iva = Sesion.iva
+            .monto = 0
             .usuario = ConnString.usuario
             .fecha_operacion = Servidor.fecha
             .libro_iva = cbbLibroIva.SelectedValue

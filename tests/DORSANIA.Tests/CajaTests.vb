@@ -830,6 +830,7 @@ Public Class CajaTests
             conMensajes(Sub() llamar(f, "guardar"))
             Dim n = ctl(Of NotaVenta)(f, "m")
             Assert.Equal(idCliente, CInt(sql("SELECT cliente FROM notas_ventas WHERE id = @p0", n.id)))
+            Assert.Equal(0D, CDec(sql("SELECT monto FROM notas_ventas WHERE id = @p0", n.id)))
 
             llamar(f, "ver_lineas")
             Dim lineas = ctl(Of Form)(f, "f_lineas")
