@@ -43,6 +43,32 @@ ALTER TABLE contratos ADD FOREIGN KEY (proyecto) REFERENCES proyectos (id) ON DE
 ALTER TABLE contratos_detalle ADD FOREIGN KEY (contrato) REFERENCES contratos (id) ON DELETE CASCADE;
 ALTER TABLE productos_codigos_proveedores ADD FOREIGN KEY (producto) REFERENCES productos (id) ON DELETE CASCADE;
 
+-- A contact that documents name can't be deleted (Contacto.delete shows the refusal); merging
+-- (Contacto.unificar) first moves each of these references to the contact that is kept.
+ALTER TABLE boletas_ausencias ADD FOREIGN KEY (empleado) REFERENCES contactos (id);
+ALTER TABLE boletas_sueldos ADD FOREIGN KEY (empleado) REFERENCES contactos (id);
+ALTER TABLE boletas_sueldos_anticipos ADD FOREIGN KEY (empleado) REFERENCES contactos (id);
+ALTER TABLE compras ADD FOREIGN KEY (proveedor) REFERENCES contactos (id);
+ALTER TABLE consignacion_devoluciones ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE consignacion_recibos ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE contratos_trabajo ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE cotizaciones ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE encargados_servicios ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE entregas_ventas ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE fondos_bancos ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE hojas_trabajo ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE notas_compras ADD FOREIGN KEY (proveedor) REFERENCES contactos (id);
+ALTER TABLE notas_ventas ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE ordenes_compra ADD FOREIGN KEY (proveedor) REFERENCES contactos (id);
+ALTER TABLE prestamos_terceros ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE prestamos_terceros_recibos ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE proyectos ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE recibos_caja ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE retenciones ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE salidas_bodega ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
+ALTER TABLE ventas ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
+ALTER TABLE ventas ADD FOREIGN KEY (solicitante) REFERENCES contactos (id);
+
 -- The contact list: tipo says from the contact's documents whether it is a client, a supplier
 -- and/or an employee (the type filter of Gui.Contactos looks for 'Client', 'Proveedor', 'Emplead').
 CREATE VIEW lista_contactos AS

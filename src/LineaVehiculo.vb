@@ -112,6 +112,7 @@ Public Class LineaVehiculo
             Try
                 c.Open()
                 padmin.insert(c, True)
+                id = padmin("id")
             Finally
                 c.Close()
             End Try

@@ -87,6 +87,7 @@ Public Class MarcaVehiculo
             Try
                 c.Open()
                 padmin.insert(c, True)
+                id = padmin("id")
             Finally
                 c.Close()
             End Try

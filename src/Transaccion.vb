@@ -651,8 +651,9 @@ Public Class Transaccion
 	End Function
 
 	Private Sub insertar_linea(ByVal cuenta_contable As Integer, ByVal total As Decimal, Optional ByVal es_debe As Boolean = True)
-		' An account of Integer.MinValue produces no line, and nothing is reported.
-		If cuenta_contable = Integer.MinValue Then
+		' An account of Integer.MinValue produces no line, and nothing is reported. So does 0, what
+		' AsociacionCuentaBancaria.cuenta_contable_de gives for a bank account without one.
+		If cuenta_contable = Integer.MinValue OrElse cuenta_contable = 0 Then
 			Exit Sub
 		End If
 

@@ -173,7 +173,9 @@ Public Class Contactos
     Private Sub cargarLista()
         With Me.dgvLista
             ' A new DataView replaces the old one and drops its RowFilter. That is why every
-            ' caller that reloads calls filtrar right after.
+            ' caller that reloads calls filtrar right after. The old selection is dropped first,
+            ' so that no event of the rebinding looks up a row that is gone.
+            .ClearSelection()
             .DataSource = New DataView(Contacto.lista)
             .ClearSelection()
         End With

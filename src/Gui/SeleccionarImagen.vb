@@ -74,8 +74,10 @@ Public Class SeleccionarImagen
 
 	Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
 		' The name is fixed when browsing, and overwrite is True, so a file created there since
-		' then is replaced.
-		My.Computer.FileSystem.CopyFile(archivoSeleccionado, Path.Combine(pathDocs, nuevoNombre), True)
+		' then is replaced. With no file chosen nothing is copied: the owner then removes the photo.
+		If Not String.IsNullOrEmpty(archivoSeleccionado) Then
+			My.Computer.FileSystem.CopyFile(archivoSeleccionado, Path.Combine(pathDocs, nuevoNombre), True)
+		End If
 		' Listeners receive the source path, not the copied name.
 		RaiseEvent Seleccionado(archivoSeleccionado)
 		RaiseEvent Guardado()

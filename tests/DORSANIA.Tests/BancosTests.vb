@@ -513,7 +513,7 @@ Public Class BancosTransaccionesTests
 
     ''' <summary>
     ''' The journal entry puts the bank's account on the debit side for income and on the credit
-    ''' side for expenses.
+    ''' side for expenses; a bank account without an accounting account gives no bank line.
     ''' </summary>
     <Fact>
     Public Sub Partida_de_la_transaccion_usa_la_cuenta_del_banco()
@@ -531,6 +531,10 @@ Public Class BancosTransaccionesTests
         Assert.Equal(0D, ch.total_debe)
         Assert.Equal(90D, dep.total_debe)
         Assert.Equal(contable, CInt(consulta("SELECT cuenta_contable FROM lineas_partidas_transacciones WHERE padre = @p0", dep.id)))
+
+        Dim sinCuenta = nuevaTransaccion(nuevaCuenta("PS-2018"), TiposDocumento.Cheque, New Date(2018, 4, 3), 20)
+        sinCuenta.generar_lineas()
+        Assert.Equal(0, sinCuenta.cantidad_lineas)
     End Sub
 
     ''' <summary>

@@ -73,6 +73,31 @@ Public Class ContactosTests
         m.Invoke(f, args)
     End Sub
 
+    ''' <summary>
+    ''' Runs accion answering each message box it shows with Yes (or OK), and returns their texts.
+    ''' </summary>
+    Private Shared Function responder(accion As Action) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
+                                       Dim si = If(f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK), TryCast(f.AcceptButton, Button))
+                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            accion()
+        Finally
+            t.Stop()
+        End Try
+        Return textos
+    End Function
+
     Private Shared Function nuevoContacto(nombres As String, apellidos As String, Optional empresa As String = Nothing) As Contacto
         Dim c As New Contacto()
         c.nombres = nombres
@@ -232,6 +257,33 @@ Public Class ContactosTests
     End Sub
 
     <Fact>
+    Public Sub Contactos_elimina_el_elegido_salvo_si_tiene_documentos()
+        Dim libre = nuevoContacto("Borrable", "Sin Documentos")
+        Dim conVenta = nuevoContacto("Borrable", "Con Venta")
+        nuevaVenta(conVenta.id, New Date(2026, 6, 1), 10)
+        Dim f As New Gui.Contactos()
+        f.Show()
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        Dim ids = Function() CType(grid.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToList()
+        Dim elegir = Sub(id As Integer)
+                         ctl(Of Control)(f, "txtBuscar").Text = "Borrable"
+                         grid.ClearSelection()
+                         grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = id).Selected = True
+                     End Sub
+
+        elegir(libre.id)
+        Assert.Equal({"¿Desea eliminar el contacto Borrable Sin Documentos?"}, responder(Sub() llamar(f, "eliminar")).ToArray())
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", libre.id)))
+        Assert.DoesNotContain(libre.id, ids())
+
+        ' A contact that a sale names is kept, and the refusal is shown.
+        elegir(conVenta.id)
+        Assert.Equal(2, responder(Sub() llamar(f, "eliminar")).Count)
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", conVenta.id)))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Unificar_mueve_las_referencias_y_borra_los_repetidos()
         Dim principal = nuevoContacto("Pedro", "Unificado")
         Dim repetido = nuevoContacto("Pedro", "Unificado")
@@ -381,6 +433,42 @@ Public Class ContactosTests
         Assert.Equal(CDec(fila("indemnizacion")) + CDec(fila("aguinaldo")) + CDec(fila("bono14")) + CDec(fila("vacaciones")), CDec(fila("total")))
         Assert.Single(DORSANIA.Contacto.reporteIndemnizaciones(Nothing, Nothing, New Date(2025, 12, 31), Nothing).Select("id_empleado = " & c.id))
     End Sub
+    <Fact>
+    Public Sub Foto_del_empleado_se_copia_a_la_carpeta_y_se_quita()
+        Dim c = nuevoContacto("Fabiola", "Foto")
+        Dim carpeta = Path.Combine(Path.GetTempPath(), "documentos-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(carpeta)
+        Dim origen = Path.Combine(Path.GetTempPath(), "foto-" & Guid.NewGuid().ToString("N") & ".jpg")
+        Using b As New Drawing.Bitmap(4, 4)
+            b.Save(origen, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        sql("UPDATE parametros SET carpeta_imagenes_documentos = @p0", carpeta)
+        Sesion.recargarParametros()
+        Try
+            Dim f As New Gui.EditarContacto(c.id, "")
+            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+            ' The picker's file dialog sets the chosen file and its name in the folder.
+            Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+            ctl(Of TextBox)(picker, "txtImagen").Text = origen
+            picker.GetType().GetField("archivoSeleccionado", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, origen)
+            picker.GetType().GetField("nuevoNombre", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, "contactos-" & c.id & ".jpg")
+            ctl(Of Button)(picker, "btnAceptar").PerformClick()
+            Dim destino = Path.Combine(carpeta, "contactos-" & c.id & ".jpg")
+            Assert.True(File.Exists(destino))
+            Assert.Equal(destino, ctl(Of PictureBox)(f, "picFoto").ImageLocation)
+
+            ' Accepting the picker with no file chosen asks, then removes the photo.
+            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+            picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+            Dim preguntas = responder(Sub() ctl(Of Button)(picker, "btnAceptar").PerformClick())
+            Assert.Equal({"¿Desea eliminar la foto actual?"}, preguntas.ToArray())
+            Assert.False(File.Exists(destino))
+            f.Dispose()
+        Finally
+            sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
+            Sesion.recargarParametros()
+        End Try
+    End Sub
 #End Region
 
 #Region "Comisiones"
@@ -491,12 +579,12 @@ Public Class ContactosTests
         Dim marca As New MarcaVehiculo()
         marca.nombre = "Toyota"
         marca.insert()
-        Dim idMarca = CInt(sql("SELECT id FROM marcas_vehiculos WHERE nombre = 'Toyota'"))
+        Dim idMarca = marca.id
         Dim linea As New LineaVehiculo()
         linea.marca = idMarca
         linea.nombre = "Hilux"
         linea.insert()
-        Dim idLinea = CInt(sql("SELECT id FROM lineas_vehiculos WHERE nombre = 'Hilux'"))
+        Dim idLinea = linea.id
 
         Dim v As New Vehiculo()
         v.placa = "P123ABC"
