@@ -216,7 +216,7 @@ Public Class CatalogoTests
     <Fact>
     Public Sub Catalogo_EditarProducto_exige_nombre_y_maximo_no_menor_al_minimo()
         Dim f As New Gui.EditarProducto(Integer.MinValue)
-        Dim codigo = "EXIGE-" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim codigo = "EXIGE-" & Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
         ctl(Of TextBox)(f, "txtCodigo").Text = codigo
         ' Without a name the form warns and saves nothing.
         Assert.Single(conMensajes(Sub() llamar(f, "guardar")))
@@ -236,7 +236,8 @@ Public Class CatalogoTests
     <Fact>
     Public Sub Catalogo_editores_de_libro_y_consignacion_guardan_lo_suyo()
         Dim fl As New Gui.EditarProductoLibro(Integer.MinValue)
-        Dim codigoLibro = ctl(Of TextBox)(fl, "txtCodigo").Text
+        Dim codigoLibro = "LIB-" & Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
+        ctl(Of TextBox)(fl, "txtCodigo").Text = codigoLibro
         ctl(Of TextBox)(fl, "txtNombre").Text = "Cien años de soledad"
         ctl(Of TextBox)(fl, "txtAutor").Text = "García Márquez"
         conMensajes(Sub() llamar(fl, "guardar"))
@@ -245,13 +246,15 @@ Public Class CatalogoTests
         Assert.True(New Producto(idLibro).es_libro)
 
         Dim fc As New Gui.EditarProductoConsignacion(Integer.MinValue)
-        Dim codigoConsignacion = ctl(Of TextBox)(fc, "txtCodigo").Text
+        Dim codigoConsignacion = "CON-" & Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
+        ctl(Of TextBox)(fc, "txtCodigo").Text = codigoConsignacion
         ctl(Of TextBox)(fc, "txtNombre").Text = "Revista en consignación"
         conMensajes(Sub() llamar(fc, "guardar"))
         Assert.True(CBool(sql("SELECT es_consignacion FROM productos WHERE codigo = @p0", codigoConsignacion)))
 
         Dim flc As New Gui.EditarProductoLibroConsignacion(Integer.MinValue)
-        Dim codigoLc = ctl(Of TextBox)(flc, "txtCodigo").Text
+        Dim codigoLc = "LBC-" & Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
+        ctl(Of TextBox)(flc, "txtCodigo").Text = codigoLc
         ctl(Of TextBox)(flc, "txtNombre").Text = "Libro en consignación"
         conMensajes(Sub() llamar(flc, "guardar"))
         Dim idLc = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigoLc))
