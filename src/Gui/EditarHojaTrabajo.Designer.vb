@@ -104,7 +104,7 @@ Partial Class EditarHojaTrabajo
         Me.tlpBase.ColumnCount = 2
         Me.tlpBase.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 512.0!))
         Me.tlpBase.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpBase.Controls.Add(Me.grCodigosReferencia, 0, 2)
+        Me.tlpBase.Controls.Add(Me.grCodigosReferencia, 1, 2)
         Me.tlpBase.Controls.Add(Me.splitDescripcionNotas, 0, 2)
         Me.tlpBase.Controls.Add(Me.grImagenes, 1, 1)
         Me.tlpBase.Controls.Add(Me.GroupBox1, 1, 0)

@@ -164,7 +164,7 @@ Public Class EditarHojaTrabajo
             txtCosto.set_numero(.costo_servicio)
             txtPrecio.set_numero(.precio_servicio)
 
-            cbbTipo.SelectedValue = .tipo_cobro
+            cbbTipo.SelectedValue = CInt(.tipo_cobro)
             ' cambiar_tipo resets the rubro and clears the references that belong to other charge
             ' types, so the rubro is restored after it. For Cliente it also sets cobrada to True.
             cambiar_tipo()

@@ -838,7 +838,7 @@ Public Class BancosProyectosTests
 
     ''' <summary>
     ''' Double-clicking a document's line in the Balance detallado preview opens that document's
-    ''' editor (Reportes_HyperLinkClicked).
+    ''' editor (Reportes_HyperLinkClicked), a project's work sheet as one.
     ''' </summary>
     <Fact>
     Public Sub Balance_detallado_abre_el_documento_de_la_linea()
@@ -865,6 +865,7 @@ Public Class BancosProyectosTests
             conAvisos(Sub() invocar(texto, "OnDoubleClick", EventArgs.Empty))
             Dim hoja = Application.OpenForms.OfType(Of Gui.EditarHojaTrabajo)().Single()
             Assert.Equal(h.id, hoja.id)
+            Assert.Equal(CInt(HojaTrabajo.TipoCobro.Proyecto), CInt(control(Of ComboBox)(hoja, "cbbTipo").SelectedValue))
             hoja.Close()
             vista.Close()
         End Using

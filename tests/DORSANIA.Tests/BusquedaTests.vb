@@ -7,92 +7,14 @@ Namespace Busqueda
 ''' other areas, on a day of its own.
 ''' </summary>
 Public Class BusquedaTests
+    Inherits Prueba
 
     Private Shared ReadOnly azar As New Random()
 
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
 #Region "Ayudas"
-    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>A control or field of a form, as its designer declares it.</summary>
-    Friend Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
-            Dim p = tipo.GetProperty(nombre, flags)
-            If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-            Dim c = tipo.GetField(nombre, flags)
-            If c IsNot Nothing Then Return CType(c.GetValue(f), T)
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMemberException(f.GetType().Name, nombre)
-    End Function
-
-    Private Shared Function llamar(f As Object, metodo As String, ParamArray args() As Object) As Object
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim m = tipo.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly) _
-                     .FirstOrDefault(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-            If m IsNot Nothing Then
-                Try
-                    Return m.Invoke(f, args)
-                Catch ex As TargetInvocationException
-                    Throw ex.InnerException
-                End Try
-            End If
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMethodException(f.GetType().Name, metodo)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion while answering the message boxes it shows (Yes/OK, or No when si is False), and
-    ''' returns their captions and buttons (the message itself is drawn, not a control).
-    ''' </summary>
-    Friend Shared Function conAvisos(accion As Action, Optional si As Boolean = True) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
-                                       Dim quiero = If(si, {"Yes", "OK", "Sí", "Aceptar"}, {"No", "OK", "Aceptar"})
-                                       Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) quiero.Contains(x.Text.Replace("&", "")))
-                                       If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
-
     Private Shared Function abiertas(Of T As Form)() As List(Of T)
         Return Application.OpenForms.OfType(Of T)().ToList()
     End Function
-
-    Private Shared Sub cerrar(Of T As Form)()
-        For Each f In abiertas(Of T)()
-            f.Close()
-        Next
-    End Sub
 
     ''' <summary>A day of last year (an open month) that no other search of these tests uses.</summary>
     Private Shared Function diaLibre() As Date
@@ -100,22 +22,6 @@ Public Class BusquedaTests
             Dim d = New Date(Date.Today.Year - 1, 1, 1).AddDays(azar.Next(0, 360))
             If CLng(sql("SELECT count(*) FROM documentos_busqueda WHERE fecha = @p0", d)) = 0 Then Return d
         Loop
-    End Function
-
-    Private Shared Function marca() As String
-        Return "BQ" & azar.Next(100000, 999999)
-    End Function
-
-    Private Shared Function serie(Optional electronica As Boolean = False) As SerieVenta
-        Dim s As New SerieVenta()
-        s.serie = "B" & azar.Next(100000, 999999)
-        s.tipo = SerieVenta.Tipos.Factura
-        s.tipo_documento = TiposDocumento.FacturaVenta
-        s.es_electronica = electronica
-        s.lineas = 50
-        s.inactiva = False
-        s.insert()
-        Return s
     End Function
 
     ''' <summary>A sale with one line, as EditarVenta saves it.</summary>
@@ -180,10 +86,10 @@ Public Class BusquedaTests
 
     ''' <summary>A cheque of an account of its own that pays the purchase.</summary>
     Private Shared Function pagar(compra As Integer, fecha As Date, monto As Decimal) As Integer
-        Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", marca())
-        Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, marca())
+        Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", unico("BQ"))
+        Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, unico("BQ"))
         Dim t = CInt(sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) " &
-                         "VALUES (@p0, 5, @p1, 'Pago', @p2, @p2, @p3) RETURNING id", cuenta, marca(), fecha, monto))
+                         "VALUES (@p0, 5, @p1, 'Pago', @p2, @p2, @p3) RETURNING id", cuenta, unico("BQ"), fecha, monto))
         sql("INSERT INTO transacciones_compras (transaccion, compra, monto) VALUES (@p0, @p1, @p2)", t, compra, monto)
         Return t
     End Function
@@ -193,8 +99,8 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_busca_por_texto_fechas_y_tipo_con_totales()
         Dim dia = diaLibre()
-        Dim nombre = marca()
-        Dim v = nuevaVenta(dia, serie(), nombre & " Cliente", 1500)
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre & " Cliente", 1500)
         Dim g = nuevaCompra(dia.AddDays(1), nombre & " Proveedor", 250.5D, esCompra:=False)
 
         Dim f = buscar(nombre)
@@ -225,7 +131,7 @@ Public Class BusquedaTests
     <Fact>
     Public Sub busqueda_lista_bancos_y_sueldos_solo_con_sus_permisos()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", nombre)
         Dim cuenta = sql("INSERT INTO cuentas_bancarias (banco, numero) VALUES (@p0, @p1) RETURNING id", banco, nombre)
         sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) VALUES (@p2, 5, '1', @p0, @p1, @p1, 10)", nombre, dia, cuenta)
@@ -245,8 +151,8 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub Busqueda_abre_el_documento_en_su_editor_una_vez()
-        Dim nombre = marca()
-        Dim v = nuevaVenta(diaLibre(), serie(), nombre, 100)
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("B"), nombre, 100)
         Dim f = buscar(nombre)
         seleccionar(f, v.id)
         Dim grid = ctl(Of DataGridView)(f, "dgvLista")
@@ -256,27 +162,27 @@ Public Class BusquedaTests
         llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, -1))
         Dim editores = abiertas(Of Gui.EditarVentaOperacion)().Where(Function(e) e.id = v.id).ToList()
         Assert.Single(editores)
-        conAvisos(Sub() editores(0).Close())
+        conMensajes(Sub() editores(0).Close())
         f.Close()
     End Sub
 
     <Fact>
     Public Sub Busqueda_abre_compra_y_gasto_cada_uno_en_su_editor()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim compra = nuevaCompra(dia, nombre & " Compra", 10)
         Dim gasto = nuevaCompra(dia, nombre & " Gasto", 20, esCompra:=False)
         Dim f = buscar(nombre)
         Dim grid = ctl(Of DataGridView)(f, "dgvLista")
         ' Both are purchase invoices (tipo_doc 4); the kind's name tells the editor.
         seleccionar(f, compra)
-        conAvisos(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
+        conMensajes(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
         seleccionar(f, gasto)
-        conAvisos(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
+        conMensajes(Sub() llamar(f, "dgvLista_CellDoubleClick", grid, New DataGridViewCellEventArgs(1, grid.CurrentRow.Index)))
         Assert.Single(abiertas(Of Gui.EditarCompra)().Where(Function(x) x.id = compra))
         Assert.Single(abiertas(Of Gui.EditarGasto)().Where(Function(x) x.id = gasto))
         ' These editors belong to the search screen and close with it.
-        conAvisos(Sub() f.Close())
+        conMensajes(Sub() f.Close())
         Assert.Empty(abiertas(Of Gui.EditarCompra)())
         Assert.Empty(abiertas(Of Gui.EditarGasto)())
     End Sub
@@ -284,7 +190,7 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_elimina_uno_o_varios_documentos()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim g1 = nuevaCompra(dia, nombre & " Uno", 10, esCompra:=False)
         Dim g2 = nuevaCompra(dia, nombre & " Dos", 20, esCompra:=False)
         Dim g3 = nuevaCompra(dia, nombre & " Tres", 30, esCompra:=False)
@@ -292,13 +198,13 @@ Public Class BusquedaTests
         Dim grid = ctl(Of DataGridView)(f, "dgvLista")
 
         seleccionar(f, g1)
-        Assert.Single(conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete))))
+        Assert.Single(conMensajes(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete))))
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g1)))
         Assert.Equal(2, filas(f).Count)
         Assert.Equal("2 documentos 50.00", ctl(Of ToolStripStatusLabel)(f, "labelTotales").Text)
 
         seleccionar(f, g2, g3)
-        conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)))
+        conMensajes(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)))
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM compras WHERE id IN (@p0, @p1)", g2, g3)))
         Assert.Empty(filas(f))
         f.Close()
@@ -306,12 +212,12 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub Busqueda_no_elimina_sin_permiso_ni_al_responder_que_no()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim g = nuevaCompra(diaLibre(), nombre, 10, esCompra:=False)
         Dim f = buscar(nombre)
         Dim grid = ctl(Of DataGridView)(f, "dgvLista")
         seleccionar(f, g)
-        conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False)
+        conMensajes(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False)
         Assert.Equal(1L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g)))
 
         ' An expense needs the expenses task, not the purchases one.
@@ -319,7 +225,7 @@ Public Class BusquedaTests
         Try
             Sesion.recargarPermisos()
             ' Only the refusal is shown; nothing is asked.
-            Assert.Single(conAvisos(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False))
+            Assert.Single(conMensajes(Sub() llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete)), si:=False))
             Assert.Equal(1L, CLng(sql("SELECT count(*) FROM compras WHERE id = @p0", g)))
             Assert.Single(filas(f))
         Finally
@@ -331,12 +237,12 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub Busqueda_duplica_las_ventas_seleccionadas()
-        Dim nombre = marca()
-        Dim v = nuevaVenta(diaLibre(), serie(), nombre, 75)
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("B"), nombre, 75)
         Dim g = nuevaCompra(diaLibre(), nombre, 10)
         Dim f = buscar(nombre)
         seleccionar(f, v.id, g)
-        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "DuplicarToolStripMenuItem").PerformClick())
+        conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "DuplicarToolStripMenuItem").PerformClick())
         ' Only the sale is copied, with its lines, as today's next number of its series.
         Dim copia = CInt(sql("SELECT id FROM ventas WHERE nombre = @p0 AND id <> @p1", nombre, v.id))
         Assert.Equal(v.serie, New Venta(copia).serie)
@@ -348,7 +254,7 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub Busqueda_sella_filtra_por_sello_y_quita_sellos()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim dia = diaLibre()
         Dim a = nuevaCompra(dia, nombre & " A", 10)
         Dim b = nuevaCompra(dia, nombre & " B", 20)
@@ -391,7 +297,7 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub Categorias_de_sellos_se_crean_renombran_y_al_borrarse_pasan_sus_sellos_a_general()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim f As New Gui.EditarCategoriaSello("")
         ctl(Of TextBox)(f, "txtCategoria").Text = nombre
         llamar(f, "guardar")
@@ -419,9 +325,9 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub SelloDocumento_pone_cada_sello_una_vez_y_quita_solo_los_elegidos()
-        Dim s1 As New Sello() With {.nombre = "Uno " & marca(), .categoria = "< general >"}
+        Dim s1 As New Sello() With {.nombre = "Uno " & unico("BQ"), .categoria = "< general >"}
         s1.insert()
-        Dim s2 As New Sello() With {.nombre = "Dos " & marca(), .categoria = "< general >"}
+        Dim s2 As New Sello() With {.nombre = "Dos " & unico("BQ"), .categoria = "< general >"}
         s2.insert()
         Dim docs As New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-5, 0), Tuple.Create(-5, 4)}
         SelloDocumento.sellar(docs, New List(Of Integer) From {s1.id, s2.id})
@@ -441,31 +347,31 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_muestra_y_abre_las_transacciones_del_documento()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim pagada = nuevaCompra(dia, nombre & " Pagada", 100)
         Dim pendiente = nuevaCompra(dia, nombre & " Pendiente", 50)
         Dim cheque = pagar(pagada, dia, 100)
         Dim f = buscar(nombre)
 
         seleccionar(f, pendiente)
-        Assert.Single(conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
+        Assert.Single(conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
         Assert.Empty(abiertas(Of Gui.EditarTransaccion)())
 
         seleccionar(f, pagada)
-        Assert.Single(conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
+        Assert.Single(conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "TransaccionesAsociadasToolStripMenuItem").PerformClick()))
         Dim abierta = abiertas(Of Gui.EditarTransaccion)().Single()
         Assert.Equal(cheque, abierta.id)
-        conAvisos(Sub() abierta.Close())
+        conMensajes(Sub() abierta.Close())
         f.Close()
     End Sub
 
     <Fact>
     Public Sub Busqueda_abre_la_cuenta_corriente_de_una_compra()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim compra = nuevaCompra(dia, nombre, 100)
         pagar(compra, dia, 60)
-        Dim v = nuevaVenta(dia, serie(), nombre & " Venta", 10)
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre & " Venta", 10)
         Dim f = buscar(nombre)
         ' A sale has no current account: only the purchase opens one.
         seleccionar(f, compra, v.id)
@@ -484,31 +390,31 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_genera_imprime_y_elimina_las_polizas_de_la_seleccion()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim compra = nuevaCompra(dia, nombre, 112)
         sql("INSERT INTO lineas_compras (compra, cantidad, monto, precio) VALUES (@p0, 1, 112, 112)", compra)
         ' The entry takes its accounts from the general associations: cash, VAT and merchandise.
-        Dim cuenta = Function(codigo As String) CInt(sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, @p0) RETURNING id", codigo & marca()))
+        Dim cuenta = Function(codigo As String) CInt(sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, @p0) RETURNING id", codigo & unico("BQ")))
         sql("UPDATE asociaciones_generales SET caja = @p0, iva_cobrar = @p1, compra_mercaderia = @p2 WHERE id = 1", cuenta("CAJA"), cuenta("IVA"), cuenta("MERC"))
         Dim f = buscar(nombre)
         seleccionar(f, compra)
-        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
+        conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
         Dim lineas = CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra))
         Assert.True(lineas > 0)
         ' Generating again, when asked to overwrite, rebuilds the entry instead of adding to it.
-        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
+        conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "GenerarPolizasToolStripMenuItem").PerformClick())
         Assert.Equal(lineas, CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra)))
 
         ctl(Of ToolStripMenuItem)(f, "AbrirSelecciónToolStripMenuItem").PerformClick()
         Dim editor = abiertas(Of Gui.EditarLineasPoliza)().Single()
-        conAvisos(Sub() editor.Close())
+        conMensajes(Sub() editor.Close())
 
         ctl(Of ToolStripMenuItem)(f, "ImprimirSeleccionToolStripMenuItem").PerformClick()
         Dim vista = abiertas(Of PerpetuumSoft.Reporting.View.PreviewForm)().Single()
         Assert.Contains(nombre, vista.ReportViewer.Document.ToString())
         vista.Close()
 
-        conAvisos(Sub() ctl(Of ToolStripMenuItem)(f, "EliminarPartidasToolStripMenuItem").PerformClick())
+        conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "EliminarPartidasToolStripMenuItem").PerformClick())
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM lineas WHERE padre = @p0", compra)))
         f.Close()
     End Sub
@@ -516,7 +422,7 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_imprime_las_boletas_de_sueldo_seleccionadas()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim empleado = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Empleado') RETURNING id", nombre))
         Dim boleta = CInt(sql("INSERT INTO boletas_sueldos (tipo_documento, serie, numero, nombre, empleado, fecha_emision, fecha_contable, monto, monto_pago) " &
                               "VALUES (24, 'BS', '1', @p0, @p1, @p2, @p2, 3000, 2800) RETURNING id", nombre & " Empleado", empleado, dia))
@@ -537,10 +443,10 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Busqueda_exporta_ventas_que_Operacion_importa_de_nuevo()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, empresa, direccion) VALUES (@p0, 'Exportado', 'Export S.A.', 'Zona 1') RETURNING id", nombre))
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto exportado', '< no asignada >') RETURNING id", nombre))
-        Dim v = nuevaVenta(dia, serie(), nombre, 300)
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre, 300)
         sql("UPDATE ventas SET cliente = @p0 WHERE id = @p1", cliente, v.id)
         sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, v.id)
         Dim g = nuevaCompra(dia, nombre, 10)
@@ -593,9 +499,9 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub BusquedaCuentasContables_filtra_y_devuelve_la_cuenta()
-        Dim codigo = marca()
+        Dim codigo = unico("BQ")
         Dim id = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, 'Cuenta de prueba') RETURNING id", codigo))
-        sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, 'Otra cuenta') RETURNING id", marca())
+        sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES (@p0, 'Otra cuenta') RETURNING id", unico("BQ"))
         ' The account list is cached until the table's change counters move; they are published
         ' when the inserting session goes idle.
         sql("SELECT pg_stat_force_next_flush()")
@@ -612,7 +518,7 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub BusquedaProyectos_lista_los_abiertos_y_devuelve_el_proyecto()
-        Dim codigo = marca()
+        Dim codigo = unico("BQ")
         Dim abierto = CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, 'Proyecto abierto') RETURNING id", codigo))
         Dim otro = CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, 'Otro proyecto') RETURNING id", codigo & "X"))
         Dim elegidos As List(Of Proyecto) = Nothing
@@ -627,7 +533,7 @@ Public Class BusquedaTests
 
     <Fact>
     Public Sub BusquedaHojasTrabajo_y_SalidasBodega_dan_lo_pendiente_de_cobro_del_cliente()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim cliente As New Contacto() With {.nombres = nombre, .apellidos = "Cobro", .segmento = Segmento.NoAsignado, .vendedor = Vendedor.Ninguno, .municipio = 0}
         cliente.insert()
         Dim hoja = CInt(sql("INSERT INTO hojas_trabajo (numero, cliente, descripcion, fecha_emision, cobrada) VALUES (@p0, @p1, 'Revisión', current_date, true) RETURNING id", nombre, cliente.id))
@@ -658,8 +564,8 @@ Public Class BusquedaTests
     <Fact>
     Public Sub BusquedaAsociablesConTransaccion_da_los_documentos_por_asociar_y_su_saldo()
         Dim dia = diaLibre()
-        Dim nombre = marca()
-        Dim v = nuevaVenta(dia, serie(), nombre, 200)
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre, 200)
         sql("UPDATE ventas SET monto = 200 WHERE id = @p0", v.id)
         Dim compra = nuevaCompra(dia, nombre, 90)
         Dim elegido As IAsociableConTransaccion = Nothing
@@ -727,8 +633,8 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Reportes_ejecuta_un_reporte_con_sus_filtros_y_lo_muestra()
         Dim dia = diaLibre()
-        Dim nombre = marca()
-        nuevaVenta(dia, serie(), nombre & " Reporte", 560)
+        Dim nombre = unico("BQ")
+        nuevaVenta(dia, nuevaSerie("B"), nombre & " Reporte", 560)
         Dim f As New Gui.Reportes()
         f.Show()
         ' The word search narrows the list on every word, in any order.
@@ -748,7 +654,7 @@ Public Class BusquedaTests
         vistaPrevia.Close()
 
         ' A range without data shows no preview.
-        Assert.Single(conAvisos(Sub() conFiltros(dia.AddDays(-400), dia.AddDays(-399), Sub() verReporte(f, id))))
+        Assert.Single(conMensajes(Sub() conFiltros(dia.AddDays(-400), dia.AddDays(-399), Sub() verReporte(f, id))))
         Assert.Empty(abiertas(Of PreviewReport)())
         f.Close()
     End Sub
@@ -756,7 +662,7 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Reportes_pide_rango_y_folio_y_arma_el_libro_con_dos_fuentes()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim compra = nuevaCompra(dia, nombre & " Libro", 112)
         sql("UPDATE compras SET iva = 0.12, libro_iva = 3, empresa = @p1 WHERE id = @p0", compra, Sesion.empresa.id)
         Dim f As New Gui.Reportes()
@@ -775,8 +681,8 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Reportes_exporta_los_datos_a_excel_y_texto_que_se_leen_de_nuevo()
         Dim dia = diaLibre()
-        Dim nombre = marca()
-        nuevaVenta(dia, serie(), nombre & " Hoja", 1234.5D)
+        Dim nombre = unico("BQ")
+        nuevaVenta(dia, nuevaSerie("B"), nombre & " Hoja", 1234.5D)
         Dim f As New Gui.Reportes()
         f.Show()
         conFiltros(dia, dia, Sub() verReporte(f, CInt(sql("SELECT id FROM reportes WHERE funcion = 'clientes_por_venta'"))))
@@ -812,8 +718,8 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Reportes_abre_el_documento_de_un_vinculo()
         Dim dia = diaLibre()
-        Dim nombre = marca()
-        Dim v = nuevaVenta(dia, serie(), nombre, 10)
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre, 10)
         Dim f As New Gui.Reportes()
         f.Show()
         ' Control de cobros links each sale; double-clicking its line in the preview opens it.
@@ -827,7 +733,7 @@ Public Class BusquedaTests
         Assert.Single(abiertas(Of Gui.EditarVentaOperacion)().Where(Function(x) x.id = v.id))
         vista.Close()
         For Each x As Form In abiertas(Of Gui.EditarVentaOperacion)()
-            conAvisos(Sub() x.Close())
+            conMensajes(Sub() x.Close())
         Next
         f.Close()
     End Sub
@@ -837,7 +743,7 @@ Public Class BusquedaTests
         Dim rep As New Reporte.i(id)
         Dim fila = rep.datos(New List(Of String), del, al, New List(Of Integer)).Rows.Cast(Of DataRow).Single(cumple)
         Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs(CStr(fila("hyperlink")))
-        Dim avisos = conAvisos(Sub() llamar(f, "Reportes_HyperlinkClick", rep, e))
+        Dim avisos = conMensajes(Sub() llamar(f, "Reportes_HyperlinkClick", rep, e))
         Assert.True(e.Handled)
         Return avisos
     End Function
@@ -845,7 +751,7 @@ Public Class BusquedaTests
     <Fact>
     Public Sub Reportes_cada_vinculo_abre_el_editor_de_su_documento()
         Dim dia = diaLibre()
-        Dim nombre = marca()
+        Dim nombre = unico("BQ")
         Dim compra = nuevaCompra(dia, nombre & " Compra", 100)
         Dim gasto = nuevaCompra(dia, nombre & " Gasto", 50, esCompra:=False)
         Dim banco = sql("INSERT INTO bancos (nombre, abreviatura) VALUES (@p0, 'BQ') RETURNING id", nombre)
@@ -873,7 +779,7 @@ Public Class BusquedaTests
         Assert.Single(abiertas(Of Gui.EditarOrdenCompra)().Where(Function(x) x.id = orden))
 
         ' Clients by category link the client; a sale without one only says so.
-        Dim sinCliente = nuevaVenta(dia, serie(), nombre, 10)
+        Dim sinCliente = nuevaVenta(dia, nuevaSerie("B"), nombre, 10)
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto', '< no asignada >') RETURNING id", nombre))
         sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, sinCliente.id)
         Assert.Single(seguir(f, 161, dia, dia, Function(r) CStr(r("hyperlink")) = "0"))
@@ -882,7 +788,7 @@ Public Class BusquedaTests
         Dim e As New PerpetuumSoft.Reporting.Components.HyperlinkEventArgs("1,1")
         llamar(f, "Reportes_HyperlinkClick", New Reporte.i(131), e)
         Assert.False(e.Handled)
-        conAvisos(Sub() f.Close())
+        conMensajes(Sub() f.Close())
         Assert.Empty(abiertas(Of Gui.EditarCompra)())
     End Sub
 
@@ -939,13 +845,13 @@ End Class
 ''' stand-in) and e-mailing their PDFs (the mail stand-in), both of the sales tests.
 ''' </summary>
 Public Class BusquedaVentasTests
+    Inherits Prueba
     Implements IClassFixture(Of Caja.CajaCertificador), IClassFixture(Of ServidorCorreo)
 
     Private ReadOnly correo As ServidorCorreo
 
     Public Sub New(certificador As Caja.CajaCertificador, correo As ServidorCorreo)
         Me.correo = correo
-        Base.conectar()
         Dim carpeta = Path.Combine(Path.GetTempPath(), "fel-" & Guid.NewGuid().ToString("N"))
         ejecutar("UPDATE empresas SET nit = '1234567-9', razon = 'EMPRESA DE PRUEBA, S.A.'")
         ejecutar("UPDATE parametros SET certificador = 'Digifact', fel_url = 'http://127.0.0.1:" & Caja.CajaCertificador.PUERTO & "/digifact', " &
@@ -962,7 +868,7 @@ Public Class BusquedaVentasTests
 
     ''' <summary>A sale of an electronic series for a client with an e-mail address.</summary>
     Private Shared Function venta(nombre As String, correo As String) As Venta
-        Dim s As New SerieVenta() With {.serie = "E" & New Random().Next(100000, 999999), .tipo = SerieVenta.Tipos.Factura,
+        Dim s As New SerieVenta() With {.serie = unico("E"), .tipo = SerieVenta.Tipos.Factura,
             .tipo_documento = TiposDocumento.FacturaVenta, .es_electronica = True, .lineas = 50, .inactiva = False}
         s.insert()
         ejecutar(String.Format("UPDATE series SET formato = '<Report Name=""facturas_fel""/>' WHERE id = {0}", s.id))
@@ -982,9 +888,9 @@ Public Class BusquedaVentasTests
     Private Shared Function buscar(texto As String) As Gui.Busqueda
         Dim f As New Gui.Busqueda()
         f.Show()
-        BusquedaTests.ctl(Of TextBox)(f, "txtBuscar").Text = texto
-        BusquedaTests.ctl(Of Button)(f, "btnBuscar").PerformClick()
-        Dim grid = BusquedaTests.ctl(Of DataGridView)(f, "dgvLista")
+        ctl(Of TextBox)(f, "txtBuscar").Text = texto
+        ctl(Of Button)(f, "btnBuscar").PerformClick()
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
         grid.CurrentCell = grid.Rows(0).Cells("tipo")
         grid.SelectAll()
         Return f
@@ -992,29 +898,29 @@ Public Class BusquedaVentasTests
 
     <Fact>
     Public Sub Busqueda_certifica_las_ventas_y_guarda_su_pdf()
-        Dim nombre = "BQF" & New Random().Next(100000, 999999)
+        Dim nombre = unico("BQF")
         Dim v = venta(nombre, "")
         Dim f = buscar(nombre)
         ' One summary at the end, nothing to ask on the way.
-        Assert.Equal(1, BusquedaTests.conAvisos(Sub() BusquedaTests.ctl(Of ToolStripMenuItem)(f, "CertificarVentasToolStripMenuItem").PerformClick()).Count)
+        Assert.Equal(1, conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "CertificarVentasToolStripMenuItem").PerformClick()).Count)
         v = New Venta(v.id)
         Assert.True(v.certificada(True))
         Assert.True(v.impresa)
         Assert.True(File.Exists(Fel.ventaPDF(v)))
         ' The row shows the certified series and number before the internal ones.
-        Assert.Equal(v.fel_serie & "/" & v.serie, CStr(BusquedaTests.ctl(Of DataGridView)(f, "dgvLista").Rows(0).Cells("serie").Value))
+        Assert.Equal(v.fel_serie & "/" & v.serie, CStr(ctl(Of DataGridView)(f, "dgvLista").Rows(0).Cells("serie").Value))
         f.Close()
     End Sub
 
     <Fact>
     Public Sub Busqueda_envia_por_correo_las_ventas_certificadas()
-        Dim nombre = "BQM" & New Random().Next(100000, 999999)
+        Dim nombre = unico("BQM")
         Dim v = venta(nombre, "cliente." & nombre.ToLower() & "@ejemplo.com")
         Dim sinCertificar = venta(nombre, "otro@ejemplo.com")
         v.certificarFEL(Nit.tipoIdFel.NIT)
         Dim f = buscar(nombre)
         ' The uncertified sale is reported and skipped; then the summary.
-        Assert.Equal(2, BusquedaTests.conAvisos(Sub() BusquedaTests.ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()).Count)
+        Assert.Equal(2, conMensajes(Sub() ctl(Of ToolStripMenuItem)(f, "EnviarVentasPorCorreoToolStripMenuItem").PerformClick()).Count)
         Dim recibido = correo.mensajes().Single(Function(m) m.Contains(nombre.ToLower()))
         Assert.Contains("Subject: Su factura", recibido)
         Assert.Equal("operador", New Venta(v.id).enviada_por_correo_usuario)

@@ -45,59 +45,23 @@ End Class
 ''' providers. Each test makes its own rows with the program's classes on a date of its own.
 ''' </summary>
 Public Class CajaTests
+    Inherits Prueba
     Implements IClassFixture(Of CajaCertificador), IClassFixture(Of ServidorCorreo)
 
     Private Shared ReadOnly azar As New Random()
     Private ReadOnly correo As ServidorCorreo
 
     Public Sub New(certificador As CajaCertificador, correo As ServidorCorreo)
-        Base.conectar()
         Me.correo = correo
     End Sub
 
 #Region "Ayudas"
-    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim p = f.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-        Return CType(f.GetType().GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), T)
-    End Function
-
-    Private Shared Sub llamar(f As Object, metodo As String, ParamArray args() As Object)
-        Dim m = f.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) _
-                 .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-        m.Invoke(f, args)
-    End Sub
-
     ''' <summary>A day of last year (an open month) that no other test uses.</summary>
     Private Shared Function diaLibre() As Date
         Do
             Dim d = New Date(Date.Today.Year - 1, 1, 1).AddDays(azar.Next(0, 360))
             If CLng(sql("SELECT count(*) FROM ventas WHERE fecha_emision = @p0", d)) = 0 Then Return d
         Loop
-    End Function
-
-    Private Shared Function serie(Optional electronica As Boolean = False) As SerieVenta
-        Dim s As New SerieVenta()
-        s.serie = "T" & azar.Next(100000, 999999)
-        s.tipo = SerieVenta.Tipos.Factura
-        s.tipo_documento = TiposDocumento.FacturaVenta
-        s.es_electronica = electronica
-        s.lineas = 50
-        s.inactiva = False
-        s.insert()
-        Return s
     End Function
 
     ''' <summary>A sale with its lines (cantidad, precio, descuento), as EditarVenta saves it.</summary>
@@ -154,39 +118,13 @@ Public Class CajaTests
         Return cuerpo & "-" & If(dv = 10, "K", CStr(dv))
     End Function
 
-    ''' <summary>
-    ''' Runs accion answering each message box with its default button (OK, or Yes for a question),
-    ''' and returns their texts.
-    ''' </summary>
-    Private Shared Function conMensajes(accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
-
     ''' <summary>A client (contact) and a project of its own, for the documents that need them.</summary>
     Private Shared Function nuevoCliente(nombre As String) As Integer
         Return CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, nombre_factura, direccion_factura) VALUES (@p0, 'PRUEBA', 'CF', @p0, 'CIUDAD') RETURNING id", nombre))
     End Function
 
     Private Shared Function nuevoProyecto(descripcion As String) As Integer
-        Return CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, @p1) RETURNING id", "PR" & azar.Next(100000, 999999), descripcion))
+        Return CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, @p1) RETURNING id", unico("PR"), descripcion))
     End Function
 #End Region
 
@@ -194,7 +132,7 @@ Public Class CajaTests
     <Fact>
     Public Sub Caja_lista_del_dia_y_totales_del_sistema()
         Dim fecha = diaLibre()
-        Dim s = serie()
+        Dim s = nuevaSerie("T")
         Dim v = nuevaVenta(fecha, s, lineas:={{1D, 100D, 0D}})
         v.pago_efectivo = 100
         v.pago_tarjeta = 0
@@ -204,7 +142,7 @@ Public Class CajaTests
         anulada.anulado = True
         anulada.update(False)
         Dim r As New ReciboCaja()
-        r.numero = "R" & azar.Next(100000, 999999)
+        r.numero = unico("R")
         r.fecha = fecha
         r.pago_efectivo = 30
         r.pago_tarjeta = 25
@@ -276,7 +214,7 @@ Public Class CajaTests
     <Fact>
     Public Sub Venta_suma_sus_lineas_descuentos_devoluciones_y_anticipos()
         Dim fecha = diaLibre()
-        Dim v = nuevaVenta(fecha, serie(), lineas:={{2D, 50D, 10D}, {1D, 30D, 0D}})
+        Dim v = nuevaVenta(fecha, nuevaSerie("T"), lineas:={{2D, 50D, 10D}, {1D, 30D, 0D}})
         ' The sale's amount follows its lines (2 x 50 - 10 + 30).
         Assert.Equal(120D, v.monto)
         Assert.Equal(130D, v.subtotal_quetzales)
@@ -288,7 +226,7 @@ Public Class CajaTests
         d.monto = 30
         d.insert()
         Dim anticipo As New ReciboCaja()
-        anticipo.numero = "A" & azar.Next(100000, 999999)
+        anticipo.numero = unico("A")
         anticipo.fecha = fecha
         anticipo.monto = 20
         anticipo.es_anticipo = True
@@ -309,18 +247,18 @@ Public Class CajaTests
     <Fact>
     Public Sub Venta_numera_cada_serie_desde_su_ultimo_numero()
         Dim fecha = diaLibre()
-        Dim s = serie()
+        Dim s = nuevaSerie("T")
         Assert.Equal("000001", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, s.serie))
         Dim v = nuevaVenta(fecha, s)
         v.numero = "000099"
         v.update(False)
         Assert.Equal("000100", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, s.serie))
-        Assert.Equal("000001", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, serie().serie))
+        Assert.Equal("000001", Venta.siguiente(fecha, TiposDocumento.FacturaVenta, nuevaSerie("T").serie))
     End Sub
 
     <Fact>
     Public Sub Venta_duplicada_toma_el_siguiente_numero_con_sus_lineas()
-        Dim s = serie()
+        Dim s = nuevaSerie("T")
         Dim v = nuevaVenta(diaLibre(), s, lineas:={{3D, 20D, 0D}})
         v.crear_siguiente(True)
         Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie_id = @p0 AND numero = '000002'", s.id))
@@ -336,10 +274,10 @@ Public Class CajaTests
     Public Sub Reportes_de_ventas_se_generan_con_los_documentos_del_dia()
         Dim fecha = diaLibre()
         Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit) VALUES ('EVA', 'RUIZ', 'CF') RETURNING id"))
-        Dim v = nuevaVenta(fecha, serie(), vence:=30, lineas:={{2D, 40D, 0D}})
+        Dim v = nuevaVenta(fecha, nuevaSerie("T"), vence:=30, lineas:={{2D, 40D, 0D}})
         v.idReferenciaContacto = cliente
         v.update(False)
-        Dim r0 As New ReciboCaja() With {.numero = "R" & azar.Next(100000, 999999), .fecha = fecha, .cliente = cliente, .monto = 15, .pago_efectivo = 15, .es_anticipo = True, .usuario = "operador", .descuento = 0}
+        Dim r0 As New ReciboCaja() With {.numero = unico("R"), .fecha = fecha, .cliente = cliente, .monto = 15, .pago_efectivo = 15, .es_anticipo = True, .usuario = "operador", .descuento = 0}
         r0.insert()
         sql("INSERT INTO entregas_ventas (venta, numero, fecha_entrega, hora_entrega, tipo) VALUES (@p0, '1', @p1, '10:00', 2)", v.id, fecha)
         sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, fecha_entrega, cliente, monto) VALUES ('Q1', @p0, @p0, @p0, @p1, 99)", fecha, cliente)
@@ -359,7 +297,7 @@ Public Class CajaTests
         sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES ('1.1.99', 'Caja prueba'), ('2.1.99', 'IVA prueba'), ('4.1.99', 'Ventas prueba') ON CONFLICT DO NOTHING")
         sql("UPDATE asociaciones_generales SET caja = (SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'), " &
             "iva_pagar = (SELECT id FROM cuentas_contables WHERE codigo = '2.1.99'), ventas = (SELECT id FROM cuentas_contables WHERE codigo = '4.1.99') WHERE id = 1")
-        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 112D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 112D, 0D}})
         v.generar_lineas()
         Dim t As New TotalPartida(v.id)
         Assert.True(t.cuadra)
@@ -373,7 +311,7 @@ Public Class CajaTests
     ''' </summary>
     <Fact>
     Public Sub Venta_se_reparte_en_proyectos_hasta_su_monto()
-        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 100D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}})
         Dim norte = nuevoProyecto("NORTE"), sur = nuevoProyecto("SUR")
         Using f As New Gui.EditarVentaOperacion(v.id)
             llamar(f, "OnLoad", EventArgs.Empty)
@@ -414,7 +352,7 @@ Public Class CajaTests
         sql("INSERT INTO cuentas_contables (codigo, nombre) VALUES ('1.1.99', 'Caja prueba'), ('2.1.99', 'IVA prueba'), ('4.1.99', 'Ventas prueba') ON CONFLICT DO NOTHING")
         sql("UPDATE asociaciones_generales SET caja = (SELECT id FROM cuentas_contables WHERE codigo = '1.1.99'), " &
             "iva_pagar = (SELECT id FROM cuentas_contables WHERE codigo = '2.1.99'), ventas = (SELECT id FROM cuentas_contables WHERE codigo = '4.1.99') WHERE id = 1")
-        Dim s = serie()
+        Dim s = nuevaSerie("T")
         Sesion.ultimaSerieVenta = s.id
         Dim fecha = diaLibre()
         Using f As New Gui.EditarVentaOperacion()
@@ -453,10 +391,10 @@ Public Class CajaTests
     <Fact>
     Public Sub Anticipo_del_cliente_se_aplica_a_la_venta_y_se_quita()
         Dim idCliente = nuevoCliente("ROSA")
-        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 100D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), vence:=30, lineas:={{1D, 100D, 0D}})
         v.idReferenciaContacto = idCliente
         v.update(False)
-        Dim anticipo As New ReciboCaja() With {.numero = "A" & azar.Next(100000, 999999), .fecha = v.fecha_emision, .cliente = idCliente, .monto = 30,
+        Dim anticipo As New ReciboCaja() With {.numero = unico("A"), .fecha = v.fecha_emision, .cliente = idCliente, .monto = 30,
             .pago_efectivo = 30, .es_anticipo = True, .usuario = "operador", .descuento = 0}
         anticipo.insert()
         Using f As New Gui.EditarVentaOperacion(v.id)
@@ -485,7 +423,7 @@ Public Class CajaTests
     ''' </summary>
     <Fact>
     Public Sub Solicitud_de_cobro_pide_direccion_y_se_imprime()
-        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 80D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), vence:=30, lineas:={{1D, 80D, 0D}})
         v.idReferenciaContacto = nuevoCliente("PABLO")
         v.update(False)
         Dim id As Integer
@@ -528,7 +466,7 @@ Public Class CajaTests
     Public Sub Digifact_certifica_valida_el_nit_y_anula_la_venta()
         certificador(Fel.Certificadores.Digifact)
         Dim receptor = nitNuevo()
-        Dim v = nuevaVenta(diaLibre(), serie(True), receptor, lineas:={{2D, 56D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), receptor, lineas:={{2D, 56D, 0D}})
         v.certificarFEL(Nit.tipoIdFel.NIT)
         v = New Venta(v.id)
         Assert.True(v.certificada(True))
@@ -554,7 +492,7 @@ Public Class CajaTests
     <Fact>
     Public Sub Cari_certifica_y_anula_y_una_segunda_anulacion_se_acepta_como_hecha()
         certificador(Fel.Certificadores.Cari)
-        Dim v = nuevaVenta(diaLibre(), serie(True), "CF", lineas:={{1D, 25D, 5D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), "CF", lineas:={{1D, 25D, 5D}})
         v.certificarFEL(Nit.tipoIdFel.NIT)
         v = New Venta(v.id)
         Assert.True(v.certificada(True))
@@ -568,7 +506,7 @@ Public Class CajaTests
     Public Sub Ecofactura_certifica_por_SOAP_y_rechaza_un_receptor_invalido()
         certificador(Fel.Certificadores.Ecofactura)
         Dim receptor = nitNuevo()
-        Dim v = nuevaVenta(diaLibre(), serie(True), receptor, lineas:={{3D, 10D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), receptor, lineas:={{3D, 10D, 0D}})
         v.certificarFEL(Nit.tipoIdFel.NIT)
         v = New Venta(v.id)
         Assert.True(v.certificada(True))
@@ -578,7 +516,7 @@ Public Class CajaTests
         Assert.True(New Venta(v.id).anulado)
 
         ' A NIT whose check digit is wrong is refused by the certifier.
-        Dim mala = nuevaVenta(diaLibre(), serie(True), "1234567-8", lineas:={{1D, 10D, 0D}})
+        Dim mala = nuevaVenta(diaLibre(), nuevaSerie("T", True), "1234567-8", lineas:={{1D, 10D, 0D}})
         Assert.Throws(Of VentaFelException)(Sub() mala.certificarFEL(Nit.tipoIdFel.NIT))
         Assert.False(New Venta(mala.id).certificada(True))
     End Sub
@@ -590,7 +528,7 @@ Public Class CajaTests
         sql("UPDATE parametros SET pdf_fel_carpeta = @p0, smtp_servidor = '127.0.0.1', smtp_puerto = @p1, smtp_usuario = @p2, smtp_password = @p3, smtp_asunto = 'Su factura', smtp_mensaje = 'Adjuntamos su factura.'",
             carpeta, correo.puerto, ServidorCorreo.USUARIO, ServidorCorreo.CLAVE)
         Sesion.recargarParametros()
-        Dim s = serie(True)
+        Dim s = nuevaSerie("T", True)
         sql("UPDATE series SET formato = '<Report Name=""facturas_fel""/>' WHERE id = @p0", s.id)
         Dim v = nuevaVenta(diaLibre(), s, lineas:={{1D, 75D, 0D}})
         v.certificarFEL(Nit.tipoIdFel.NIT)
@@ -624,7 +562,7 @@ Public Class CajaTests
         sql("UPDATE parametros SET pdf_fel_carpeta = @p0, pdf_fel_agrupar = @p1", carpeta, Fel.AgruparPDF.FechaMes)
         Sesion.recargarParametros()
         Dim fecha = diaLibre()
-        Dim v = nuevaVenta(fecha, serie())
+        Dim v = nuevaVenta(fecha, nuevaSerie("T"))
         Dim archivo = Fel.ventaPDF(v)
         Assert.Equal(Path.Combine(carpeta, fecha.ToString("yyyy-MM")), Path.GetDirectoryName(archivo))
         Assert.True(Directory.Exists(Path.GetDirectoryName(archivo)))
@@ -650,11 +588,11 @@ Public Class CajaTests
         Dim fecha = diaLibre()
         sql("INSERT INTO contactos (nombres, apellidos) VALUES ('Luis', 'Pérez') RETURNING id")
         Dim cliente = CInt(sql("SELECT max(id) FROM contactos"))
-        Dim v = nuevaVenta(fecha, serie(), vence:=30, lineas:={{1D, 200D, 0D}})
+        Dim v = nuevaVenta(fecha, nuevaSerie("T"), vence:=30, lineas:={{1D, 200D, 0D}})
         v.idReferenciaContacto = cliente
         v.update(False)
         Dim r As New ReciboCaja()
-        r.numero = "RC" & azar.Next(100000, 999999)
+        r.numero = unico("RC")
         r.fecha = fecha
         r.cliente = cliente
         r.descuento = 0
@@ -677,14 +615,14 @@ Public Class CajaTests
     <Fact>
     Public Sub Linea_de_recibo_no_se_guarda_en_un_mes_cerrado()
         Dim r As New ReciboCaja()
-        r.numero = "RX" & azar.Next(100000, 999999)
+        r.numero = unico("RX")
         r.fecha = diaLibre()
         r.descuento = 0
         r.usuario = "operador"
         r.insert()
         ' The receipt's month is closed afterwards.
         sql("UPDATE recibos_caja SET emision = @p0 WHERE id = @p1", New Date(Date.Today.Year - 5, 3, 10), r.id)
-        Dim v = nuevaVenta(diaLibre(), serie(), vence:=30, lineas:={{1D, 10D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), vence:=30, lineas:={{1D, 10D, 0D}})
         Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 10}
         Assert.Throws(Of MesCerradoException)(Sub() l.insert())
     End Sub
@@ -692,14 +630,14 @@ Public Class CajaTests
 
 #Region "Punto de venta"
     Private Shared Function producto(precio As Decimal) As String
-        Dim codigo = "PV" & azar.Next(100000, 999999)
+        Dim codigo = unico("PV")
         sql("INSERT INTO productos (codigo, nombre, precio, precio_dolares, lleva_inventario) VALUES (@p0, @p1, @p2, 1, false)", codigo, "PRODUCTO " & codigo, precio)
         Return codigo
     End Function
 
     <Fact>
     Public Sub Pos_cobra_en_efectivo_la_venta_de_los_codigos_leidos()
-        Dim s = serie()
+        Dim s = nuevaSerie("T")
         Dim a = producto(25D), b = producto(5D)
         Dim actualizada As Object = Nothing
         Using f As New Gui.Pos()
@@ -727,7 +665,7 @@ Public Class CajaTests
 #Region "Notas de crédito"
     <Fact>
     Public Sub Series_de_notas_de_credito_electronicas_y_preimpresas_se_crean_desde_Series()
-        Dim nombre = "N" & azar.Next(100000, 999999)
+        Dim nombre = unico("N")
         Using f = Gui.EditarSerieVenta.NotaCredito(True)
             ctl(Of Control)(f, "txtSerie").Text = nombre
             llamar(f, "guardar")
@@ -742,7 +680,7 @@ Public Class CajaTests
 
     Private Shared Function notaElectronica(fecha As Date, ParamArray lineas() As Tuple(Of Integer, Decimal)) As NotaVenta
         Dim s As New SerieVenta()
-        s.serie = "N" & azar.Next(100000, 999999)
+        s.serie = unico("N")
         s.tipo = SerieVenta.Tipos.NotaCredito
         s.tipo_documento = TiposDocumento.NotaCreditoVenta
         s.es_electronica = True
@@ -771,7 +709,7 @@ Public Class CajaTests
     Public Sub Nota_de_credito_electronica_se_certifica_con_la_venta_que_acredita()
         certificador(Fel.Certificadores.Digifact)
         Dim fecha = diaLibre()
-        Dim v = nuevaVenta(fecha, serie(True), lineas:={{2D, 56D, 0D}})
+        Dim v = nuevaVenta(fecha, nuevaSerie("T", True), lineas:={{2D, 56D, 0D}})
         v.certificarFEL(Nit.tipoIdFel.NIT)
         Dim n = notaElectronica(fecha, Tuple.Create(v.id, 33.6D))
         n.certificarFEL(Nit.tipoIdFel.NIT)
@@ -781,7 +719,7 @@ Public Class CajaTests
         Assert.Equal("12345678", n.fel_nit_certificador)
 
         ' A note of a sale that wasn't certified, or of two sales, is not sent.
-        Dim sinCertificar = nuevaVenta(fecha, serie(True), lineas:={{1D, 10D, 0D}})
+        Dim sinCertificar = nuevaVenta(fecha, nuevaSerie("T", True), lineas:={{1D, 10D, 0D}})
         Assert.Throws(Of VentaFelException)(Sub() notaElectronica(fecha, Tuple.Create(sinCertificar.id, 5D)).certificarFEL(Nit.tipoIdFel.NIT))
         Dim dos = notaElectronica(fecha, Tuple.Create(v.id, 1D), Tuple.Create(sinCertificar.id, 1D))
         Assert.Throws(Of VentaFelException)(Sub() dos.certificarFEL(Nit.tipoIdFel.NIT))
@@ -793,7 +731,7 @@ Public Class CajaTests
         For Each c In {Fel.Certificadores.Ecofactura, Fel.Certificadores.Cari}
             certificador(c)
             Dim fecha = diaLibre()
-            Dim v = nuevaVenta(fecha, serie(True), lineas:={{1D, 100D, 0D}})
+            Dim v = nuevaVenta(fecha, nuevaSerie("T", True), lineas:={{1D, 100D, 0D}})
             v.certificarFEL(Nit.tipoIdFel.NIT)
             Dim n = notaElectronica(fecha, Tuple.Create(v.id, 100D))
             n.certificarFEL(Nit.tipoIdFel.NIT)
@@ -808,12 +746,12 @@ Public Class CajaTests
     ''' </summary>
     <Fact>
     Public Sub Nota_de_credito_preimpresa_pide_cliente_acredita_ventas_y_se_imprime()
-        Dim s As New SerieVenta() With {.serie = "P" & azar.Next(100000, 999999), .tipo = SerieVenta.Tipos.NotaCredito,
+        Dim s As New SerieVenta() With {.serie = unico("P"), .tipo = SerieVenta.Tipos.NotaCredito,
             .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
         s.insert()
         sql("UPDATE series SET formato = '<Report Name=""nota""/>', formato_detalle = '<Report Name=""detalle""/>' WHERE id = @p0", s.id)
         Dim idCliente = nuevoCliente("ELENA")
-        Dim v = nuevaVenta(diaLibre(), serie(), lineas:={{1D, 100D, 0D}})
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}})
         v.idReferenciaContacto = idCliente
         v.update(False)
         Dim obra = nuevoProyecto("OBRA NOTA")
@@ -860,14 +798,14 @@ Public Class CajaTests
     <Fact>
     Public Sub Cotizacion_se_guarda_con_su_cliente_y_crea_la_venta_con_sus_lineas()
         Dim s As New SerieVenta()
-        s.serie = "C" & azar.Next(100000, 999999)
+        s.serie = unico("C")
         s.tipo = SerieVenta.Tipos.Cotizacion
         s.tipo_documento = TiposDocumento.Cotizacion
         s.es_electronica = False
         s.lineas = 100
         s.inactiva = False
         s.insert()
-        Dim factura = serie()
+        Dim factura = nuevaSerie("T")
         Sesion.ultimaSerieVenta = factura.id
         Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, nombre_factura) VALUES ('ANA', 'LOPEZ', 'CF', 'ANA LOPEZ') RETURNING id"))
         Dim idProducto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", producto(12.5D)))
@@ -902,7 +840,7 @@ Public Class CajaTests
     <Fact>
     Public Sub Lineas_de_cotizacion_se_importan_de_Excel_por_codigo_o_abiertas()
         Dim codigo = producto(12D)
-        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente, tasa) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos), 8) RETURNING id", "X" & azar.Next(100000, 999999), diaLibre()))
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente, tasa) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos), 8) RETURNING id", unico("X"), diaLibre()))
         ' A sheet with titles: quantity, code, open description, price.
         Dim archivo = Path.Combine(Path.GetTempPath(), "cotizacion-" & Guid.NewGuid().ToString("N") & ".xls")
         Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
@@ -939,7 +877,7 @@ Public Class CajaTests
     <Fact>
     Public Sub Presupuesto_de_cotizacion_agrega_y_cambia_lineas_por_rubro()
         Dim fecha = diaLibre()
-        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos)) RETURNING id", "C" & azar.Next(100000, 999999), fecha))
+        Dim cot = CInt(sql("INSERT INTO cotizaciones (numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, @p1, @p1, (SELECT min(id) FROM contactos)) RETURNING id", unico("C"), fecha))
         Dim codigo = producto(8D)
         Dim idProducto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigo))
         sql("UPDATE productos SET lleva_inventario = true WHERE id = @p0", idProducto)
@@ -993,10 +931,10 @@ Public Class CajaTests
         Dim destino = CInt(sql("INSERT INTO bodegas (nombre) VALUES (@p0) RETURNING id", "BODEGA " & a))
         Dim ajuste = CInt(sql("INSERT INTO ajustes (numero, fecha, bodega, motivo) VALUES (@p0, current_date - 1, 0, (SELECT min(id) FROM motivos_ajustes WHERE saldo > 0)) RETURNING id", "AJ" & a))
         sql("INSERT INTO lineas_ajustes (ajuste, producto, cantidad) SELECT @p0, id, 20 FROM productos WHERE codigo IN (@p1, @p2)", ajuste, a, b)
-        Dim s As New SerieVenta() With {.serie = "C" & azar.Next(100000, 999999), .tipo = SerieVenta.Tipos.Cotizacion, .tipo_documento = TiposDocumento.Cotizacion,
+        Dim s As New SerieVenta() With {.serie = unico("C"), .tipo = SerieVenta.Tipos.Cotizacion, .tipo_documento = TiposDocumento.Cotizacion,
             .es_electronica = False, .lineas = 100, .inactiva = False}
         s.insert()
-        Dim numero = "M" & azar.Next(100000, 999999)
+        Dim numero = unico("M")
         Dim cot = CInt(sql("INSERT INTO cotizaciones (serie, numero, fecha_emision, fecha_contable, cliente) VALUES (@p0, @p1, current_date, current_date, @p2) RETURNING id", s.serie, numero, nuevoCliente("TOMAS")))
         Dim lineaB As LineaCotizacion = Nothing
         For Each l In {Tuple.Create(a, 10D), Tuple.Create(b, 30D), Tuple.Create(servicio, 1D)}
@@ -1046,7 +984,7 @@ Public Class CajaTests
         Dim idProducto = CInt(sql("UPDATE productos SET es_consignacion = true WHERE codigo = @p0 RETURNING id", codigo))
         Dim r As New ReciboConsignacion()
         r.serie = "RC"
-        r.numero = CStr(azar.Next(100000, 999999))
+        r.numero = unico()
         r.contacto = proveedor
         r.bodega = 0
         r.fecha_emision = diaLibre()

@@ -5,133 +5,6 @@ Namespace Conta
 ''' calendar year), so that the balances it reads hold only its own rows.
 ''' </summary>
 Public Module ContaAyudas
-    Public Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>A control or field of a form, as its designer declares it.</summary>
-    Public Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim p = tipo.GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-            Dim c = tipo.GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            If c IsNot Nothing Then Return CType(c.GetValue(f), T)
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMemberException(f.GetType().Name, nombre)
-    End Function
-
-    Public Function llamar(f As Object, metodo As String, ParamArray args() As Object) As Object
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim m = tipo.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly) _
-                        .FirstOrDefault(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-            If m IsNot Nothing Then
-                Try
-                    Return m.Invoke(f, args)
-                Catch ex As TargetInvocationException
-                    Throw ex.InnerException
-                End Try
-            End If
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMethodException(f.GetType().Name, metodo)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion while answering every message box it shows with its default button (OK, or Yes
-    ''' for a question), and returns their texts.
-    ''' </summary>
-    Public Function conMensajes(accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
-                                       Dim si = If(f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK), TryCast(f.AcceptButton, Button))
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
-
-    ''' <summary>
-    ''' Runs accion while handing each modal window of type T that it opens, once, to enDialogo
-    ''' (which must close it).
-    ''' </summary>
-    Public Sub conDialogo(Of T As Form)(accion As Action, enDialogo As Action(Of T))
-        Dim vistos As New List(Of Form)
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                For Each d In Application.OpenForms.OfType(Of T).Where(Function(x) x.Modal AndAlso Not vistos.Contains(x)).ToList()
-                                    vistos.Add(d)
-                                    enDialogo(d)
-                                Next
-                            End Sub
-        tm.Start()
-        Try
-            accion()
-        Finally
-            tm.Stop()
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Runs accion answering the save dialog it opens with ruta (Mono shows it as a form of its
-    ''' own) and every message box with its default button; returns the boxes' texts. After
-    ''' writing a file the forms open it with the desktop's program for it; where there is none,
-    ''' Process.Start fails, and that is not what the tests look at.
-    ''' </summary>
-    Public Function conArchivo(ruta As String, accion As Action) As List(Of String)
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm").ToList()
-                                    f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
-                                    CType(f.AcceptButton, Button).PerformClick()
-                                Next
-                            End Sub
-        tm.Start()
-        Try
-            Return conMensajes(Sub()
-                                   Try
-                                       accion()
-                                   Catch ex As ComponentModel.Win32Exception
-                                   End Try
-                               End Sub)
-        Finally
-            tm.Stop()
-        End Try
-    End Function
-
-    ''' <summary>A query of the program's resources (My.Resources is the program's own).</summary>
-    Public Function recurso(nombre As String) As String
-        Dim t = GetType(CuentaContable).Assembly.GetType("DORSANIA.My.Resources.Resources")
-        Return CStr(t.GetProperty(nombre, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing))
-    End Function
-
-    ''' <summary>Every month of the year open for documents.</summary>
-    Public Sub abrirAño(año As Integer)
-        sql("INSERT INTO meses_abiertos (annio, mes) SELECT @p0, m FROM generate_series(1, 12) m ON CONFLICT DO NOTHING", año)
-    End Sub
-
     ''' <summary>An account of the chart, made as Nomenclatura makes it (with its relations).</summary>
     Public Function cuenta(codigo As String, nombre As String, saldo As String, balance As Boolean, Optional padre As Integer = 0) As Integer
         Dim c As New CuentaContable()
@@ -197,10 +70,7 @@ End Module
 
 ''' <summary>Contabilidad (CuentasContables): the balances in its views.</summary>
 Public Class ContaCuentasContablesTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     Private Shared Function filas(f As Gui.CuentasContables) As DataView
         Return CType(ctl(Of DataGridView)(f, "dgvLista").DataSource, DataView)
     End Function
@@ -292,10 +162,7 @@ End Class
 
 ''' <summary>An account's ledger (HistorialCuentaContable).</summary>
 Public Class ContaMayorTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Mayor_muestra_debe_haber_y_saldo_y_elimina_el_documento()
         Dim l As New Libros("MY", 2014)
@@ -331,10 +198,7 @@ End Class
 
 ''' <summary>The chart of accounts (Nomenclatura, EditarCuentaContable).</summary>
 Public Class ContaNomenclaturaTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Nomenclatura_agrega_subcuenta_y_elimina_rama()
         Dim raiz = cuenta("NM1", "Raíz NM", "D", True)
@@ -372,10 +236,7 @@ End Class
 
 ''' <summary>Account associations (Asociaciones, AsociacionesGenerales).</summary>
 Public Class ContaAsociacionesTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Asociaciones_de_categoria_y_generales()
         Dim ventas = cuenta("AS41", "Ventas AS", "H", False)
@@ -401,10 +262,7 @@ End Class
 
 ''' <summary>Custom accounting reports and the income-statement structure.</summary>
 Public Class ContaReportesPersonalizadosTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Reporte_personalizado_con_titulos_cuentas_y_formula()
         Dim l As New Libros("RP", 2017)
@@ -454,7 +312,7 @@ Public Class ContaReportesPersonalizadosTests
             Assert.Equal(1, CInt(sql("SELECT count(*) FROM conta.reportes WHERE nombre = 'Caja RL'")))
             Dim id = CInt(sql("SELECT id FROM conta.reportes WHERE nombre = 'Caja RL' AND descripcion = 'Saldo de caja'"))
 
-            conDialogo(Of Gui.EditarTituloReporteContablePersonalizado)(
+            conDialogos(Of Gui.EditarTituloReporteContablePersonalizado)(
                 Sub() llamar(f, "btnAgregarTitulo_Click", Nothing, EventArgs.Empty),
                 Sub(d)
                     ctl(Of TextBox)(d, "txtNombre").Text = "Caja"
@@ -468,12 +326,19 @@ Public Class ContaReportesPersonalizadosTests
             ctl(Of ComboBox)(f, "cbbCuentas").SelectedValue = l.caja
             llamar(f, "btnAgregar_Click", Nothing, EventArgs.Empty)
 
-            conDialogo(Of Gui.SeleccionarRango)(
+            ' The range, and the scenario when any entry has one (then the books without one).
+            conDialogos(Of Form)(
                 Sub() llamar(f, "btnVer_Click", Nothing, EventArgs.Empty),
                 Sub(d)
-                    ctl(Of DateTimePicker)(d, "dtDel").Value = New Date(2010, 1, 1)
-                    ctl(Of DateTimePicker)(d, "dtAl").Value = New Date(2010, 12, 31)
-                    CType(d.AcceptButton, Button).PerformClick()
+                    If TypeOf d Is Gui.SeleccionarRango Then
+                        ctl(Of DateTimePicker)(d, "dtDel").Value = New Date(2010, 1, 1)
+                        ctl(Of DateTimePicker)(d, "dtAl").Value = New Date(2010, 12, 31)
+                        CType(d.AcceptButton, Button).PerformClick()
+                    ElseIf TypeOf d Is Gui.SeleccionarCategorias Then
+                        Dim escenarios = ctl(Of ListBox)(d, "lstCategorias")
+                        escenarios.SelectedItem = escenarios.Items.Cast(Of DataRowView).Single(Function(r) CStr(r("id")) = ReportesContables.SIN_ESCENARIO)
+                        ctl(Of Button)(d, "btnAceptar").PerformClick()
+                    End If
                 End Sub)
             Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(f, "ReportManager1").DataSources("Datos"), DataTable)
             Assert.Equal(800D, CDec(datos.Select("grupo = 'Caja al 31/12/2010' AND id IS NULL").Single()("saldo")))
@@ -539,10 +404,7 @@ End Class
 
 ''' <summary>Open and closed months (MesesAbiertos, MesAbierto.permitido).</summary>
 Public Class ContaMesesTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Mes_cerrado_rechaza_documentos_y_abierto_los_admite()
         Dim caja = cuenta("MC11", "Caja MC", "D", True)
@@ -574,10 +436,7 @@ End Class
 
 ''' <summary>Payroll: configurations, the payroll run, a salary slip and its entry, advances and absences.</summary>
 Public Class ContaNominaTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     Private Shared Function empleado(nombres As String, apellidos As String) As Integer
         Return CInt(sql("INSERT INTO contactos (nombres, apellidos, nit, dpi, codigo_igss) VALUES (@p0, @p1, '1234567-8', '1234567890101', '2000001') RETURNING id", nombres, apellidos))
     End Function
@@ -765,10 +624,7 @@ End Class
 
 ''' <summary>Work contracts (EditarContratoTrabajo) with their weekly schedule and print data.</summary>
 Public Class ContaContratosTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     <Fact>
     Public Sub Contrato_con_horario_se_guarda_e_imprime()
         Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo, dpi) VALUES ('Marta CT', 'Lima', 'F', '2345678901234') RETURNING id"))
@@ -802,10 +658,7 @@ End Class
 
 ''' <summary>Files for the authorities: the IGSS monthly file, the ISR files and the employer's report.</summary>
 Public Class ContaArchivosTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
+    Inherits Prueba
     Private Shared Function boleta(empleado As Integer, fecha As Date, ParamArray lineas() As Object) As Integer
         Dim b = CInt(sql("INSERT INTO boletas_sueldos (numero, fecha_emision, fecha_contable, pago_desde, pago_hasta, empleado) VALUES ('AR-' || @p0 || '-' || @p1::date, @p1, @p1, date_trunc('month', @p1::date), @p1, @p0) RETURNING id", empleado, fecha))
         For i = 0 To lineas.Length - 1 Step 3

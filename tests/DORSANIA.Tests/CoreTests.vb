@@ -37,9 +37,9 @@ End Class
 ''' PropAdmin through a class of the program (Empresa): insert, load, update, delete.
 ''' </summary>
 Public Class CorePropAdminTests
+    Inherits Prueba
     <Fact>
     Public Sub EmpresaIdaYVuelta()
-        conectar()
         Dim e As New Empresa()
         e.nombre = "Sucursal O'Neil"
         e.orden = Empresa.siguiente_orden()
@@ -69,9 +69,9 @@ End Class
 ''' How Dal.Pg.Query turns database errors into the program's exceptions.
 ''' </summary>
 Public Class CoreQueryTests
+    Inherits Prueba
     <Fact>
     Public Sub QueryMapeaLosErrores()
-        conectar()
         ' A Q3 SQLSTATE is the database telling the user something: DORSANIA.Exception with its text.
         Dim propio = Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.non_query("DO $$ BEGIN RAISE EXCEPTION 'Mes cerrado' USING ERRCODE = 'Q3001'; END $$"))
         Assert.Contains("Mes cerrado", propio.Message)
@@ -113,14 +113,10 @@ Public Class CoreFixTests
 End Class
 
 ''' <summary>
-''' What the core job tests share: the controls of a form by name, and test users made the way
-''' user administration makes them (signed in as admin).
+''' What the core job tests share: test users made the way user administration makes them
+''' (signed in as admin).
 ''' </summary>
 Friend Module CoreComun
-    Public Function control(Of T As Control)(f As Control, nombre As String) As T
-        Return DirectCast(f.Controls.Find(nombre, True)(0), T)
-    End Function
-
     ''' <summary>
     ''' Signs in as admin and creates the user (a role and its usuarios row), after removing what a
     ''' run that stopped halfway may have left.
@@ -137,49 +133,8 @@ Friend Module CoreComun
 
     Public Sub borrarUsuario(nombre As String)
         conectar("admin", "admin")
-        Using c As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            c.Open()
-            Using co As New NpgsqlCommand("DELETE FROM usuarios WHERE usuario=@u", c)
-                co.Parameters.AddWithValue("u", nombre)
-                co.ExecuteNonQuery()
-            End Using
-            Using co As New NpgsqlCommand("DROP ROLE IF EXISTS " & nombre, c)
-                co.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    ''' <summary>
-    ''' Runs accion answering the file dialog it opens with ruta, and every message box with its
-    ''' default button.
-    ''' </summary>
-    Public Sub conArchivo(ruta As String, accion As Action)
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   ' Mono shows the file dialogs in a form of its own, CommonDialog.DialogForm.
-                                   If f.GetType().Name = "DialogForm" Then
-                                       Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
-                                       Do While pendientes.Count > 0
-                                           Dim c = pendientes.Pop()
-                                           If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = ruta
-                                           For Each h As Control In c.Controls
-                                               pendientes.Push(h)
-                                           Next
-                                       Loop
-                                       CType(f.AcceptButton, Button).PerformClick()
-                                   ElseIf f.GetType().Name.Contains("MessageBox") Then
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
+        sql("DELETE FROM usuarios WHERE usuario = @p0", nombre)
+        sql("DROP ROLE IF EXISTS " & nombre)
     End Sub
 
     Public Function rol(nombre As String) As DataTable
@@ -200,13 +155,14 @@ End Module
 ''' the next start.
 ''' </summary>
 Public Class CoreLoginTests
+    Inherits Prueba
     Private Class LoginPrueba
         Inherits Gui.Login
         Public Function firmar(usuario As String, password As String) As Boolean
-            control(Of TextBox)(Me, "txtServidor").Text = "127.0.0.1"
-            control(Of TextBox)(Me, "txtBase").Text = baseDatos
-            control(Of TextBox)(Me, "txtUsuario").Text = usuario
-            control(Of TextBox)(Me, "txtPasswd").Text = password
+            ctl(Of TextBox)(Me, "txtServidor").Text = "127.0.0.1"
+            ctl(Of TextBox)(Me, "txtBase").Text = baseDatos
+            ctl(Of TextBox)(Me, "txtUsuario").Text = usuario
+            ctl(Of TextBox)(Me, "txtPasswd").Text = password
             Return Guardar()
         End Function
     End Class
@@ -218,10 +174,10 @@ Public Class CoreLoginTests
                 Assert.True(f.firmar(usuario, usuario))
             End Using
             Using siguiente As New LoginPrueba()
-                Assert.Equal(usuario, control(Of TextBox)(siguiente, "txtUsuario").Text)
-                Assert.Equal(baseDatos, control(Of TextBox)(siguiente, "txtBase").Text)
-                Assert.Equal("127.0.0.1", control(Of TextBox)(siguiente, "txtServidor").Text)
-                Assert.Equal("", control(Of TextBox)(siguiente, "txtPasswd").Text)
+                Assert.Equal(usuario, ctl(Of TextBox)(siguiente, "txtUsuario").Text)
+                Assert.Equal(baseDatos, ctl(Of TextBox)(siguiente, "txtBase").Text)
+                Assert.Equal("127.0.0.1", ctl(Of TextBox)(siguiente, "txtServidor").Text)
+                Assert.Equal("", ctl(Of TextBox)(siguiente, "txtPasswd").Text)
             End Using
         Next
     End Sub
@@ -232,6 +188,7 @@ End Class
 ''' and (de)activates its login; its tasks are permisos rows that the main menu reads.
 ''' </summary>
 Public Class CoreUsuariosTests
+    Inherits Prueba
     <Fact>
     Public Sub CrearEditarYBorrarUsuario()
         ' The list as the admin screen holds it: cached, reloaded when the table's counts move.
@@ -307,6 +264,7 @@ End Class
 ''' Caja and Operacion retitle.
 ''' </summary>
 Public Class CoreEmpresaActualTests
+    Inherits Prueba
     Private Class Ventana
         Inherits Gui.Form
         Public avisos As Integer
@@ -320,7 +278,6 @@ Public Class CoreEmpresaActualTests
 
     <Fact>
     Public Sub F7CambiaLaEmpresaActiva()
-        conectar()
         Dim abiertas = Function() Application.OpenForms.OfType(Of Gui.EmpresaActual)().ToList()
         Using v As New Ventana()
             v.Show()
@@ -335,8 +292,8 @@ Public Class CoreEmpresaActualTests
             Try
                 v.tecla(Keys.F7)
                 Dim f = abiertas().Single()
-                control(Of ComboBox)(f, "comboEmpresas").SelectedValue = otra.id
-                control(Of Button)(f, "btnAceptar").PerformClick()
+                ctl(Of ComboBox)(f, "comboEmpresas").SelectedValue = otra.id
+                ctl(Of Button)(f, "btnAceptar").PerformClick()
                 Assert.Equal("Sucursal F7", Sesion.empresa.nombre)
                 Assert.Equal(1, v.avisos)
                 Assert.Empty(abiertas())
@@ -352,6 +309,7 @@ End Class
 ''' Gui.CambiarPassword's work: one's own password, and admin's.
 ''' </summary>
 Public Class CoreClaveTests
+    Inherits Prueba
     <Fact>
     Public Sub CambiarLaPropiaClave()
         crearUsuario("core_clave", "uno1")
@@ -379,18 +337,18 @@ End Class
 ''' parametros and empresas and read back.
 ''' </summary>
 Public Class CoreParametrosTests
+    Inherits Prueba
     <Fact>
     Public Sub GuardarParametrosYEmpresa()
-        conectar()
         Dim antes As Boolean = Sesion.parametros.requerir_existencias_al_vender
         Using f As New Gui.ParametrosGenerales()
             f.Show()
             Application.DoEvents()
-            Dim chk = control(Of CheckBox)(f, "chkExistencias")
+            Dim chk = ctl(Of CheckBox)(f, "chkExistencias")
             chk.Checked = Not chk.Checked
-            control(Of TextBox)(f, "txtServidorSmtp").Text = "smtp.prueba.local"
-            control(Of TextBox)(f, "txtRazonEmpresa").Text = "Razón O'Neil, S.A."
-            control(Of Button)(f, "btnGuardar").PerformClick()
+            ctl(Of TextBox)(f, "txtServidorSmtp").Text = "smtp.prueba.local"
+            ctl(Of TextBox)(f, "txtRazonEmpresa").Text = "Razón O'Neil, S.A."
+            ctl(Of Button)(f, "btnGuardar").PerformClick()
         End Using
         Assert.Equal(Not antes, Sesion.parametros.requerir_existencias_al_vender)
         Assert.Equal(Not antes, New ParametroGeneral().requerir_existencias_al_vender)
@@ -400,9 +358,9 @@ Public Class CoreParametrosTests
         Using f As New Gui.EditarEmpresa(Sesion.empresa.id)
             f.Show()
             Application.DoEvents()
-            control(Of TextBox)(f, "txtRepresentante").Text = "Ana Pérez"
-            control(Of TextBox)(f, "txtCodigoIGSS").Text = "12345"
-            control(Of Button)(f, "btnGuardar").PerformClick()
+            ctl(Of TextBox)(f, "txtRepresentante").Text = "Ana Pérez"
+            ctl(Of TextBox)(f, "txtCodigoIGSS").Text = "12345"
+            ctl(Of Button)(f, "btnGuardar").PerformClick()
         End Using
         Dim e As New Empresa(Sesion.empresa.id)
         Assert.Equal("Ana Pérez", e.representante)
@@ -415,9 +373,9 @@ End Class
 ''' reordering, duplicating, exporting to a SQLite file, importing it back and deleting.
 ''' </summary>
 Public Class CorePerfilesTests
+    Inherits Prueba
     <Fact>
     Public Sub PerfilColumnasAccionesYExportar()
-        conectar()
         Dim p As New PerfilImportacion()
         p.descripcion = "Banco de prueba"
         p.tipo_archivo = "csv"
@@ -467,12 +425,11 @@ Public Class CorePerfilesTests
             Assert.Equal(2, contar("SELECT count(*) FROM perfiles_acciones"))
         End Using
 
-        ' Importar (named Button2 by its designer), in the list the parameters screen opens, reads
-        ' the file back as new profiles.
+        ' Importar, in the list the parameters screen opens, reads the file back as new profiles.
         Dim antes = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos).Rows.Count
         Using lista As New Gui.PerfilesImportacion()
             lista.Show()
-            conArchivo(archivo, Sub() control(Of Button)(lista, "Button2").PerformClick())
+            conArchivo(archivo, Sub() ctl(Of Button)(lista, "btnImportar").PerformClick())
         End Using
         Dim perfiles = PerfilImportacion.lista(PerfilImportacion.Destinos.Todos)
         Assert.Equal(antes + 1, perfiles.Rows.Count)
@@ -498,6 +455,7 @@ End Class
 ''' (ServidorCorreo: STARTTLS and login, as the screen always asks for them).
 ''' </summary>
 Public Class CoreCorreoTests
+    Inherits Prueba
     Implements IClassFixture(Of ServidorCorreo)
     Private ReadOnly correo As ServidorCorreo
 
@@ -507,19 +465,18 @@ Public Class CoreCorreoTests
 
     <Fact>
     Public Sub EnviarCorreoDePrueba()
-        conectar()
         Using f As New Gui.ParametrosGenerales()
             f.Show()
             Application.DoEvents()
-            control(Of TextBox)(f, "txtServidorSmtp").Text = "127.0.0.1"
-            control(Of General.Controles.Edicion.TextBoxNumero)(f, "txtPuertoSmtp").Numero = correo.puerto
-            control(Of TextBox)(f, "txtUsuarioSmtp").Text = ServidorCorreo.USUARIO
-            control(Of TextBox)(f, "txtPasswordSmtp").Text = ServidorCorreo.CLAVE
-            control(Of TextBox)(f, "txtCCSmtp").Text = "contador@dorsania.local"
-            control(Of TextBox)(f, "txtAsuntoSmtp").Text = "Prueba de correo DORSANIA"
-            control(Of TextBox)(f, "txtMensajeSmtp").Text = "Mensaje de prueba"
+            ctl(Of TextBox)(f, "txtServidorSmtp").Text = "127.0.0.1"
+            ctl(Of General.Controles.Edicion.TextBoxNumero)(f, "txtPuertoSmtp").Numero = correo.puerto
+            ctl(Of TextBox)(f, "txtUsuarioSmtp").Text = ServidorCorreo.USUARIO
+            ctl(Of TextBox)(f, "txtPasswordSmtp").Text = ServidorCorreo.CLAVE
+            ctl(Of TextBox)(f, "txtCCSmtp").Text = "contador@dorsania.local"
+            ctl(Of TextBox)(f, "txtAsuntoSmtp").Text = "Prueba de correo DORSANIA"
+            ctl(Of TextBox)(f, "txtMensajeSmtp").Text = "Mensaje de prueba"
             ' The button is on its own tab, which has to be the one showing for a click.
-            Dim boton = control(Of Button)(f, "btnEnviarCorreoPrueba")
+            Dim boton = ctl(Of Button)(f, "btnEnviarCorreoPrueba")
             Dim pagina As Control = boton.Parent
             While Not TypeOf pagina Is TabPage
                 pagina = pagina.Parent

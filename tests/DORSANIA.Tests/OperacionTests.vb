@@ -5,64 +5,16 @@ Namespace Operacion
 ''' invoices, purchases in dollars, supplier notes, purchase orders, expense categories,
 ''' withholdings, journal entries and the imports. Each test makes its own rows through the
 ''' program's classes (plain INSERTs only for other areas' catalogues) in the database that .ci/db
-''' loads; open months are 2025-2027 there.
+''' loads, dated hoy, in a year each test opens.
 ''' </summary>
 Public Class OperacionTests
+    Inherits Prueba
 
     Public Sub New()
-        Base.conectar()
+        abrirAño(hoy.Year)
     End Sub
 
 #Region "Ayudas"
-    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim p = f.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-        Return CType(f.GetType().GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), T)
-    End Function
-
-    Private Shared Function llamar(f As Object, metodo As String, ParamArray args() As Object) As Object
-        Dim m = f.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) _
-                 .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(f, args)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion while answering every message box it shows with its default button (OK, or Yes
-    ''' for a question), and returns how many there were.
-    ''' </summary>
-    Private Shared Function conAvisos(accion As Action) As Integer
-        Dim avisos = 0
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       avisos += 1
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return avisos
-    End Function
-
     ''' <summary>Lets the windows' background work and messages run until listo holds.</summary>
     Private Shared Sub esperar(listo As Func(Of Boolean))
         Dim hasta = Date.Now.AddSeconds(60)
@@ -74,12 +26,12 @@ Public Class OperacionTests
     End Sub
 
     Private Shared ReadOnly hoy As Date = New Date(2026, 3, 10)
-    Private Shared contador As Integer = 0
 
-    ''' <summary>A number no other test uses.</summary>
-    Private Shared Function unico(prefijo As String) As String
-        contador += 1
-        Return prefijo & Date.Now.Ticks.ToString.Substring(10) & contador
+    ''' <summary>A day of a month that is closed (its row in meses_abiertos gone).</summary>
+    Private Shared Function mesCerrado() As Date
+        Dim d = New Date(2001, 5, 1)
+        sql("DELETE FROM meses_abiertos WHERE annio = @p0 AND mes = @p1", d.Year, d.Month)
+        Return d
     End Function
 
     Private Shared Function cuenta(codigo As String, Optional nombre As String = Nothing) As Integer
@@ -256,7 +208,7 @@ Public Class OperacionTests
         repetida.fecha_contable = hoy
         Assert.Throws(Of Dal.LlaveDuplicadaException)(Sub() repetida.insert())
 
-        Assert.Throws(Of MesCerradoException)(Sub() nuevaCompra(fecha:=New Date(2020, 5, 1)))
+        Assert.Throws(Of MesCerradoException)(Sub() nuevaCompra(fecha:=mesCerrado()))
     End Sub
 
     <Fact>
@@ -392,7 +344,7 @@ Public Class OperacionTests
             ctl(Of Compra)(ed, "m").monto = 1120
             llamar(ed, "guardar")
             ' Without a series of special invoices of that name there is no layout, and nothing prints.
-            Assert.Equal(1, conAvisos(Sub() llamar(ed, "imprimir")))
+            Assert.Single(conMensajes(Sub() llamar(ed, "imprimir")))
             Assert.False(CBool(sql("SELECT impresa FROM compras WHERE serie = @p0", serie)))
 
             ' Mantenimiento > Series > Nueva Serie > Factura Especial; its layout is uploaded once saved.
@@ -403,13 +355,13 @@ Public Class OperacionTests
                 ctl(Of Control)(es, "txtSerie").Text = serie
                 llamar(es, "guardar")
                 Dim formato = archivo(".rst", "<Report>Factura especial</Report>")
-                conAvisos(Sub() llamar(es, "subirArchivo", formato, False))
+                conMensajes(Sub() llamar(es, "subirArchivo", formato, False))
                 es.Close()
             End Using
             Assert.Equal(CInt(TiposDocumento.FacturaEspecial), CInt(sql("SELECT tipo_documento FROM series WHERE serie = @p0", serie)))
 
             ' Printed from the same window the invoice was typed in, it is marked as printed.
-            Assert.Equal(0, conAvisos(Sub() llamar(ed, "imprimir")))
+            Assert.Empty(conMensajes(Sub() llamar(ed, "imprimir")))
             Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
             Assert.Contains(nombre, vista.ReportViewer.Document.ToString())
             Assert.Contains("950", vista.ReportViewer.Document.ToString())
@@ -478,7 +430,7 @@ Public Class OperacionTests
         Assert.Equal(100D, CDec(sql("SELECT haber FROM lineas_partidas_notas_compras WHERE padre = @p0 AND cuenta_contable = @p1", n.id, cuenta("6.1.2"))))
 
         Dim cerrada As New NotaCompra(n.id)
-        cerrada.fecha_contable = New Date(2020, 1, 1)
+        cerrada.fecha_contable = mesCerrado()
         Assert.Throws(Of MesCerradoException)(Sub() cerrada.update())
     End Sub
 #End Region
@@ -729,18 +681,6 @@ Public Class OperacionTests
         Assert.Null(sql("SELECT id FROM compras WHERE nit = @p0 AND numero = '14'", nit))
     End Sub
 
-    ''' <summary>A sales series of its own, as the Series screen saves it.</summary>
-    Private Shared Function serieVentas() As SerieVenta
-        Dim s As New SerieVenta()
-        s.serie = unico("V")
-        s.tipo = SerieVenta.Tipos.Factura
-        s.tipo_documento = TiposDocumento.FacturaVenta
-        s.lineas = 50
-        s.inactiva = False
-        s.insert()
-        Return s
-    End Function
-
     ''' <summary>A sale with one line, as EditarVenta saves it.</summary>
     Private Shared Function nuevaVenta(s As SerieVenta, nombre As String, monto As Decimal, Optional idProducto As Integer = Integer.MinValue) As Venta
         Dim v As New Venta()
@@ -796,7 +736,7 @@ Public Class OperacionTests
     Public Sub Archivo_q3_de_otra_instalacion_importa_las_ventas_que_no_estan()
         ' The import's background work reports to the window through this thread's messages.
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        Dim s = serieVentas()
+        Dim s = nuevaSerie("V")
         Dim nombre = unico("Cliente ")
         Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, empresa, direccion) VALUES (@p0, 'Q3', 'Q3 S.A.', 'Zona 4') RETURNING id", nombre))
         Dim p = producto(unico("Q"))
@@ -838,7 +778,7 @@ Public Class OperacionTests
             Assert.Equal("1", ctl(Of Control)(imp, "lblVentasImportar").Text)
             Assert.Equal("1", ctl(Of Control)(imp, "lblClientesExistentes").Text)
             Assert.Equal("1", ctl(Of Control)(imp, "lblProductosExistentes").Text)
-            conAvisos(Sub()
+            conMensajes(Sub()
                           importar.PerformClick()
                           esperar(Function() importar.Enabled AndAlso CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)) > 0)
                       End Sub)
@@ -870,7 +810,7 @@ Public Class OperacionTests
                 i += 1
             Next
             ctl(Of ComboBox)(imp, "cbbMoneda").SelectedIndex = 0
-            Dim avisos = conAvisos(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick())
+            Dim avisos = conMensajes(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick()).Count
             imp.Close()
             Return avisos
         End Using
@@ -878,7 +818,7 @@ Public Class OperacionTests
 
     <Fact>
     Public Sub Excel_de_ventas_crea_las_ventas_y_el_cliente_nuevo()
-        Dim s = serieVentas()
+        Dim s = nuevaSerie("V")
         Dim nit = unico("EV")
         Dim conocido = CInt(sql("INSERT INTO contactos (nombres, nit, nombre_factura, direccion_cobro) VALUES ('Rosa', @p0, 'ROSA', 'Zona 10') RETURNING id", nit & "R"))
         Dim ruta = libroXls({"Serie", "Numero", "Fecha", "Nombre", "NIT", "Monto", "Tipo", "Bienes", "Servicios"},
@@ -899,7 +839,7 @@ Public Class OperacionTests
 
     <Fact>
     Public Sub Excel_de_ventas_con_monto_en_bienes_y_servicios_no_importa_nada()
-        Dim s = serieVentas()
+        Dim s = nuevaSerie("V")
         Dim ruta = libroXls({"Serie", "Numero", "Fecha", "Nombre", "NIT", "Monto", "Tipo", "Bienes", "Servicios"},
                             {s.serie, "201", hoy.ToOADate(), "ANA", "CF", 10, 1, 0, 0},
                             {s.serie, "202", hoy.ToOADate(), "LUIS", "CF", 20, 1, 10, 10})
@@ -909,7 +849,7 @@ Public Class OperacionTests
 
     <Fact>
     Public Sub Excel_de_detalle_agrega_lineas_a_las_ventas_y_rechaza_un_codigo_que_no_existe()
-        Dim s = serieVentas()
+        Dim s = nuevaSerie("V")
         Dim v = nuevaVenta(s, unico("Detalle "), 100)
         Dim codigo = unico("DV")
         Dim p = producto(codigo)
@@ -926,7 +866,7 @@ Public Class OperacionTests
                                ctl(Of ComboBox)(imp, "cbbOpcionCodigo").SelectedIndex = 3
                                ctl(Of ComboBox)(imp, "cbbOpcionCantidad").SelectedIndex = 4
                                ctl(Of ComboBox)(imp, "cbbOpcionPrecio").SelectedIndex = 5
-                               Dim avisos = conAvisos(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick())
+                               Dim avisos = conMensajes(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick()).Count
                                imp.Close()
                                Return avisos
                            End Using
@@ -973,7 +913,7 @@ Public Class OperacionTests
             Assert.Equal(0L, CLng(sql("SELECT count(*) FROM hojas.registros WHERE empresa = @p0 AND hoja_trabajo IS NOT NULL", idEmpresa)))
 
             sql("UPDATE hojas.registros SET proyecto = @p0 WHERE empresa = @p1", codigo, idEmpresa)
-            Assert.Equal(1, conAvisos(Sub() importar.PerformClick()))
+            Assert.Single(conMensajes(Sub() importar.PerformClick()))
             imp.Close()
             ' The day's operations now list the sheets made.
             Dim hojas = ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells("tipo").Value) = "Hoja de Trabajo").Select(Function(r) CInt(r.Cells("id").Value)).ToList()
