@@ -48,6 +48,13 @@ Public Module Base
         sql("INSERT INTO meses_abiertos (annio, mes) SELECT @p0, m FROM generate_series(1, 12) m ON CONFLICT DO NOTHING", año)
     End Sub
 
+    ''' <summary>A day of a month that is closed for documents (a test that opened it is overruled).</summary>
+    Public Function mesCerrado() As Date
+        Dim d = New Date(2001, 5, 10)
+        sql("DELETE FROM meses_abiertos WHERE annio = @p0 AND mes = @p1", d.Year, d.Month)
+        Return d
+    End Function
+
     Private Const Miembros As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
 
     ''' <summary>A control or field of a form (private ones too), as its designer or class declares it.</summary>
@@ -188,20 +195,33 @@ End Module
 
 ''' <summary>
 ''' What the tests of the program's jobs start from: signed in as the ordinary user (conectar).
-''' When a test ends, the windows it left open are closed, so that the next one finds none. A
-''' modal dialog that no answer of the test reaches within a minute is closed, so that the run
-''' goes on, and fails the test.
+''' When a test ends, the settings it changed (parameters, companies, general account
+''' associations) are as they were before it, and the windows it left open are closed, so that
+''' the next test finds neither. A modal dialog that no answer of the test reaches within a minute
+''' is closed, so that the run goes on, and fails the test.
 ''' </summary>
 Public MustInherit Class Prueba
     Implements IDisposable
+    Private Shared ReadOnly ajustes As String() = {"parametros", "empresas", "asociaciones_generales"}
+    Private ReadOnly antes As New Dictionary(Of String, String)
     Private ReadOnly vigia As New Timer With {.Interval = 1000}
     Private ReadOnly desde As New Dictionary(Of Form, Date)
     Private ReadOnly sinRespuesta As New List(Of String)
 
     Protected Sub New()
         conectar()
+        For Each t In ajustes
+            antes(t) = CStr(sql("SELECT coalesce(json_agg(t), '[]')::text FROM " & t & " t"))
+        Next
         AddHandler vigia.Tick, AddressOf vigilar
         vigia.Start()
+    End Sub
+
+    ''' <summary>Puts back the rows of the table as they were (those the test added stay).</summary>
+    Private Sub restaurar(t As String)
+        Dim columnas = CStr(sql("SELECT string_agg(format('%1$I = r.%1$I', column_name), ', ') FROM information_schema.columns " &
+                                "WHERE table_schema = 'public' AND table_name = @p0 AND column_name <> 'id'", t))
+        sql(String.Format("UPDATE {0} SET {1} FROM json_populate_recordset(NULL::{0}, @p0::json) r WHERE {0}.id = r.id", t, columnas), antes(t))
     End Sub
 
     Private Sub vigilar(sender As Object, e As EventArgs)
@@ -220,6 +240,10 @@ Public MustInherit Class Prueba
         vigia.Dispose()
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.IsDisposed Then f.Dispose()
+        Next
+        conectar()
+        For Each t In ajustes
+            restaurar(t)
         Next
         If sinRespuesta.Count > 0 Then Throw New Xunit.Sdk.XunitException("Diálogos sin respuesta: " & String.Join("; ", sinRespuesta))
     End Sub

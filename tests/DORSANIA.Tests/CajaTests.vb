@@ -621,7 +621,7 @@ Public Class CajaTests
         r.usuario = "operador"
         r.insert()
         ' The receipt's month is closed afterwards.
-        sql("UPDATE recibos_caja SET emision = @p0 WHERE id = @p1", New Date(Date.Today.Year - 5, 3, 10), r.id)
+        sql("UPDATE recibos_caja SET emision = @p0 WHERE id = @p1", mesCerrado(), r.id)
         Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), vence:=30, lineas:={{1D, 10D, 0D}})
         Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 10}
         Assert.Throws(Of MesCerradoException)(Sub() l.insert())

@@ -408,27 +408,28 @@ Public Class ContaMesesTests
     <Fact>
     Public Sub Mes_cerrado_rechaza_documentos_y_abierto_los_admite()
         Dim caja = cuenta("MC11", "Caja MC", "D", True)
+        Dim cerrado = mesCerrado()
         Dim p As New Poliza()
-        p.emision = New Date(2019, 5, 10)
+        p.emision = cerrado
         p.numero = "MC-1"
         Assert.Throws(Of MesCerradoException)(Sub() p.insert())
 
         Using f As New Gui.MesesAbiertos()
-            ctl(Of ComboBox)(f, "cbbMes").SelectedValue = 5
-            ctl(Of Object)(f, "txtAnnio").Numero = 2019
+            ctl(Of ComboBox)(f, "cbbMes").SelectedValue = cerrado.Month
+            ctl(Of Object)(f, "txtAnnio").Numero = cerrado.Year
             Assert.True(CBool(llamar(f, "agregar_linea")))
             Dim repetido = conMensajes(Sub() Assert.False(CBool(llamar(f, "agregar_linea"))))
             Assert.Contains(repetido, Function(m) m.Contains("ya se encuentra abierto"))
         End Using
-        Assert.True(MesAbierto.permitido(New Date(2019, 5, 31)))
-        Assert.False(MesAbierto.permitido(New Date(2019, 6, 1)))
+        Assert.True(MesAbierto.permitido(New Date(cerrado.Year, cerrado.Month, 31)))
+        Assert.False(MesAbierto.permitido(New Date(cerrado.Year, cerrado.Month + 1, 1)))
         p.insert()
         Dim l = p.new_linea()
         l.padre = p.id
         l.cuenta_contable = caja
         l.debe = 10
         l.insert()
-        sql("DELETE FROM meses_abiertos WHERE annio = 2019 AND mes = 5")
+        mesCerrado()
         Assert.Throws(Of MesCerradoException)(Sub() l.delete())
         Assert.Throws(Of MesCerradoException)(Sub() p.delete())
     End Sub

@@ -27,13 +27,6 @@ Public Class OperacionTests
 
     Private Shared ReadOnly hoy As Date = New Date(2026, 3, 10)
 
-    ''' <summary>A day of a month that is closed (its row in meses_abiertos gone).</summary>
-    Private Shared Function mesCerrado() As Date
-        Dim d = New Date(2001, 5, 1)
-        sql("DELETE FROM meses_abiertos WHERE annio = @p0 AND mes = @p1", d.Year, d.Month)
-        Return d
-    End Function
-
     Private Shared Function cuenta(codigo As String, Optional nombre As String = Nothing) As Integer
         Dim id = sql("SELECT id FROM cuentas_contables WHERE codigo = @p0", codigo)
         If id IsNot Nothing Then Return CInt(id)
