@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' One line of a document's journal entry (debe or haber on one cuenta_contable). Every document
 ''' keeps its lines in its own table (lineas_polizas, lineas_partidas_compras, ...) with the same

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' A warehouse of the bodegas table. Stock, counts, adjustments, transfers, exits, sales and
 ''' purchases point to it by id, so a warehouse in use can't be deleted (LlaveForaneaException).

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Product category of the categorias table. Its key is its own name: a varchar id supplied by the
 ''' caller, with no sequence. Renaming a saved category updates the key, and the products follow

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Stamp category (motor.categorias_sellos). Its key is its own name; deleting one moves its
 ''' stamps to the "&lt; general &gt;" category (the foreign key's default).

@@ -1,4 +1,3 @@
-Imports Npgsql
 ''' <summary>
 ''' Row of referencias.codigos: one code of a reference type (TipoReferencia), with its units
 ''' (referencias.unidades) and the projects it is linked to.

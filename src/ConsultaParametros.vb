@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Runs SQL whose values travel as parameters: @p0, @p1... in the text take the values in order.
 ''' </summary>

@@ -1,4 +1,3 @@
-Imports Npgsql
 ''' <summary>
 ''' Printing line of a contract, stored in public.contratos_impresion and tied to its contract
 ''' through the contrato column. The sale generated from the contract copies these lines.

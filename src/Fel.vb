@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Text
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' The data of one electronic invoice (DTE) as the certifiers receive it, taken from a sale: the
 ''' issuer (the current company and parameters), the receiver, the items with their VAT, the

@@ -1,5 +1,3 @@
-Imports System.Text
-
 ''' <summary>
 ''' The IGSS monthly payroll file (planilla electrónica) that GenerarArchivoIGSS writes: a first
 ''' line with the employer and the month, then the sections [centros], [tiposplanilla],

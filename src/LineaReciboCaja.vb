@@ -1,6 +1,3 @@
-Imports DORSANIA.Dal
-Imports Npgsql
-
 ''' <summary>
 ''' One sale paid by a cash receipt (lineas_recibos_caja): the receipt, the sale and the amount
 ''' applied to it. Setters write through to padmin as well as to the field. Inserts, updates and

@@ -1,6 +1,3 @@
-Imports System.Text.RegularExpressions
-Imports Npgsql
-
 ''' <summary>
 ''' A tax id (NIT, CUI or a foreign id) with the name, address and phone found for it. New Nit(id)
 ''' looks the id up among the program's own contacts and purchases; Venta.validarNit asks the

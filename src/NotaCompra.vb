@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' A supplier credit or debit note (tipos 12 and 13) in notas_compras. Its amount is the sum of
 ''' the purchases it is linked to (lineas_notas_compras), kept by actualizar_monto. Like every other

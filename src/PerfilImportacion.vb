@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' An import profile (importar.perfiles): how to read a csv, xls or xlsx file (encoding,
 ''' delimiters, sheet, header and first data row), which source column feeds each column of its

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Credit card provider, stored in proveedores_tarjeta. Its name is its varchar key and comision
 ''' is the percentage the provider charges; sales and receipts copy it when the provider is chosen.

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' A project linked to a reference code (referencias.proyectos_codigos). A project is linked to a
 ''' code once: linking it again throws LlaveDuplicadaException.

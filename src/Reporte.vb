@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Npgsql
-
 ''' <summary>
 ''' The report catalog (table reportes). Each report names the filters that Gui.Reportes asks for
 ''' and the shared function of the program's classes that returns its data, with the arguments

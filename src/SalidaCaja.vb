@@ -1,6 +1,3 @@
-Imports DORSANIA.Dal
-Imports Npgsql
-
 ''' <summary>
 ''' A cash withdrawal (salida de efectivo) of the cash desk, stored in salidas_caja. Setters write
 ''' through to padmin as well as to the field.

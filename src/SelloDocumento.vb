@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Stamps put on documents (motor.sellos_documentos). A document is the pair (id, tipo_doc) of
 ''' its search row.

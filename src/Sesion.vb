@@ -1,7 +1,3 @@
-Imports System.IO
-Imports Npgsql
-Imports DORSANIA.General.Controles
-
 ''' <summary>
 ''' What the program keeps for the signed-in session: the user's allowed tasks, the parameters row,
 ''' the active company, the currencies, the choices remembered between windows (ranges, last series,
@@ -169,7 +165,7 @@ Public Module Sesion
         Else
             tabla = DirectCast(datos, DataTable)
         End If
-        Dim archivo As String = Dialogos.xlsx_o_csv("Exportar...", nombre)
+        Dim archivo As String = General.Controles.Dialogos.xlsx_o_csv("Exportar...", nombre)
         If String.IsNullOrEmpty(archivo) Then Exit Sub
         If archivo.EndsWith(".csv", StringComparison.OrdinalIgnoreCase) Then
             Dim texto As New ExportarTexto(archivo, tabla, True, ",")

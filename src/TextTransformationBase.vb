@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Text
-
 ''' <summary>
 ''' Base of the text templates (CariAnular, DigifactAnular, EcofacturaNC and the invoice
 ''' templates DigifactVenta, EcofacturaVenta and CariVenta): Write appends to

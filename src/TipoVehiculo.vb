@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Vehicle type, stored in tipos_vehiculos. Vehiculo rows refer to it through tipo.
 ''' </summary>

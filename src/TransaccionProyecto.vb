@@ -1,5 +1,3 @@
-Imports DORSANIA.Dal
-Imports Npgsql
 ''' <summary>
 ''' One allocation of a bank transaction's amount to a project, stored in
 ''' public.transacciones_proyectos. padre holds the transaction id, saved in the "transaccion"

@@ -1,5 +1,3 @@
-Imports Npgsql
-
 ''' <summary>
 ''' Vehicle, stored in vehiculos: plate (unique), line (make and model), type, colour, doors and
 ''' model year. Projects refer to it through vehiculo.

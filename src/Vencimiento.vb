@@ -1,6 +1,3 @@
-Imports DORSANIA.Dal
-Imports Npgsql
-
 ''' <summary>
 ''' A payment term (vencimientos): dias is both the key and the number of days to the due date.
 ''' Setters write through to padmin as well as to the field.

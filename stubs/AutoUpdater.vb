@@ -3,9 +3,6 @@
 ' <url>) at the URL it is given and compares its version with the program's. A newer version is
 ' shown to the user (and, when Mandatory, the program ends so that it gets installed); when there
 ' is none, or the host can't be reached, the login goes on.
-Imports System.Net
-Imports System.Reflection
-Imports System.Xml.Linq
 
 Namespace AutoUpdaterDotNET
     Public Class AutoUpdater

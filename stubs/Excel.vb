@@ -1,7 +1,6 @@
 ' STAND-IN for the ExcelDataReader 2.x API (namespace Excel) that ImportarXls uses; only 3.6.0 is
 ' served, with another API. This hands the reading on to ExcelDataReader 3.6.0 and builds the
 ' DataSet (one table per sheet) that 2.x's AsDataSet gave.
-Imports System.IO
 
 Namespace Excel
     Public Interface IExcelDataReader

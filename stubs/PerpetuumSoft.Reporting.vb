@@ -6,9 +6,6 @@
 ' RenderCompleted; PreviewForm shows those pages, prints them, and PdfExportFilter writes them as a
 ' simple PDF. A data row with a "hyperlink" column is a link: double-clicking its line in the
 ' preview raises HyperlinkClick with that text.
-Imports System.ComponentModel
-Imports System.IO
-Imports System.Text
 
 Namespace PerpetuumSoft.Reporting.DOM
     ''' <summary>A report parameter: the code sets Value while GetReportParameter is raised.</summary>

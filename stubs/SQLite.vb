@@ -1,8 +1,6 @@
 ' STAND-IN for System.Data.SQLite (the SQLite ADO.NET provider), whose native part doesn't load
 ' under Mono on every machine here. These classes keep its names and hand the work on to Mono's own
 ' Mono.Data.Sqlite (the system's libsqlite3). Mono's errors come out as SQLiteException.
-Imports System.Data.Common
-Imports Mono.Data.Sqlite
 
 Namespace System.Data.SQLite
     Public Class SQLiteException

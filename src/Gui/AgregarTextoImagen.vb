@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Drawing.Imaging
-
 Namespace Gui
 ''' <summary>
 ''' Writes the code, name and price of each product onto its images in the documents folder. The
@@ -75,7 +72,7 @@ Public Class AgregarTextoImagen
                             g.DrawString(t, f, Brushes.Black, New RectangleF(0, y, bmp.Width, medida.Height))
                         End Using
                     End Using
-                    bmp.Save(imagen, ImageFormat.Jpeg)
+                    bmp.Save(imagen, Imaging.ImageFormat.Jpeg)
                 End Using
                 cuenta += 1
             Next

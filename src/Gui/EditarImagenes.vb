@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace Gui
 ''' <summary>
 ''' The images of a product: the files {tabla}-{id}-{n}.jpg in the documents folder, numbered from 1.

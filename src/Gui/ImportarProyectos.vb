@@ -1,7 +1,3 @@
-Imports System.Data.Common
-Imports System.Data.SQLite
-Imports Npgsql
-
 Namespace Gui
 ''' <summary>
 ''' Imports into one destination project the work sheets, warehouse exits and expenses of a .q3

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 Namespace Gui
 Public Class MarcasVehiculo
 

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 Namespace Gui
 ''' <summary>
 ''' Asks for the e-mail address a document is sent to. The combo starts on the given address and

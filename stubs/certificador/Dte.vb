@@ -3,8 +3,6 @@
 ' read into a Dte; revisar lists what is wrong with it (amounts that don't add up, a receiver id
 ' that isn't valid, a missing item, a credit note whose document isn't certified here); certificado
 ' writes the document back with its certification.
-Imports System.Globalization
-Imports System.Xml
 
 Public Class Dte
     Public Const NS_DTE As String = "http://www.sat.gob.gt/dte/fel/0.2.0"

@@ -2,8 +2,6 @@
 ' The taxpayers it can name (a file contribuyentes.txt of "NIT|NOMBRE" lines in its data folder,
 ' plus every issuer and receiver of the documents it certifies) and the documents it certified
 ' (kept in documentos.txt, so that a restart can still annul them).
-Imports System.IO
-Imports System.Text.RegularExpressions
 
 Public Class Documento
     Public uuid As String

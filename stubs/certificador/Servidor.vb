@@ -6,11 +6,6 @@
 '   Cari (REST):      .../getNit, .../invoice/emitirdocumento/xml, .../anularDTE
 '   Ecofactura (SOAP 1.1, namespace "FEL"): .../ecofactura/receptor, /documento, /anulacion
 ' Usage: mono Certificador.exe [puerto (8095)] [carpeta de datos (./certificador-datos)]
-Imports System.IO
-Imports System.Net
-Imports System.Text
-Imports System.Web
-Imports Newtonsoft.Json
 
 Public Module Servidor
     Private ReadOnly utf8 As New UTF8Encoding(False)
