@@ -49,7 +49,7 @@ Public Class ImportarExcelLineasOrdenCompra
 
         Try
             m_importar = New ImportarXls(
-                    txtArchivo.Text, Not chkTitulos.Checked, listaColumnas,
+                    txtArchivo.Text, chkTitulos.Checked, listaColumnas,
                     "lineas-ordenes-compra")
         Catch ex As ImportarXlsException
             m_importar = Nothing

@@ -50,7 +50,7 @@ Public Module Base
 
     ''' <summary>A day of a month that is closed for documents (a test that opened it is overruled).</summary>
     Public Function mesCerrado() As Date
-        Dim d = New Date(2001, 5, 10)
+        Dim d = New Date(2006, 5, 10)
         sql("DELETE FROM meses_abiertos WHERE annio = @p0 AND mes = @p1", d.Year, d.Month)
         Return d
     End Function

@@ -909,7 +909,7 @@ Public Class OperacionTests
             Assert.Single(conMensajes(Sub() importar.PerformClick()))
             imp.Close()
             ' The day's operations now list the sheets made.
-            Dim hojas = ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells("tipo").Value) = "Hoja de Trabajo").Select(Function(r) CInt(r.Cells("id").Value)).ToList()
+            Dim hojas = ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Cells("tipo").Value.ToString() = "Hoja de Trabajo").Select(Function(r) CInt(r.Cells("id").Value)).ToList()
             Assert.Contains(CInt(sql("SELECT hoja_trabajo FROM hojas.registros WHERE empresa = @p0 AND fecha = '2026-03-02'", idEmpresa)), hojas)
         End Using
         Assert.Equal(4D, CDec(sql("SELECT h.horas FROM hojas_trabajo h JOIN hojas.registros r ON r.hoja_trabajo = h.id WHERE r.empresa = @p0 AND r.fecha = '2026-03-02'", idEmpresa)))
