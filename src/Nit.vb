@@ -47,11 +47,12 @@ Public Class Nit
     End Sub
 
     ''' <summary>
-    ''' The VAT book of the last purchase with this NIT, or libro when there is none.
+    ''' The VAT book of the last purchase with this NIT that has one (a document without VAT keeps
+    ''' book 0, no book), or libro when there is none.
     ''' </summary>
     Public Function ultimo_libro(ByVal libro As Integer) As Integer
         Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString),
-              co As New NpgsqlCommand("SELECT libro_iva FROM compras WHERE upper(replace(replace(nit, '-', ''), ' ', '')) = @nit AND libro_iva IS NOT NULL ORDER BY fecha_contable DESC LIMIT 1", cn)
+              co As New NpgsqlCommand("SELECT libro_iva FROM compras WHERE upper(replace(replace(nit, '-', ''), ' ', '')) = @nit AND libro_iva <> 0 ORDER BY fecha_contable DESC LIMIT 1", cn)
             co.Parameters.AddWithValue("nit", limpio(nit))
             cn.Open()
             Dim o = co.ExecuteScalar()

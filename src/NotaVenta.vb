@@ -553,7 +553,7 @@ Public Class NotaVenta
         Dim formato_encabezado As String = nz_string(r(0))
         If String.IsNullOrEmpty(formato_encabezado) Then Throw New Exception("No se encontró formato para la serie " & serie)
         Dim formato_detalle As String = nz_string(r(1))
-        If String.IsNullOrEmpty(formato_encabezado) Then Throw New Exception("No se encontró formato de detalle para la serie " & serie)
+        If String.IsNullOrEmpty(formato_detalle) Then Throw New Exception("No se encontró formato de detalle para la serie " & serie)
         Dim lineas_encabezado As Integer = nz_integer(r(2))
         Encabezado.DocumentStream = formato_encabezado
         Detalle.DocumentStream = formato_detalle

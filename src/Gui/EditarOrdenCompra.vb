@@ -115,8 +115,8 @@ Public Class EditarOrdenCompra
             txtDireccionEntrega.Text = .direccion_entrega
 
             txtObservaciones.Text = .concepto
-            lblProveedor.Text = .ref_proveedor.nombre_completo 'referencias
             If .proveedor > 0 Then
+                lblProveedor.Text = .ref_proveedor.nombre_completo 'referencias
                 btnEditar.Enabled = True
             End If
             txtNombreContacto.Text = .nombre_contacto_proveedor

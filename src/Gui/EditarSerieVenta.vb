@@ -174,8 +174,8 @@ Public Class EditarSerieVenta
     End Sub
 
     ''' <summary>
-    ''' Fills a new m from the constructor flags. A receipt with reciboVenta is non-electronic and
-    ''' keeps the lineas default of SerieVenta. Every other combination is electronic with 1000
+    ''' Fills a new m from the constructor flags. A receipt with reciboVenta is non-electronic with
+    ''' 100 lines, like the other pre-printed series. Every other combination is electronic with 1000
     ''' lines.
     ''' </summary>
     Private Sub inicializar(ByVal cambiaria As Boolean, ByVal recibo As Boolean, ByVal donacion As Boolean, ByVal reciboVenta As Boolean)
@@ -188,6 +188,7 @@ Public Class EditarSerieVenta
             If reciboVenta Then
                 m.es_electronica = False
                 m.imprimir_ticket = False
+                m.lineas = 100
             Else
                 m.es_electronica = True
                 m.lineas = 1000

@@ -271,6 +271,8 @@ Public Class HistorialContacto
                     filtrar()
                 Catch ex As Dal.Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Catch ex As MesCerradoException
+                    MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         Else
@@ -284,6 +286,8 @@ Public Class HistorialContacto
                         End If
                         documento.delete()
                     Catch ex As Dal.Exception
+                        MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 Next

@@ -71,7 +71,7 @@ Public Class ImportarExcelVentas
         Try
             ' Rebuilds the importer from scratch, so any previous mapping is dropped and the
             ' option combos are rebound.
-            Me.m_importar = New ImportarXls(txtArchivo.Text, Not chkTitulos.Checked, l_columnas, "ventas")
+            Me.m_importar = New ImportarXls(txtArchivo.Text, chkTitulos.Checked, l_columnas, "ventas")
         Catch ex As ImportarXlsException
             Me.m_importar = Nothing
             ' Clearing the path stops Releer and the title checkbox from rereading a file that

@@ -1,2 +1,3 @@
--- The VAT books an inventory purchase can go to.
-SELECT id, nombre FROM libros_iva WHERE id IN (3, 5, 6) ORDER BY id
+-- The VAT books an inventory purchase can go to: every purchase book (EditarCompra handles book
+-- 7, and suggests the book a NIT last used, which may be any of them).
+SELECT id, nombre FROM libros_iva WHERE tipo = 'compras' ORDER BY id

@@ -591,6 +591,115 @@ Public Class BusquedaTests
         Assert.Equal({compra}, ctl(Of DataGridView)(pagar, "dgvLista").Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
         pagar.Close()
     End Sub
+
+    <Fact>
+    Public Sub BusquedaVentas_y_BusquedaCompras_buscan_por_texto_filtran_por_fecha_y_devuelven_el_documento()
+        Dim dia = diaLibre()
+        Dim nombre = unico("BQ")
+        Dim s = nuevaSerie("B")
+        Dim v1 = nuevaVenta(dia, s, nombre, 10)
+        Dim v2 = nuevaVenta(dia.AddDays(1), s, nombre, 20)
+        Dim ids = Function(f As Form) ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray()
+        Dim venta As Integer
+        Dim fv As New Gui.BusquedaVentas()
+        AddHandler fv.seleccionado, Sub(id) venta = CInt(id)
+        fv.Show()
+        ctl(Of TextBox)(fv, "txtBuscar").Text = nombre
+        ctl(Of Button)(fv, "btnBuscar").PerformClick()
+        ' Newest first; a date keeps only that day's rows.
+        Assert.Equal({v2.id, v1.id}, ids(fv))
+        ctl(Of General.Controles.TextBoxFecha)(fv, "txtFecha").Fecha = dia
+        ctl(Of Button)(fv, "btnBuscar").PerformClick()
+        Assert.Equal({v1.id}, ids(fv))
+        elegir(fv)
+        Assert.Equal(v1.id, venta)
+        Assert.True(fv.IsDisposed)
+
+        Dim compra = nuevaCompra(dia, nombre & " Compra", 30)
+        Dim gasto = nuevaCompra(dia.AddDays(1), nombre & " Gasto", 40, esCompra:=False)
+        Dim elegida As Object = Nothing
+        Dim fc As New Gui.BusquedaCompras()
+        AddHandler fc.seleccionado, Sub(id) elegida = id
+        fc.Show()
+        ' Without text or date nothing is searched.
+        ctl(Of Button)(fc, "btnBuscar").PerformClick()
+        Assert.Empty(ids(fc))
+        ctl(Of TextBox)(fc, "txtBuscar").Text = nombre
+        ctl(Of Button)(fc, "btnBuscar").PerformClick()
+        Assert.Equal({gasto, compra}, ids(fc))
+        ctl(Of General.Controles.TextBoxFecha)(fc, "txtFecha").Fecha = dia
+        ctl(Of Button)(fc, "btnBuscar").PerformClick()
+        Assert.Equal({compra}, ids(fc))
+        elegir(fc)
+        Assert.Equal(compra, CInt(elegida))
+        Assert.True(fc.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaCotizaciones_y_BusquedaAnticipos_dan_lo_pendiente_del_cliente_y_devuelven_lo_elegido()
+        Dim nombre = unico("BQ")
+        Dim cliente As New Contacto() With {.nombres = nombre, .apellidos = "Cliente", .segmento = Segmento.NoAsignado, .vendedor = Vendedor.Ninguno, .municipio = 0}
+        cliente.insert()
+        Dim otro As New Contacto() With {.nombres = nombre, .apellidos = "Otro", .segmento = Segmento.NoAsignado, .vendedor = Vendedor.Ninguno, .municipio = 0}
+        otro.insert()
+        Dim cotizacion = Function(c As Integer, concepto As String, anulada As Boolean) CInt(sql(
+            "INSERT INTO cotizaciones (serie, numero, cliente, concepto, fecha_emision, fecha_anulada) VALUES ('CT', @p0, @p1, @p2, current_date, CASE WHEN @p3 THEN current_date END) RETURNING id",
+            unico("N"), c, concepto, anulada))
+        Dim techo = cotizacion(cliente.id, "Techo de lámina", False)
+        Dim piso = cotizacion(cliente.id, "Piso cerámico", False)
+        cotizacion(cliente.id, "Techo anulado", True)
+        cotizacion(otro.id, "Techo de otro", False)
+        Dim cotizaciones As List(Of Integer) = Nothing
+        Dim fc As New Gui.BusquedaCotizaciones(cliente)
+        AddHandler fc.seleccionado, Sub(l) cotizaciones = l
+        fc.Show()
+        ' Only the client's quotations still to be invoiced; the text narrows them.
+        Assert.Equal({piso, techo}.OrderBy(Function(x) x), filtrar(fc, "").OrderBy(Function(x) x))
+        Assert.Equal({techo}, filtrar(fc, "techo"))
+        elegir(fc)
+        Assert.Equal({techo}, cotizaciones.ToArray())
+
+        Dim anticipo = CInt(sql("INSERT INTO recibos_caja (numero, emision, cliente, es_anticipo, monto) VALUES (@p0, current_date, @p1, true, 100) RETURNING id", nombre & "A", cliente.id))
+        sql("INSERT INTO recibos_caja (numero, emision, cliente, es_anticipo, monto) VALUES (@p0, current_date, @p1, false, 50)", nombre & "R", cliente.id)
+        sql("INSERT INTO recibos_caja (numero, emision, cliente, es_anticipo, monto) VALUES (@p0, current_date, @p1, true, 70)", nombre & "O", otro.id)
+        Dim anticipos As List(Of Integer) = Nothing
+        Dim fa As New Gui.BusquedaAnticipos(cliente.id, False)
+        AddHandler fa.seleccionado, Sub(l) anticipos = l
+        fa.Show()
+        Assert.Equal({anticipo}, filtrar(fa, nombre))
+        Assert.Empty(filtrar(fa, "no existe"))
+        filtrar(fa, "")
+        elegir(fa)
+        Assert.Equal({anticipo}, anticipos.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaAuxiliar_da_lo_por_cobrar_o_pagar_del_usuario_y_devuelve_el_documento()
+        Dim dia = diaLibre()
+        Dim nombre = unico("BQ")
+        Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre, 200)
+        sql("UPDATE ventas SET monto = 200, usuario = 'operador' WHERE id = @p0", v.id)
+        Dim compra = nuevaCompra(dia, nombre, 90)
+        Dim elegido As IAsociableConTransaccion = Nothing
+        Dim f As New Gui.BusquedaAuxiliar(Gui.TipoAsociacion.PorCobrar, False)
+        AddHandler f.seleccionado, Sub(d) elegido = d
+        f.Show()
+        ' Only the chosen operator's documents show: the sale is operador's.
+        ctl(Of ComboBox)(f, "cbbUsuario").SelectedValue = "admin"
+        Assert.Empty(filtrar(f, nombre))
+        ctl(Of ComboBox)(f, "cbbUsuario").SelectedValue = "operador"
+        Assert.Equal({v.id}, filtrar(f, nombre))
+        elegir(f)
+        Assert.Equal(v.id, CType(elegido, Venta).id)
+        Assert.True(f.IsDisposed)
+
+        ' To be paid: the purchase, not the sale.
+        Dim pagar As New Gui.BusquedaAuxiliar(Gui.TipoAsociacion.PorPagar, False)
+        pagar.Show()
+        ctl(Of ComboBox)(pagar, "cbbUsuario").SelectedValue = "operador"
+        Assert.Equal({compra}, filtrar(pagar, nombre))
+        pagar.Close()
+    End Sub
 #End Region
 
 #Region "Catálogo de reportes"

@@ -740,6 +740,32 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' A pre-printed note whose series has its layout but no detail layout is not printed: the
+    ''' message names the missing detail layout.
+    ''' </summary>
+    <Fact>
+    Public Sub Nota_de_credito_preimpresa_sin_formato_de_detalle_no_se_imprime()
+        Dim s As New SerieVenta() With {.serie = unico("P"), .tipo = SerieVenta.Tipos.NotaCredito,
+            .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
+        s.insert()
+        sql("UPDATE series SET formato = '<Report Name=""nota""/>' WHERE id = @p0", s.id)
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.serie = s.serie
+        n.numero = NotaVenta.siguiente(s.serie)
+        n.emision = diaLibre()
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        n.insert()
+        Using f As New Gui.EditarNotaVenta(n.id)
+            f.Show()
+            Assert.Contains("formato de detalle", conMensajes(Sub() llamar(f, "imprimir_formato")).Single())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Notas de Crédito de Venta → Preimpresa: the note needs a client, credits the client's sales
     ''' (F1), is split across projects (F4) and is printed (Ctrl+P) with the series layout and its
     ''' own data.
@@ -1007,6 +1033,73 @@ Public Class CajaTests
 #End Region
 
 #Region "Mantenimiento"
+    ''' <summary>
+    ''' Series → Nueva Serie → Recibo de Venta: the pre-printed receipt series is saved with a line
+    ''' limit, so a sale of that series takes its lines (Detalle, Abierto) and the series opens again.
+    ''' </summary>
+    <Fact>
+    Public Sub Serie_de_recibo_de_venta_tiene_limite_de_lineas_y_su_venta_recibe_lineas()
+        Dim nombre = unico("R")
+        Using series As New Gui.Series()
+            series.Show()
+            ctl(Of ToolStripMenuItem)(series, "ReciboToolStripMenuItem").PerformClick()
+            Dim es = Application.OpenForms.OfType(Of Gui.EditarSerieVenta)().Last()
+            ctl(Of Control)(es, "txtSerie").Text = nombre
+            conMensajes(Sub() llamar(es, "guardar"))
+            es.Close()
+        End Using
+        Dim s = SerieVenta.por_serie(nombre, TiposDocumento.ReciboVenta)
+        Assert.False(s.es_electronica)
+        Using e As New Gui.EditarSerieVenta(s.id)
+            Assert.Equal(100D, ctl(Of NumericUpDown)(e, "numericLineas").Value)
+        End Using
+        Dim v As New Venta() With {.tipo_documento = TiposDocumento.ReciboVenta, .serie = s.serie, .serie_id = s.id, .nit = "CF",
+            .nombre = "CONSUMIDOR FINAL", .direccion = "CIUDAD", .tasa_dolares = 7.8D}
+        v.fecha_emision = diaLibre()
+        v.fecha_contable = v.fecha_emision
+        v.numero = Venta.siguiente(v.fecha_emision, v.tipo_documento, v.serie)
+        v.insert()
+        Using f As New Gui.EditarLineasVenta(v, True)
+            f.Show()
+            ctl(Of CheckBox)(f, "chkAbierto").Checked = True
+            ctl(Of Control)(f, "txtDescripcion").Text = "SERVICIO"
+            Dim precio As Object = ctl(Of Object)(f, "txtPrecio")
+            precio.Numero = 50D
+            Assert.Empty(conMensajes(Sub() ctl(Of Button)(f, "btnGuardar").PerformClick()))
+        End Using
+        Assert.Equal(50D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0", v.id)))
+    End Sub
+
+    ''' <summary>
+    ''' Operación → Importar → Excel de Ventas: "Ignorar primera fila" takes the first row as the
+    ''' columns' titles and leaves it out of the rows; unticked, the first row is a row of data.
+    ''' </summary>
+    <Fact>
+    Public Sub Excel_de_ventas_ignora_la_primera_fila_solo_si_se_marca()
+        Dim archivo = Path.Combine(Path.GetTempPath(), "ventas-" & Guid.NewGuid().ToString("N") & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Ventas")
+        hoja.CreateRow(0).CreateCell(0).SetCellValue("Serie")
+        hoja.CreateRow(1).CreateCell(0).SetCellValue("A")
+        Using fs = File.Create(archivo)
+            libro.Write(fs)
+        End Using
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of ToolStripMenuItem)(f, "ExcelToolStripMenuItem").PerformClick()
+            Dim imp = Application.OpenForms.OfType(Of Gui.ImportarExcelVentas)().Last()
+            Dim titulos = ctl(Of CheckBox)(imp, "chkTitulos")
+            titulos.Checked = True
+            ctl(Of TextBox)(imp, "txtArchivo").Text = archivo
+            llamar(imp, "leerArchivo")
+            Assert.StartsWith("1 fila", ctl(Of Control)(imp, "lblDetectado").Text)
+            Assert.Equal("Serie", ctl(Of ComboBox)(imp, "cbbOpcionSerie").GetItemText(ctl(Of ComboBox)(imp, "cbbOpcionSerie").Items(1)))
+            titulos.Checked = False
+            Assert.StartsWith("2 filas", ctl(Of Control)(imp, "lblDetectado").Text)
+            imp.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Vencimientos_y_proveedores_de_tarjeta_se_crean_y_eliminan()
         Dim dias = azar.Next(100, 999)

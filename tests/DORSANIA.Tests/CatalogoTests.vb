@@ -881,7 +881,7 @@ Public Class CatalogoTests
         ' An adjustment dated in a closed month is refused.
         Dim cerrado As New Ajuste()
         cerrado.numero = "X" & b
-        cerrado.fecha = New Date(Hoy.Year - 5, 1, 10)
+        cerrado.fecha = mesCerrado()
         cerrado.bodega = b
         cerrado.motivo = motivo.id
         Assert.Throws(Of MesCerradoException)(Sub() cerrado.insert())

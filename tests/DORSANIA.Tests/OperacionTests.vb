@@ -205,6 +205,39 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Compra_de_un_nit_conocido_toma_su_ultimo_libro_de_iva_y_lleva_iva()
+        asociaciones()
+        abrirAño(Date.Today.Year)
+        ' The NIT's expense went to the services book; its later receipt carries no VAT (book 0).
+        Dim nit = unico("L")
+        Dim gasto = nuevaCompra(es_compra:=False, nit:=nit)
+        sql("UPDATE compras SET libro_iva = 4 WHERE id = @p0", gasto.id)
+        Dim recibo = nuevaCompra(es_compra:=False, tipo:=3, nit:=nit, fecha:=hoy.AddDays(1))
+        sql("UPDATE compras SET libro_iva = 0, iva = 0 WHERE id = @p0", recibo.id)
+
+        Dim id As Integer
+        Using f As New Gui.EditarCompra()
+            f.Show()
+            ctl(Of TextBox)(f, "txtNit").Text = nit
+            llamar(f, "txtNit_Validating", f, New ComponentModel.CancelEventArgs())
+            ' The receipt's book 0 is no book: the purchase is offered the expense's services book.
+            Assert.Equal(4, CInt(ctl(Of ComboBox)(f, "cbbLibroIva").SelectedValue))
+            ctl(Of TextBox)(f, "txtNumero").Text = unico("S")
+            ctl(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtServicios").set_numero(112D)
+            llamar(f, "txtServicios_Validated", f, EventArgs.Empty)
+            conMensajes(Sub() llamar(f, "btnGuardar_Click", f, EventArgs.Empty))
+            id = ctl(Of Compra)(f, "m_compra").id
+            conMensajes(Sub() f.Close(), si:=False)
+        End Using
+        Dim c As New Compra(id)
+        Assert.Equal(4, c.libro_iva)
+        Assert.Equal(Sesion.iva, c.iva)
+        ' Its entry debits the IVA of the services.
+        c.generar_lineas()
+        Assert.Equal(12D, CDec(sql("SELECT debe FROM lineas_partidas_compras WHERE padre = @p0 AND cuenta_contable = @p1", id, cuenta("1.1.5"))))
+    End Sub
+
+    <Fact>
     Public Sub Descuento_general_rebaja_las_lineas_y_cero_lo_deshace()
         Dim c = nuevaCompra()
         linea(c, producto(unico("D")), 1, 200)
@@ -467,6 +500,57 @@ Public Class OperacionTests
         o.fecha_envio = hoy
         Dim ex = Assert.Throws(Of DORSANIA.Exception)(Sub() o.insert())
         Assert.Contains("aprobación", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub Orden_sin_proveedor_se_abre_y_pide_el_proveedor_para_crear_la_compra()
+        Dim o As New OrdenCompra
+        o.numero = unico("OC")
+        o.fecha_emision = hoy
+        o.tasa = 1
+        o.insert()
+        sql("UPDATE ordenes_compra SET proveedor = NULL WHERE id = @p0", o.id)
+        Using f As New Gui.EditarOrdenCompra(o.id)
+            Assert.Equal("", ctl(Of Label)(f, "lblProveedor").Text)
+            Assert.False(ctl(Of Button)(f, "btnEditar").Enabled)
+            Dim avisos = conMensajes(Sub() llamar(f, "btnCrear_Click", f, EventArgs.Empty))
+            Assert.Contains("proveedor", Assert.Single(avisos))
+        End Using
+        Assert.True(CBool(sql("SELECT compra IS NULL FROM ordenes_compra WHERE id = @p0", o.id)))
+    End Sub
+
+    <Fact>
+    Public Sub Lineas_de_orden_desde_excel_ignoran_la_primera_fila_si_se_pide()
+        Dim o As New OrdenCompra
+        o.numero = unico("OC")
+        o.fecha_emision = hoy
+        o.tasa = 1
+        o.insert()
+        Dim codigo = unico("X")
+        producto(codigo)
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "orden-" & codigo & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Lineas")
+        hoja.CreateRow(0).CreateCell(0).SetCellValue("codigo")
+        hoja.GetRow(0).CreateCell(1).SetCellValue("cantidad")
+        hoja.GetRow(0).CreateCell(2).SetCellValue("monto")
+        hoja.CreateRow(1).CreateCell(0).SetCellValue(codigo)
+        hoja.GetRow(1).CreateCell(1).SetCellValue(4)
+        hoja.GetRow(1).CreateCell(2).SetCellValue(80)
+        Using fs As New IO.FileStream(archivo, IO.FileMode.Create)
+            libro.Write(fs)
+        End Using
+        Using f As New Gui.ImportarExcelLineasOrdenCompra(o)
+            ' "Ignorar primera fila": the titles row is not read as a line.
+            ctl(Of CheckBox)(f, "chkTitulos").Checked = True
+            ctl(Of TextBox)(f, "txtArchivo").Text = archivo
+            llamar(f, "leerArchivo")
+            ctl(Of ComboBox)(f, "cbbOpcionCodigo").SelectedIndex = 1
+            ctl(Of ComboBox)(f, "cbbOpcionCantidad").SelectedIndex = 2
+            ctl(Of ComboBox)(f, "cbbOpcionSubtotal").SelectedIndex = 3
+            Assert.Contains("éxito", Assert.Single(conMensajes(Sub() llamar(f, "btnImportar_Click", f, EventArgs.Empty))))
+        End Using
+        Assert.Equal(4D, CDec(sql("SELECT SUM(cantidad) FROM lineas_ordenes_compra WHERE orden_compra = @p0", o.id)))
     End Sub
 #End Region
 
@@ -794,6 +878,7 @@ Public Class OperacionTests
             f.Show()
             ctl(Of ToolStripMenuItem)(f, "ExcelToolStripMenuItem").PerformClick()
             Dim imp = Application.OpenForms.OfType(Of Gui.ImportarExcelVentas)().Last()
+            ctl(Of CheckBox)(imp, "chkTitulos").Checked = True
             ctl(Of TextBox)(imp, "txtArchivo").Text = ruta
             llamar(imp, "leerArchivo")
             Dim i = 1
