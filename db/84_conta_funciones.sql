@@ -408,7 +408,7 @@ $$;
 
 -- Instalments of the loans, numbered within their loan (cuota of cuotas).
 CREATE VIEW cuotas_prestamos AS
-SELECT l.id, l.prestamo_terceros, p.contacto, l.fecha, l.monto, p.descripcion, p.descontar_nomina,
+SELECT l.id, l.prestamo_terceros, p.contacto, l.fecha, l.monto, coalesce(p.descripcion, '') AS descripcion, p.descontar_nomina,
        row_number() OVER (PARTITION BY l.prestamo_terceros ORDER BY l.fecha, l.id)::integer AS cuota,
        count(*) OVER (PARTITION BY l.prestamo_terceros)::integer AS cuotas,
        l.recibo, l.boleta_sueldo

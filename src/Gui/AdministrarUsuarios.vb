@@ -174,11 +174,14 @@ Public Class AdministrarUsuarios
     ''' mark flipped.
     ''' </summary>
     Private Sub btnTodos_Click(sender As Object, e As EventArgs) Handles btnTodos.Click
+        ' Each item is saved once, below; ItemCheck would save the selected task instead.
+        disparar_itemcheck = False
         For i = 0 To lstTareas.Items.Count - 1
             Dim checked = (lstTareas.GetItemCheckState(i) = CheckState.Checked)
             lstTareas.SetItemChecked(i, Not (checked))
             guardarPermiso(lstTareas.Items(i), Not (checked))
         Next
+        disparar_itemcheck = True
     End Sub
 
     Private Sub lstTareasSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstTareas.SelectedIndexChanged

@@ -661,6 +661,7 @@ Public Class BancosProyectosTests
     ''' <summary>A service (a product without stock) with its cost, and a person in charge.</summary>
     Private Shared Function servicio(codigo As String, costo As Decimal) As Integer
         Dim producto = CInt(consulta("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES (@p0, @p1, 100, @p2, false, false) RETURNING id", codigo, "Servicio " & codigo, costo))
+        consulta("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
         Dim cs As New CategoriaServicio()
         cs.servicio = producto
         cs.orden = CategoriaServicio.siguiente_orden()
@@ -810,6 +811,47 @@ Public Class BancosProyectosTests
         Assert.Equal(New Date(2021, 1, 15), CDate(consulta("SELECT fecha_emision FROM contratos WHERE proyecto = @p0", nuevo)))
         Assert.Equal(80D, CDec(consulta("SELECT sum(costo) FROM lineas_presupuestos_proyecto WHERE proyecto = @p0", nuevo)))
         Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.scalar(String.Format("SELECT duplicar_proyecto({0}, '', NULL, '2021-01-01', NULL)", p.id)))
+    End Sub
+
+    ''' <summary>
+    ''' Generar in EditarContratos makes the selected contract's sale from its detail lines, the
+    ''' amount shared per unit, and links it to the contract; a contract with a sale refuses a
+    ''' second one.
+    ''' </summary>
+    <Fact>
+    Public Sub Contrato_genera_su_venta_desde_el_detalle()
+        abrirAño(Date.Today.Year)
+        Dim p = nuevoProyecto(unico("GV-"), New Date(2020, 1, 1))
+        Dim c As New Contrato()
+        c.proyecto = p.id
+        c.numero = "1"
+        c.fecha_emision = New Date(2020, 2, 1)
+        c.descripcion = "Contrato GV"
+        c.monto = 300
+        c.insert()
+        Dim d As New ContratoDetalle()
+        d.contrato = c.id
+        d.cantidad = 2
+        d.monto = 300
+        d.descripcion = "Servicio GV"
+        d.insert()
+        Using f As New Gui.EditarContratos(New Proyecto(p.id))
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = c.id).Selected = True
+            conMensajes(Sub() llamar(f, "btnGenerarVenta_Click", Nothing, EventArgs.Empty))
+            Dim venta = CInt(sql("SELECT venta FROM contratos WHERE id = @p0", c.id))
+            Assert.Equal(p.cliente, CInt(sql("SELECT cliente FROM ventas WHERE id = @p0", venta)))
+            Assert.Equal(2D, CDec(sql("SELECT cantidad FROM lineas_ventas WHERE venta = @p0 AND descripcion = 'Servicio GV'", venta)))
+            Assert.Equal(150D, CDec(sql("SELECT monto FROM lineas_ventas WHERE venta = @p0 AND descripcion = 'Servicio GV'", venta)))
+            Assert.Single(conMensajes(Sub() llamar(f, "btnGenerarVenta_Click", Nothing, EventArgs.Empty)))
+            Assert.Equal(venta, CInt(sql("SELECT venta FROM contratos WHERE id = @p0", c.id)))
+            For Each v In Application.OpenForms.OfType(Of Gui.EditarVentaOperacion)().ToList()
+                conMensajes(Sub() v.Close())
+                v.Dispose()
+            Next
+        End Using
     End Sub
 
     ''' <summary>

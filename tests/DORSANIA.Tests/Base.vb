@@ -236,11 +236,14 @@ Public MustInherit Class Prueba
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A window may ask something as it closes; the answer is No (or OK).
+        conMensajes(Sub()
+                        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                            If Not f.IsDisposed Then f.Dispose()
+                        Next
+                    End Sub, False)
         vigia.Stop()
         vigia.Dispose()
-        For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.IsDisposed Then f.Dispose()
-        Next
         conectar()
         For Each t In ajustes
             restaurar(t)

@@ -446,6 +446,7 @@ Public Class BusquedaTests
         Dim nombre = unico("BQ")
         Dim cliente = CInt(sql("INSERT INTO contactos (nombres, apellidos, empresa, direccion) VALUES (@p0, 'Exportado', 'Export S.A.', 'Zona 1') RETURNING id", nombre))
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto exportado', '< no asignada >') RETURNING id", nombre))
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
         Dim v = nuevaVenta(dia, nuevaSerie("B"), nombre, 300)
         sql("UPDATE ventas SET cliente = @p0 WHERE id = @p1", cliente, v.id)
         sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, v.id)
@@ -549,6 +550,7 @@ Public Class BusquedaTests
         Dim bodega = CInt(sql("SELECT min(id) FROM bodegas"))
         Dim salida = CInt(sql("INSERT INTO salidas_bodega (numero, bodega, contacto, cobrada, descripcion) VALUES (@p0, @p1, @p2, true, 'Material') RETURNING id", nombre, bodega, cliente.id))
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Material', '< no asignada >') RETURNING id", nombre))
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
         sql("INSERT INTO lineas_salida_bodega (salida_bodega, producto, cantidad) VALUES (@p0, @p1, 2)", salida, producto)
         Dim salidaElegida As SalidaBodega = Nothing
         Dim fs As New Gui.BusquedaSalidasBodega(cliente)
@@ -699,6 +701,32 @@ Public Class BusquedaTests
         ctl(Of ComboBox)(pagar, "cbbUsuario").SelectedValue = "operador"
         Assert.Equal({compra}, filtrar(pagar, nombre))
         pagar.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BusquedaPrestamosCuotasPendientes_da_las_cuotas_vencidas_sin_pagar_y_devuelve_las_elegidas()
+        Dim dia = diaLibre()
+        Dim nombre = unico("BQ")
+        Dim empleado = CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Prestamista') RETURNING id", nombre))
+        Dim prestamo = CInt(sql("INSERT INTO prestamos_terceros (numero, contacto, descripcion, fecha_emision, monto, cuotas) VALUES (@p0, @p1, @p0, @p2, 300, 3) RETURNING id", nombre, empleado, dia.AddDays(-60)))
+        Dim cuota = Function(fecha As Date) CInt(sql("INSERT INTO lineas_prestamos_terceros (prestamo_terceros, fecha, monto) VALUES (@p0, @p1, 100) RETURNING id", prestamo, fecha))
+        Dim pendiente = cuota(dia.AddDays(-30))
+        Dim pagada = cuota(dia.AddDays(-10))
+        cuota(dia.AddDays(30))
+        ' The receipt pays up to its date; the instalment it already repaid is not offered again.
+        Dim recibo As New ReciboPrestamoTerceros() With {.numero = nombre, .contacto = empleado, .fecha_emision = dia, .monto = 100}
+        recibo.insert()
+        sql("UPDATE lineas_prestamos_terceros SET recibo = @p0 WHERE id = @p1", recibo.id, pagada)
+        Dim elegidas As List(Of Integer) = Nothing
+        Dim f As New Gui.BusquedaPrestamosCuotasPendientes(recibo)
+        AddHandler f.seleccionado, Sub(l) elegidas = l
+        f.Show()
+        Assert.Equal({pendiente}, filtrar(f, ""))
+        Assert.Equal({pendiente}, filtrar(f, nombre & " 1/3"))
+        Assert.Empty(filtrar(f, "no existe"))
+        filtrar(f, "")
+        elegir(f)
+        Assert.Equal({pendiente}, elegidas.ToArray())
     End Sub
 #End Region
 
@@ -890,6 +918,7 @@ Public Class BusquedaTests
         ' Clients by category link the client; a sale without one only says so.
         Dim sinCliente = nuevaVenta(dia, nuevaSerie("B"), nombre, 10)
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, categoria) VALUES (@p0, 'Producto', '< no asignada >') RETURNING id", nombre))
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
         sql("UPDATE lineas_ventas SET producto = @p0 WHERE venta = @p1", producto, sinCliente.id)
         Assert.Single(seguir(f, 161, dia, dia, Function(r) CStr(r("hyperlink")) = "0"))
         Assert.Empty(abiertas(Of Gui.EditarContacto)())

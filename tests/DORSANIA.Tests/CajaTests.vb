@@ -631,7 +631,8 @@ Public Class CajaTests
 #Region "Punto de venta"
     Private Shared Function producto(precio As Decimal) As String
         Dim codigo = unico("PV")
-        sql("INSERT INTO productos (codigo, nombre, precio, precio_dolares, lleva_inventario) VALUES (@p0, @p1, @p2, 1, false)", codigo, "PRODUCTO " & codigo, precio)
+        Dim id = sql("INSERT INTO productos (codigo, nombre, precio, precio_dolares, lleva_inventario) VALUES (@p0, @p1, @p2, 1, false) RETURNING id", codigo, "PRODUCTO " & codigo, precio)
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", id)
         Return codigo
     End Function
 

@@ -508,6 +508,33 @@ Public Class CatalogoTests
     End Sub
 
     <Fact>
+    Public Sub Catalogo_grupos_de_categorias_se_crean_y_agrupan_la_seleccion()
+        parametro("usar_grupos_categorias", True)
+        Try
+            Dim c = nuevaCategoria("AGRUPAR")
+            Dim grupo = "GRUPO " & c.id.Substring(8)
+            Dim g As New Gui.EditarCategoriaGrupo()
+            ctl(Of TextBox)(g, "txtCategoria").Text = grupo
+            conMensajes(Sub() llamar(g, "guardar"))
+            g.Close()
+            Dim f As New Gui.Categorias()
+            f.Show()
+            Assert.Contains(CType(ctl(Of ListBox)(f, "lstGrupos").DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) CStr(r("id")) = grupo)
+            ' "Agrupar" moves the selected categories into the group picked.
+            Dim lista = ctl(Of ListBox)(f, "lstCategorias")
+            lista.ClearSelected()
+            lista.SelectedValue = c.id
+            conMensajes(Sub() llamar(f, "agrupar", New List(Of String) From {grupo}))
+            Assert.Equal(grupo, New Categoria(c.id).grupo)
+            ' A group that still holds categories is not deleted.
+            Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New CategoriaGrupo(grupo).delete())
+            f.Close()
+        Finally
+            parametro("usar_grupos_categorias", False)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Catalogo_redondeo_por_lista_y_excepciones_de_categoria()
         Dim c = nuevaCategoria("REDONDEO")
         Dim p = nuevoProducto("RED-" & c.id.Substring(9), 99.99D, c.id)
@@ -974,6 +1001,41 @@ Public Class CatalogoTests
         Finally
             parametro("requerir_existencias_al_vender", False)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Catalogo_movimiento_impreso_se_previsualiza_y_ya_no_admite_lineas()
+        Dim origen = nuevaBodega("Bodega imprimir " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim destino = nuevaBodega("Bodega recibe " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim p = nuevoProducto("IMPR-" & origen)
+        nuevoAjuste(origen, p.id, 4)
+        Dim m As New MovimientoBodega()
+        m.bodega_origen = origen
+        m.bodega_destino = destino
+        m.usuario = "operador"
+        m.insert()
+        Dim l As New LineaMovimientoBodega()
+        l.idRelacion = m.id
+        l.producto = p.id
+        l.cantidad = 3
+        l.insert()
+        Dim f As New Gui.EditarMovimientoBodega(m.id)
+        llamar(f, "ver_reporte")
+        ' The preview shows the line and what is left in the origin; printing marks the transfer.
+        Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(f, "ReportManager1").DataSources("Datos"), DataTable)
+        Assert.Equal(p.codigo, datos.Rows(0)("codigo"))
+        Assert.Equal(1D, CDec(datos.Rows(0)("existencia_origen")))
+        Assert.True(CBool(sql("SELECT impreso FROM movimientos_bodega WHERE id = @p0", m.id)))
+        Dim vista = Application.OpenForms.OfType(Of PreviewReport).LastOrDefault()
+        Assert.NotNull(vista)
+        vista.Close()
+        ' A printed transfer takes no more lines.
+        Dim otra As New LineaMovimientoBodega()
+        otra.idRelacion = m.id
+        otra.producto = p.id
+        otra.cantidad = 1
+        Assert.Throws(Of ImpresoException)(Sub() otra.insert())
+        f.Close()
     End Sub
 
     <Fact>

@@ -232,6 +232,21 @@ Public Class ContaNomenclaturaTests
         Assert.True(New CuentaContable(l.caja).tiene_movimiento)
         Assert.False(New CuentaContable(l.activo).tiene_movimiento)
     End Sub
+    ''' <summary>The chart prints to the preview with the accounts as they are.</summary>
+    <Fact>
+    Public Sub Nomenclatura_se_imprime()
+        Dim codigo = unico("NP")
+        cuenta(codigo, "Impresa NP", "D", True)
+        Using n As New Gui.Nomenclatura()
+            n.Show()
+            llamar(n, "ImprimirToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
+            Assert.Contains(codigo, vista.ReportViewer.Document.ToString())
+            Assert.Contains("IMPRESA NP", vista.ReportViewer.Document.ToString().ToUpper())
+            vista.Close()
+        End Using
+    End Sub
+
 End Class
 
 ''' <summary>Account associations (Asociaciones, AsociacionesGenerales).</summary>
@@ -621,6 +636,89 @@ Public Class ContaNominaTests
         Dim vacaciones = BoletaAusencia.reporteVacaciones(Nothing, New Date(2024, 1, 1), New Date(2024, 12, 31), Nothing)
         Assert.Empty(vacaciones.Select("id = " & rosa))
     End Sub
+    ''' <summary>
+    ''' A configuration made and edited on its screen: a name is required, the columns and the rates
+    ''' shown are those saved, and editing it changes the same row.
+    ''' </summary>
+    <Fact>
+    Public Sub Configuracion_de_nomina_desde_su_pantalla()
+        Dim nombre = unico("Quincenal CN ")
+        Dim f As New Gui.ConfigurarNomina()
+        f.Show()
+        Dim vacio = conMensajes(Sub() llamar(f, "btnGuardar_Click", Nothing, EventArgs.Empty))
+        Assert.Contains(vacio, Function(m) m.Contains("El nombre no puede quedar vacío"))
+        ctl(Of TextBox)(f, "txtNombre").Text = nombre
+        ctl(Of CheckBox)(f, "chkSueldo").Checked = True
+        ctl(Of CheckBox)(f, "chkBono14").Checked = False
+        Dim id = Integer.MinValue
+        AddHandler f.Actualizado, Sub(x) id = x
+        llamar(f, "btnGuardar_Click", Nothing, EventArgs.Empty)
+        Dim c As New ConfiguracionNomina(id)
+        Assert.Equal(nombre, c.nombre)
+        Assert.True(c.col_sueldo)
+        Assert.False(c.col_bono14)
+        Assert.Equal(0.0483D, c.igss)
+        Assert.Equal(0.1067D, c.igss_patronal)
+
+        Dim g As New Gui.ConfigurarNomina(id)
+        g.Show()
+        Assert.True(ctl(Of CheckBox)(g, "chkSueldo").Checked)
+        ctl(Of CheckBox)(g, "chkAguinaldo").Checked = False
+        llamar(g, "btnGuardar_Click", Nothing, EventArgs.Empty)
+        Assert.False(New ConfiguracionNomina(id).col_aguinaldo)
+        Assert.Equal(1, CInt(sql("SELECT count(*) FROM configuracion_nomina WHERE nombre = @p0", nombre)))
+    End Sub
+
+    ''' <summary>An advance and a vacation slip made on their screens, each refused first without its amount or days.</summary>
+    <Fact>
+    Public Sub Anticipo_y_vacaciones_desde_sus_pantallas()
+        abrirAño(2027)
+        Dim juan = empleado(unico("Juan AV "), "Rey")
+        Dim a As New Gui.EditarBoletaSueldoAnticipo()
+        a.Show()
+        llamar(a, "empleado_actualizado", CObj(juan))
+        ctl(Of Object)(a, "txtEmision").Fecha = New Date(2027, 2, 10)
+        llamar(a, "txtEmision_Validated", Nothing, EventArgs.Empty)
+        Dim sinMonto = conMensajes(Sub() llamar(a, "guardar"))
+        Assert.Contains(sinMonto, Function(m) m.Contains("el monto debe ser mayor"))
+        ctl(Of Object)(a, "txtMonto").Numero = 350D
+        llamar(a, "txtMonto_Validated", Nothing, EventArgs.Empty)
+        conMensajes(Sub() llamar(a, "guardar"))
+        Assert.Equal(350D, CDec(sql("SELECT monto FROM boletas_sueldos_anticipos WHERE empleado = @p0 AND fecha_emision = '2027-02-10'", juan)))
+
+        Dim v As New Gui.EditarBoletaAusencia(BoletaAusencia.Vacaciones)
+        v.Show()
+        llamar(v, "empleado_actualizado", CObj(juan))
+        ctl(Of Object)(v, "txtEmision").Fecha = New Date(2027, 3, 1)
+        llamar(v, "txtEmision_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(v, "txtDesde").Fecha = New Date(2027, 3, 1)
+        llamar(v, "txtDesde_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(v, "txtHasta").Fecha = New Date(2027, 3, 3)
+        llamar(v, "txthasta_Validated", Nothing, EventArgs.Empty)
+        Dim sinDias = conMensajes(Sub() llamar(v, "guardar"))
+        Assert.Contains(sinDias, Function(m) m.Contains("Días"))
+        ctl(Of Object)(v, "txtCantidad").Numero = 3
+        llamar(v, "txtCantidad_Validated", Nothing, EventArgs.Empty)
+        conMensajes(Sub() llamar(v, "guardar"))
+        Assert.Equal(3, CInt(sql("SELECT cantidad FROM boletas_ausencias WHERE empleado = @p0 AND tipo = 'Vacaciones'", juan)))
+        llamar(v, "ver_reporte")
+        Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(v, "ReportManager1").DataSources("Datos"), DataTable)
+        Assert.Equal(1, datos.Rows.Count)
+    End Sub
+
+    ''' <summary>The instalment a slip pays is described by its loan even when the loan has no description.</summary>
+    <Fact>
+    Public Sub Cuota_de_prestamo_sin_descripcion_en_la_boleta()
+        Dim rut = empleado(unico("Rut CP "), "Sol")
+        Dim prestamo = CInt(sql("INSERT INTO prestamos_terceros (numero, fecha_emision, contacto, monto, cuotas, descontar_nomina) VALUES (@p0, '2021-01-01', @p1, 200, 2, true) RETURNING id", unico("P-CP"), rut))
+        sql("INSERT INTO lineas_prestamos_terceros (prestamo_terceros, fecha, monto) VALUES (@p0, '2021-03-31', 100), (@p0, '2021-04-30', 100)", prestamo)
+        Dim id = CInt(sql("INSERT INTO boletas_sueldos (numero, fecha_emision, fecha_contable, pago_desde, pago_hasta, empleado) VALUES (@p0, '2021-03-31', '2021-03-31', '2021-03-01', '2021-03-31', @p1) RETURNING id", unico("CP-"), rut))
+        Dim b As New BoletaSueldo(id)
+        b.asociarCuota(New List(Of Integer) From {CInt(sql("SELECT min(id) FROM lineas_prestamos_terceros WHERE prestamo_terceros = @p0", prestamo))})
+        Assert.Equal("Préstamo  - 1/2", b.cuotasPagadas().Rows(0)("descripcion").ToString())
+        Assert.Equal(100D, b.total_cuotas_prestamos())
+    End Sub
+
 End Class
 
 ''' <summary>Work contracts (EditarContratoTrabajo) with their weekly schedule and print data.</summary>
@@ -655,6 +753,38 @@ Public Class ContaContratosTests
             Assert.Equal("Contadora", CStr(CType(rm.DataSources("Datos"), DataTable).Rows(0)("nombre_puesto")))
         End Using
     End Sub
+    ''' <summary>The scan chosen on a contract is copied to the documents folder under the contract's name, where Ver finds it.</summary>
+    <Fact>
+    Public Sub Contrato_guarda_su_escaneo()
+        Dim carpeta = Path.Combine(Path.GetTempPath(), unico("escaneos-"))
+        Directory.CreateDirectory(carpeta)
+        sql("UPDATE parametros SET carpeta_imagenes_documentos = @p0", carpeta)
+        Sesion.recargarParametros()
+        Try
+            Dim escaneo = Path.Combine(Path.GetTempPath(), unico("firmado-") & ".pdf")
+            File.WriteAllText(escaneo, "%PDF-1.4")
+            Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo) VALUES (@p0, 'Lopez', 'F') RETURNING id", unico("Ines ")))
+            Dim f As New Gui.EditarContratoTrabajo(New Contacto(id))
+            f.Show()
+            ctl(Of TextBox)(f, "txtPuesto").Text = "Recepcionista"
+            ctl(Of Object)(f, "txtSueldo").Numero = 3000D
+            ctl(Of Object)(f, "txtDesde").Fecha = New Date(2020, 1, 1)
+            conMensajes(Sub() llamar(f, "guardar"))
+            Dim contrato = CInt(sql("SELECT id FROM contratos_trabajo WHERE contacto = @p0", id))
+            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+            Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+            conArchivo(escaneo, Sub() llamar(picker, "btnBuscar_Click", Nothing, EventArgs.Empty))
+            ctl(Of Button)(picker, "btnAceptar").PerformClick()
+            Dim copia = Path.Combine(carpeta, "contratos_trabajo-" & contrato & ".pdf")
+            Assert.True(File.Exists(copia))
+            Assert.Equal(copia, Sesion.archivoImagen(ctl(Of ContratoTrabajo)(f, "m")))
+            f.Close()
+        Finally
+            sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
+            Sesion.recargarParametros()
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>Files for the authorities: the IGSS monthly file, the ISR files and the employer's report.</summary>

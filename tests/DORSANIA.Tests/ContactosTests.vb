@@ -124,7 +124,9 @@ Public Class ContactosTests
     End Sub
 
     Private Shared Function nuevoProducto(codigo As String) As Integer
-        Return CInt(sql("INSERT INTO productos (codigo, nombre) VALUES (@p0, @p1) RETURNING id", codigo, "Producto " & codigo))
+        Dim id = CInt(sql("INSERT INTO productos (codigo, nombre) VALUES (@p0, @p1) RETURNING id", codigo, "Producto " & codigo))
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", id)
+        Return id
     End Function
 #End Region
 
@@ -348,6 +350,41 @@ Public Class ContactosTests
         Dim tipos = DORSANIA.Contacto.documentos_asociables(c.id, New Date(2026, 5, 1), New Date(2026, 5, 31))
         Assert.Contains("< todos >", tipos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))))
         Assert.Contains("Venta", tipos.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("nombre"))))
+    End Sub
+
+    <Fact>
+    Public Sub Historial_no_elimina_documentos_de_un_mes_cerrado()
+        Dim c = nuevoContacto("Hilda", unico("Historial Cerrado "))
+        Dim fecha = mesCerrado()
+        Dim idVenta = nuevaVenta(c.id, fecha, 150)
+        sql("UPDATE ventas SET serie = @p0, fecha_contable = fecha_emision WHERE id = @p1", nuevaSerie("HC").serie, idVenta)
+        Dim rango = {Sesion.rango_del, Sesion.rango_al}
+        Sesion.rango_del = fecha.AddDays(-1)
+        Sesion.rango_al = fecha.AddDays(1)
+        Dim f As New Gui.HistorialContacto(c)
+        Sesion.rango_del = rango(0)
+        Sesion.rango_al = rango(1)
+        f.Show()
+        Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+        Dim eliminar = Sub()
+                           grid.ClearSelection()
+                           grid.Rows(0).Selected = True
+                           llamar(f, "dgvLista_KeyDown", grid, New KeyEventArgs(Keys.Delete))
+                       End Sub
+
+        ' The closed month is refused with its message, and the sale stays.
+        Dim mensajes = conMensajes(eliminar)
+        Assert.Equal(2, mensajes.Count)
+        Assert.Contains("mes contable está cerrado", mensajes(1))
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", idVenta)))
+
+        ' Once the month is open the same delete goes through and the row leaves the list.
+        sql("INSERT INTO meses_abiertos (annio, mes) VALUES (@p0, @p1)", fecha.Year, fecha.Month)
+        Assert.Single(conMensajes(eliminar))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", idVenta)))
+        Assert.Equal(0, grid.Rows.Count)
+        f.Dispose()
+        mesCerrado()
     End Sub
 
     <Fact>

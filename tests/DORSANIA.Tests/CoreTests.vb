@@ -491,4 +491,86 @@ Public Class CoreCorreoTests
     End Sub
 End Class
 
+''' <summary>
+''' The main menu as a signed-in user sees it: title with database and version, only the buttons of
+''' the user's tasks, the keys that open the modules (a hidden one stays closed), and Alt+C, which
+''' closes the menu and the windows it opened.
+''' </summary>
+Public Class CoreMenuTests
+    Inherits Prueba
+    <Fact>
+    Public Sub MenuSegunLasTareasDelUsuario()
+        Dim u = crearUsuario("core_menu", "clave1")
+        Try
+            Permiso.get_permiso(u.id, Tarea.Tareas.ParametrosGenerales).insert()
+            conectar("core_menu", "clave1")
+            Dim abiertas = Function(t As Type) Application.OpenForms.Cast(Of Form).Count(Function(f) f.GetType() Is t)
+            Dim m As New Gui.MenuInicial()
+            m.Show()
+            Application.DoEvents()
+            Assert.Contains(baseDatos & " - " & CStr(sql("SELECT version FROM parametros")), m.Text)
+            Assert.True(ctl(Of Button)(m, "btnParametros").Visible)
+            Assert.False(ctl(Of Button)(m, "btnCatalogo").Visible)
+            Assert.False(ctl(Of Button)(m, "btnCaja").Visible)
+
+            Dim tecla = Sub(k As Keys) llamar(m, "Form_KeyDown", m, New KeyEventArgs(k))
+            tecla(Keys.P)
+            Assert.Equal(0, abiertas(GetType(Gui.Catalogo)))
+            tecla(Keys.G)
+            Assert.Equal(1, abiertas(GetType(Gui.ParametrosGenerales)))
+            ' Búsqueda is never gated by a task.
+            tecla(Keys.B)
+            Assert.Equal(1, abiertas(GetType(Gui.Busqueda)))
+
+            tecla(Keys.Alt Or Keys.C)
+            Application.DoEvents()
+            Assert.True(m.IsDisposed OrElse Not m.Visible)
+            Assert.Equal(0, abiertas(GetType(Gui.ParametrosGenerales)))
+            Assert.Equal(0, abiertas(GetType(Gui.Caja)))
+        Finally
+            borrarUsuario("core_menu")
+        End Try
+    End Sub
+End Class
+
+''' <summary>
+''' Marcar/Quitar Grupo in user administration inverts the visible tasks and saves each one once,
+''' also while a task of the list is selected (the one last ticked by hand).
+''' </summary>
+Public Class CoreAdministrarUsuariosTests
+    Inherits Prueba
+    <Fact>
+    Public Sub MarcarGrupoConUnaTareaSeleccionada()
+        Dim u = crearUsuario("core_grupo", "clave1")
+        Try
+            ' The screen lists users from a cache that follows the table's statistics.
+            For i = 1 To 40
+                If Usuario.lista().Select("id = " & u.id).Length > 0 Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Using f As New Gui.AdministrarUsuarios()
+                f.Show()
+                Application.DoEvents()
+                ctl(Of ListBox)(f, "lstUsuarios").SelectedValue = u.id
+                Dim tareas = ctl(Of CheckedListBox)(f, "lstTareas")
+                Dim visibles = tareas.Items.Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToList()
+                Dim i = visibles.IndexOf(Tarea.Tareas.ParametrosGenerales)
+                Assert.True(i >= 0 AndAlso visibles.Count > 2)
+                tareas.SelectedIndex = i
+                tareas.SetItemChecked(i, True)
+                Assert.True(Permiso.permitido(u.id, Tarea.Tareas.ParametrosGenerales))
+
+                Dim mensajes = conMensajes(Sub() ctl(Of Button)(f, "btnTodos").PerformClick())
+                Assert.Empty(mensajes)
+                Dim guardadas = visibles.Where(Function(t) Permiso.permitido(u.id, t)).ToList()
+                Dim marcadas = visibles.Where(Function(t, n) tareas.GetItemChecked(n)).ToList()
+                Assert.Equal(visibles.Where(Function(t) t <> Tarea.Tareas.ParametrosGenerales).ToList(), guardadas)
+                Assert.Equal(guardadas, marcadas)
+            End Using
+        Finally
+            borrarUsuario("core_grupo")
+        End Try
+    End Sub
+End Class
+
 End Namespace
