@@ -5,80 +5,6 @@ Namespace Bancos
 ''' funds and projects of its own, in a year of its own where dates matter.
 ''' </summary>
 Public Module BancosAyudas
-    Public Function consulta(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New Npgsql.NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>Every month of the year open for documents.</summary>
-    Public Sub abrirMeses(año As Integer)
-        consulta("INSERT INTO meses_abiertos (annio, mes) SELECT @p0, m FROM generate_series(1, 12) m ON CONFLICT DO NOTHING", año)
-    End Sub
-
-    ''' <summary>A control or field of a form, as its designer declares it.</summary>
-    Public Function control(Of T)(f As Object, nombre As String) As T
-        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim p = tipo.GetProperty(nombre, flags)
-            If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-            Dim c = tipo.GetField(nombre, flags)
-            If c IsNot Nothing Then Return CType(c.GetValue(f), T)
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMemberException(f.GetType().Name, nombre)
-    End Function
-
-    ''' <summary>Calls a method of a form, private ones too.</summary>
-    Public Function invocar(f As Object, metodo As String, ParamArray args() As Object) As Object
-        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim m = tipo.GetMethods(flags).FirstOrDefault(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-            If m IsNot Nothing Then
-                Try
-                    Return m.Invoke(f, args)
-                Catch ex As Reflection.TargetInvocationException
-                    Throw ex.InnerException
-                End Try
-            End If
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMethodException(f.GetType().Name, metodo)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion while answering every message box it shows with its default button (OK, or Yes
-    ''' for a question), and returns their texts.
-    ''' </summary>
-    Public Function conAvisos(accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
-
     Public Function nuevoBanco(nombre As String) As Banco
         Dim b As New Banco()
         b.nombre = nombre
@@ -120,7 +46,7 @@ Public Module BancosAyudas
     End Function
 
     Public Function nuevoContacto(nombre As String) As Integer
-        Return CInt(consulta("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Prueba') RETURNING id", nombre))
+        Return CInt(sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Prueba') RETURNING id", nombre))
     End Function
 
     ''' <summary>A project as EditarProyecto saves it.</summary>
@@ -142,10 +68,11 @@ End Module
 
 ''' <summary>Bancos: the accounts with their balances, the bank list and the print layouts.</summary>
 Public Class BancosCuentasTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2013)
-        abrirMeses(2014)
+        abrirAño(2013)
+        abrirAño(2014)
     End Sub
 
     ''' <summary>
@@ -176,9 +103,10 @@ End Class
 
 ''' <summary>Bancos: create, edit and delete accounts and banks; the layouts of each account.</summary>
 Public Class BancosEdicionTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2015)
+        abrirAño(2015)
     End Sub
 
     ''' <summary>
@@ -197,7 +125,7 @@ Public Class BancosEdicionTests
 
         Dim vacia = nuevaCuenta("CV-2015")
         vacia.delete()
-        Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM cuentas_bancarias WHERE id = @p0", vacia.id)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM cuentas_bancarias WHERE id = @p0", vacia.id)))
     End Sub
 
     ''' <summary>EditarBanco saves what is typed and refuses a bank without a name.</summary>
@@ -205,12 +133,12 @@ Public Class BancosEdicionTests
     Public Sub Banco_se_guarda_desde_su_editor()
         Using f As New Gui.EditarBanco()
             f.Show()
-            control(Of TextBox)(f, "txtAbreviatura").Text = "BEB"
-            Dim avisos = conAvisos(Sub() invocar(f, "guardar"))
+            ctl(Of TextBox)(f, "txtAbreviatura").Text = "BEB"
+            Dim avisos = conMensajes(Sub() llamar(f, "guardar"))
             Assert.Single(avisos)
-            Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM bancos WHERE abreviatura = 'BEB'")))
-            control(Of TextBox)(f, "txtNombre").Text = "Banco del Editor"
-            invocar(f, "guardar")
+            Assert.Equal(0L, CLng(sql("SELECT count(*) FROM bancos WHERE abreviatura = 'BEB'")))
+            ctl(Of TextBox)(f, "txtNombre").Text = "Banco del Editor"
+            llamar(f, "guardar")
         End Using
         Dim lista = Banco.lista()
         Assert.Equal("BEB", CStr(fila(lista, "nombre", "Banco del Editor")("abreviatura")))
@@ -227,22 +155,22 @@ Public Class BancosEdicionTests
         File.WriteAllText(archivo, "<Report Name=""Cheque CF""/>")
         Using f As New Gui.Bancos()
             f.Show()
-            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
             grid.ClearSelection()
             grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = c.id).Selected = True
 
-            invocar(f, "subirArchivo", archivo, False)
+            llamar(f, "subirArchivo", archivo, False)
             Assert.Equal("<Report Name=""Cheque CF""/>", New CuentaBancaria(c.id).formato_cheques)
             Assert.True(CBool(fila(CuentaBancaria.lista(Date.Today), "id", c.id)("tiene_formato_cheques")))
 
             Dim copia = Path.GetTempFileName()
-            conAvisos(Sub() invocar(f, "bajarArchivo", copia, False))
+            conMensajes(Sub() llamar(f, "bajarArchivo", copia, False))
             Assert.Equal("<Report Name=""Cheque CF""/>", File.ReadAllText(copia))
 
-            conAvisos(Sub() invocar(f, "bajarArchivoOriginal", copia, False))
-            Assert.Equal(CStr(consulta("SELECT formato_original FROM formatos WHERE tipodoc = 'cheques'")), File.ReadAllText(copia))
+            conMensajes(Sub() llamar(f, "bajarArchivoOriginal", copia, False))
+            Assert.Equal(CStr(sql("SELECT formato_original FROM formatos WHERE tipodoc = 'cheques'")), File.ReadAllText(copia))
 
-            conAvisos(Sub() invocar(f, "btnQuitar_Click", control(Of Button)(f, "btnQuitar"), EventArgs.Empty))
+            conMensajes(Sub() llamar(f, "btnQuitar_Click", ctl(Of Button)(f, "btnQuitar"), EventArgs.Empty))
             Assert.False(CBool(fila(CuentaBancaria.lista(Date.Today), "id", c.id)("tiene_formato_cheques")))
         End Using
     End Sub
@@ -250,9 +178,10 @@ End Class
 
 ''' <summary>An account's history, its reconciliation, the categories and the print data.</summary>
 Public Class BancosHistorialTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2016)
+        abrirAño(2016)
     End Sub
 
     ''' <summary>
@@ -296,12 +225,12 @@ Public Class BancosHistorialTests
         nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 3, 2), 20)
         Using f As New Gui.Conciliaciones(c.id)
             f.Show()
-            control(Of DateTimePicker)(f, "dtFecha").Value = New Date(2016, 3, 31)
-            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            ctl(Of DateTimePicker)(f, "dtFecha").Value = New Date(2016, 3, 31)
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
             Assert.Equal(2, grid.Rows.Count)
             grid.ClearSelection()
             grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = d.id).Selected = True
-            invocar(f, "conciliar_seleccion")
+            llamar(f, "conciliar_seleccion")
             Assert.True(New Transaccion(d.id).conciliada)
             Assert.Equal(1, grid.Rows.Count)
         End Using
@@ -323,7 +252,7 @@ Public Class BancosHistorialTests
         Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Transaccion.Categorias.eliminar(cat.id))
         Transaccion.Categorias.eliminar_y_marcar_no_asignada(cat.id)
         Assert.Equal(CInt(Transaccion.CategoriaNoAsociada.Egresos), New Transaccion(t.id).categoria)
-        Assert.Equal(0L, CLng(consulta("SELECT count(*) FROM categorias_transacciones WHERE id = @p0", cat.id)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM categorias_transacciones WHERE id = @p0", cat.id)))
     End Sub
 
     ''' <summary>
@@ -344,9 +273,10 @@ End Class
 
 ''' <summary>Funds: what each transaction assigns to them, their balances and their history.</summary>
 Public Class BancosFondosTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2017)
+        abrirAño(2017)
     End Sub
 
     Private Shared Function fondo(nombre As String, moneda As Integer) As FondoBanco
@@ -401,14 +331,14 @@ Public Class BancosFondosTests
         Dim f = fondo("Fondo dólares 2017", 2)
         Using r As New Gui.RepartirEnFondos(New Transaccion(t.id), True)
             r.Show()
-            Dim combo = control(Of ComboBox)(r, "cbbFondo")
+            Dim combo = ctl(Of ComboBox)(r, "cbbFondo")
             combo.SelectedValue = f.id
-            control(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 150
-            Dim avisos = conAvisos(Sub() invocar(r, "guardar"))
+            ctl(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 150
+            Dim avisos = conMensajes(Sub() llamar(r, "guardar"))
             Assert.Single(avisos)
             combo.SelectedValue = f.id
-            control(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 40
-            conAvisos(Sub() invocar(r, "guardar"))
+            ctl(Of General.Controles.TextBoxDecimal)(r, "txtMonto").Numero = 40
+            conMensajes(Sub() llamar(r, "guardar"))
         End Using
         Dim l = CuentaBancariaFondo(t.id)
         Assert.Equal(40D, CDec(l("monto_dolares")))
@@ -423,9 +353,10 @@ End Class
 
 ''' <summary>A bank transaction: numbering, closed months, links, journal entry and splits.</summary>
 Public Class BancosTransaccionesTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2018)
+        abrirAño(2018)
     End Sub
 
     Private Shared Function prestamo(contacto As Integer, monto As Decimal, fecha As Date) As PrestamoTerceros
@@ -470,7 +401,7 @@ Public Class BancosTransaccionesTests
         Dim p = prestamo(nuevoContacto("Empleado AS"), 800, New Date(2018, 2, 1))
         Using f As New Gui.EditarLineasTransacciones(t, 0D, New Moneda(1), True, Nothing)
             f.Show()
-            invocar(f, "seleccionados", New List(Of IAsociableConTransaccion) From {p})
+            llamar(f, "seleccionados", New List(Of IAsociableConTransaccion) From {p})
         End Using
         Assert.Equal(500D, New Transaccion(t.id).total_asociado)
         Assert.Equal(300D, New PrestamoTerceros(p.id).por_asociar)
@@ -478,7 +409,7 @@ Public Class BancosTransaccionesTests
         Assert.Equal("Préstamo a Empleado", CStr(fila("tipo_linea")))
 
         Dim viejo = prestamo(nuevoContacto("Empleado AS2"), 100, New Date(2018, 2, 1))
-        consulta("UPDATE prestamos_terceros SET fecha_emision = '1990-01-01' WHERE id = @p0", viejo.id)
+        sql("UPDATE prestamos_terceros SET fecha_emision = '1990-01-01' WHERE id = @p0", viejo.id)
         Dim l = New PrestamoTerceros(viejo.id).nueva_linea(100, False)
         l.transaccion = t.id
         Assert.Throws(Of MesCerradoException)(Sub() l.insert(t.fecha_contable, New PrestamoTerceros(viejo.id).fecha))
@@ -492,9 +423,9 @@ Public Class BancosTransaccionesTests
     Public Sub Deposito_cobra_contratos_del_proyecto()
         Dim c = nuevaCuenta("CC-2018")
         Dim p = nuevoProyecto("CC-2018", New Date(2018, 1, 1))
-        Dim venta = CInt(consulta("INSERT INTO ventas (tipo_documento, serie, numero, cliente, nombre, fecha_emision, fecha_contable, monto, anulado, es_dolarizada) " &
+        Dim venta = CInt(sql("INSERT INTO ventas (tipo_documento, serie, numero, cliente, nombre, fecha_emision, fecha_contable, monto, anulado, es_dolarizada) " &
                                   "VALUES (1, 'CC', '1', @p0, 'Cliente CC', '2018-03-01', '2018-03-01', 400, false, false) RETURNING id", p.cliente))
-        consulta("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto, venta) VALUES (@p0, '1', '2018-03-01', 'Contrato CC', 400, @p1)", p.id, venta)
+        sql("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto, venta) VALUES (@p0, '1', '2018-03-01', 'Contrato CC', 400, @p1)", p.id, venta)
         Dim d = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2018, 3, 5), 1000)
         Dim reparto As New TransaccionProyecto()
         reparto.padre = d.id
@@ -503,9 +434,9 @@ Public Class BancosTransaccionesTests
         reparto.insert()
         Using f As New Gui.EditarLineasTransacciones(d, 0D, New Moneda(1), True, Nothing)
             f.Show()
-            conAvisos(Sub() invocar(f, "btnCobrarProyectos_Click", Nothing, EventArgs.Empty))
+            conMensajes(Sub() llamar(f, "btnCobrarProyectos_Click", Nothing, EventArgs.Empty))
         End Using
-        Assert.Equal(400D, CDec(consulta("SELECT sum(monto) FROM transacciones_ventas WHERE transaccion = @p0 AND venta = @p1", d.id, venta)))
+        Assert.Equal(400D, CDec(sql("SELECT sum(monto) FROM transacciones_ventas WHERE transaccion = @p0 AND venta = @p1", d.id, venta)))
 
         Dim ch = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2018, 3, 6), 50)
         Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.non_query("SELECT cobrar_contratos_proyecto(" & ch.id & ")"))
@@ -518,7 +449,7 @@ Public Class BancosTransaccionesTests
     <Fact>
     Public Sub Partida_de_la_transaccion_usa_la_cuenta_del_banco()
         Dim c = nuevaCuenta("PA-2018")
-        Dim contable = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('PA2018', 'Bancos PA', 'D', true, true, true) RETURNING id"))
+        Dim contable = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('PA2018', 'Bancos PA', 'D', true, true, true) RETURNING id"))
         Dim a As New AsociacionCuentaBancaria()
         a.cuenta_bancaria = c.id
         a.cuenta_contable = contable
@@ -530,7 +461,7 @@ Public Class BancosTransaccionesTests
         Assert.Equal(75D, ch.total_haber)
         Assert.Equal(0D, ch.total_debe)
         Assert.Equal(90D, dep.total_debe)
-        Assert.Equal(contable, CInt(consulta("SELECT cuenta_contable FROM lineas_partidas_transacciones WHERE padre = @p0", dep.id)))
+        Assert.Equal(contable, CInt(sql("SELECT cuenta_contable FROM lineas_partidas_transacciones WHERE padre = @p0", dep.id)))
 
         Dim sinCuenta = nuevaTransaccion(nuevaCuenta("PS-2018"), TiposDocumento.Cheque, New Date(2018, 4, 3), 20)
         sinCuenta.generar_lineas()
@@ -546,7 +477,7 @@ Public Class BancosTransaccionesTests
         Dim c = nuevaCuenta("ID-2018")
         Dim a As New AsociacionCuentaBancaria()
         a.cuenta_bancaria = c.id
-        a.cuenta_contable = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('ID2018', 'Bancos ID', 'D', true, true, true) RETURNING id"))
+        a.cuenta_contable = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('ID2018', 'Bancos ID', 'D', true, true, true) RETURNING id"))
         a.insert()
         Dim asiento = Function()
                          Dim p As New Poliza()
@@ -600,9 +531,10 @@ End Class
 
 ''' <summary>Employee loans: their instalments.</summary>
 Public Class BancosPrestamosTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2019)
+        abrirAño(2019)
     End Sub
 
     ''' <summary>
@@ -622,7 +554,7 @@ Public Class BancosPrestamosTests
         p = New PrestamoTerceros(p.id)
         Using f As New Gui.EditarLineasPrestamoEmpleado(p)
             f.Show()
-            invocar(f, "generar")
+            llamar(f, "generar")
             Dim montos = PrestamoTerceros.lineas(p.id).Rows.Cast(Of DataRow).Select(Function(r) CDec(r("monto"))).ToList()
             Assert.Equal({333.33D, 333.33D, 333.34D}, montos)
             Dim fechas = PrestamoTerceros.lineas(p.id).Rows.Cast(Of DataRow).Select(Function(r) CDate(r("fecha"))).ToList()
@@ -637,12 +569,12 @@ Public Class BancosPrestamosTests
             recibo.insert()
             recibo.asociarCuota(New List(Of Integer) From {primera})
 
-            Dim avisos = conAvisos(Sub() invocar(f, "generar"))
+            Dim avisos = conMensajes(Sub() llamar(f, "generar"))
             Assert.Single(avisos)
-            Dim grid = control(Of DataGridView)(f, "dgvLineas")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
             grid.ClearSelection()
             grid.Rows(0).Selected = True
-            conAvisos(Sub() invocar(f, "eliminar"))
+            conMensajes(Sub() llamar(f, "eliminar"))
         End Using
         Assert.Equal(3, PrestamoTerceros.lineas(p.id).Rows.Count)
         Dim guardado As New PrestamoTerceros(p.id)
@@ -653,20 +585,21 @@ End Class
 
 ''' <summary>Projects: their lists, rules, budget, duplicates, export, reports and work sheets.</summary>
 Public Class BancosProyectosTests
+    Inherits Prueba
+
     Public Sub New()
-        Base.conectar()
-        abrirMeses(2020)
+        abrirAño(2020)
     End Sub
 
     ''' <summary>A service (a product without stock) with its cost, and a person in charge.</summary>
     Private Shared Function servicio(codigo As String, costo As Decimal) As Integer
-        Dim producto = CInt(consulta("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES (@p0, @p1, 100, @p2, false, false) RETURNING id", codigo, "Servicio " & codigo, costo))
-        consulta("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
+        Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES (@p0, @p1, 100, @p2, false, false) RETURNING id", codigo, "Servicio " & codigo, costo))
+        sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'UNIDADES', 1)", producto)
         Dim cs As New CategoriaServicio()
         cs.servicio = producto
         cs.orden = CategoriaServicio.siguiente_orden()
         cs.insert()
-        If CLng(consulta("SELECT count(*) FROM encargados_servicios WHERE NOT desactivado")) = 0 Then
+        If CLng(sql("SELECT count(*) FROM encargados_servicios WHERE NOT desactivado")) = 0 Then
             Dim e As New EncargadoServicio()
             e.contacto = nuevoContacto("Encargado")
             e.orden = EncargadoServicio.siguiente_orden()
@@ -755,7 +688,7 @@ Public Class BancosProyectosTests
     ''' </summary>
     <Fact>
     Public Sub Presupuesto_de_proyecto_sin_tasas()
-        Dim id = CInt(consulta("INSERT INTO proyectos (codigo, descripcion, cliente, fecha_inicio) VALUES ('ST-2020', 'Sin tasas', @p0, '2020-01-01') RETURNING id", nuevoContacto("Sin tasas")))
+        Dim id = CInt(sql("INSERT INTO proyectos (codigo, descripcion, cliente, fecha_inicio) VALUES ('ST-2020', 'Sin tasas', @p0, '2020-01-01') RETURNING id", nuevoContacto("Sin tasas")))
         Dim p As New Proyecto(id)
         Assert.Equal(0D, p.utilidad_presupuesto)
         Assert.Equal(0D, p.iva_presupuesto)
@@ -801,15 +734,15 @@ Public Class BancosProyectosTests
     <Fact>
     Public Sub Duplicar_copia_presupuesto_y_contratos()
         Dim p = nuevoProyecto("DU-2020", New Date(2020, 1, 1), New Date(2020, 12, 31))
-        consulta("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto) VALUES (@p0, '1', '2020-01-15', 'Mensualidad', 300)", p.id)
-        consulta("INSERT INTO lineas_presupuestos_proyecto (proyecto, rubro, descripcion, cantidad, costo) VALUES (@p0, 2, 'Material', 1, 80)", p.id)
-        Dim nuevo = CInt(consulta("SELECT duplicar_proyecto(@p0, 'DU-2021', 'Renovación', '2021-01-01', '2021-12-31')", p.id))
+        sql("INSERT INTO contratos (proyecto, numero, fecha_emision, descripcion, monto) VALUES (@p0, '1', '2020-01-15', 'Mensualidad', 300)", p.id)
+        sql("INSERT INTO lineas_presupuestos_proyecto (proyecto, rubro, descripcion, cantidad, costo) VALUES (@p0, 2, 'Material', 1, 80)", p.id)
+        Dim nuevo = CInt(sql("SELECT duplicar_proyecto(@p0, 'DU-2021', 'Renovación', '2021-01-01', '2021-12-31')", p.id))
         Dim copia As New Proyecto(nuevo)
         Assert.Equal("Renovación", copia.descripcion)
         Assert.Equal(New Date(2021, 1, 1), copia.fecha_inicio)
         Assert.Equal(nuevo, New Proyecto(p.id).siguiente)
-        Assert.Equal(New Date(2021, 1, 15), CDate(consulta("SELECT fecha_emision FROM contratos WHERE proyecto = @p0", nuevo)))
-        Assert.Equal(80D, CDec(consulta("SELECT sum(costo) FROM lineas_presupuestos_proyecto WHERE proyecto = @p0", nuevo)))
+        Assert.Equal(New Date(2021, 1, 15), CDate(sql("SELECT fecha_emision FROM contratos WHERE proyecto = @p0", nuevo)))
+        Assert.Equal(80D, CDec(sql("SELECT sum(costo) FROM lineas_presupuestos_proyecto WHERE proyecto = @p0", nuevo)))
         Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.scalar(String.Format("SELECT duplicar_proyecto({0}, '', NULL, '2021-01-01', NULL)", p.id)))
     End Sub
 
@@ -863,14 +796,14 @@ Public Class BancosProyectosTests
         Dim p = nuevoProyecto("HT-2020", Date.Today.AddDays(-1))
         servicio("SRV-HT", 40)
         Using f As New Gui.EditarHojaTrabajo()
-            conAvisos(Sub() f.Show())
-            Dim tipo = control(Of ComboBox)(f, "cbbTipo")
+            conMensajes(Sub() f.Show())
+            Dim tipo = ctl(Of ComboBox)(f, "cbbTipo")
             tipo.SelectedValue = CInt(HojaTrabajo.TipoCobro.Proyecto)
             f.proyecto_seleccionado(New Proyecto(p.id))
-            control(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtHoras").Numero = 3
-            invocar(f, "txtHoras_Validated", Nothing, EventArgs.Empty)
-            control(Of ComboBox)(f, "cbbTipoServicio").SelectedIndex = control(Of ComboBox)(f, "cbbTipoServicio").Items.Count - 1
-            invocar(f, "guardar")
+            ctl(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtHoras").Numero = 3
+            llamar(f, "txtHoras_Validated", Nothing, EventArgs.Empty)
+            ctl(Of ComboBox)(f, "cbbTipoServicio").SelectedIndex = ctl(Of ComboBox)(f, "cbbTipoServicio").Items.Count - 1
+            llamar(f, "guardar")
         End Using
         Dim mo = Proyecto.imprimir_mano_de_obra(p.id, Date.Today)
         Assert.Equal(120D, CDec(mo.Rows.Cast(Of DataRow).Single()("monto")))
@@ -889,7 +822,7 @@ Public Class BancosProyectosTests
         h.numero = HojaTrabajo.siguiente()
         h.proyecto = p.id
         h.servicio = servicio("SRV-BD", 15)
-        h.encargado = CInt(consulta("SELECT min(id) FROM encargados_servicios"))
+        h.encargado = CInt(sql("SELECT min(id) FROM encargados_servicios"))
         h.fecha_emision = New Date(2020, 7, 1)
         h.horas = 1
         h.costo_servicio = 15
@@ -897,17 +830,17 @@ Public Class BancosProyectosTests
         h.insert()
         Using f As New Gui.Proyectos()
             f.Show()
-            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
             grid.ClearSelection()
             grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = p.id).Selected = True
-            invocar(f, "imprimir", Proyecto.balance_detallado(p.id, New Date(2020, 12, 31)), control(Of Object)(f, "BalanceDetallado"))
+            llamar(f, "imprimir", Proyecto.balance_detallado(p.id, New Date(2020, 12, 31)), ctl(Of Object)(f, "BalanceDetallado"))
             Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Last()
             Dim texto = vista.ReportViewer.Controls.OfType(Of TextBox)().Single()
             texto.SelectionStart = texto.GetFirstCharIndexFromLine(Array.FindIndex(texto.Lines, Function(l) l.Contains("Hoja del balance")))
-            conAvisos(Sub() invocar(texto, "OnDoubleClick", EventArgs.Empty))
+            conMensajes(Sub() llamar(texto, "OnDoubleClick", EventArgs.Empty))
             Dim hoja = Application.OpenForms.OfType(Of Gui.EditarHojaTrabajo)().Single()
             Assert.Equal(h.id, hoja.id)
-            Assert.Equal(CInt(HojaTrabajo.TipoCobro.Proyecto), CInt(control(Of ComboBox)(hoja, "cbbTipo").SelectedValue))
+            Assert.Equal(CInt(HojaTrabajo.TipoCobro.Proyecto), CInt(ctl(Of ComboBox)(hoja, "cbbTipo").SelectedValue))
             hoja.Close()
             vista.Close()
         End Using
@@ -926,7 +859,7 @@ Public Class BancosProyectosTests
         h.numero = HojaTrabajo.siguiente()
         h.proyecto = origen.id
         h.servicio = cs
-        h.encargado = CInt(consulta("SELECT min(id) FROM encargados_servicios"))
+        h.encargado = CInt(sql("SELECT min(id) FROM encargados_servicios"))
         h.fecha_emision = New Date(2020, 5, 1)
         h.horas = 2
         h.costo_servicio = 10
@@ -936,7 +869,7 @@ Public Class BancosProyectosTests
         Dim archivo = Path.Combine(Path.GetTempPath(), "bancos-" & Guid.NewGuid().ToString() & ".q3")
         Using f As New Gui.Proyectos()
             f.Show()
-            Dim grid = control(Of DataGridView)(f, "dgvLista")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
             grid.ClearSelection()
             grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = origen.id).Selected = True
             Call New ExportarSqlite(archivo).proyectos(grid.SelectedRows)
@@ -944,9 +877,9 @@ Public Class BancosProyectosTests
         Using f As New Gui.ImportarProyectos(New Proyecto(destino.id))
             f.Show()
             f.leer(archivo)
-            conAvisos(Sub() invocar(f, "btnImportar_Click", Nothing, EventArgs.Empty))
+            conMensajes(Sub() llamar(f, "btnImportar_Click", Nothing, EventArgs.Empty))
         End Using
-        Assert.Equal("Hoja exportada", CStr(consulta("SELECT descripcion FROM hojas_trabajo WHERE proyecto = @p0", destino.id)))
+        Assert.Equal("Hoja exportada", CStr(sql("SELECT descripcion FROM hojas_trabajo WHERE proyecto = @p0", destino.id)))
         Assert.Equal(20D, CDec(Proyecto.balance(destino.id, New Date(2020, 12, 31)).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "MANO DE OBRA")("ejecutado")))
     End Sub
 
@@ -957,10 +890,10 @@ Public Class BancosProyectosTests
     <Fact>
     Public Sub Reportes_contables_toman_la_parte_del_proyecto()
         Dim p = nuevoProyecto("RC-2020", New Date(2020, 1, 1))
-        Dim caja = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC1', 'Caja RC', 'D', true, true, true) RETURNING id"))
-        Dim gasto = CInt(consulta("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC5', 'Gasto RC', 'D', false, true, true) RETURNING id"))
-        Dim poliza = CInt(consulta("INSERT INTO polizas (tipo_documento, numero, concepto, fecha_emision, fecha_contable, monto, anulado, fiscal) VALUES (10, 'RC-1', 'Gasto de obra', '2020-06-01', '2020-06-01', 200, false, true) RETURNING id"))
-        consulta("INSERT INTO lineas_polizas (padre, cuenta_contable, debe, haber) VALUES (@p0, @p1, 200, 0), (@p0, @p2, 0, 200)", poliza, gasto, caja)
+        Dim caja = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC1', 'Caja RC', 'D', true, true, true) RETURNING id"))
+        Dim gasto = CInt(sql("INSERT INTO cuentas_contables (codigo, nombre, saldo, balance, activo, recibe_movimiento) VALUES ('RC5', 'Gasto RC', 'D', false, true, true) RETURNING id"))
+        Dim poliza = CInt(sql("INSERT INTO polizas (tipo_documento, numero, concepto, fecha_emision, fecha_contable, monto, anulado, fiscal) VALUES (10, 'RC-1', 'Gasto de obra', '2020-06-01', '2020-06-01', 200, false, true) RETURNING id"))
+        sql("INSERT INTO lineas_polizas (padre, cuenta_contable, debe, haber) VALUES (@p0, @p1, 200, 0), (@p0, @p2, 0, 200)", poliza, gasto, caja)
         Dim parte As New PolizaProyecto()
         parte.padre = poliza
         parte.proyecto = p.id
@@ -978,40 +911,7 @@ End Class
 
 ''' <summary>The online-banking payroll file.</summary>
 Public Class BancosBancaEnLineaTests
-    Public Sub New()
-        Base.conectar()
-    End Sub
-
-    ''' <summary>
-    ''' Runs accion answering the file dialog it opens with ruta, and every message box with its
-    ''' default button.
-    ''' </summary>
-    Private Shared Sub conArchivo(ruta As String, accion As Action)
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().FullName.Contains("CommonDialog") Then
-                                       Dim combos = New List(Of ComboBox)
-                                       Dim pendientes As New Stack(Of Control)(f.Controls.Cast(Of Control))
-                                       Do While pendientes.Count > 0
-                                           Dim c = pendientes.Pop()
-                                           If TypeOf c Is ComboBox Then combos.Add(CType(c, ComboBox))
-                                           For Each h As Control In c.Controls
-                                               pendientes.Push(h)
-                                           Next
-                                       Loop
-                                       combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
-                                       CType(f.AcceptButton, Button).PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            conAvisos(accion)
-        Finally
-            t.Stop()
-        End Try
-    End Sub
+    Inherits Prueba
 
     ''' <summary>
     ''' The file lists the chosen payroll's slips paid in the range to employees of the source
@@ -1025,27 +925,27 @@ Public Class BancosBancaEnLineaTests
         n.insert()
         Dim ana = nuevoContacto("Ana BL")
         Dim beto = nuevoContacto("Beto BL")
-        consulta("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-1', cuenta_es_ahorro = true WHERE id = @p1", c.banco, ana)
-        consulta("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-2', cuenta_es_ahorro = false WHERE id = @p1", c.banco + 100000, beto)
+        sql("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-1', cuenta_es_ahorro = true WHERE id = @p1", c.banco, ana)
+        sql("UPDATE contactos SET banco = @p0, cuenta_bancaria = '300-2', cuenta_es_ahorro = false WHERE id = @p1", c.banco + 100000, beto)
         For Each x In {(ana, "B-1", 1234.567D), (beto, "B-2", 500D)}
-            consulta("INSERT INTO boletas_sueldos (numero, nombre, fecha_emision, empleado, nomina, monto, monto_pago, pago_desde, pago_hasta, anulado) " &
+            sql("INSERT INTO boletas_sueldos (numero, nombre, fecha_emision, empleado, nomina, monto, monto_pago, pago_desde, pago_hasta, anulado) " &
                      "VALUES (@p0, 'Boleta', '2021-01-31', @p1, 'Planilla BL', @p2, @p2, '2021-01-01', '2021-01-31', false)", x.Item2, x.Item1, x.Item3)
         Next
         Dim ruta = Path.Combine(Path.GetTempPath(), "banca-" & Guid.NewGuid().ToString() & ".csv")
         Using f As New Gui.GenerarBancaEnLinea()
             f.Show()
-            control(Of ComboBox)(f, "cbbNomina").SelectedValue = "Planilla BL"
-            control(Of ComboBox)(f, "cbbCuenta").SelectedValue = c.id
-            control(Of ComboBox)(f, "cbbTipoArchivo").SelectedIndex = 1
-            control(Of Object)(f, "txtDesde").Fecha = New Date(2021, 1, 1)
-            control(Of Object)(f, "txtHasta").Fecha = New Date(2021, 1, 31)
-            control(Of TextBox)(f, "txtAhorro").Text = "AH"
-            control(Of TextBox)(f, "txtMonetario").Text = "MO"
+            ctl(Of ComboBox)(f, "cbbNomina").SelectedValue = "Planilla BL"
+            ctl(Of ComboBox)(f, "cbbCuenta").SelectedValue = c.id
+            ctl(Of ComboBox)(f, "cbbTipoArchivo").SelectedIndex = 1
+            ctl(Of Object)(f, "txtDesde").Fecha = New Date(2021, 1, 1)
+            ctl(Of Object)(f, "txtHasta").Fecha = New Date(2021, 1, 31)
+            ctl(Of TextBox)(f, "txtAhorro").Text = "AH"
+            ctl(Of TextBox)(f, "txtMonetario").Text = "MO"
             ' After writing the file the form opens it with the program the desktop has for .csv;
             ' where there is none, Process.Start fails, and that is not what is tested here.
             conArchivo(ruta, Sub()
                                  Try
-                                     invocar(f, "btnGenerar_Click", Nothing, EventArgs.Empty)
+                                     llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty)
                                  Catch ex As ComponentModel.Win32Exception
                                  End Try
                              End Sub)

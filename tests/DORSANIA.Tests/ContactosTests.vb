@@ -42,62 +42,9 @@ End Class
 ''' (or plain INSERTs for the documents of other areas) in the database that .ci/db loads.
 ''' </summary>
 Public Class ContactosTests
-
-    Public Sub New()
-        Base.conectar()
-    End Sub
+    Inherits Prueba
 
 #Region "Ayudas"
-    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>A control or field of a form, as its designer declares it (Friend).</summary>
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim p = f.GetType().GetProperty(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-        Return CType(f.GetType().GetField(nombre, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f), T)
-    End Function
-
-    Private Shared Sub llamar(f As Object, metodo As String, ParamArray args() As Object)
-        Dim m = f.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) _
-                 .First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-        m.Invoke(f, args)
-    End Sub
-
-    ''' <summary>
-    ''' Runs accion answering each message box it shows with Yes (or OK), and returns their texts.
-    ''' </summary>
-    Private Shared Function responder(accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       Dim campo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                       textos.Add(If(campo IsNot Nothing, CStr(campo.GetValue(f)), f.Text))
-                                       Dim si = If(f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK), TryCast(f.AcceptButton, Button))
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
-
     Private Shared Function nuevoContacto(nombres As String, apellidos As String, Optional empresa As String = Nothing) As Contacto
         Dim c As New Contacto()
         c.nombres = nombres
@@ -274,13 +221,13 @@ Public Class ContactosTests
                      End Sub
 
         elegir(libre.id)
-        Assert.Equal({"¿Desea eliminar el contacto Borrable Sin Documentos?"}, responder(Sub() llamar(f, "eliminar")).ToArray())
+        Assert.StartsWith("¿Desea eliminar el contacto Borrable Sin Documentos?", Assert.Single(conMensajes(Sub() llamar(f, "eliminar"))))
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", libre.id)))
         Assert.DoesNotContain(libre.id, ids())
 
         ' A contact that a sale names is kept, and the refusal is shown.
         elegir(conVenta.id)
-        Assert.Equal(2, responder(Sub() llamar(f, "eliminar")).Count)
+        Assert.Equal(2, conMensajes(Sub() llamar(f, "eliminar")).Count)
         Assert.Equal(1L, CLng(sql("SELECT count(*) FROM contactos WHERE id = @p0", conVenta.id)))
         f.Close()
     End Sub
@@ -497,8 +444,8 @@ Public Class ContactosTests
             ' Accepting the picker with no file chosen asks, then removes the photo.
             llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
             picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
-            Dim preguntas = responder(Sub() ctl(Of Button)(picker, "btnAceptar").PerformClick())
-            Assert.Equal({"¿Desea eliminar la foto actual?"}, preguntas.ToArray())
+            Dim preguntas = conMensajes(Sub() ctl(Of Button)(picker, "btnAceptar").PerformClick())
+            Assert.StartsWith("¿Desea eliminar la foto actual?", Assert.Single(preguntas))
             Assert.False(File.Exists(destino))
             f.Dispose()
         Finally
