@@ -7,9 +7,9 @@ Namespace Catalogo
 ''' with the program's classes (or plain INSERTs for the documents of other areas).
 ''' </summary>
 Public Class CatalogoTests
+    Inherits Prueba
 
     Public Sub New()
-        Base.conectar()
         sql("INSERT INTO meses_abiertos (annio, mes) SELECT @p0, m FROM generate_series(1, 12) m ON CONFLICT DO NOTHING", Hoy.Year)
     End Sub
 
@@ -19,67 +19,6 @@ Public Class CatalogoTests
             Return Dal.Pg.Servidor.fecha()
         End Get
     End Property
-
-    Private Shared Function sql(texto As String, ParamArray valores() As Object) As Object
-        Using cn As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm As New Npgsql.NpgsqlCommand(texto, cn)
-                For i = 0 To valores.Length - 1
-                    cm.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-                Next
-                Return cm.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>A control or field of a form, as its designer declares it.</summary>
-    Private Shared Function ctl(Of T)(f As Object, nombre As String) As T
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim p = tipo.GetProperty(nombre, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
-            If p IsNot Nothing AndAlso p.GetIndexParameters().Length = 0 Then Return CType(p.GetValue(f, Nothing), T)
-            Dim c = tipo.GetField(nombre, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
-            If c IsNot Nothing Then Return CType(c.GetValue(f), T)
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingFieldException(f.GetType().Name, nombre)
-    End Function
-
-    Private Shared Function llamar(f As Object, metodo As String, ParamArray args() As Object) As Object
-        Dim tipo = f.GetType()
-        Do While tipo IsNot Nothing
-            Dim m = tipo.GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly) _
-                     .FirstOrDefault(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = args.Length)
-            If m IsNot Nothing Then Return m.Invoke(f, args)
-            tipo = tipo.BaseType
-        Loop
-        Throw New MissingMethodException(f.GetType().Name, metodo)
-    End Function
-
-    ''' <summary>
-    ''' Runs accion answering each message box with its default button (OK, or Yes for a
-    ''' question) and returns their texts.
-    ''' </summary>
-    Private Shared Function conMensajes(accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       textos.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
-                                       Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                       If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-        Return textos
-    End Function
 
     Private Shared Function nuevoProducto(codigo As String, Optional precio As Decimal = 100, Optional categoria As String = Categoria.NO_ASIGNADA) As Producto
         Dim p As New Producto()
