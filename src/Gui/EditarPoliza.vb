@@ -124,6 +124,7 @@ Public Class EditarPoliza
             ' the buttons need the stored entry.
             If nuevo_registro Then
                 nuevo_registro = False
+                id = m_poliza.id
                 btnLineas.Enabled = True
                 btnLineasProyectos.Enabled = True
                 btnDuplicar.Enabled = True

@@ -440,6 +440,9 @@ Public Class EditarVenta
     Private Sub actualizar_totales()
         Dim t As TotalVenta
         t = New TotalVenta(m_venta.id, m_venta.es_dolarizada)
+        ' Copied back as EditarVentaOperacion does, so the next save keeps the total of the lines.
+        m_venta.monto = t.detalle_total_quetzales
+        m_venta.monto_dolares = t.detalle_total_dolares
         lblTotalLineas.numero = t.detalle_lineas
 
         lblTotalLineasDevoluciones.numero = m_venta.total_lineas_devoluciones

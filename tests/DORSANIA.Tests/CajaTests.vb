@@ -385,6 +385,41 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' Caja → Ventas → Agregar Nueva (EditarVenta): the sale is saved, takes its lines, and paid in
+    ''' cash keeps the total of its lines with the change of what was tendered.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_de_caja_cobrada_en_efectivo_guarda_su_total_y_el_vuelto()
+        Dim s = nuevaSerie("T")
+        Sesion.ultimaSerieVenta = s.id
+        Dim id As Integer
+        Using f As New Gui.EditarVenta(diaLibre())
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "MARTA LOPEZ"
+            ctl(Of Control)(f, "txtDireccion").Text = "CIUDAD"
+            conMensajes(Sub() llamar(f, "guardar"))
+            id = ctl(Of Venta)(f, "m_venta").id
+            Dim l As New LineaVenta() With {.idRelacion = id, .descripcion = "SERVICIO", .cantidad = 2, .monto = 50, .descuento = 0, .monto_dolares = 6.41026D, .descuento_dolares = 0}
+            l.insert()
+            llamar(f, "actualizar")
+            llamar(f, "btnEfectivo_Click", f, EventArgs.Empty)
+            llamar(f, "txtEfectivo_Validated", f, EventArgs.Empty)
+            Dim recibido As Object = ctl(Of Object)(f, "txtPagoVuelto")
+            recibido.Numero = 150D
+            llamar(f, "txtPagoVuelto_Validated", f, EventArgs.Empty)
+            conMensajes(Sub() llamar(f, "guardar"))
+            Dim lineas = ctl(Of Form)(f, "f_lineas")
+            If lineas IsNot Nothing Then lineas.Close()
+        End Using
+        Dim v As New Venta(id)
+        Assert.Equal(s.serie, v.serie)
+        Assert.Equal(100D, v.monto)
+        Assert.Equal(100D, v.pago_efectivo)
+        Assert.Equal(50D, v.vuelto_efectivo)
+    End Sub
+
+    ''' <summary>
     ''' Editar → Anticipos (F10) of a sale: F1 lists the client's advance receipts not yet applied;
     ''' the one chosen pays part of the sale until its line is deleted.
     ''' </summary>
@@ -457,6 +492,56 @@ Public Class CajaTests
             vista.Close()
             Assert.Contains("6 AVENIDA 5-10 ZONA 4", texto)
             Assert.Contains(v.numero_y_fecha, texto)
+        End Using
+    End Sub
+#End Region
+
+#Region "Entregas"
+    ''' <summary>
+    ''' Venta → F6 Entregas → nueva entrega: the delivery of a client's sale is saved with what is
+    ''' left to deliver of each product, takes no more, and is printed with its address and lines.
+    ''' </summary>
+    <Fact>
+    Public Sub Entrega_de_venta_lleva_lo_que_falta_por_entregar_y_se_imprime()
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"))
+        v.idReferenciaContacto = nuevoCliente(unico("ENTREGA "))
+        v.entrega_inmediata = False
+        v.update(False)
+        Dim codigo = producto(30D)
+        Dim idProducto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigo))
+        Dim l As New LineaVenta()
+        l.idRelacion = v.id
+        l.producto = idProducto
+        l.descripcion = "PRODUCTO " & codigo
+        l.cantidad = 2
+        l.monto = 30
+        l.monto_dolares = 3.85D
+        l.insert()
+        Dim id As Integer
+        Using f As New Gui.EditarEntrega(venta:=New Venta(v.id))
+            f.Show()
+            ctl(Of Control)(f, "txtDireccion").Text = "4 CALLE 3-20 ZONA 1"
+            Assert.Empty(conMensajes(Sub() llamar(f, "guardar")))
+            id = CInt(sql("SELECT id FROM entregas_ventas WHERE venta = @p0", v.id))
+        End Using
+        ' The new delivery takes what is left of each product of the sale; no more can be added.
+        Assert.Equal(2D, CDec(sql("SELECT sum(cantidad) FROM lineas_entregas_ventas WHERE entrega = @p0", id)))
+        Using f As New Gui.EditarLineasEntrega(New EntregaVenta(id))
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = idProducto
+            Dim cantidad As Object = ctl(Of Object)(f, "txtCantidad")
+            cantidad.Numero = 1D
+            Assert.Contains("No quedan más", conMensajes(Sub() ctl(Of Button)(f, "btnGuardar").PerformClick()).Single())
+        End Using
+        Assert.Equal(2D, CDec(sql("SELECT sum(cantidad) FROM lineas_entregas_ventas WHERE entrega = @p0", id)))
+        Using f As New Gui.EditarEntrega(id)
+            f.Show()
+            Assert.Empty(conMensajes(Sub() llamar(f, "imprimir_entrega")))
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Last()
+            Dim texto = vista.ReportViewer.Document.ToString()
+            vista.Close()
+            Assert.Contains("4 CALLE 3-20 ZONA 1", texto)
+            Assert.Contains(codigo, texto)
         End Using
     End Sub
 #End Region
@@ -1030,6 +1115,45 @@ Public Class CajaTests
         Dim linea = ReciboConsignacion.lineas(r.id).Rows(0)
         Assert.Equal(50D, CDec(linea("precio_consignacion")))
         Assert.Equal(500D, CDec(linea("subtotal")))
+    End Sub
+
+    ''' <summary>
+    ''' Operar → Devolución consignación: a printed return takes no lines; an open one takes its
+    ''' consignment products and is printed with them.
+    ''' </summary>
+    <Fact>
+    Public Sub Devolucion_de_consignacion_guarda_sus_lineas_y_se_imprime()
+        Dim proveedor = CInt(sql("INSERT INTO contactos (empresa, nit) VALUES (@p0, '1234567-9') RETURNING id", unico("PROVEEDOR ")))
+        Dim codigo = producto(40D)
+        Dim idProducto = CInt(sql("UPDATE productos SET es_consignacion = true WHERE codigo = @p0 RETURNING id", codigo))
+        Dim d As New DevolucionConsignacion()
+        d.serie = "DC"
+        d.numero = unico()
+        d.contacto = proveedor
+        d.bodega = 0
+        d.fecha_emision = diaLibre()
+        d.descripcion = "DEVUELTO AL PROVEEDOR"
+        d.insert()
+        For Each impresa In {True, False}
+            Using f As New Gui.EditarLineasDevolucionConsignacion(New DevolucionConsignacion(d.id), False, impresa)
+                f.Show()
+                ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = idProducto
+                Dim cantidad As Object = ctl(Of Object)(f, "txtCantidad")
+                cantidad.Numero = 3D
+                Dim mensajes = conMensajes(Sub() llamar(f, "guardar"))
+                If impresa Then Assert.Contains("impresa", mensajes.Single()) Else Assert.Empty(mensajes)
+            End Using
+        Next
+        Assert.Equal(3D, CDec(sql("SELECT sum(cantidad) FROM consignacion_lineas_devoluciones WHERE devolucion = @p0", d.id)))
+        Using f As New Gui.EditarDevolucionConsignacion(d.id)
+            f.Show()
+            Assert.Empty(conMensajes(Sub() llamar(f, "ver_reporte")))
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Last()
+            Dim texto = vista.ReportViewer.Document.ToString()
+            vista.Close()
+            Assert.Contains(codigo, texto)
+            Assert.Contains("DEVUELTO AL PROVEEDOR", texto)
+        End Using
     End Sub
 #End Region
 

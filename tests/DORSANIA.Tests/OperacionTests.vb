@@ -648,6 +648,24 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Poliza_nueva_muestra_los_totales_de_las_lineas_que_se_le_agregan()
+        Dim caja = cuenta("1.1.1")
+        Using f As New Gui.EditarPoliza()
+            f.Show()
+            ctl(Of Control)(f, "txtConcepto").Text = unico("Póliza ")
+            llamar(f, "guardar")
+            ' Detalle > Agregar (F1) on the entry just saved, one line added there.
+            llamar(f, "ver_lineas")
+            Dim lineas = ctl(Of Gui.EditarLineasPoliza)(f, "f_lineas")
+            ctl(Of ComboBox)(lineas, "cbbCodigo").SelectedValue = caja
+            ctl(Of General.Controles.TextBoxDecimal)(lineas, "txtDebe").Numero = 150
+            ctl(Of Button)(lineas, "btnGuardar").PerformClick()
+            Assert.Equal("1", ctl(Of Control)(f, "lblTotalLineas").Text)
+            Assert.Equal(150D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblDebe").Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Partida_de_un_documento_se_genera_al_abrirla_si_no_tiene_lineas()
         asociaciones()
         Dim c = nuevaCompra()
@@ -756,6 +774,47 @@ Public Class OperacionTests
         Assert.Equal(0D, CDec(sql("SELECT monto FROM notas_compras WHERE nit = @p0", nit)))
         Assert.Equal(CInt(TiposDocumento.NotaCreditoCompra), CInt(sql("SELECT tipo_documento FROM notas_compras WHERE nit = @p0", nit)))
         Assert.Null(sql("SELECT id FROM compras WHERE nit = @p0 AND numero = '14'", nit))
+    End Sub
+
+    <Fact>
+    Public Sub Excel_de_facturas_especiales_crea_las_facturas_en_su_serie_y_libro_y_rechaza_bienes_y_servicios_juntos()
+        Dim serie = unico("FE")
+        sql("INSERT INTO series (serie, nombre, tipo, tipo_documento, lineas) VALUES (@p0, @p1, (SELECT nombre FROM tipos_documento WHERE id = 21), 21, 20)", serie, serie)
+        Dim nit = unico("FX")
+        Dim titulos As Object() = {"Numero", "Fecha", "NIT", "Nombre", "Monto", "Bienes", "Servicios"}
+        Dim servicio As Object() = {"1", hoy.ToOADate(), nit, "JUAN", 560, 0, 560}
+        Dim bienes As Object() = {"2", hoy.ToOADate(), nit, "MARIA", 1120, 1120, 0}
+        ' Operacion > Importar > Excel de Facturas Especiales, the sheet's columns mapped in order.
+        Dim importar = Function(ruta As String) As List(Of String)
+                           Using f As New Gui.Operacion()
+                               f.Show()
+                               ctl(Of ToolStripMenuItem)(f, "ExcelDeFacturasEspecialesToolStripMenuItem").PerformClick()
+                               Dim imp = Application.OpenForms.OfType(Of Gui.ImportarExcelFacturasEspeciales)().Last()
+                               ctl(Of ComboBox)(imp, "cbbSerie").SelectedValue = serie
+                               ctl(Of TextBox)(imp, "txtArchivo").Text = ruta
+                               llamar(imp, "leerArchivo")
+                               Dim i = 1
+                               For Each nombre In {"cbbOpcionNumero", "cbbOpcionEmision", "cbbOpcionNit", "cbbOpcionNombre",
+                                                   "cbbOpcionMonto", "cbbOpcionLibroBienes", "cbbOpcionLibroServicios"}
+                                   ctl(Of ComboBox)(imp, nombre).SelectedIndex = i
+                                   i += 1
+                               Next
+                               Dim avisos = conMensajes(Sub() ctl(Of Button)(imp, "btnImportar").PerformClick())
+                               imp.Close()
+                               Return avisos
+                           End Using
+                       End Function
+
+        ' A row with both goods and services stops the whole file.
+        Assert.Single(importar(libroXls(titulos, servicio, bienes, New Object() {"3", hoy.ToOADate(), nit, "LUIS", 100, 50, 50})))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM compras WHERE nit = @p0", nit)))
+
+        Assert.Contains("Importado con éxito", Assert.Single(importar(libroXls(titulos, servicio, bienes))))
+        Assert.Equal(560D, CDec(sql("SELECT monto FROM compras WHERE nit = @p0 AND numero = '1'", nit)))
+        ' Services go to book 4, goods to book 3; each is a special invoice of the series chosen.
+        Assert.Equal(4, CInt(sql("SELECT libro_iva FROM compras WHERE nit = @p0 AND numero = '1'", nit)))
+        Assert.Equal(3, CInt(sql("SELECT libro_iva FROM compras WHERE nit = @p0 AND numero = '2'", nit)))
+        Assert.Equal(2L, CLng(sql("SELECT count(*) FROM compras WHERE nit = @p0 AND serie = @p1 AND tipo_documento = 21 AND usuario = 'operador'", nit, serie)))
     End Sub
 
     ''' <summary>A sale with one line, as EditarVenta saves it.</summary>
