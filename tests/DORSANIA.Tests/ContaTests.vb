@@ -437,6 +437,7 @@ Public Class ContaMesesTests
             Assert.Contains(repetido, Function(m) m.Contains("ya se encuentra abierto"))
         End Using
         Assert.True(MesAbierto.permitido(New Date(cerrado.Year, cerrado.Month, 31)))
+        sql("DELETE FROM meses_abiertos WHERE annio = @p0 AND mes = @p1", cerrado.Year, cerrado.Month + 1)
         Assert.False(MesAbierto.permitido(New Date(cerrado.Year, cerrado.Month + 1, 1)))
         p.insert()
         Dim l = p.new_linea()
