@@ -208,6 +208,26 @@ Public Class CajaTests
         s.delete()
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM salidas_caja WHERE id = @p0", s.id)))
     End Sub
+
+    ''' <summary>
+    ''' Caja → Ventas → Marcar/Quitar Impresa toggles the sale's mark; Delete refuses a printed
+    ''' sale and deletes it once the mark is taken off.
+    ''' </summary>
+    <Fact>
+    Public Sub Caja_marca_la_venta_impresa_y_no_la_elimina_hasta_quitar_la_marca()
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 80D, 0D}})
+        Using f As New Gui.Caja()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "marcar_quitar_impresa", v.id, "venta")
+            Assert.True(New Venta(v.id).impresa)
+            Assert.Contains("ya fue impresa", conMensajes(Sub() llamar(f, "eliminar_venta", v.id)).Single())
+            Assert.Equal(1L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", v.id)))
+            llamar(f, "marcar_quitar_impresa", v.id, "venta")
+            Assert.False(New Venta(v.id).impresa)
+            conMensajes(Sub() llamar(f, "eliminar_venta", v.id))
+        End Using
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", v.id)))
+    End Sub
 #End Region
 
 #Region "Ventas"
