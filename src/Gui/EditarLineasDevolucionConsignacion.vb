@@ -17,7 +17,7 @@ Public Class EditarLineasDevolucionConsignacion
     Sub New(devolucion As DevolucionConsignacion, mesCerrado As Boolean, devolucionImpresa As Boolean)
 
         InitializeComponent()
-        Text = "Detalle " & devolucion.ToString
+        Text = "Detalle " & devolucion.ToString(False)
         Me.mesCerrado = mesCerrado
         Me.devolucionImpresa = devolucionImpresa
 

@@ -44,7 +44,7 @@ Public Class EditarLineasReciboConsignacion
 
   Public Sub New(recibo As ReciboConsignacion, mesCerrado As Boolean, reciboImpreso As Boolean)
     InitializeComponent()
-    Me.Text = "Detalle " & recibo.ToString
+    Me.Text = "Detalle " & recibo.text(False)
     Me.mesCerrado = mesCerrado
     Me.reciboImpreso = reciboImpreso
     ' This overrides the size set by the designer.

@@ -1175,6 +1175,34 @@ Public Class CajaTests
             Assert.Contains("DEVUELTO AL PROVEEDOR", texto)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The line windows of a consignment receipt and return are titled with their document.
+    ''' </summary>
+    <Fact>
+    Public Sub Lineas_de_consignacion_se_titulan_con_su_documento()
+        Dim proveedor = CInt(sql("INSERT INTO contactos (empresa, nit) VALUES (@p0, '1234567-9') RETURNING id", unico("CONSIGNANTE ")))
+        Dim r As New ReciboConsignacion()
+        r.serie = "RC"
+        r.numero = unico()
+        r.contacto = proveedor
+        r.bodega = 0
+        r.fecha_emision = diaLibre()
+        r.insert()
+        Dim d As New DevolucionConsignacion()
+        d.serie = "DC"
+        d.numero = unico()
+        d.contacto = proveedor
+        d.bodega = 0
+        d.fecha_emision = diaLibre()
+        d.insert()
+        Using f As New Gui.EditarLineasReciboConsignacion(New ReciboConsignacion(r.id), False, False)
+            Assert.Equal("Detalle Recibo de consignación No." & r.numero, f.Text)
+        End Using
+        Using f As New Gui.EditarLineasDevolucionConsignacion(New DevolucionConsignacion(d.id), False, False)
+            Assert.Equal("Detalle Devolución No." & d.numero, f.Text)
+        End Using
+    End Sub
 #End Region
 
 #Region "Mantenimiento"
