@@ -90,32 +90,6 @@ Public Class CatalogoTests
         Next
     End Sub
 
-    ''' <summary>
-    ''' Runs accion while a timer answers the dialogs it opens: respuesta gets each open form that is
-    ''' not a message box (and may close it); message boxes are answered with their default button.
-    ''' </summary>
-    Private Shared Sub conDialogos(accion As Action, respuesta As Action(Of Form))
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.Modal Then
-                                       If f.GetType().Name.Contains("MessageBox") Then
-                                           Dim si = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.DialogResult = DialogResult.OK)
-                                           If si IsNot Nothing Then si.PerformClick() Else f.Close()
-                                       Else
-                                           respuesta(f)
-                                       End If
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            accion()
-        Finally
-            t.Stop()
-        End Try
-    End Sub
-
     Private Shared Sub parametro(columna As String, valor As Object)
         sql("UPDATE parametros SET " & columna & " = @p0", valor)
         Sesion.recargarParametros()
@@ -449,28 +423,24 @@ Public Class CatalogoTests
     <Fact>
     Public Sub Catalogo_grupos_de_categorias_se_crean_y_agrupan_la_seleccion()
         parametro("usar_grupos_categorias", True)
-        Try
-            Dim c = nuevaCategoria("AGRUPAR")
-            Dim grupo = "GRUPO " & c.id.Substring(8)
-            Dim g As New Gui.EditarCategoriaGrupo()
-            ctl(Of TextBox)(g, "txtCategoria").Text = grupo
-            conMensajes(Sub() llamar(g, "guardar"))
-            g.Close()
-            Dim f As New Gui.Categorias()
-            f.Show()
-            Assert.Contains(CType(ctl(Of ListBox)(f, "lstGrupos").DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) CStr(r("id")) = grupo)
-            ' "Agrupar" moves the selected categories into the group picked.
-            Dim lista = ctl(Of ListBox)(f, "lstCategorias")
-            lista.ClearSelected()
-            lista.SelectedValue = c.id
-            conMensajes(Sub() llamar(f, "agrupar", New List(Of String) From {grupo}))
-            Assert.Equal(grupo, New Categoria(c.id).grupo)
-            ' A group that still holds categories is not deleted.
-            Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New CategoriaGrupo(grupo).delete())
-            f.Close()
-        Finally
-            parametro("usar_grupos_categorias", False)
-        End Try
+        Dim c = nuevaCategoria("AGRUPAR")
+        Dim grupo = "GRUPO " & c.id.Substring(8)
+        Dim g As New Gui.EditarCategoriaGrupo()
+        ctl(Of TextBox)(g, "txtCategoria").Text = grupo
+        conMensajes(Sub() llamar(g, "guardar"))
+        g.Close()
+        Dim f As New Gui.Categorias()
+        f.Show()
+        Assert.Contains(CType(ctl(Of ListBox)(f, "lstGrupos").DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) CStr(r("id")) = grupo)
+        ' "Agrupar" moves the selected categories into the group picked.
+        Dim lista = ctl(Of ListBox)(f, "lstCategorias")
+        lista.ClearSelected()
+        lista.SelectedValue = c.id
+        conMensajes(Sub() llamar(f, "agrupar", New List(Of String) From {grupo}))
+        Assert.Equal(grupo, New Categoria(c.id).grupo)
+        ' A group that still holds categories is not deleted.
+        Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New CategoriaGrupo(grupo).delete())
+        f.Close()
     End Sub
 
     <Fact>
@@ -708,56 +678,52 @@ Public Class CatalogoTests
         Dim carpeta = IO.Path.Combine(IO.Path.GetTempPath(), "imagenes-" & Guid.NewGuid.ToString("N").Substring(0, 6))
         IO.Directory.CreateDirectory(carpeta)
         parametro("carpeta_imagenes_documentos", carpeta)
-        Try
-            Dim p = nuevoProducto("IMG-" & IO.Path.GetFileName(carpeta))
-            For i = 1 To 3
-                imagen(IO.Path.Combine(carpeta, String.Format("productos-{0}-{1}.jpg", p.id, i)), System.Drawing.Color.White)
-            Next
-            Dim f As New Gui.EditarImagenes(p)
-            f.Show()
-            Dim lista = ctl(Of ListView)(f, "lstImagenes")
-            Assert.Equal(3, lista.Items.Count)
-            lista.Items(0).Selected = True
-            conMensajes(Sub() llamar(f, "btnEliminar_Click", f, EventArgs.Empty))
-            Assert.Equal(2, lista.Items.Count)
-            ' The rest are numbered 1 and 2 again.
-            Assert.True(IO.File.Exists(IO.Path.Combine(carpeta, String.Format("productos-{0}-2.jpg", p.id))))
-            Assert.False(IO.File.Exists(IO.Path.Combine(carpeta, String.Format("productos-{0}-3.jpg", p.id))))
-            f.Close()
+        Dim p = nuevoProducto("IMG-" & IO.Path.GetFileName(carpeta))
+        For i = 1 To 3
+            imagen(IO.Path.Combine(carpeta, String.Format("productos-{0}-{1}.jpg", p.id, i)), System.Drawing.Color.White)
+        Next
+        Dim f As New Gui.EditarImagenes(p)
+        f.Show()
+        Dim lista = ctl(Of ListView)(f, "lstImagenes")
+        Assert.Equal(3, lista.Items.Count)
+        lista.Items(0).Selected = True
+        conMensajes(Sub() llamar(f, "btnEliminar_Click", f, EventArgs.Empty))
+        Assert.Equal(2, lista.Items.Count)
+        ' The rest are numbered 1 and 2 again.
+        Assert.True(IO.File.Exists(IO.Path.Combine(carpeta, String.Format("productos-{0}-2.jpg", p.id))))
+        Assert.False(IO.File.Exists(IO.Path.Combine(carpeta, String.Format("productos-{0}-3.jpg", p.id))))
+        f.Close()
 
-            ' Text goes on the images; the originals are kept and "Quitar texto" puts them back.
-            Dim texto As New Gui.AgregarTextoImagen(New List(Of Producto) From {New Producto(p.id)})
-            Assert.Equal(2, texto.aplicar())
-            Dim primera = IO.Path.Combine(carpeta, String.Format("productos-{0}-1.jpg", p.id))
-            Dim original = IO.Path.Combine(carpeta, "originales", IO.Path.GetFileName(primera))
-            Assert.True(IO.File.Exists(original))
-            Assert.NotEqual(IO.File.ReadAllBytes(original), IO.File.ReadAllBytes(primera))
-            Dim cat As New Gui.Catalogo()
-            seleccionar(ctl(Of DataGridView)(cat, "dgvLista"), "id", p.id)
-            conMensajes(Sub() llamar(cat, "QuitarTextoDeSelecciónToolStripMenuItem_Click", cat, EventArgs.Empty))
-            Assert.Equal(IO.File.ReadAllBytes(original), IO.File.ReadAllBytes(primera))
-            ' The "Con imágenes" state lists it, and only it.
-            Dim filtro = ctl(Of ComboBox)(cat, "cbbFiltro")
-            Dim grilla = ctl(Of DataGridView)(cat, "dgvLista")
-            filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
-            Dim fila = grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id)
-            Assert.True(fila.Visible)
-            Assert.Equal(1, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
-            Assert.Equal("1", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
-            ' With no image left, nothing is listed, and "Sin imágenes" lists every product again.
-            For Each archivo In IO.Directory.GetFiles(carpeta)
-                IO.File.Delete(archivo)
-            Next
-            filtro.SelectedValue = CInt(Producto.EstadosExistencias.Todos)
-            filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
-            Assert.Equal(0, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
-            Assert.Equal("0", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
-            filtro.SelectedValue = CInt(Producto.EstadosExistencias.SinImagenes)
-            Assert.True(grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id).Visible)
-            cat.Close()
-        Finally
-            parametro("carpeta_imagenes_documentos", DBNull.Value)
-        End Try
+        ' Text goes on the images; the originals are kept and "Quitar texto" puts them back.
+        Dim texto As New Gui.AgregarTextoImagen(New List(Of Producto) From {New Producto(p.id)})
+        Assert.Equal(2, texto.aplicar())
+        Dim primera = IO.Path.Combine(carpeta, String.Format("productos-{0}-1.jpg", p.id))
+        Dim original = IO.Path.Combine(carpeta, "originales", IO.Path.GetFileName(primera))
+        Assert.True(IO.File.Exists(original))
+        Assert.NotEqual(IO.File.ReadAllBytes(original), IO.File.ReadAllBytes(primera))
+        Dim cat As New Gui.Catalogo()
+        seleccionar(ctl(Of DataGridView)(cat, "dgvLista"), "id", p.id)
+        conMensajes(Sub() llamar(cat, "QuitarTextoDeSelecciónToolStripMenuItem_Click", cat, EventArgs.Empty))
+        Assert.Equal(IO.File.ReadAllBytes(original), IO.File.ReadAllBytes(primera))
+        ' The "Con imágenes" state lists it, and only it.
+        Dim filtro = ctl(Of ComboBox)(cat, "cbbFiltro")
+        Dim grilla = ctl(Of DataGridView)(cat, "dgvLista")
+        filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
+        Dim fila = grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id)
+        Assert.True(fila.Visible)
+        Assert.Equal(1, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
+        Assert.Equal("1", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
+        ' With no image left, nothing is listed, and "Sin imágenes" lists every product again.
+        For Each archivo In IO.Directory.GetFiles(carpeta)
+            IO.File.Delete(archivo)
+        Next
+        filtro.SelectedValue = CInt(Producto.EstadosExistencias.Todos)
+        filtro.SelectedValue = CInt(Producto.EstadosExistencias.ConImagenes)
+        Assert.Equal(0, grilla.Rows.GetRowCount(DataGridViewElementStates.Visible))
+        Assert.Equal("0", ctl(Of ToolStripStatusLabel)(cat, "ToolStripCuenta").Text)
+        filtro.SelectedValue = CInt(Producto.EstadosExistencias.SinImagenes)
+        Assert.True(grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("id").Value) = p.id).Visible)
+        cat.Close()
     End Sub
 
     <Fact>
@@ -765,12 +731,10 @@ Public Class CatalogoTests
         Dim p = nuevoProducto("ETQ-" & Guid.NewGuid.ToString("N").Substring(0, 6), 25)
         Dim cat As New Gui.Catalogo()
         seleccionar(ctl(Of DataGridView)(cat, "dgvLista"), "id", p.id)
-        conDialogos(Sub() llamar(cat, "imprimir_en_serie"),
+        conDialogos(Of General.Controles.InputBoxNumero)(Sub() llamar(cat, "imprimir_en_serie"),
                     Sub(d)
-                        If TypeOf d Is General.Controles.InputBoxNumero Then
-                            ctl(Of General.Controles.TextBoxInteger)(d, "txtInput").Numero = 3
-                            ctl(Of Button)(d, "btnAceptar").PerformClick()
-                        End If
+                        ctl(Of General.Controles.TextBoxInteger)(d, "txtInput").Numero = 3
+                        ctl(Of Button)(d, "btnAceptar").PerformClick()
                     End Sub)
         Dim datos = CType(ctl(Of PerpetuumSoft.Reporting.Components.ReportManager)(cat, "ReportManager1").DataSources("Datos"), DataTable)
         Assert.Equal(3, datos.Rows.Count)
@@ -895,51 +859,47 @@ Public Class CatalogoTests
     <Fact>
     Public Sub Catalogo_movimiento_entre_bodegas_revisa_la_existencia_del_origen()
         parametro("requerir_existencias_al_vender", True)
-        Try
-            Dim origen = nuevaBodega("Bodega origen " & Guid.NewGuid.ToString("N").Substring(0, 6))
-            Dim destino = nuevaBodega("Bodega destino " & Guid.NewGuid.ToString("N").Substring(0, 6))
-            Dim p = nuevoProducto("MOV-" & origen)
-            nuevoAjuste(origen, p.id, 5)
-            Dim m As New MovimientoBodega()
-            m.bodega_origen = origen
-            m.bodega_destino = destino
-            m.usuario = "operador"
-            m.insert()
-            Dim lf As New Gui.EditarLineasMovimientoBodega(m)
-            ctl(Of ComboBox)(lf, "cbbCodigo").SelectedValue = p.id
-            ctl(Of General.Controles.TextBoxDecimal)(lf, "txtCantidad").Numero = 8
-            Assert.Single(conMensajes(Sub() llamar(lf, "btnGuardar_Click", lf, EventArgs.Empty)))
-            Assert.Equal(0, m.total_lineas())
-            ctl(Of General.Controles.TextBoxDecimal)(lf, "txtCantidad").Numero = 3
-            conMensajes(Sub() llamar(lf, "btnGuardar_Click", lf, EventArgs.Empty))
-            Assert.Equal(2D, existencia(p.id, origen))
-            Assert.Equal(3D, existencia(p.id, destino))
-            lf.Close()
+        Dim origen = nuevaBodega("Bodega origen " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim destino = nuevaBodega("Bodega destino " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim p = nuevoProducto("MOV-" & origen)
+        nuevoAjuste(origen, p.id, 5)
+        Dim m As New MovimientoBodega()
+        m.bodega_origen = origen
+        m.bodega_destino = destino
+        m.usuario = "operador"
+        m.insert()
+        Dim lf As New Gui.EditarLineasMovimientoBodega(m)
+        ctl(Of ComboBox)(lf, "cbbCodigo").SelectedValue = p.id
+        ctl(Of General.Controles.TextBoxDecimal)(lf, "txtCantidad").Numero = 8
+        Assert.Single(conMensajes(Sub() llamar(lf, "btnGuardar_Click", lf, EventArgs.Empty)))
+        Assert.Equal(0, m.total_lineas())
+        ctl(Of General.Controles.TextBoxDecimal)(lf, "txtCantidad").Numero = 3
+        conMensajes(Sub() llamar(lf, "btnGuardar_Click", lf, EventArgs.Empty))
+        Assert.Equal(2D, existencia(p.id, origen))
+        Assert.Equal(3D, existencia(p.id, destino))
+        lf.Close()
 
-            ' The lines can come from a sheet; "Ignorar primera fila" skips its titles row.
-            Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "movimiento-" & origen & ".xls")
-            Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
-            Dim hoja = libro.CreateSheet("Lineas")
-            hoja.CreateRow(0).CreateCell(0).SetCellValue("codigo")
-            hoja.GetRow(0).CreateCell(1).SetCellValue("cantidad")
-            hoja.CreateRow(1).CreateCell(0).SetCellValue(p.codigo)
-            hoja.GetRow(1).CreateCell(1).SetCellValue(2)
-            Using fs As New IO.FileStream(archivo, IO.FileMode.Create)
-                libro.Write(fs)
-            End Using
-            Dim fx As New Gui.ImportarExcelLineasMovimientoBodega(m)
-            ctl(Of CheckBox)(fx, "chkTitulos").Checked = True
-            ctl(Of TextBox)(fx, "txtArchivo").Text = archivo
-            llamar(fx, "leerArchivo")
-            ctl(Of ComboBox)(fx, "cbbOpcionCodigo").SelectedIndex = 1
-            ctl(Of ComboBox)(fx, "cbbOpcionCantidad").SelectedIndex = 2
-            conMensajes(Sub() llamar(fx, "btnImportar_Click", fx, EventArgs.Empty))
-            Assert.Equal(0D, existencia(p.id, origen))
-            Assert.Equal(5D, existencia(p.id, destino))
-            fx.Close()
-        Finally
-            parametro("requerir_existencias_al_vender", False)
-        End Try
+        ' The lines can come from a sheet; "Ignorar primera fila" skips its titles row.
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "movimiento-" & origen & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Lineas")
+        hoja.CreateRow(0).CreateCell(0).SetCellValue("codigo")
+        hoja.GetRow(0).CreateCell(1).SetCellValue("cantidad")
+        hoja.CreateRow(1).CreateCell(0).SetCellValue(p.codigo)
+        hoja.GetRow(1).CreateCell(1).SetCellValue(2)
+        Using fs As New IO.FileStream(archivo, IO.FileMode.Create)
+            libro.Write(fs)
+        End Using
+        Dim fx As New Gui.ImportarExcelLineasMovimientoBodega(m)
+        ctl(Of CheckBox)(fx, "chkTitulos").Checked = True
+        ctl(Of TextBox)(fx, "txtArchivo").Text = archivo
+        llamar(fx, "leerArchivo")
+        ctl(Of ComboBox)(fx, "cbbOpcionCodigo").SelectedIndex = 1
+        ctl(Of ComboBox)(fx, "cbbOpcionCantidad").SelectedIndex = 2
+        conMensajes(Sub() llamar(fx, "btnImportar_Click", fx, EventArgs.Empty))
+        Assert.Equal(0D, existencia(p.id, origen))
+        Assert.Equal(5D, existencia(p.id, destino))
+        fx.Close()
     End Sub
 
     <Fact>
