@@ -1076,35 +1076,31 @@ Public Class CajaTests
         Next
         Dim movimientos = Function() CLng(sql("SELECT count(*) FROM movimientos_bodega WHERE descripcion LIKE @p0", "%cotización " & numero & " %"))
         sql("UPDATE parametros SET requerir_existencias_al_vender = true")
-        Try
-            Using f As New Gui.EditarCotizacion(cot)
-                llamar(f, "OnLoad", EventArgs.Empty)
-                Dim mover = Sub()
-                                llamar(f, "MovimientoDeBodegaToolStripMenuItem_Click", f, EventArgs.Empty)
-                                Dim bodegas = ctl(Of Form)(f, "f_bodegas")
-                                ctl(Of ComboBox)(bodegas, "comboOrigen").SelectedValue = 0
-                                ctl(Of ComboBox)(bodegas, "comboDestino").SelectedValue = destino
-                                ctl(Of Button)(bodegas, "btnAceptar").PerformClick()
-                            End Sub
-                mover()
-                Dim faltan = ctl(Of List(Of Cotizacion.faltanteMovimiento))(ctl(Of Form)(f, "f_faltantes"), "lista")
-                Assert.Equal(b, faltan.Single().codigo)
-                Assert.Equal(10D, faltan.Single().faltante)
-                Assert.Equal(0L, movimientos())
-                ctl(Of Form)(f, "f_faltantes").Close()
+        Using f As New Gui.EditarCotizacion(cot)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            Dim mover = Sub()
+                            llamar(f, "MovimientoDeBodegaToolStripMenuItem_Click", f, EventArgs.Empty)
+                            Dim bodegas = ctl(Of Form)(f, "f_bodegas")
+                            ctl(Of ComboBox)(bodegas, "comboOrigen").SelectedValue = 0
+                            ctl(Of ComboBox)(bodegas, "comboDestino").SelectedValue = destino
+                            ctl(Of Button)(bodegas, "btnAceptar").PerformClick()
+                        End Sub
+            mover()
+            Dim faltan = ctl(Of List(Of Cotizacion.faltanteMovimiento))(ctl(Of Form)(f, "f_faltantes"), "lista")
+            Assert.Equal(b, faltan.Single().codigo)
+            Assert.Equal(10D, faltan.Single().faltante)
+            Assert.Equal(0L, movimientos())
+            ctl(Of Form)(f, "f_faltantes").Close()
 
-                lineaB.cantidad = 15
-                lineaB.update()
-                mover()
-                Assert.Equal(1L, movimientos())
-                Dim mov = CInt(sql("SELECT id FROM movimientos_bodega WHERE descripcion LIKE @p0", "%cotización " & numero & " %"))
-                Assert.Equal(destino, CInt(sql("SELECT bodega_destino FROM movimientos_bodega WHERE id = @p0", mov)))
-                Assert.Equal({10D, 15D}, Dal.Pg.Query.tabla("SELECT cantidad FROM lineas_movimientos_bodega WHERE movimiento_bodega = " & mov & " ORDER BY cantidad", "t").Rows.Cast(Of DataRow)().Select(Function(x) CDec(x(0))).ToArray())
-                ctl(Of Form)(f, "f_movimiento").Close()
-            End Using
-        Finally
-            sql("UPDATE parametros SET requerir_existencias_al_vender = false")
-        End Try
+            lineaB.cantidad = 15
+            lineaB.update()
+            mover()
+            Assert.Equal(1L, movimientos())
+            Dim mov = CInt(sql("SELECT id FROM movimientos_bodega WHERE descripcion LIKE @p0", "%cotización " & numero & " %"))
+            Assert.Equal(destino, CInt(sql("SELECT bodega_destino FROM movimientos_bodega WHERE id = @p0", mov)))
+            Assert.Equal({10D, 15D}, Dal.Pg.Query.tabla("SELECT cantidad FROM lineas_movimientos_bodega WHERE movimiento_bodega = " & mov & " ORDER BY cantidad", "t").Rows.Cast(Of DataRow)().Select(Function(x) CDec(x(0))).ToArray())
+            ctl(Of Form)(f, "f_movimiento").Close()
+        End Using
     End Sub
 #End Region
 

@@ -761,29 +761,24 @@ Public Class ContaContratosTests
         Directory.CreateDirectory(carpeta)
         sql("UPDATE parametros SET carpeta_imagenes_documentos = @p0", carpeta)
         Sesion.recargarParametros()
-        Try
-            Dim escaneo = Path.Combine(Path.GetTempPath(), unico("firmado-") & ".pdf")
-            File.WriteAllText(escaneo, "%PDF-1.4")
-            Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo) VALUES (@p0, 'Lopez', 'F') RETURNING id", unico("Ines ")))
-            Dim f As New Gui.EditarContratoTrabajo(New Contacto(id))
-            f.Show()
-            ctl(Of TextBox)(f, "txtPuesto").Text = "Recepcionista"
-            ctl(Of Object)(f, "txtSueldo").Numero = 3000D
-            ctl(Of Object)(f, "txtDesde").Fecha = New Date(2020, 1, 1)
-            conMensajes(Sub() llamar(f, "guardar"))
-            Dim contrato = CInt(sql("SELECT id FROM contratos_trabajo WHERE contacto = @p0", id))
-            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
-            Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
-            conArchivo(escaneo, Sub() llamar(picker, "btnBuscar_Click", Nothing, EventArgs.Empty))
-            ctl(Of Button)(picker, "btnAceptar").PerformClick()
-            Dim copia = Path.Combine(carpeta, "contratos_trabajo-" & contrato & ".pdf")
-            Assert.True(File.Exists(copia))
-            Assert.Equal(copia, Sesion.archivoImagen(ctl(Of ContratoTrabajo)(f, "m")))
-            f.Close()
-        Finally
-            sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
-            Sesion.recargarParametros()
-        End Try
+        Dim escaneo = Path.Combine(Path.GetTempPath(), unico("firmado-") & ".pdf")
+        File.WriteAllText(escaneo, "%PDF-1.4")
+        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo) VALUES (@p0, 'Lopez', 'F') RETURNING id", unico("Ines ")))
+        Dim f As New Gui.EditarContratoTrabajo(New Contacto(id))
+        f.Show()
+        ctl(Of TextBox)(f, "txtPuesto").Text = "Recepcionista"
+        ctl(Of Object)(f, "txtSueldo").Numero = 3000D
+        ctl(Of Object)(f, "txtDesde").Fecha = New Date(2020, 1, 1)
+        conMensajes(Sub() llamar(f, "guardar"))
+        Dim contrato = CInt(sql("SELECT id FROM contratos_trabajo WHERE contacto = @p0", id))
+        llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+        Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+        conArchivo(escaneo, Sub() llamar(picker, "btnBuscar_Click", Nothing, EventArgs.Empty))
+        ctl(Of Button)(picker, "btnAceptar").PerformClick()
+        Dim copia = Path.Combine(carpeta, "contratos_trabajo-" & contrato & ".pdf")
+        Assert.True(File.Exists(copia))
+        Assert.Equal(copia, Sesion.archivoImagen(ctl(Of ContratoTrabajo)(f, "m")))
+        f.Close()
     End Sub
 
 End Class

@@ -145,19 +145,14 @@ Public Class ContactosTests
             sql("UPDATE parametros SET certificador = 'Digifact', fel_url = @p0, fel_app_token = 'token'", "http://127.0.0.1:" & ContactosCertificador.PUERTO & "/digifact")
             Sesion.recargarParametros()
             Sesion.asignar_empresa_default()
-            Try
-                Dim g As New Gui.EditarContacto(Integer.MinValue, "Nueva")
-                nit = ctl(Of Control)(g, "txtNit")
-                ctl(Of Control)(g, "txtNombreFac").Text = "NOMBRE ESCRITO"
-                nit.Text = ContactosCertificador.NIT
-                llamar(g, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
-                Assert.Equal(ContactosCertificador.NOMBRE, ctl(Of Control)(g, "txtNombreFac").Text)
-                Assert.Equal("CIUDAD", ctl(Of Control)(g, "txtDireccionFac").Text)
-                g.Dispose()
-            Finally
-                sql("UPDATE parametros SET fel_url = NULL")
-                Sesion.recargarParametros()
-            End Try
+            Dim g As New Gui.EditarContacto(Integer.MinValue, "Nueva")
+            nit = ctl(Of Control)(g, "txtNit")
+            ctl(Of Control)(g, "txtNombreFac").Text = "NOMBRE ESCRITO"
+            nit.Text = ContactosCertificador.NIT
+            llamar(g, "txtNit_Validating", nit, New System.ComponentModel.CancelEventArgs())
+            Assert.Equal(ContactosCertificador.NOMBRE, ctl(Of Control)(g, "txtNombreFac").Text)
+            Assert.Equal("CIUDAD", ctl(Of Control)(g, "txtDireccionFac").Text)
+            g.Dispose()
         End Using
     End Sub
 
@@ -428,30 +423,25 @@ Public Class ContactosTests
         End Using
         sql("UPDATE parametros SET carpeta_imagenes_documentos = @p0", carpeta)
         Sesion.recargarParametros()
-        Try
-            Dim f As New Gui.EditarContacto(c.id, "")
-            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
-            ' The picker's file dialog sets the chosen file and its name in the folder.
-            Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
-            ctl(Of TextBox)(picker, "txtImagen").Text = origen
-            picker.GetType().GetField("archivoSeleccionado", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, origen)
-            picker.GetType().GetField("nuevoNombre", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, "contactos-" & c.id & ".jpg")
-            ctl(Of Button)(picker, "btnAceptar").PerformClick()
-            Dim destino = Path.Combine(carpeta, "contactos-" & c.id & ".jpg")
-            Assert.True(File.Exists(destino))
-            Assert.Equal(destino, ctl(Of PictureBox)(f, "picFoto").ImageLocation)
+        Dim f As New Gui.EditarContacto(c.id, "")
+        llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+        ' The picker's file dialog sets the chosen file and its name in the folder.
+        Dim picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+        ctl(Of TextBox)(picker, "txtImagen").Text = origen
+        picker.GetType().GetField("archivoSeleccionado", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, origen)
+        picker.GetType().GetField("nuevoNombre", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(picker, "contactos-" & c.id & ".jpg")
+        ctl(Of Button)(picker, "btnAceptar").PerformClick()
+        Dim destino = Path.Combine(carpeta, "contactos-" & c.id & ".jpg")
+        Assert.True(File.Exists(destino))
+        Assert.Equal(destino, ctl(Of PictureBox)(f, "picFoto").ImageLocation)
 
-            ' Accepting the picker with no file chosen asks, then removes the photo.
-            llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
-            picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
-            Dim preguntas = conMensajes(Sub() ctl(Of Button)(picker, "btnAceptar").PerformClick())
-            Assert.StartsWith("¿Desea eliminar la foto actual?", Assert.Single(preguntas))
-            Assert.False(File.Exists(destino))
-            f.Dispose()
-        Finally
-            sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
-            Sesion.recargarParametros()
-        End Try
+        ' Accepting the picker with no file chosen asks, then removes the photo.
+        llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty)
+        picker = ctl(Of Gui.SeleccionarImagen)(f, "f_imagen")
+        Dim preguntas = conMensajes(Sub() ctl(Of Button)(picker, "btnAceptar").PerformClick())
+        Assert.StartsWith("¿Desea eliminar la foto actual?", Assert.Single(preguntas))
+        Assert.False(File.Exists(destino))
+        f.Dispose()
     End Sub
 #End Region
 
