@@ -435,6 +435,11 @@ CREATE TABLE lineas_cotizaciones_presupuesto (
     fecha date
 );
 
+-- Units that quotations count goods in (UnidadesCotizaciones); a unit is known by its name.
+CREATE TABLE unidades_cotizaciones (
+    nombre varchar PRIMARY KEY
+);
+
 -- Sales credit notes (pre-printed and electronic): lines credit amounts of sales.
 CREATE TABLE notas_ventas (
     id integer PRIMARY KEY DEFAULT nextval('documentos_id_seq'),
