@@ -89,6 +89,7 @@ INSERT INTO formatos (tipodoc, nombre, formato_original, formato_detalle_origina
 ('contratos_trabajo', 'Contratos de trabajo', '<Report Name="contratos_trabajo"/>', NULL),
 ('cortes_caja', 'Cortes de caja', '<Report Name="cortes_caja"/>', '<Report Name="cortes_caja_detalle"/>'),
 ('cotizaciones', 'Cotizaciones', '<Report Name="cotizaciones"/>', NULL),
+('cotizacion_importacion', 'Cotización de importación', '<Report Name="cotizacion_importacion"/>', NULL),
 ('devoluciones_consignacion', 'Devoluciones de consignación', '<Report Name="devoluciones_consignacion"/>', NULL),
 ('entregas', 'Entregas', '<Report Name="entregas"/>', '<Report Name="entregas_detalle"/>'),
 ('estado_cuenta', 'Estado de cuenta', '<Report Name="estado_cuenta"/>', '<Report Name="estado_cuenta_detalle"/>'),

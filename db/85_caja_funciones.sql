@@ -46,6 +46,40 @@ END $$;
 CREATE TRIGGER lineas_cotizaciones_monto AFTER INSERT OR UPDATE OR DELETE ON lineas_cotizaciones
     FOR EACH ROW EXECUTE FUNCTION lineas_cotizaciones_monto();
 
+-- The import budget of a quotation's lines (EditarLineasCotizacionImportacion), per unit and in
+-- the quotation's currency, each step rounded to cents: the line's FOB; envío on FOB; arancel on
+-- CIF (FOB + envío); IVA on CIF + arancel; aduanales and COP on CIF; costo, their sum; margen on
+-- costo; subtotal, costo + margen; descuento on subtotal; total, subtotal less descuento.
+-- gran_total is total times cantidad; precio is the price the line carries now. The rates are
+-- the quotation's presupuesto_* fractions (0.12 = 12 %).
+CREATE FUNCTION importacion_cotizacion(p_cotizacion integer) RETURNS TABLE (
+    id integer, grupo varchar, producto varchar, nombre varchar, fob numeric, envio numeric,
+    arancel numeric, iva numeric, aduanales numeric, cop numeric, costo numeric, margen numeric,
+    subtotal numeric, descuento numeric, total numeric, cantidad numeric, gran_total numeric,
+    precio numeric, id_producto integer, observaciones varchar, orden integer
+) LANGUAGE sql STABLE AS $$
+    SELECT l.id, l.grupo, coalesce(p.codigo, ''), coalesce(nullif(l.descripcion, ''), p.nombre, ''),
+           f.fob, e.envio, a.arancel, i.iva, i.aduanales, i.cop, k.costo, m.margen, s.subtotal, d.descuento,
+           s.subtotal - d.descuento, coalesce(l.cantidad, 0),
+           round((s.subtotal - d.descuento) * coalesce(l.cantidad, 0), 2),
+           coalesce(CASE WHEN c.es_dolarizada THEN l.monto_dolares ELSE l.monto END, 0),
+           coalesce(l.producto, 0), l.observaciones, l.orden
+    FROM lineas_cotizaciones l JOIN cotizaciones c ON c.id = l.cotizacion
+         LEFT JOIN productos p ON p.id = l.producto
+         CROSS JOIN LATERAL (SELECT round(coalesce(CASE WHEN c.es_dolarizada THEN l.presupuesto_fob_dolares
+                                                        ELSE l.presupuesto_fob END, 0), 2) AS fob) f
+         CROSS JOIN LATERAL (SELECT round(f.fob * coalesce(c.presupuesto_envio, 0), 2) AS envio) e
+         CROSS JOIN LATERAL (SELECT round((f.fob + e.envio) * coalesce(c.presupuesto_arancel, 0), 2) AS arancel) a
+         CROSS JOIN LATERAL (SELECT round((f.fob + e.envio + a.arancel) * coalesce(c.presupuesto_iva, 0), 2) AS iva,
+                                    round((f.fob + e.envio) * coalesce(c.presupuesto_aduanales, 0), 2) AS aduanales,
+                                    round((f.fob + e.envio) * coalesce(c.presupuesto_cop, 0), 2) AS cop) i
+         CROSS JOIN LATERAL (SELECT f.fob + e.envio + a.arancel + i.iva + i.aduanales + i.cop AS costo) k
+         CROSS JOIN LATERAL (SELECT round(k.costo * coalesce(c.presupuesto_margen, 0), 2) AS margen) m
+         CROSS JOIN LATERAL (SELECT k.costo + m.margen AS subtotal) s
+         CROSS JOIN LATERAL (SELECT round(s.subtotal * coalesce(c.presupuesto_descuento, 0), 2) AS descuento) d
+    WHERE l.cotizacion = p_cotizacion;
+$$;
+
 -- A consignment receipt is worth its lines (each line's monto is its total).
 CREATE FUNCTION consignacion_lineas_recibos_monto() RETURNS trigger LANGUAGE plpgsql AS $$
 DECLARE

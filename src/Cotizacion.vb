@@ -1338,6 +1338,39 @@ Public Class Cotizacion
             String.Format(My.Resources.qry_total_cotizacion_presupuesto, fix(Me.id, True, False))))
     End Function
 
+    ''' <summary>
+    ''' The import budget of the quotation's lines, one row a line (database function
+    ''' importacion_cotizacion): per unit and in the quotation's currency, fob, envio, arancel, iva,
+    ''' aduanales and cop make the landed costo; margen and descuento lead to the suggested total;
+    ''' gran_total is total times cantidad and precio the line's current price.
+    ''' </summary>
+    Public Shared Function importacion(ByVal cotizacion As Integer) As DataTable
+        Using cn As New NpgsqlConnection(ConnString.ConString)
+            Using co As New NpgsqlCommand(My.Resources.qry_lineas_cotizacion_importacion, cn)
+                co.Parameters.AddWithValue("cotizacion", cotizacion)
+                cn.Open()
+                Dim t As New DataTable("tabla")
+                Using r As NpgsqlDataReader = co.ExecuteReader()
+                    t.Load(r)
+                End Using
+                Return t
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The landed cost of the whole import budget: each line's costo times its quantity.
+    ''' </summary>
+    Public Function totalImportacion() As Decimal
+        Using cn As New NpgsqlConnection(ConnString.ConString)
+            Using co As New NpgsqlCommand(My.Resources.qry_total_cotizacion_importacion, cn)
+                co.Parameters.AddWithValue("cotizacion", Me.id)
+                cn.Open()
+                Return nz_decimal(co.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+
 #End Region
 
 

@@ -1714,6 +1714,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property qry_lineas_cotizacion_importacion() As String
+            Get
+                Return ResourceManager.GetString("qry_lineas_cotizacion_importacion", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property qry_lineas_cotizacion_para_movimiento() As String
             Get
                 Return ResourceManager.GetString("qry_lineas_cotizacion_para_movimiento", resourceCulture)
@@ -2629,6 +2635,12 @@ Namespace My.Resources
         Friend ReadOnly Property qry_total_contratos_proyecto() As String
             Get
                 Return ResourceManager.GetString("qry_total_contratos_proyecto", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_total_cotizacion_importacion() As String
+            Get
+                Return ResourceManager.GetString("qry_total_cotizacion_importacion", resourceCulture)
             End Get
         End Property
 
