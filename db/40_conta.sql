@@ -117,6 +117,26 @@ CREATE TABLE conta.reportes_cuentas_titulos (
     UNIQUE (titulo, cuenta_contable)
 );
 
+-- The income-statement structure as EditarEncabezadoEstadoResultados edits it: header lines
+-- (their order is unique, the formula operacion, the cost-of-sales line) and the accounts under
+-- each line (inventario marks an inventory account).
+CREATE SEQUENCE estructura_reportes_contables_id_seq;
+CREATE TABLE estructura_estado_resultados (
+    id integer PRIMARY KEY DEFAULT nextval('estructura_reportes_contables_id_seq'),
+    orden integer UNIQUE,
+    titulo character varying(200),
+    operacion character varying(200),
+    costo_de_ventas boolean NOT NULL DEFAULT false
+);
+CREATE SEQUENCE detalle_reportes_contables_id_seq;
+CREATE TABLE detalle_estado_resultados (
+    id integer PRIMARY KEY DEFAULT nextval('detalle_reportes_contables_id_seq'),
+    item_reporte integer NOT NULL REFERENCES estructura_estado_resultados ON DELETE CASCADE,
+    cuenta_contable integer NOT NULL REFERENCES cuentas_contables ON DELETE CASCADE,
+    inventario boolean NOT NULL DEFAULT false,
+    UNIQUE (item_reporte, cuenta_contable)
+);
+
 -- Salary slips (tipo_documento 24) and their lines, by group.
 CREATE TABLE boletas_sueldos (
     id integer PRIMARY KEY DEFAULT nextval('documentos_id_seq'),

@@ -856,6 +856,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property qry_cuentas_contables_detalle_estado_resultados() As String
+            Get
+                Return ResourceManager.GetString("qry_cuentas_contables_detalle_estado_resultados", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property qry_cuentas_contables_movimiento_intermensual() As String
             Get
                 Return ResourceManager.GetString("qry_cuentas_contables_movimiento_intermensual", resourceCulture)
@@ -1027,6 +1033,12 @@ Namespace My.Resources
         Friend ReadOnly Property qry_cuentas_por_pagar_integrado_dolares() As String
             Get
                 Return ResourceManager.GetString("qry_cuentas_por_pagar_integrado_dolares", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_detalle_estado_resultados() As String
+            Get
+                Return ResourceManager.GetString("qry_detalle_estado_resultados", resourceCulture)
             End Get
         End Property
 
@@ -1207,6 +1219,12 @@ Namespace My.Resources
         Friend ReadOnly Property qry_estado_vacaciones() As String
             Get
                 Return ResourceManager.GetString("qry_estado_vacaciones", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_estructura_estado_resultados() As String
+            Get
+                Return ResourceManager.GetString("qry_estructura_estado_resultados", resourceCulture)
             End Get
         End Property
 
