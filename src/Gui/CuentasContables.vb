@@ -1035,33 +1035,33 @@ Public Class CuentasContables
 
         Select Case CInt(pareja.Key)
             Case 0 'saldos al fecha actual
-                aLaFecha.Prepare()
                 parametro_reporte = reporte & " al " & dtFecha.Value.ToString("dd/MM/yyyy")
+                aLaFecha.Prepare()
             ' Filters 1, 2, 5 and 9 share the monthly template. Filters 6 and 10 share the
             ' quarterly template. Filter 8 reuses the balanceFecha template.
             Case 1, 2, 5, 9
                 'saldos o movimientos intermensuales
-                saldoIntermensual.Prepare()
                 pareja = comboFechas.SelectedItem
                 parametro_reporte = reporte & " del " & pareja.Key.ToString
+                saldoIntermensual.Prepare()
             Case 3, 7, 11 'saldos interanuales, balance interanual y resultados interanual
-                saldoInteranual.Prepare()
                 pareja = comboFechas.SelectedItem
                 Dim desde As Integer = pareja.Key
                 ' The span matches the eleven interanual columns. For year Y the title reads from
                 ' Y-10 to Y.
                 parametro_reporte = reporte & " del " & (desde - 10).ToString & " al " & desde.ToString
                 parametro_reporte_desde = desde
+                saldoInteranual.Prepare()
             Case 4 'balance general 
-                balanceFecha.Prepare()
                 parametro_reporte = reporte & " al " & dtFecha.Value.ToString("dd/MM/yyyy")
+                balanceFecha.Prepare()
             Case 6, 10
-                saldoTrimestral.Prepare()
                 pareja = comboFechas.SelectedItem
                 parametro_reporte = reporte & " del " & pareja.Key.ToString
+                saldoTrimestral.Prepare()
             Case 8 'resultados
-                balanceFecha.Prepare()
                 parametro_reporte = reporte & " al " & dtFecha.Value.ToString("dd/MM/yyyy")
+                balanceFecha.Prepare()
         End Select
 
 

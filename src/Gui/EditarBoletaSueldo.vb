@@ -72,6 +72,7 @@ Public Class EditarBoletaSueldo
             .fiscal = True
             .apertura = False
             .tipo_documento = TiposDocumento.BoletaSueldo
+            .nomina = Convert.ToString(cbbNomina.SelectedValue)
             .horas_ordinarias = 0
             txtHorasOrdinarias.numero = 0
             .horas_extra = 0

@@ -116,6 +116,7 @@ Public Class ContaCuentasContablesTests
             llamar(f, "ImprimirToolStripMenuItem_Click", Nothing, EventArgs.Empty)
             Dim vista = Application.OpenForms.OfType(Of PerpetuumSoft.Reporting.View.PreviewForm)().Last()
             Assert.Contains("Caja CX", vista.ReportViewer.Document.ToString())
+            Assert.Contains("fechas: Saldos al 31/12/2009", vista.ReportViewer.Document.ToString())
             conArchivo(ruta, Sub() vista.ReportViewer.Actions("Export").ExecuteAction())
             vista.Close()
         End Using
@@ -578,6 +579,7 @@ Public Class ContaNominaTests
         anticipo.monto = 500D
         anticipo.insert()
 
+        configuracion("Mensual BP")
         Dim f As New Gui.EditarBoletaSueldo()
         Dim vacia = conMensajes(Sub() llamar(f, "guardar"))
         Assert.Contains(vacia, Function(m) m.Contains("Empleado"))
@@ -592,6 +594,8 @@ Public Class ContaNominaTests
         conMensajes(Sub() llamar(f, "guardar"))
         Dim b As BoletaSueldo = ctl(Of BoletaSueldo)(f, "m")
         Assert.True(b.id > 0)
+        Dim nomina = ctl(Of ComboBox)(f, "cbbNomina")
+        Assert.Equal(nomina.GetItemText(nomina.SelectedItem), CStr(sql("SELECT nomina FROM boletas_sueldos WHERE id = @p0", b.id)))
         Assert.Equal(c, b.contrato)
         f.Close()
 
