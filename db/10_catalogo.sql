@@ -89,6 +89,8 @@ CREATE TABLE conversiones_producto (
     nombre varchar NOT NULL,
     cantidad numeric NOT NULL DEFAULT 1
 );
+-- A product has each unit name once (EditarConversionesProducto).
+CREATE UNIQUE INDEX conversiones_producto_producto_nombre_key ON conversiones_producto (producto, nombre);
 
 -- Bill of materials of a composite product (InsumoProducto): cantidad of insumo per unit.
 CREATE TABLE insumos_producto (
@@ -126,6 +128,8 @@ CREATE TABLE listas_precios (
     redondear integer NOT NULL DEFAULT 0 REFERENCES listas_precios_redondeo (id),
     mostrar_como_descuento boolean NOT NULL DEFAULT false
 );
+-- A list's name is its key for the user (EditarListaPrecios).
+CREATE UNIQUE INDEX listas_precios_nombre_key ON listas_precios (nombre);
 INSERT INTO listas_precios (id, nombre) VALUES (0, 'GENERAL');
 
 -- Exceptions of a list for a category (percentage) and for a product (percentage or price).
@@ -169,6 +173,7 @@ CREATE TABLE conteos (
     fecha_operacion date DEFAULT current_date,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX conteos_numero_key ON conteos (numero);
 CREATE TABLE lineas_conteos (
     id serial PRIMARY KEY,
     conteo integer NOT NULL REFERENCES conteos (id) ON DELETE CASCADE,
@@ -188,6 +193,7 @@ CREATE TABLE ajustes (
     motivo integer NOT NULL REFERENCES motivos_ajustes (id),
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX ajustes_numero_key ON ajustes (numero);
 CREATE TABLE lineas_ajustes (
     id serial PRIMARY KEY,
     ajuste integer NOT NULL REFERENCES ajustes (id) ON DELETE CASCADE,
@@ -207,6 +213,7 @@ CREATE TABLE movimientos_bodega (
     impreso boolean NOT NULL DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX movimientos_bodega_numero_key ON movimientos_bodega (numero);
 CREATE TABLE lineas_movimientos_bodega (
     id serial PRIMARY KEY,
     movimiento_bodega integer NOT NULL REFERENCES movimientos_bodega (id) ON DELETE CASCADE,
@@ -229,6 +236,7 @@ CREATE TABLE salidas_bodega (
     descripcion text,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX salidas_bodega_numero_key ON salidas_bodega (numero);
 CREATE TABLE lineas_salida_bodega (
     id serial PRIMARY KEY,
     salida_bodega integer NOT NULL REFERENCES salidas_bodega (id) ON DELETE CASCADE,
@@ -256,6 +264,8 @@ CREATE TABLE motor.descuentos_cantidad (
     monto_descuento numeric DEFAULT 0,
     redondeo integer DEFAULT 0
 );
+-- The description names the discount (EditarDescuentoCantidad); an empty one is stored as NULL.
+CREATE UNIQUE INDEX descuentos_cantidad_descripcion_key ON motor.descuentos_cantidad (descripcion);
 CREATE TABLE motor.descuentos_cantidad_productos (
     id serial PRIMARY KEY,
     descuento integer NOT NULL REFERENCES motor.descuentos_cantidad (id) ON DELETE CASCADE,
@@ -308,6 +318,7 @@ CREATE TABLE referencias.unidades (
     stamp timestamp DEFAULT now(),
     usuario text DEFAULT current_user
 );
+CREATE UNIQUE INDEX unidades_padre_codigo_key ON referencias.unidades (padre, codigo);
 CREATE TABLE referencias.proyectos_codigos (
     id serial PRIMARY KEY,
     proyecto integer NOT NULL,

@@ -76,6 +76,11 @@ CREATE TABLE transacciones (
     tasa_dolares numeric(12,6) DEFAULT 1,
     rubro_proyecto integer
 );
+-- A cheque's or deposit's number once per account (EditarTransaccion, numbered by
+-- Transaccion.siguiente). Debits and credits are left out: the bank statement import writes the
+-- statement's references, which may repeat.
+CREATE UNIQUE INDEX transacciones_cuenta_bancaria_tipo_documento_numero_key ON transacciones (cuenta_bancaria, tipo_documento, numero)
+    WHERE tipo_documento IN (5, 6);
 
 -- Journal lines of a transaction; the id comes from the shared lineas_id_seq (set in 83).
 CREATE TABLE lineas_partidas_transacciones (
@@ -241,6 +246,7 @@ CREATE TABLE categorias_servicios (
     servicio integer NOT NULL,
     orden integer
 );
+CREATE UNIQUE INDEX categorias_servicios_servicio_key ON categorias_servicios (servicio);
 
 CREATE TABLE encargados_servicios (
     id serial PRIMARY KEY,
@@ -251,6 +257,7 @@ CREATE TABLE encargados_servicios (
     orden integer,
     desactivado boolean NOT NULL DEFAULT false
 );
+CREATE UNIQUE INDEX encargados_servicios_contacto_key ON encargados_servicios (contacto);
 
 CREATE TABLE hojas_trabajo (
     id serial PRIMARY KEY,
@@ -278,6 +285,7 @@ CREATE TABLE hojas_trabajo (
     cotizar boolean NOT NULL DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX hojas_trabajo_numero_key ON hojas_trabajo (numero);
 
 CREATE TABLE referencias.codigos (
     id serial PRIMARY KEY,

@@ -13,6 +13,8 @@ CREATE TABLE cuentas_contables (
     activo boolean NOT NULL DEFAULT true,
     recibe_movimiento boolean NOT NULL DEFAULT true
 );
+-- The name is unique as the code is (EditarCuentaContable: "Código o Nombre de la cuenta ya existe").
+CREATE UNIQUE INDEX cuentas_contables_nombre_key ON cuentas_contables (nombre);
 
 CREATE TABLE relaciones (
     id serial PRIMARY KEY,
@@ -148,6 +150,8 @@ CREATE TABLE boletas_sueldos (
     horas_extra numeric,
     horas_dobles numeric
 );
+-- Slips are numbered in one sequence (BoletaSueldo.siguiente), editor and payroll alike.
+CREATE UNIQUE INDEX boletas_sueldos_numero_key ON boletas_sueldos (numero);
 
 CREATE TABLE grupos_lineas_boletas_sueldos (
     grupo varchar PRIMARY KEY,

@@ -28,6 +28,8 @@ CREATE TABLE series (
     formato_original text,
     formato_detalle_original text
 );
+-- A series name once per kind of document (SerieVenta looks a series up by serie and tipo).
+CREATE UNIQUE INDEX series_tipo_serie_key ON series (tipo, serie);
 
 CREATE TABLE origenes_ventas (
     id serial PRIMARY KEY,
@@ -114,6 +116,8 @@ CREATE TABLE ventas (
 );
 CREATE INDEX ON ventas (fecha_emision);
 CREATE INDEX ON ventas (cliente);
+-- A sale's number once in its series and document type, as Venta.siguiente numbers them.
+CREATE UNIQUE INDEX ventas_tipo_documento_serie_numero_key ON ventas (tipo_documento, serie, numero);
 
 -- Lines of a sale: monto is the unit price and descuento the line's discount, so the line is
 -- worth round(cantidad * monto - descuento, 2).
@@ -231,6 +235,7 @@ CREATE TABLE recibos_caja (
     impresa boolean DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX recibos_caja_numero_key ON recibos_caja (numero);
 
 CREATE TABLE lineas_recibos_caja (
     id serial PRIMARY KEY,
@@ -329,6 +334,9 @@ CREATE TABLE entregas_ventas (
     fecha_operacion date DEFAULT current_date,
     usuario varchar DEFAULT current_user
 );
+-- EditarEntrega tells a repeated guide (constraint u_guia) from a repeated number.
+CREATE UNIQUE INDEX entregas_ventas_numero_key ON entregas_ventas (numero);
+CREATE UNIQUE INDEX u_guia ON entregas_ventas (guia);
 
 CREATE TABLE lineas_entregas_ventas (
     id serial PRIMARY KEY,
@@ -357,6 +365,7 @@ CREATE TABLE solicitudes_cobros (
     fecha_operacion date DEFAULT current_date,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX solicitudes_cobros_numero_key ON solicitudes_cobros (numero);
 
 -- Quotations.
 CREATE TABLE cotizaciones (
@@ -404,6 +413,7 @@ CREATE TABLE cotizaciones (
     venta integer REFERENCES ventas ON DELETE SET NULL,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX cotizaciones_serie_numero_key ON cotizaciones (serie, numero);
 
 CREATE TABLE lineas_cotizaciones (
     id serial PRIMARY KEY,
@@ -466,6 +476,8 @@ CREATE TABLE notas_ventas (
     fel_timestamp_certificador timestamp,
     usuario varchar DEFAULT current_user
 );
+-- Numbered per series (NotaVenta.siguiente).
+CREATE UNIQUE INDEX notas_ventas_serie_numero_key ON notas_ventas (serie, numero);
 
 CREATE TABLE lineas_notas_ventas (
     id serial PRIMARY KEY,
@@ -501,6 +513,8 @@ CREATE TABLE consignacion_recibos (
     impreso boolean DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+-- Series and number; documents without a series are numbered among themselves.
+CREATE UNIQUE INDEX consignacion_recibos_serie_numero_key ON consignacion_recibos (COALESCE(serie, ''), numero);
 CREATE TABLE consignacion_lineas_recibos (
     id serial PRIMARY KEY,
     recibo integer NOT NULL REFERENCES consignacion_recibos ON DELETE CASCADE,
@@ -520,6 +534,7 @@ CREATE TABLE consignacion_devoluciones (
     impreso boolean DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX consignacion_devoluciones_serie_numero_key ON consignacion_devoluciones (COALESCE(serie, ''), numero);
 CREATE TABLE consignacion_lineas_devoluciones (
     id serial PRIMARY KEY,
     devolucion integer NOT NULL REFERENCES consignacion_devoluciones ON DELETE CASCADE,
@@ -551,6 +566,8 @@ CREATE TABLE recibos (
     rubro_proyecto integer,
     usuario varchar DEFAULT current_user
 );
+-- A receipt's series and number once per issuer's NIT (EditarReciboCuentaAjena).
+CREATE UNIQUE INDEX recibos_nit_serie_numero_key ON recibos (nit, COALESCE(serie, ''), numero);
 CREATE TABLE recibos_proyectos (
     id serial PRIMARY KEY,
     recibo integer NOT NULL REFERENCES recibos ON DELETE CASCADE,

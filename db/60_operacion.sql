@@ -288,6 +288,7 @@ CREATE TABLE ordenes_compra (
     anulado boolean DEFAULT false,
     usuario varchar DEFAULT current_user
 );
+CREATE UNIQUE INDEX ordenes_compra_numero_key ON ordenes_compra (numero);
 
 -- Lines of an order. saldo is what is still to be received: the quantity not yet in a purchase
 -- (trigger in 86).
@@ -324,6 +325,9 @@ CREATE TABLE retenciones (
     rubro_proyecto integer,
     usuario varchar DEFAULT current_user
 );
+-- An ISR withholding's number once per kind (EditarRetencionIsr, received 16 and issued 17).
+CREATE UNIQUE INDEX retenciones_tipo_documento_numero_key ON retenciones (tipo_documento, numero)
+    WHERE tipo_documento IN (16, 17);
 
 CREATE TABLE lineas_partidas_retenciones (
     PRIMARY KEY (id)

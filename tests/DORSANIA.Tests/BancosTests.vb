@@ -874,6 +874,9 @@ Public Class BancosProyectosTests
             grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = origen.id).Selected = True
             Call New ExportarSqlite(archivo).proyectos(grid.SelectedRows)
         End Using
+        ' The file stands for another database's project: the sheet here takes another number, as
+        ' a sheet's number is unique.
+        sql("UPDATE hojas_trabajo SET numero = @p0 WHERE id = @p1", unico("EX-"), h.id)
         Using f As New Gui.ImportarProyectos(New Proyecto(destino.id))
             f.Show()
             f.leer(archivo)

@@ -137,7 +137,7 @@ Public Class BusquedaTests
         sql("INSERT INTO transacciones (cuenta_bancaria, tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) VALUES (@p2, 5, '1', @p0, @p1, @p1, 10)", nombre, dia, cuenta)
         ' Payroll generation leaves the slip's name empty: the slip goes by its employee's name.
         Dim empleado = sql("INSERT INTO contactos (nombres, apellidos) VALUES (@p0, 'Empleado') RETURNING id", nombre)
-        sql("INSERT INTO boletas_sueldos (tipo_documento, numero, empleado, fecha_emision, fecha_contable, monto) VALUES (24, '1', @p0, @p1, @p1, 20)", empleado, dia)
+        sql("INSERT INTO boletas_sueldos (tipo_documento, numero, empleado, fecha_emision, fecha_contable, monto) VALUES (24, @p2, @p0, @p1, @p1, 20)", empleado, dia, unico())
         Dim tipos = Function(bancos As Boolean, boletas As Boolean) Dal.Pg.Query.tabla(String.Format("SELECT tipo FROM busqueda({0}, {1}, '{2}', NULL, NULL, NULL)", bancos, boletas, nombre)).
                                                                           Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).OrderBy(Function(x) x).ToArray()
         Assert.Empty(tipos(False, False))

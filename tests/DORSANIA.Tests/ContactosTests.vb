@@ -276,7 +276,7 @@ Public Class ContactosTests
         Dim c = nuevoContacto("Hugo", "Historial")
         Dim idVenta = nuevaVenta(c.id, New Date(2026, 5, 10), 300)
         nuevoRecibo(c.id, idVenta, New Date(2026, 5, 20), 100)
-        sql("INSERT INTO boletas_sueldos (numero, fecha_emision, empleado, monto) VALUES ('B-1', '2026-05-31', @p0, 2500)", c.id)
+        sql("INSERT INTO boletas_sueldos (numero, fecha_emision, empleado, monto) VALUES (@p1, '2026-05-31', @p0, 2500)", c.id, unico("B-"))
 
         Dim sinSueldos = DORSANIA.Contacto.documentos_asociados(c.id, New Date(2026, 5, 1), New Date(2026, 5, 31), False)
         Dim filaVenta = sinSueldos.Select("tipo = 'Venta'").Single()
