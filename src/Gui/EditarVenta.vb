@@ -821,13 +821,13 @@ Public Class EditarVenta
         Catch ex As VentaFelException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
         Catch ex As Dal.LlaveDuplicadaException
             MessageBox.Show("Este número ya existe, por favor ingrese uno nuevo.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtNumero.Focus()
             txtNumero.SelectAll()
+            Exit Sub
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Catch ex As Dal.Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -190,13 +190,13 @@ Namespace Gui
                 Catch exf As VentaFelException
                     MessageBox.Show(exf.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return
-                Catch ex As Exception
-                    MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Return
                 Catch ex As DORSANIA.Dal.LlaveDuplicadaException
                     MessageBox.Show("Este número ya existe, por favor ingrese uno nuevo.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     txtNumero.Focus()
                     txtNumero.SelectAll()
+                    Return
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return
                 Catch ex As DORSANIA.Dal.Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
