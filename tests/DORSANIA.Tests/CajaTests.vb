@@ -440,6 +440,35 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' A sale's number is once in its series: a second sale given the number of the first is
+    ''' refused with the editor's message, and nothing of it is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_con_un_numero_repetido_en_la_serie_no_se_guarda()
+        Dim s = nuevaSerie("T")
+        Sesion.ultimaSerieVenta = s.id
+        Dim numero As String
+        Using f As New Gui.EditarVentaOperacion()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "ANA PEREZ"
+            ctl(Of Control)(f, "txtDireccion").Text = "CIUDAD"
+            conMensajes(Sub() llamar(f, "guardar"))
+            numero = ctl(Of Venta)(f, "m_venta").numero
+        End Using
+        Using f As New Gui.EditarVentaOperacion()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "JUAN PEREZ"
+            ctl(Of Control)(f, "txtDireccion").Text = "CIUDAD"
+            ctl(Of Control)(f, "txtNumero").Text = numero
+            Assert.Contains(conMensajes(Sub() llamar(f, "guardar")), Function(m) m.Contains("Este número ya existe"))
+        End Using
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0 AND numero = @p1", s.serie, numero)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE nombre = 'JUAN PEREZ' AND serie = @p0", s.serie)))
+    End Sub
+
+    ''' <summary>
     ''' Editar → Anticipos (F10) of a sale: F1 lists the client's advance receipts not yet applied;
     ''' the one chosen pays part of the sale until its line is deleted.
     ''' </summary>
