@@ -354,6 +354,155 @@ BEGIN
 END
 $$;
 
+-- A document picked to be linked to a transaction (EditarLineasTransaccion): its id, its
+-- tipos_documento id (NULL where its kind has none), the name of its kind as the classes give it
+-- (IAsociableConTransaccion.tipodoc_nombre) and the amount it still has to link.
+CREATE TYPE asociable_transaccion AS (doc integer, tipodoc integer, tipodoc_nombre text, por_asociar numeric);
+
+-- The kind of link (transacciones_asociaciones.tipo_linea) of a document named by its kind name,
+-- or, where the name says nothing (a sale or purchase under its document name), by its type.
+CREATE OR REPLACE FUNCTION tipo_linea_asociable(p_tipodoc integer, p_nombre text) RETURNS text
+LANGUAGE sql IMMUTABLE AS $$
+    SELECT CASE
+        WHEN p_nombre IN ('Compra', 'Gasto') THEN 'Compra'
+        WHEN p_nombre = 'Recibo de Caja' THEN 'Recibo'
+        WHEN p_nombre IN ('Recibo', 'Recibo Cuenta Ajena') THEN 'Recibo Cuenta Ajena'
+        WHEN p_nombre IN ('Venta', 'Compra en dólares', 'Boleta de Pago de Sueldo', 'Anticipo de Sueldo',
+                          'Préstamo a Empleado', 'Recibo de Préstamo a Empleado') THEN p_nombre
+        WHEN p_tipodoc IN (3, 4, 14, 21) THEN 'Compra'
+        WHEN p_tipodoc IN (1, 2, 30, 31) THEN 'Venta'
+        WHEN p_tipodoc = 19 THEN 'Compra en dólares'
+        WHEN p_tipodoc = 24 THEN 'Boleta de Pago de Sueldo'
+    END
+$$;
+
+-- Links a transaction to the documents picked for it, in the order given, as
+-- EditarLineasTransacciones does one by one: each document takes what it still has to link, but
+-- no more than the transaction still has free, which shrinks with each link; when the transaction
+-- has nothing free to begin with, each document takes its whole pending amount. A link changes the
+-- transaction and the document, so both months must be open. Returns the links written.
+CREATE OR REPLACE FUNCTION asociar_con_transaccion(p_transaccion integer, p_docs asociable_transaccion[])
+RETURNS TABLE (id integer, tipo_linea text, id_doc integer, monto numeric) LANGUAGE plpgsql AS $$
+DECLARE
+    t record;
+    a asociable_transaccion;
+    d record;
+    tipo text;
+    libre numeric;
+    todo boolean;
+    cantidad numeric;
+    nuevo integer;
+BEGIN
+    SELECT tr.* INTO t FROM transacciones tr WHERE tr.id = p_transaccion;
+    IF NOT FOUND THEN
+        RAISE EXCEPTION 'No existe la transacción %.', p_transaccion USING ERRCODE = 'Q3003';
+    END IF;
+    IF NOT EXISTS (SELECT 1 FROM meses_abiertos m WHERE m.annio = extract(year FROM coalesce(t.fecha_contable, t.fecha_emision))
+                      AND m.mes = extract(month FROM coalesce(t.fecha_contable, t.fecha_emision))) THEN
+        RAISE EXCEPTION 'El mes contable está cerrado, no se pueden modificar sus documentos.' USING ERRCODE = 'Q3006';
+    END IF;
+    libre := t.monto - coalesce((SELECT sum(x.monto) FROM transacciones_asociaciones x WHERE x.transaccion = p_transaccion), 0);
+    todo := libre = 0;
+    FOREACH a IN ARRAY coalesce(p_docs, '{}') LOOP
+        tipo := tipo_linea_asociable(a.tipodoc, a.tipodoc_nombre);
+        SELECT dt.fecha, dt.por_asociar INTO d FROM documentos_transacciones dt
+        WHERE dt.tipo_linea = tipo AND dt.id_doc = a.doc;
+        IF NOT FOUND THEN
+            RAISE EXCEPTION 'No existe el documento % %.', coalesce(a.tipodoc_nombre, ''), a.doc USING ERRCODE = 'Q3007';
+        END IF;
+        IF NOT EXISTS (SELECT 1 FROM meses_abiertos m WHERE m.annio = extract(year FROM d.fecha) AND m.mes = extract(month FROM d.fecha)) THEN
+            RAISE EXCEPTION 'El mes contable está cerrado, no se pueden modificar sus documentos.' USING ERRCODE = 'Q3006';
+        END IF;
+        cantidad := least(coalesce(a.por_asociar, d.por_asociar), d.por_asociar);
+        IF NOT todo THEN
+            cantidad := least(cantidad, libre);
+        END IF;
+        CONTINUE WHEN cantidad <= 0;
+        CASE tipo
+            WHEN 'Compra' THEN
+                INSERT INTO transacciones_compras (transaccion, compra, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_compras.id INTO nuevo;
+            WHEN 'Venta' THEN
+                INSERT INTO transacciones_ventas (transaccion, venta, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_ventas.id INTO nuevo;
+            WHEN 'Recibo' THEN
+                INSERT INTO transacciones_recibos (transaccion, recibo, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_recibos.id INTO nuevo;
+            WHEN 'Compra en dólares' THEN
+                INSERT INTO transacciones_compras_dolares (transaccion, compra, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_compras_dolares.id INTO nuevo;
+            WHEN 'Boleta de Pago de Sueldo' THEN
+                INSERT INTO transacciones_boletas_sueldos (transaccion, boleta_sueldo, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_boletas_sueldos.id INTO nuevo;
+            WHEN 'Anticipo de Sueldo' THEN
+                INSERT INTO transacciones_boletas_sueldos_anticipos (transaccion, boleta_sueldo_anticipo, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_boletas_sueldos_anticipos.id INTO nuevo;
+            WHEN 'Préstamo a Empleado' THEN
+                INSERT INTO transacciones_prestamos_terceros (transaccion, prestamo_terceros, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_prestamos_terceros.id INTO nuevo;
+            WHEN 'Recibo de Préstamo a Empleado' THEN
+                INSERT INTO transacciones_prestamos_terceros_recibos (transaccion, recibo, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_prestamos_terceros_recibos.id INTO nuevo;
+            WHEN 'Recibo Cuenta Ajena' THEN
+                INSERT INTO transacciones_recibos_cuenta_ajena (transaccion, recibo, monto) VALUES (p_transaccion, a.doc, cantidad) RETURNING transacciones_recibos_cuenta_ajena.id INTO nuevo;
+        END CASE;
+        IF NOT todo THEN
+            libre := libre - cantidad;
+        END IF;
+        id := nuevo; tipo_linea := tipo; id_doc := a.doc; monto := cantidad;
+        RETURN NEXT;
+    END LOOP;
+END
+$$;
+
+-- Links a deposit to the pending sales of the contracts of the projects of the clients given, oldest
+-- contract first, and assigns what each sale takes to the sale's project (transacciones_proyectos),
+-- never more than the transaction still has free to link and to assign to projects. Returns the
+-- number of sales linked.
+CREATE OR REPLACE FUNCTION cobrar_contratos_clientes(p_transaccion integer, p_clientes integer[])
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE
+    t record;
+    libre numeric;
+    v record;
+    cantidad numeric;
+    enlaces integer := 0;
+BEGIN
+    SELECT tr.*, td.saldo INTO t FROM transacciones tr JOIN tipos_documento td ON tr.tipo_documento = td.id WHERE tr.id = p_transaccion;
+    IF NOT FOUND THEN
+        RAISE EXCEPTION 'No existe la transacción %.', p_transaccion USING ERRCODE = 'Q3003';
+    END IF;
+    IF t.saldo <= 0 THEN
+        RAISE EXCEPTION 'Solo los depósitos y créditos cobran contratos.' USING ERRCODE = 'Q3004';
+    END IF;
+    libre := least(t.monto - coalesce((SELECT sum(a.monto) FROM transacciones_asociaciones a WHERE a.transaccion = p_transaccion), 0),
+                   t.monto - coalesce((SELECT sum(tp.monto) FROM transacciones_proyectos tp WHERE tp.transaccion = p_transaccion), 0));
+    FOR v IN SELECT d.id_doc, d.por_asociar, c.proyecto FROM contratos c
+             JOIN proyectos p ON p.id = c.proyecto
+             JOIN documentos_transacciones d ON d.tipo_linea = 'Venta' AND d.id_doc = c.venta
+             WHERE p.cliente = ANY (p_clientes) AND NOT d.anulado AND d.por_asociar > 0
+             ORDER BY c.fecha_emision, c.id LOOP
+        EXIT WHEN libre <= 0;
+        cantidad := least(v.por_asociar, libre);
+        INSERT INTO transacciones_ventas (transaccion, venta, monto) VALUES (p_transaccion, v.id_doc, cantidad);
+        UPDATE transacciones_proyectos SET monto = monto + cantidad WHERE transaccion = p_transaccion AND proyecto = v.proyecto;
+        IF NOT FOUND THEN
+            INSERT INTO transacciones_proyectos (transaccion, proyecto, monto) VALUES (p_transaccion, v.proyecto, cantidad);
+        END IF;
+        libre := libre - cantidad;
+        enlaces := enlaces + 1;
+    END LOOP;
+    RETURN enlaces;
+END
+$$;
+
+-- Undoes the collection of contracts on a transaction: its links to the sales of contracts and its
+-- assignment to projects go. Returns the number of sale links taken off.
+CREATE OR REPLACE FUNCTION eliminar_asociados_proyectos_transaccion(p_transaccion integer)
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE
+    quitados integer;
+BEGIN
+    DELETE FROM transacciones_ventas tv WHERE tv.transaccion = p_transaccion
+        AND EXISTS (SELECT 1 FROM contratos c WHERE c.venta = tv.venta);
+    GET DIAGNOSTICS quitados = ROW_COUNT;
+    DELETE FROM transacciones_proyectos WHERE transaccion = p_transaccion;
+    RETURN quitados;
+END
+$$;
+
 -- Codes of reference (referencias.codigos) linked to a project, with the names of their units.
 CREATE OR REPLACE FUNCTION referencias.codigos_proyecto(p_proyecto integer)
 RETURNS TABLE (id integer, codigo text, descripcion text, desactivado boolean, encargado integer, id_tipo integer,

@@ -164,6 +164,29 @@ Public Class BoletaSueldoAnticipo
         End Get
     End Property
 
+    ''' <summary>
+    ''' The id and kind name under which asociar_con_transaccion and
+    ''' TipoDocumento.get_documento_asociable_transaccion know this document; it has no
+    ''' tipos_documento id and is found by its kind name alone.
+    ''' </summary>
+    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
+        Get
+            Return id
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
+        Get
+            Return tipo
+        End Get
+    End Property
+
 
     Public Sub insert()
         ' A slip whose emission date falls in a closed month cannot be created. The check runs

@@ -396,6 +396,28 @@ Public Class Compra
         End Get
     End Property
 
+    ''' <summary>
+    ''' The id, type and kind name under which asociar_con_transaccion and
+    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' </summary>
+    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
+        Get
+            Return id
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
+        Get
+            Return tipo_documento
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
+        Get
+            Return tipo
+        End Get
+    End Property
+
     Public ReadOnly Property tiene_proyectos_cerrados As Boolean
 
         Get

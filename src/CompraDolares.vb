@@ -374,6 +374,28 @@ Public Class CompraDolares
         End Get
     End Property
 
+    ''' <summary>
+    ''' The id, type and kind name under which asociar_con_transaccion and
+    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' </summary>
+    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
+        Get
+            Return id
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
+        Get
+            Return tipo_documento
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
+        Get
+            Return tipo
+        End Get
+    End Property
+
     ReadOnly Property asociado As Decimal Implements IAsociableConTransaccion.asociado
         Get
             Return nz_decimal(Query.scalar(String.Format(My.Resources.Resources.qry_total_abonado_compra_dolares, id)))

@@ -24,6 +24,14 @@ Public Interface IAsociableConTransaccion
     ReadOnly Property tiene_transacciones() As Boolean
     ReadOnly Property transacciones_asociadas() As DataTable
     ReadOnly Property mensaje_transacciones_asociadas() As String
+    ''' <summary>
+    ''' The document as asociar_con_transaccion receives it: its id, its tipos_documento id (Nothing
+    ''' where the kind has none) and the name of its kind, which find it again as
+    ''' TipoDocumento.get_documento_asociable_transaccion does.
+    ''' </summary>
+    ReadOnly Property id() As Integer
+    ReadOnly Property tipodoc() As Integer?
+    ReadOnly Property tipodoc_nombre() As String
 
     ''' <summary>
     ''' New and existing links both come back as AsociacionTransaccion; editar returns the

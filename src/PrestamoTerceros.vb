@@ -286,6 +286,29 @@ Public Class PrestamoTerceros
         End Get
     End Property
 
+    ''' <summary>
+    ''' The id and kind name under which asociar_con_transaccion and
+    ''' TipoDocumento.get_documento_asociable_transaccion know this document; it has no
+    ''' tipos_documento id and is found by its kind name alone.
+    ''' </summary>
+    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
+        Get
+            Return id
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
+        Get
+            Return tipo
+        End Get
+    End Property
+
     Public Sub insert()
         ' The closed-month check runs before the connection opens, so nothing is written for a
         ' date in a closed month.

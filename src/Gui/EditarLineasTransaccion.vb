@@ -2,6 +2,10 @@ Imports DORSANIA.Dal
 
 Namespace Gui
 Public Class EditarLineasTransaccion
+    Implements IFormPadre
+    Public Event FormCerrado() Implements IFormPadre.FormCerrado
+    ' The editors of the linked documents opened from here.
+    Private hijos As Hijos
 
     Private WithEvents f_busqueda_auxiliar As BusquedaAsociablesConTransaccion
     Private WithEvents _padre As EditarTransaccion
@@ -432,6 +436,7 @@ Public Class EditarLineasTransaccion
     End Sub
 
     Private Sub EditarLineasTransacciones_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RaiseEvent FormCerrado()
         cerrar_si_se_puede(f_busqueda_auxiliar)
     End Sub
 
