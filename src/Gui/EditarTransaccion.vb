@@ -568,7 +568,7 @@ Public Class EditarTransaccion
 
 
     Private Sub proyectosActualizado() Handles f_lineas_proyecto.Actualizado
-        lblProyectos.numero = m.cantidad_lineas
+        lblProyectos.numero = m.cantidad_lineas_proyectos
     End Sub
 
     Private Sub fondosActualizado() Handles f_lineas_fondos.Actualizado

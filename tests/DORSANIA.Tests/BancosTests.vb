@@ -527,6 +527,28 @@ Public Class BancosTransaccionesTests
         Assert.Throws(Of ProyectoCerradoException)(Sub() guardada.update())
         Assert.Throws(Of ProyectoCerradoException)(Sub() guardada.delete())
     End Sub
+
+    ''' <summary>
+    ''' F4 of a transaction (RepartirEnProyectos): after each saved line the editor's projects
+    ''' counter shows the transaction's project lines, not its journal lines.
+    ''' </summary>
+    <Fact>
+    Public Sub Contador_de_proyectos_cuenta_las_lineas_del_reparto()
+        Dim t = nuevaTransaccion(nuevaCuenta("CP-2018"), TiposDocumento.Cheque, New Date(2018, 5, 2), 300)
+        Dim norte = nuevoProyecto("CPN-2018", New Date(2018, 1, 1)), sur = nuevoProyecto("CPS-2018", New Date(2018, 1, 1))
+        Using f As New Gui.EditarTransaccion(t.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "ver_lineas_proyecto")
+            Dim r = ctl(Of Gui.RepartirEnProyectos)(f, "f_lineas_proyecto")
+            Dim monto As Object = ctl(Of Object)(r, "txtMonto")
+            For Each p In {norte, sur}
+                ctl(Of ComboBox)(r, "cbbProyecto").SelectedValue = p.id
+                monto.Numero = 100D
+                Assert.Empty(conMensajes(Sub() llamar(r, "guardar")))
+            Next
+            Assert.Equal("2", ctl(Of Control)(f, "lblProyectos").Text)
+        End Using
+    End Sub
 End Class
 
 ''' <summary>Employee loans: their instalments.</summary>
