@@ -995,9 +995,9 @@ Public Class Producto
         While qrydr.Read
 
             sqlitecmd.CommandText = qrydr.GetString(0)
-            ' Turns each (:) marker into apostrophes for the SQLite string literal. A (:) typed in
-            ' the data itself is replaced in the same way.
-            sqlitecmd.CommandText = sqlitecmd.CommandText.Replace("(:)", "''''")
+            ' Turns each (:) marker into two apostrophes, which the SQLite string literal reads as
+            ' one. A (:) typed in the data itself is replaced in the same way.
+            sqlitecmd.CommandText = sqlitecmd.CommandText.Replace("(:)", "''")
             sqlitecmd.ExecuteNonQuery()
 
             ' Example: with 250 rows, the 25th row reports 25 * 100 / 250 = 10 percent.

@@ -657,7 +657,8 @@ Public Class CatalogoTests
     Public Sub Catalogo_exporta_para_sincronizar_y_sincroniza_desde_el_archivo()
         Dim sufijo = Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
         Dim c = nuevaCategoria("SYNC")
-        Dim p = nuevoProducto("SYNC-" & sufijo, 33, c.id)
+        ' An apostrophe in the code and name reaches the file and the branch as one apostrophe.
+        Dim p = nuevoProducto("SYNC-" & sufijo & " 1/2'", 33, c.id)
         Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "catalogo-" & sufijo & ".q3")
         Dim bw As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
         Call New ExportarSqlite(archivo).catalogo(ListaPrecios.NoAsignada, bw)
