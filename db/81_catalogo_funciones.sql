@@ -248,6 +248,29 @@ SELECT c.id::text, 'Categoría', c.grupo::text, NULL, c.id::text, NULL,
 FROM categorias c
      CROSS JOIN (SELECT COALESCE((SELECT limite_descuento_porcentaje_catalogo FROM parametros ORDER BY id LIMIT 1), -1) AS limite) g;
 
+-- Checks a sale line's discount (LimitesDescuentoProductos.validar): p_descuento is the line's
+-- discount amount on p_cantidad units at p_monto each. Against the product's limit in
+-- limites_descuento_productos, a percentage (a fraction: 0.10 is 10 %) bounds the discount over
+-- cantidad * monto, an amount bounds the discount on each unit. Over the limit it raises Q3001
+-- with the reason; else, or with no limit, it returns true.
+CREATE FUNCTION validar_limite_descuento(p_producto integer, p_cantidad numeric, p_descuento numeric, p_monto numeric)
+RETURNS boolean LANGUAGE plpgsql STABLE AS $$
+DECLARE
+    l record;
+BEGIN
+    SELECT porcentaje, monto, excepcion INTO l FROM limites_descuento_productos WHERE tipo = 'Producto' AND id = p_producto::text;
+    IF l.porcentaje IS NOT NULL AND p_descuento > round(p_cantidad * p_monto * l.porcentaje, 2) THEN
+        RAISE EXCEPTION USING ERRCODE = 'Q3001',
+            MESSAGE = format('El descuento de %s supera el límite de %s%% (%s).', round(p_descuento, 2), round(l.porcentaje * 100, 3)::float8, lower(l.excepcion));
+    END IF;
+    IF l.monto IS NOT NULL AND p_descuento > round(p_cantidad * l.monto, 2) THEN
+        RAISE EXCEPTION USING ERRCODE = 'Q3001',
+            MESSAGE = format('El descuento de %s supera el límite de %s por unidad (%s).', round(p_descuento, 2), round(l.monto, 2), lower(l.excepcion));
+    END IF;
+    RETURN true;
+END;
+$$;
+
 -- The state of a quantity discount on a date.
 CREATE FUNCTION motor.estado_descuento_cantidad(p_hoy date, p_inicio date, p_fin date) RETURNS text
 LANGUAGE sql IMMUTABLE AS $$

@@ -34,12 +34,12 @@ Public Class LimitesDescuentoProductos
             ' The database function validar_limite_descuento makes the decision.
             Return Utilidades.nz_boolean(Dal.Pg.Query.scalar(String.Format("SELECT validar_limite_descuento({0}, {1}, {2}, {3})", Utilidades.fix(idProducto), Utilidades.fix(cantidad), Utilidades.fix(descuento), Utilidades.fix(monto))))
         Catch ex As Exception
-            ' Any database error ends up here, and so does any other failure. The "ERROR: Q3001: "
-            ' prefix is stripped and the product code and name are prepended. indexLinea is passed
+            ' Any database error ends up here, and so does any other failure. The "Q3001: " prefix
+            ' (Npgsql's) is stripped and the product code and name are prepended. indexLinea is passed
             ' along so the caller can point at the line. If loading the Producto fails, that error
             ' is thrown instead.
             Dim prod As Producto = New Producto(idProducto)
-            Throw New LimiteDescuentoException(prod.codigo & " " & prod.nombre & vbNewLine & vbNewLine & ex.Message.Replace("ERROR: Q3001: ", ""), indexLinea)
+            Throw New LimiteDescuentoException(prod.codigo & " " & prod.nombre & vbNewLine & vbNewLine & ex.Message.Replace("Q3001: ", ""), indexLinea)
         End Try
     End Function
 

@@ -544,6 +544,9 @@ Public Class EditarLineasVenta
                 End If
                 .producto = producto.id
                 Try
+                    If .descuento <> 0 AndAlso Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.IgnorarLimitesDescuentos) Then
+                        LimitesDescuentoProductos.validar(.producto, .cantidad, .descuento, .monto, dgvLineas.Rows.Count)
+                    End If
                     .insert()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -582,6 +585,9 @@ Public Class EditarLineasVenta
                 End If
                 .producto = producto.id
                 Try
+                    If .descuento <> 0 AndAlso Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.IgnorarLimitesDescuentos) Then
+                        LimitesDescuentoProductos.validar(.producto, .cantidad, .descuento, .monto, dgvLineas.SelectedRows(0).Index)
+                    End If
                     .update()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -440,6 +440,42 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' Detalle (F1) of a sale: a line whose category has a discount limit (Catálogo › Límites de
+    ''' Descuentos, 10 %) is refused with a 50 % discount, unless the user has the task "Ignorar
+    ''' límites de descuento".
+    ''' </summary>
+    <Fact>
+    Public Sub Linea_de_venta_sobre_el_limite_de_descuento_se_rechaza_sin_la_tarea_que_lo_ignora()
+        Dim categoria = unico("LIMITE ")
+        sql("INSERT INTO categorias (id, limite_descuento, limite_descuento_tipo) VALUES (@p0, 0.10, 'porcentaje')", categoria)
+        Dim idProducto = CInt(sql("UPDATE productos SET categoria = @p0 WHERE codigo = @p1 RETURNING id", categoria, producto(100D)))
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"))
+        Dim agregar = Function()
+                          Using f As New Gui.EditarLineasVenta(v, True)
+                              f.Show()
+                              ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = idProducto
+                              Dim descuento As Object = ctl(Of Object)(f, "txtDescuento")
+                              descuento.setMonto(50D, 100D)
+                              Return conMensajes(Sub() ctl(Of Button)(f, "btnGuardar").PerformClick())
+                          End Using
+                      End Function
+        Dim ignorar = CInt(Tarea.Tareas.IgnorarLimitesDescuentos)
+        sql("DELETE FROM permisos WHERE tarea = @p0 AND usuario = (SELECT id FROM usuarios WHERE usuario = 'operador')", ignorar)
+        Try
+            Sesion.recargarPermisos()
+            Dim mensaje = agregar().Single()
+            Assert.Contains("límite de 10%", mensaje)
+            Assert.DoesNotContain("Q3001", mensaje)
+            Assert.Equal(0L, CLng(sql("SELECT count(*) FROM lineas_ventas WHERE venta = @p0", v.id)))
+        Finally
+            sql("INSERT INTO permisos (usuario, tarea) SELECT id, @p0 FROM usuarios WHERE usuario = 'operador'", ignorar)
+            Sesion.recargarPermisos()
+        End Try
+        Assert.Empty(agregar())
+        Assert.Equal(50D, CDec(sql("SELECT descuento FROM lineas_ventas WHERE venta = @p0", v.id)))
+    End Sub
+
+    ''' <summary>
     ''' Editar → Anticipos (F10) of a sale: F1 lists the client's advance receipts not yet applied;
     ''' the one chosen pays part of the sale until its line is deleted.
     ''' </summary>
