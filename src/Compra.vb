@@ -1421,6 +1421,10 @@ Public Class Compra
             tipo_documento = Convert.ToInt32(padmin("tipo_documento"))
             usuario = Convert.ToString(padmin("usuario"))
             vence = Convert.ToInt32(padmin("vence"))
+            gestor = Convert.ToInt32(padmin("gestor"))
+            es_dolarizada = Convert.ToBoolean(padmin("es_dolarizada"))
+            monto_dolares = Convert.ToDecimal(padmin("monto_dolares"))
+            tasa_dolares = Convert.ToDecimal(padmin("tasa_dolares"))
 
             ' Clears the change marks set by the setters during loading, so an unchanged document
             ' is not dirty and update() returns early.
@@ -1801,6 +1805,81 @@ Public Class Compra
             padmin("vence") = value
             _vence = value
         End Set
+    End Property
+
+    Private _gestor As Int32
+    Private _es_dolarizada As Boolean
+    Private _monto_dolares As Decimal
+    Private _tasa_dolares As Decimal
+
+    ''' <summary>
+    ''' The contact that manages an expense paid on another's account; none unless above 0.
+    ''' </summary>
+    <Prop("gestor", "int4", False, False, "")>
+    Public Property gestor As Int32
+        Get
+            Return _gestor
+        End Get
+        Set(value As Int32)
+            padmin("gestor") = value
+            _gestor = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The amount was typed in dollars: monto is monto_dolares at tasa_dolares.
+    ''' </summary>
+    <Prop("es_dolarizada", "bool", False, False, "")>
+    Public Property es_dolarizada As Boolean
+        Get
+            Return _es_dolarizada
+        End Get
+        Set(value As Boolean)
+            padmin("es_dolarizada") = value
+            _es_dolarizada = value
+        End Set
+    End Property
+
+    <Prop("monto_dolares", "numeric", False, False, "")>
+    Public Property monto_dolares As Decimal
+        Get
+            Return _monto_dolares
+        End Get
+        Set(value As Decimal)
+            padmin("monto_dolares") = value
+            _monto_dolares = value
+        End Set
+    End Property
+
+    <Prop("tasa_dolares", "numeric", False, False, "")>
+    Public Property tasa_dolares As Decimal
+        Get
+            Return _tasa_dolares
+        End Get
+        Set(value As Decimal)
+            padmin("tasa_dolares") = value
+            _tasa_dolares = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The supplier contact, or Nothing when none is linked.
+    ''' </summary>
+    Public ReadOnly Property ref_proveedor As Contacto
+        Get
+            If idReferenciaContacto < 1 Then Return Nothing
+            Return New Contacto(idReferenciaContacto)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The manager contact, or Nothing when none is linked.
+    ''' </summary>
+    Public ReadOnly Property ref_gestor As Contacto
+        Get
+            If gestor < 1 Then Return Nothing
+            Return New Contacto(gestor)
+        End Get
     End Property
 
 

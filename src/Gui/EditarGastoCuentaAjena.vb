@@ -55,7 +55,7 @@ Public Class EditarGastoCuentaAjena
         txtTasa.Formato = Constantes.FMonedaTasa
         If nuevo_registro Then inicializar() Else cargarDatos()
 
-        Me.Text = m.ToString(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
         Me.Icon = My.Resources.clientes
         ' Set last. Every capture handler checks inicializado, so the control values written while
         ' loading, including the combo selections, never reach m or change es_dolarizada.
@@ -67,7 +67,7 @@ Public Class EditarGastoCuentaAjena
 
         m = New Compra
         nuevo_registro = True
-        m.tipodoc = General.Egreso.tipoEgreso.Factura
+        m.tipo_documento = TiposDocumento.FacturaCompra
 
         With Sesion.parametros
             With m
@@ -82,14 +82,14 @@ Public Class EditarGastoCuentaAjena
                 formatoMoneda = Constantes.FMoneda
                 txtMonto.Formato = formatoMoneda
 
-                .vence = nz(cbbVence.SelectedValue)
-                .egreso = nz(cbbCategoria.SelectedValue)
+                .vence = nz_integer(cbbVence.SelectedValue)
+                .egreso = nz_integer(cbbCategoria.SelectedValue)
             End With
         End With
 
         txtNit.Focus()
         ' Aplicar textos
-        Me.Text = m.ToString(nuevo_registro)
+        Me.Text = m.titulo(nuevo_registro)
     End Sub
 
     Private Sub cargarDatos()
@@ -162,12 +162,12 @@ Public Class EditarGastoCuentaAjena
         End With
 
         With cbbVence
-            .DataSource = New DataView(General.Vencimiento.lista)
+            .DataSource = New DataView(Vencimiento.lista)
             .DisplayMember = "nombre"
             .ValueMember = "dias"
         End With
         With cbbCategoria
-            .DataSource = New DataView(General.Egreso.lista_todas())
+            .DataSource = New DataView(Egreso.lista_todas())
             .DisplayMember = "nombre"
             .ValueMember = "id"
         End With
@@ -183,7 +183,7 @@ Public Class EditarGastoCuentaAjena
 
             ' A new window is built only when se_puede_abrir returns False. Otherwise the existing
             ' window is shown and focused again.
-            If Not se_puede_abrir(f_lineas) Then f_lineas = New RepartirEnProyectos(m, True, Sesion.parametros.tasa_dolares)
+            If Not se_puede_abrir(f_lineas) Then f_lineas = New RepartirEnProyectos(m, True)
 
             f_lineas.Show()
             f_lineas.Focus()
@@ -230,7 +230,7 @@ Public Class EditarGastoCuentaAjena
                     btnLineas.Enabled = True
 
                     ' Aplicar textos
-                    Me.Text = m.ToString(nuevo_registro)
+                    Me.Text = m.titulo(nuevo_registro)
 
                     btnVer.Enabled = True
                     btnImagen.Enabled = True
@@ -238,7 +238,7 @@ Public Class EditarGastoCuentaAjena
                 Else
                     m.update(False)
                     ' Aplicar textos
-                    Me.Text = m.ToString(nuevo_registro)
+                    Me.Text = m.titulo(nuevo_registro)
                     reset(btnLineas)
                 End If
 
@@ -373,7 +373,7 @@ Public Class EditarGastoCuentaAjena
         If inicializado Then
             m.numero = txtNumero.Text.Trim
             ' The title is rebuilt on every change to the number.
-            Me.Text = m.ToString(nuevo_registro)
+            Me.Text = m.titulo(nuevo_registro)
         End If
     End Sub
 
@@ -438,7 +438,7 @@ Public Class EditarGastoCuentaAjena
     Private Sub btnEditar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditar.Click
         If m.idReferenciaContacto <> Integer.MinValue Then
             If Not se_puede_abrir(f_proveedor) Then
-                f_proveedor = New EditarContacto(m.idReferenciaContacto, "", False)
+                f_proveedor = New EditarContacto(m.idReferenciaContacto, "")
             End If
             f_proveedor.Show()
             f_proveedor.Focus()
@@ -466,7 +466,7 @@ Public Class EditarGastoCuentaAjena
     Private Sub btnEditarGestor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditarGestor.Click
         If m.gestor <> Integer.MinValue Then
             If Not se_puede_abrir(f_gestor) Then
-                f_gestor = New EditarContacto(m.gestor, "", False)
+                f_gestor = New EditarContacto(m.gestor, "")
             End If
             f_gestor.Show()
             f_gestor.Focus()
