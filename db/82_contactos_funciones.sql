@@ -69,6 +69,18 @@ ALTER TABLE salidas_bodega ADD FOREIGN KEY (contacto) REFERENCES contactos (id);
 ALTER TABLE ventas ADD FOREIGN KEY (cliente) REFERENCES contactos (id);
 ALTER TABLE ventas ADD FOREIGN KEY (solicitante) REFERENCES contactos (id);
 
+-- EditarVehiculo writes line or type 0 when its combo is empty; it is stored as NULL, the "none"
+-- that the keys accept and Vehiculo reads back.
+CREATE FUNCTION vehiculos_sin_linea_ni_tipo() RETURNS trigger
+LANGUAGE plpgsql AS $$
+BEGIN
+    NEW.linea := NULLIF(NEW.linea, 0);
+    NEW.tipo := NULLIF(NEW.tipo, 0);
+    RETURN NEW;
+END $$;
+CREATE TRIGGER vehiculos_sin_linea_ni_tipo BEFORE INSERT OR UPDATE ON vehiculos
+    FOR EACH ROW EXECUTE PROCEDURE vehiculos_sin_linea_ni_tipo();
+
 -- The contact list: tipo says from the contact's documents whether it is a client, a supplier
 -- and/or an employee (the type filter of Gui.Contactos looks for 'Client', 'Proveedor', 'Emplead').
 CREATE VIEW lista_contactos AS

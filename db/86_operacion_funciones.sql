@@ -39,6 +39,17 @@ END $$;
 CREATE TRIGGER compras_dolares_id BEFORE INSERT ON compras_dolares
     FOR EACH ROW EXECUTE PROCEDURE compras_dolares_id();
 
+-- The program writes supplier 0 for "none" (EditarGasto's "Guardar y Nuevo" carries it over); it
+-- is stored as NULL, the "none" that the key to contactos accepts and Compra reads back.
+CREATE FUNCTION compras_sin_proveedor() RETURNS trigger
+LANGUAGE plpgsql AS $$
+BEGIN
+    NEW.proveedor := NULLIF(NEW.proveedor, 0);
+    RETURN NEW;
+END $$;
+CREATE TRIGGER compras_sin_proveedor BEFORE INSERT OR UPDATE ON compras
+    FOR EACH ROW EXECUTE PROCEDURE compras_sin_proveedor();
+
 -- What is still to be received of an order line: all of it until the order is billed in a
 -- purchase.
 CREATE FUNCTION lineas_ordenes_compra_saldo() RETURNS trigger

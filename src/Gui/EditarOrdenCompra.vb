@@ -432,6 +432,7 @@ Public Class EditarOrdenCompra
         m.compra = nuevaCompra.id
         lblCompra.Text = nuevaCompra.numero_completo
         m.update()
+        m.actualizarMonto()
         actualizarAnulado()
         OnActualizado(m.id)
         editarCompra()

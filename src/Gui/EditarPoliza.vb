@@ -9,8 +9,6 @@ Public Class EditarPoliza
 
     Private m_poliza As Poliza
 
-    Public Event Actualizado(ByVal id As Integer)
-
     Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
         ' This call is required by the designer.
         InitializeComponent()
@@ -119,7 +117,7 @@ Public Class EditarPoliza
                 m_poliza.update()
             End If
             actualizar_totales()
-            RaiseEvent Actualizado(m_poliza.id)
+            OnActualizado(m_poliza.id)
             ' nuevo_registro is cleared before the title is rebuilt so the title shows edit mode;
             ' the buttons need the stored entry.
             If nuevo_registro Then
@@ -225,7 +223,7 @@ Public Class EditarPoliza
         Try
             Dim nv As Poliza = CType(m_poliza.duplicar(), Poliza)
             ' Listeners get the copy's id, while this form keeps editing the original.
-            RaiseEvent Actualizado(nv.id)
+            OnActualizado(nv.id)
             MessageBox.Show("Se creó la nueva póliza " + nv.numero + ". Puede verla desde la pantalla de Operación.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -241,7 +239,7 @@ Public Class EditarPoliza
     ''' </summary>
     Private Sub actualizar() Handles f_lineas.Actualizado, f_lineas_proyecto.Actualizado
         actualizar_totales()
-        RaiseEvent Actualizado(m_poliza.id)
+        OnActualizado(m_poliza.id)
     End Sub
 
 End Class

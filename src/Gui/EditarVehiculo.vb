@@ -98,9 +98,9 @@ Public Class EditarVehiculo
 
         Try
             If nuevo_registro Then
-                nuevo_registro = False
                 m_vehiculo.insert()
                 id = m_vehiculo.id
+                nuevo_registro = False
             Else
                 m_vehiculo.update()
             End If

@@ -579,6 +579,25 @@ Public Class ContactosTests
     End Sub
 
     <Fact>
+    Public Sub EditarVehiculo_sin_linea_ni_tipo_se_guarda_al_corregir_la_placa_repetida()
+        Dim placa = unico("P")
+        Dim otro As New Vehiculo()
+        otro.placa = placa
+        otro.insert()
+        Using f As New Gui.EditarVehiculo()
+            f.Show()
+            ' As when no line or type exists yet: the empty combos give 0.
+            ctl(Of ComboBox)(f, "comboMarca").SelectedIndex = -1
+            ctl(Of ComboBox)(f, "comboTipo").SelectedIndex = -1
+            ctl(Of Control)(f, "textPlacas").Text = placa
+            Assert.Contains("ya existe", Assert.Single(conMensajes(Sub() llamar(f, "guardar"))))
+            ctl(Of Control)(f, "textPlacas").Text = placa & "X"
+            Assert.Empty(conMensajes(Sub() llamar(f, "guardar")))
+        End Using
+        Assert.True(CBool(sql("SELECT linea IS NULL AND tipo IS NULL FROM vehiculos WHERE placa = @p0", placa & "X")))
+    End Sub
+
+    <Fact>
     Public Sub Contratos_de_proyecto_y_sus_lineas_de_impresion()
         Dim cliente = nuevoContacto("Pablo", "Proyecto")
         Dim proyecto = CInt(sql("INSERT INTO proyectos (codigo, descripcion, cliente) VALUES ('PRJ-C1', 'Obra', @p0) RETURNING id", cliente.id))

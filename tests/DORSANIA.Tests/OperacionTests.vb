@@ -288,6 +288,23 @@ Public Class OperacionTests
 
 #Region "Gastos, facturas especiales y compras en dólares"
     <Fact>
+    Public Sub Gasto_guardar_y_nuevo_guarda_tambien_el_segundo_sin_proveedor()
+        Dim nit = unico()
+        Using f As New Gui.EditarGasto()
+            f.Show()
+            ctl(Of Control)(f, "txtNit").Text = nit
+            ctl(Of Control)(f, "txtNombre").Text = "LIBRERIA " & nit
+            For Each boton In {"btnGuardarNuevo", "btnGuardar"}
+                ctl(Of Control)(f, "txtNumero").Text = unico("G")
+                ctl(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtMonto").Numero = 50
+                llamar(f, "txtMonto_Validated", f, EventArgs.Empty)
+                Assert.Empty(conMensajes(Sub() ctl(Of Button)(f, boton).PerformClick()))
+            Next
+        End Using
+        Assert.Equal(2L, CLng(sql("SELECT count(*) FROM compras WHERE nit = @p0 AND proveedor IS NULL", nit)))
+    End Sub
+
+    <Fact>
     Public Sub Gasto_repartido_en_proyectos_no_se_borra_con_un_proyecto_cerrado()
         Dim g = nuevaCompra(es_compra:=False, monto:=500)
         Dim proyecto = CInt(sql("INSERT INTO proyectos (codigo, descripcion) VALUES (@p0, 'Obra') RETURNING id", unico("PR")))
@@ -493,6 +510,25 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Orden_nueva_conserva_su_total_al_crear_su_compra()
+        Dim proveedor = CInt(sql("INSERT INTO contactos (nombres, nit, nombre_factura) VALUES ('Ana', @p0, 'ANA SA') RETURNING id", unico()))
+        Dim p = producto(unico("O"))
+        Using f As New Gui.EditarOrdenCompra()
+            f.Show()
+            llamar(f, "proveedorSeleccionado", CObj(proveedor))
+            llamar(f, "guardar")
+            ' One line of 85.00 in the lines window that the first save opens.
+            Dim lineas = ctl(Of Gui.EditarLineasOrdenCompra)(f, "f_lineas")
+            ctl(Of ComboBox)(lineas, "cbbCodigo").SelectedValue = p
+            ctl(Of General.Controles.TextBoxDecimal)(lineas, "txtSubtotal").Numero = 85
+            ctl(Of Button)(lineas, "btnGuardar").PerformClick()
+            llamar(f, "btnCrear_Click", f, EventArgs.Empty)
+            Assert.Equal(85D, New OrdenCompra(f.id).monto)
+            Assert.Equal(85D, New Compra(New OrdenCompra(f.id).compra).monto)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Orden_enviada_sin_aprobar_es_rechazada()
         Dim o As New OrdenCompra
         o.numero = unico("OC")
@@ -645,6 +681,20 @@ Public Class OperacionTests
         Assert.Equal(2, copia.cantidad_lineas)
         Assert.Equal(75D, copia.total_debe)
         Assert.Equal(0D, copia.saldo)
+    End Sub
+
+    <Fact>
+    Public Sub Poliza_guardada_aparece_en_la_lista_del_dia()
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of DateTimePicker)(f, "dtFiltro").Value = Dal.Pg.Servidor.fecha()
+            ' Operar › Póliza.
+            llamar(f, "nueva_poliza")
+            Dim p = Application.OpenForms.OfType(Of Gui.EditarPoliza)().Single()
+            ctl(Of Control)(p, "txtConcepto").Text = unico("Póliza ")
+            llamar(p, "guardar")
+            Assert.Contains(p.id, ctl(Of DataGridView)(f, "dgvLista").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("id").Value)))
+        End Using
     End Sub
 
     <Fact>
