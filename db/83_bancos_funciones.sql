@@ -395,6 +395,73 @@ CREATE VIEW proyectos_documentos AS
         SELECT 'transacciones', a.transaccion, a.proyecto, sum(a.monto), max(d.monto) FROM transacciones_proyectos a JOIN transacciones d ON d.id = a.transaccion GROUP BY 1, 2, 3
     ) x;
 
+-- A project's documents between two dates, as HistorialProyecto lists them: each document split
+-- across projects (its *_proyectos lines; lineas_gastos for purchases and expenses) with its own
+-- amount and the part assigned to this project. tipo is the text the document's class reports,
+-- tipo_documento the type that opens it. Pay slips only when p_sueldos is true; annulled
+-- documents are left out.
+CREATE FUNCTION historial_proyecto(p_proyecto integer, p_del date, p_al date, p_sueldos boolean)
+RETURNS TABLE (id_documento integer, fecha date, tipo text, tipo_documento integer, serie text, numero text,
+               rubro text, monto_documento numeric, asignado_proyecto numeric)
+LANGUAGE sql STABLE AS $$
+    SELECT x.id, x.fecha_emision,
+           CASE x.tabla
+               WHEN 'ventas' THEN 'Venta'
+               WHEN 'compras' THEN CASE WHEN coalesce(x.es_compra, true) THEN 'Compra'
+                                        WHEN x.tipo_documento = 21 THEN 'Factura Especial' ELSE 'Gasto' END
+               WHEN 'notas_ventas' THEN 'Nota de Crédito'
+               WHEN 'notas_compras' THEN CASE WHEN x.tipo_documento = 13 THEN 'Nota de Débito Proveedor'
+                                              ELSE 'Nota de Crédito Proveedor' END
+               WHEN 'boletas_sueldos' THEN 'Boleta de Pago de Sueldo'
+               WHEN 'polizas' THEN 'Póliza'
+               WHEN 'recibos' THEN 'Recibo'
+               ELSE td.nombre::text
+           END,
+           x.tipo_documento, x.serie::text, x.numero::text, r.nombre::text, x.monto, x.asignado
+    FROM (
+        SELECT 'ventas'::text AS tabla, d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto,
+               d.monto, d.anulado, NULL::boolean AS es_compra, a.asignado
+        FROM (SELECT venta AS doc, sum(monto) AS asignado FROM lineas_ventas_proyectos WHERE proyecto = p_proyecto GROUP BY venta) a
+             JOIN ventas d ON d.id = a.doc
+        UNION ALL
+        SELECT 'compras', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, d.es_compra, a.asignado
+        FROM (SELECT compra AS doc, sum(monto) AS asignado FROM lineas_gastos WHERE proyecto = p_proyecto GROUP BY compra) a
+             JOIN compras d ON d.id = a.doc
+        UNION ALL
+        SELECT 'notas_ventas', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT nota_venta AS doc, sum(monto) AS asignado FROM notas_ventas_proyectos WHERE proyecto = p_proyecto GROUP BY nota_venta) a
+             JOIN notas_ventas d ON d.id = a.doc
+        UNION ALL
+        SELECT 'notas_compras', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT nota_compra AS doc, sum(monto) AS asignado FROM notas_compras_proyectos WHERE proyecto = p_proyecto GROUP BY nota_compra) a
+             JOIN notas_compras d ON d.id = a.doc
+        UNION ALL
+        SELECT 'retenciones', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT retencion AS doc, sum(monto) AS asignado FROM retenciones_proyectos WHERE proyecto = p_proyecto GROUP BY retencion) a
+             JOIN retenciones d ON d.id = a.doc
+        UNION ALL
+        SELECT 'boletas_sueldos', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT boleta_sueldo AS doc, sum(monto) AS asignado FROM boletas_sueldos_proyectos WHERE proyecto = p_proyecto GROUP BY boleta_sueldo) a
+             JOIN boletas_sueldos d ON d.id = a.doc
+        WHERE p_sueldos
+        UNION ALL
+        SELECT 'polizas', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT poliza AS doc, sum(monto) AS asignado FROM polizas_proyectos WHERE proyecto = p_proyecto GROUP BY poliza) a
+             JOIN polizas d ON d.id = a.doc
+        UNION ALL
+        SELECT 'transacciones', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT transaccion AS doc, sum(monto) AS asignado FROM transacciones_proyectos WHERE proyecto = p_proyecto GROUP BY transaccion) a
+             JOIN transacciones d ON d.id = a.doc
+        UNION ALL
+        SELECT 'recibos', d.id, d.fecha_emision, d.tipo_documento, d.serie, d.numero, d.rubro_proyecto, d.monto, d.anulado, NULL, a.asignado
+        FROM (SELECT recibo AS doc, sum(monto) AS asignado FROM recibos_proyectos WHERE proyecto = p_proyecto GROUP BY recibo) a
+             JOIN recibos d ON d.id = a.doc
+    ) x
+         LEFT JOIN tipos_documento td ON td.id = x.tipo_documento
+         LEFT JOIN rubros_proyectos r ON r.id = x.rubro_proyecto
+    WHERE NOT coalesce(x.anulado, false) AND x.fecha_emision BETWEEN p_del AND p_al
+$$;
+
 -- Project accounting: the journal lines of the documents assigned to the given projects, each
 -- weighted by the share assigned to them. The views they read are made in the conta file, which
 -- loads after this one, so the bodies are checked when they run.

@@ -530,6 +530,42 @@ Public Class TipoDocumento
     End Function
 
     ''' <summary>
+    ''' For documents known by name alone (the names get_documento matches before the type id): the
+    ''' task that handles that kind. Any other name is denied.
+    ''' </summary>
+    Public Shared Function permitidoNombre(ByVal nombre) As Boolean
+        Select Case CStr(nombre)
+            Case New Ajuste(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.Ajustes)
+            Case New ReciboCaja(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.Caja) _
+                OrElse Sesion.permitidos.tareaPermitida(Tarea.Tareas.CajaGeneral)
+            Case New ReciboConsignacion(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.RecibosConsignacion)
+            Case New DevolucionConsignacion(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.DevolucionesConsignacion)
+            Case New HojaTrabajo(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.HojasTrabajo)
+            Case New SalidaBodega(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.SalidasBodega)
+            Case New MovimientoBodega(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.MovimientosBodega)
+            Case New BoletaSueldoAnticipo(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.BoletasSueldos)
+            Case New PrestamoTerceros(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.PrestamosTerceros)
+            Case "Boleta de Vacaciones"
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.BoletasVacaciones)
+            Case "Boleta de Licencia IGSS", "Boleta de Suspensión IGSS"
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.BoletasIGSS)
+            Case New ReciboPrestamoTerceros(Integer.MinValue).tipo
+                Return Sesion.permitidos.tareaPermitida(Tarea.Tareas.ReciboPrestamoTerceros)
+            Case Else
+                Return False
+        End Select
+    End Function
+
+    ''' <summary>
     ''' Returns Nothing for types without an edit form, so callers must check the result. The id is
     ''' converted to Integer up front, and a non-numeric value throws.
     ''' </summary>

@@ -371,6 +371,9 @@ Partial Public Class Proyectos
         If dgvLista.SelectedRows.Count = 0 Then
             Exit Sub
         End If
+        Dim f As New HistorialProyecto(New Proyecto(dgvLista.SelectedRows(0).Cells("id").Value))
+        f.padre = Me
+        f.Show()
     End Sub
 
     ''' <summary>
@@ -503,7 +506,7 @@ Partial Public Class Proyectos
         End If
     End Sub
 
-    Private Sub VerHistorialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgregarNuevaToolStripMenuItem.Click
+    Private Sub VerHistorialToolStripMenuItem_Click(sender As Object, e As EventArgs)
         ver_historial()
     End Sub
 

@@ -1066,6 +1066,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property qry_documentos_historial_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_documentos_historial_proyecto", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property qry_documentos_no_repartidos_en_proyectos() As String
             Get
                 Return ResourceManager.GetString("qry_documentos_no_repartidos_en_proyectos", resourceCulture)
@@ -1339,6 +1345,12 @@ Namespace My.Resources
         Friend ReadOnly Property qry_historial_producto_resumen() As String
             Get
                 Return ResourceManager.GetString("qry_historial_producto_resumen", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property qry_historial_proyecto() As String
+            Get
+                Return ResourceManager.GetString("qry_historial_proyecto", resourceCulture)
             End Get
         End Property
 

@@ -907,6 +907,66 @@ Public Class BancosProyectosTests
         Assert.Equal(2, diario.Rows.Count)
         Assert.Equal(50D, CDec(Proyecto.balance(p.id, New Date(2020, 12, 31)).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "GASTOS")("ejecutado")))
     End Sub
+
+    ''' <summary>
+    ''' Shift+Enter on the list opens the selected project's history: the documents split into it,
+    ''' each with its own amount and the part assigned, pay slips only for who may see them; its
+    ''' type filter narrows the list, a double-click opens the document, and Agregar Nuevo opens the
+    ''' project editor alone.
+    ''' </summary>
+    <Fact>
+    Public Sub Historial_lista_los_documentos_repartidos_en_el_proyecto()
+        Dim p = nuevoProyecto("HI-2020", New Date(2020, 1, 1))
+        Dim venta = CInt(sql("INSERT INTO ventas (tipo_documento, serie, numero, cliente, nombre, fecha_emision, fecha_contable, monto, anulado, es_dolarizada) " &
+                             "VALUES (1, 'HI', '1', @p0, 'Cliente HI', '2020-06-01', '2020-06-01', 400, false, false) RETURNING id", p.cliente))
+        Dim lv As New LineaVentaProyecto()
+        lv.venta = venta
+        lv.proyecto = p.id
+        lv.monto = 300
+        lv.insert()
+        Dim compra = CInt(sql("INSERT INTO compras (tipo_documento, es_compra, serie, numero, nit, nombre, fecha_emision, fecha_contable, monto, anulado, usuario) " &
+                              "VALUES (4, true, 'HC', '7', 'CF', 'Proveedor HI', '2020-06-02', '2020-06-02', 250, false, 'operador') RETURNING id"))
+        Dim lg As New LineaGasto()
+        lg.padre = compra
+        lg.proyecto = p.id
+        lg.monto = 250
+        lg.insert()
+        Dim boleta = CInt(sql("INSERT INTO boletas_sueldos (numero, nombre, fecha_emision, empleado, monto, anulado) " &
+                              "VALUES ('HB-1', 'Boleta HI', '2020-06-30', @p0, 900, false) RETURNING id", nuevoContacto("Empleado HI")))
+        Dim lb As New BoletaSueldoProyecto()
+        lb.boleta_sueldo = boleta
+        lb.proyecto = p.id
+        lb.monto = 100
+        lb.insert()
+        Assert.Equal(2, Proyecto.documentos_asociados(p.id, New Date(2020, 1, 1), New Date(2020, 12, 31), False).Rows.Count)
+
+        Sesion.rango_del = New Date(2020, 1, 1)
+        Sesion.rango_al = New Date(2020, 12, 31)
+        Using f As New Gui.Proyectos()
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = p.id).Selected = True
+            llamar(f, "Proyectos_KeyDown", f, New KeyEventArgs(Keys.Enter Or Keys.Shift))
+            Dim h = Application.OpenForms.OfType(Of Gui.HistorialProyecto)().Single()
+            Dim lista = ctl(Of DataGridView)(h, "dgvLista")
+            Dim filas = lista.Rows.Cast(Of DataGridViewRow).ToList()
+            Assert.Equal({"Venta", "Compra", "Boleta de Pago de Sueldo"}, filas.Select(Function(r) CStr(r.Cells("tipo").Value)).ToArray())
+            Assert.Equal({400D, 250D, 900D}, filas.Select(Function(r) CDec(r.Cells("monto").Value)).ToArray())
+            Assert.Equal({300D, 250D, 100D}, filas.Select(Function(r) CDec(r.Cells("asignado").Value)).ToArray())
+
+            ctl(Of ComboBox)(h, "cbbTipo").SelectedValue = "Compra"
+            Assert.Equal(compra, CInt(lista.Rows.Cast(Of DataGridViewRow).Single().Cells("id").Value))
+            lista.Rows(0).Selected = True
+            llamar(h, "dgvLista_CellDoubleClick", lista, New DataGridViewCellEventArgs(1, 0))
+            Assert.Equal(compra, Application.OpenForms.OfType(Of Gui.EditarCompra)().Single().id)
+            h.Close()
+
+            ctl(Of ToolStripMenuItem)(f, "AgregarNuevaToolStripMenuItem").PerformClick()
+            Assert.Single(Application.OpenForms.OfType(Of Gui.EditarProyecto)())
+            Assert.Empty(Application.OpenForms.OfType(Of Gui.HistorialProyecto)())
+        End Using
+    End Sub
 End Class
 
 ''' <summary>The online-banking payroll file.</summary>

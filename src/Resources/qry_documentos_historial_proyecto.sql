@@ -1,0 +1,3 @@
+SELECT DISTINCT tipo
+FROM historial_proyecto(@proyecto, @del, @al, @sueldos)
+ORDER BY tipo
