@@ -698,6 +698,24 @@ Public Class BancosProyectosTests
     End Sub
 
     ''' <summary>
+    ''' A budget line under a MATERIALES heading takes the chosen product's cost, and is saved with
+    ''' it.
+    ''' </summary>
+    <Fact>
+    Public Sub Presupuesto_de_materiales_toma_el_costo_del_producto()
+        Dim p = nuevoProyecto("PM-2020", New Date(2020, 1, 1))
+        Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES ('MAT-PM', 'Material PM', 60, 35, true, false) RETURNING id"))
+        Using f As New Gui.EditarLineasPresupuestoProyecto(New Proyecto(p.id))
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbRubro").SelectedValue = 2
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = producto
+            Assert.Equal(35D, ctl(Of General.Controles.TextBoxDecimal)(f, "txtCosto").Numero)
+            ctl(Of Button)(f, "btnGuardar").PerformClick()
+        End Using
+        Assert.Equal(35D, CDec(sql("SELECT costo FROM lineas_presupuestos_proyecto WHERE proyecto = @p0 AND producto_materiales = @p1", p.id, producto)))
+    End Sub
+
+    ''' <summary>
     ''' RubrosProyectos moves a heading by writing orden +/- 1 alone: the heading that held that
     ''' place takes the one left free, a new heading goes last and a deleted one closes its gap.
     ''' </summary>
