@@ -698,21 +698,24 @@ Public Class BancosProyectosTests
     End Sub
 
     ''' <summary>
-    ''' A budget line under a MATERIALES heading takes the chosen product's cost, and is saved with
-    ''' it.
+    ''' A budget line under a MATERIALES heading takes the chosen product's average cost (10 bought
+    ''' for 560 with VAT: 50 each), and is saved with it.
     ''' </summary>
     <Fact>
     Public Sub Presupuesto_de_materiales_toma_el_costo_del_producto()
         Dim p = nuevoProyecto("PM-2020", New Date(2020, 1, 1))
         Dim producto = CInt(sql("INSERT INTO productos (codigo, nombre, precio, costo_servicio, lleva_inventario, desactivado) VALUES ('MAT-PM', 'Material PM', 60, 35, true, false) RETURNING id"))
+        Dim compra = CInt(sql("INSERT INTO compras (es_compra, serie, numero, nombre, fecha_emision, bodega, iva, monto) " &
+                              "VALUES (true, 'PM', '1', 'Proveedor PM', '2020-03-01', (SELECT min(id) FROM bodegas), 0.12, 560) RETURNING id"))
+        sql("INSERT INTO lineas_compras (compra, producto, cantidad, monto) VALUES (@p0, @p1, 10, 560)", compra, producto)
         Using f As New Gui.EditarLineasPresupuestoProyecto(New Proyecto(p.id))
             f.Show()
             ctl(Of ComboBox)(f, "cbbRubro").SelectedValue = 2
             ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = producto
-            Assert.Equal(35D, ctl(Of General.Controles.TextBoxDecimal)(f, "txtCosto").Numero)
+            Assert.Equal(50D, ctl(Of General.Controles.TextBoxDecimal)(f, "txtCosto").Numero)
             ctl(Of Button)(f, "btnGuardar").PerformClick()
         End Using
-        Assert.Equal(35D, CDec(sql("SELECT costo FROM lineas_presupuestos_proyecto WHERE proyecto = @p0 AND producto_materiales = @p1", p.id, producto)))
+        Assert.Equal(50D, CDec(sql("SELECT costo FROM lineas_presupuestos_proyecto WHERE proyecto = @p0 AND producto_materiales = @p1", p.id, producto)))
     End Sub
 
     ''' <summary>
