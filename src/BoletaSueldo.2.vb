@@ -11,7 +11,7 @@ Partial Public Class BoletaSueldo
 #Region "Propiedades"
     Private _id As Integer
     <Prop("id", "int4", True, True, "documentos_id_seq")>
-    Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id
+    Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IAsociableConTransaccion.id
         Get
             Return _id
         End Get
@@ -140,7 +140,7 @@ Partial Public Class BoletaSueldo
         End Get
     End Property
 
-    ReadOnly Property tipo As String
+    ReadOnly Property tipo As String Implements IAsociableConTransaccion.tipodoc_nombre
         Get
             Return "Boleta de Pago de Sueldo"
         End Get
@@ -658,24 +658,12 @@ Partial Public Class BoletaSueldo
     End Property
 
     ''' <summary>
-    ''' The id, type and kind name under which asociar_con_transaccion and
-    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' The tipos_documento id under which asociar_con_transaccion knows this document (Nothing
+    ''' where the kind has none and it is found by its name, IAsociableConTransaccion.tipodoc_nombre).
     ''' </summary>
-    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
-        Get
-            Return id
-        End Get
-    End Property
-
     Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
         Get
             Return tipo_documento
-        End Get
-    End Property
-
-    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
-        Get
-            Return tipo
         End Get
     End Property
 #End Region

@@ -49,7 +49,7 @@ Public Class Compra
         End Set
     End Property
 
-    <Prop("id", "int4", True, True, "documentos_id_seq")> Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id, IImportableXls.id, ICuentaCorriente.id
+    <Prop("id", "int4", True, True, "documentos_id_seq")> Public Property id As Integer Implements IOperable.id, IPoliza.id, IRepartibleEnProyectos.id, IConImagen.id, IImportableXls.id, ICuentaCorriente.id, IAsociableConTransaccion.id
         Get
             Return _id
         End Get
@@ -177,7 +177,7 @@ Public Class Compra
         End Get
     End Property
 
-    Public ReadOnly Property tipo As String
+    Public ReadOnly Property tipo As String Implements IAsociableConTransaccion.tipodoc_nombre
         Get
             Return "Compra"
         End Get
@@ -397,24 +397,12 @@ Public Class Compra
     End Property
 
     ''' <summary>
-    ''' The id, type and kind name under which asociar_con_transaccion and
-    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' The tipos_documento id under which asociar_con_transaccion knows this document (Nothing
+    ''' where the kind has none and it is found by its name, IAsociableConTransaccion.tipodoc_nombre).
     ''' </summary>
-    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
-        Get
-            Return id
-        End Get
-    End Property
-
     Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
         Get
             Return tipo_documento
-        End Get
-    End Property
-
-    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
-        Get
-            Return tipo
         End Get
     End Property
 

@@ -22,7 +22,7 @@ Public Class CompraDolares
 #Region "Definición de Propiedades"
     <Prop("id", "int4", PrimaryKey:=True, Autoincrement:=True,
             Secuencia:="compras_dolares_id_seq")>
-    Property id As Integer Implements IOperable.id, IPoliza.id
+    Property id As Integer Implements IOperable.id, IPoliza.id, IAsociableConTransaccion.id
     Set(ByVal value As Integer)
         padmin("id") = value
         _id = value
@@ -245,7 +245,7 @@ Public Class CompraDolares
         End Get
     End Property
 
-    ReadOnly Property tipo As String
+    ReadOnly Property tipo As String Implements IAsociableConTransaccion.tipodoc_nombre
         Get
             Return "Compra en dólares"
         End Get
@@ -375,24 +375,12 @@ Public Class CompraDolares
     End Property
 
     ''' <summary>
-    ''' The id, type and kind name under which asociar_con_transaccion and
-    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' The tipos_documento id under which asociar_con_transaccion knows this document (Nothing
+    ''' where the kind has none and it is found by its name, IAsociableConTransaccion.tipodoc_nombre).
     ''' </summary>
-    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
-        Get
-            Return id
-        End Get
-    End Property
-
     Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
         Get
             Return tipo_documento
-        End Get
-    End Property
-
-    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
-        Get
-            Return tipo
         End Get
     End Property
 

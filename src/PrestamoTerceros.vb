@@ -135,7 +135,7 @@ Public Class PrestamoTerceros
 
     Private _id As Integer
     <Prop("id", "int4", True, True, "prestamos_terceros_id_seq")>
-    Public Property id As Integer Implements IOperable.id
+    Public Property id As Integer Implements IOperable.id, IAsociableConTransaccion.id
         Get
             Return _id
         End Get
@@ -201,7 +201,7 @@ Public Class PrestamoTerceros
         End Get
     End Property
 
-    Public ReadOnly Property tipo As String
+    Public ReadOnly Property tipo As String Implements IAsociableConTransaccion.tipodoc_nombre
         Get
             Return "Préstamo a Empleado"
         End Get
@@ -287,25 +287,12 @@ Public Class PrestamoTerceros
     End Property
 
     ''' <summary>
-    ''' The id and kind name under which asociar_con_transaccion and
-    ''' TipoDocumento.get_documento_asociable_transaccion know this document; it has no
-    ''' tipos_documento id and is found by its kind name alone.
+    ''' The tipos_documento id under which asociar_con_transaccion knows this document (Nothing
+    ''' where the kind has none and it is found by its name, IAsociableConTransaccion.tipodoc_nombre).
     ''' </summary>
-    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
-        Get
-            Return id
-        End Get
-    End Property
-
     Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
         Get
             Return Nothing
-        End Get
-    End Property
-
-    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
-        Get
-            Return tipo
         End Get
     End Property
 

@@ -205,7 +205,7 @@ Public Class Recibo
     Private _fecha_emision As DateTime
 
     <Dal.Prop("id", "int4", True, True, "documentos_id_seq")> _
-    Public Property id() As Integer Implements IOperable.id, IRepartibleEnProyectos.id, IConImagen.id
+    Public Property id() As Integer Implements IOperable.id, IRepartibleEnProyectos.id, IConImagen.id, IAsociableConTransaccion.id
         Get
             Return _id
         End Get
@@ -305,24 +305,12 @@ Public Class Recibo
     End Property
 
     ''' <summary>
-    ''' The id, type and kind name under which asociar_con_transaccion and
-    ''' TipoDocumento.get_documento_asociable_transaccion know this document.
+    ''' The tipos_documento id under which asociar_con_transaccion knows this document (Nothing
+    ''' where the kind has none and it is found by its name, IAsociableConTransaccion.tipodoc_nombre).
     ''' </summary>
-    Private ReadOnly Property id_asociable As Integer Implements IAsociableConTransaccion.id
-        Get
-            Return id
-        End Get
-    End Property
-
     Private ReadOnly Property tipodoc_asociable As Integer? Implements IAsociableConTransaccion.tipodoc
         Get
             Return tipodoc
-        End Get
-    End Property
-
-    Private ReadOnly Property tipodoc_nombre_asociable As String Implements IAsociableConTransaccion.tipodoc_nombre
-        Get
-            Return tipo
         End Get
     End Property
 
@@ -377,7 +365,7 @@ Public Class Recibo
         End Get
     End Property
 
-    Public ReadOnly Property tipo() As String
+    Public ReadOnly Property tipo() As String Implements IAsociableConTransaccion.tipodoc_nombre
         Get
             Return "Recibo"
         End Get
