@@ -1345,30 +1345,14 @@ Public Class Cotizacion
     ''' gran_total is total times cantidad and precio the line's current price.
     ''' </summary>
     Public Shared Function importacion(ByVal cotizacion As Integer) As DataTable
-        Using cn As New NpgsqlConnection(ConnString.ConString)
-            Using co As New NpgsqlCommand(My.Resources.qry_lineas_cotizacion_importacion, cn)
-                co.Parameters.AddWithValue("cotizacion", cotizacion)
-                cn.Open()
-                Dim t As New DataTable("tabla")
-                Using r As NpgsqlDataReader = co.ExecuteReader()
-                    t.Load(r)
-                End Using
-                Return t
-            End Using
-        End Using
+        Return tablaParametros(My.Resources.qry_lineas_cotizacion_importacion, cotizacion)
     End Function
 
     ''' <summary>
     ''' The landed cost of the whole import budget: each line's costo times its quantity.
     ''' </summary>
     Public Function totalImportacion() As Decimal
-        Using cn As New NpgsqlConnection(ConnString.ConString)
-            Using co As New NpgsqlCommand(My.Resources.qry_total_cotizacion_importacion, cn)
-                co.Parameters.AddWithValue("cotizacion", Me.id)
-                cn.Open()
-                Return nz_decimal(co.ExecuteScalar())
-            End Using
-        End Using
+        Return nz_decimal(scalarParametros(My.Resources.qry_total_cotizacion_importacion, Me.id))
     End Function
 
 #End Region

@@ -656,7 +656,7 @@ Public Class Proyecto
     ''' the part assigned to the project. Pay slips only when incluirBoletas is True.
     ''' </summary>
     Public Shared Function documentos_asociados(ByVal proyecto As Integer, ByVal del As Date, ByVal al As Date, ByVal incluirBoletas As Boolean) As DataTable
-        Return historial(My.Resources.qry_historial_proyecto, proyecto, del, al, incluirBoletas)
+        Return tablaParametros(My.Resources.qry_historial_proyecto, proyecto, del.Date, al.Date, incluirBoletas)
     End Function
 
     ''' <summary>
@@ -664,24 +664,9 @@ Public Class Proyecto
     ''' and last "&lt; todos &gt;", which the history treats as no type filter.
     ''' </summary>
     Public Shared Function documentos_asociables(ByVal proyecto As Integer, ByVal del As Date, ByVal al As Date) As DataTable
-        Dim tipos As DataTable = historial(My.Resources.qry_documentos_historial_proyecto, proyecto, del, al, True)
+        Dim tipos As DataTable = tablaParametros(My.Resources.qry_documentos_historial_proyecto, proyecto, del.Date, al.Date, True)
         tipos.Rows.Add("< todos >")
         Return tipos
-    End Function
-
-    Private Shared Function historial(ByVal sql As String, ByVal proyecto As Integer, ByVal del As Date, ByVal al As Date, ByVal sueldos As Boolean) As DataTable
-        Using cn As New NpgsqlConnection(ConnString.ConString), co As New NpgsqlCommand(sql, cn)
-            co.Parameters.AddWithValue("proyecto", proyecto)
-            co.Parameters.AddWithValue("del", NpgsqlTypes.NpgsqlDbType.Date, del.Date)
-            co.Parameters.AddWithValue("al", NpgsqlTypes.NpgsqlDbType.Date, al.Date)
-            co.Parameters.AddWithValue("sueldos", sueldos)
-            cn.Open()
-            Dim t As New DataTable("tabla")
-            Using r = co.ExecuteReader()
-                t.Load(r)
-            End Using
-            Return t
-        End Using
     End Function
 
     Public Shared Function lista_rubros() As DataTable

@@ -1,3 +1,3 @@
 SELECT DISTINCT tipo
-FROM historial_proyecto(@proyecto, @del, @al, @sueldos)
+FROM historial_proyecto(@p0, @p1::date, @p2::date, @p3)
 ORDER BY tipo

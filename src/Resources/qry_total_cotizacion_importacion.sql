@@ -1,3 +1,3 @@
--- The landed cost of a quotation's import budget (@cotizacion): each line's costo times its
+-- The landed cost of a quotation's import budget (@p0): each line's costo times its
 -- quantity.
-SELECT coalesce(sum(round(costo * cantidad, 2)), 0) FROM importacion_cotizacion(@cotizacion)
+SELECT coalesce(sum(round(costo * cantidad, 2)), 0) FROM importacion_cotizacion(@p0)
