@@ -63,7 +63,7 @@ Public Class EditarImagenes
         For Each n In numeros()
             Try
                 ImageList1.Images.Add(n.ToString, leer(archivo(n.ToString)))
-            Catch ex As Exception
+            Catch ex As System.Exception
                 ' A file that is not a readable image is listed without its thumbnail.
             End Try
             lstImagenes.Items.Add(New ListViewItem(n.ToString, n.ToString))

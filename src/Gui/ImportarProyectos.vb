@@ -62,7 +62,7 @@ Public Class ImportarProyectos
             Dim n As Integer = importar(txtArchivo.Text)
             MessageBox.Show(String.Format("{0} documentos importados al proyecto {1}.", n, m_destino.codigo_y_nombre), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             btnImportar.Enabled = False
-        Catch ex As Exception
+        Catch ex As System.Exception
             MessageBox.Show("No se pudo importar el archivo." & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.Cursor = Cursors.Default

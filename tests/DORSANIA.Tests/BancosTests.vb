@@ -924,6 +924,9 @@ Public Class BancosProyectosTests
             f.Show()
             f.leer(archivo)
             conMensajes(Sub() llamar(f, "btnImportar_Click", Nothing, EventArgs.Empty))
+            ' The same file again repeats the sheet's number: refused with its reason, nothing written.
+            Dim textos = conMensajes(Sub() llamar(f, "btnImportar_Click", Nothing, EventArgs.Empty))
+            Assert.Contains(textos, Function(t) t.Contains("No se pudo importar el archivo.") AndAlso t.Contains("hojas_trabajo_numero_key"))
         End Using
         Assert.Equal("Hoja exportada", CStr(sql("SELECT descripcion FROM hojas_trabajo WHERE proyecto = @p0", destino.id)))
         Assert.Equal(20D, CDec(Proyecto.balance(destino.id, New Date(2020, 12, 31)).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("concepto")) = "MANO DE OBRA")("ejecutado")))

@@ -683,6 +683,8 @@ Public Class CatalogoTests
         For i = 1 To 3
             imagen(IO.Path.Combine(carpeta, String.Format("productos-{0}-{1}.jpg", p.id, i)), System.Drawing.Color.White)
         Next
+        ' A file that is not a picture is listed too, without its thumbnail.
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, String.Format("productos-{0}-1.jpg", p.id)), "no es una imagen")
         Dim f As New Gui.EditarImagenes(p)
         f.Show()
         Dim lista = ctl(Of ListView)(f, "lstImagenes")
