@@ -32,12 +32,21 @@ Friend Module ConsultaParametros
         End Using
     End Function
 
+    ''' <summary>
+    ''' A duplicate or a referenced key throws the data layer's exceptions, as Query.non_query does.
+    ''' </summary>
     Public Sub nonQueryParametros(ByVal sql As String, ByVal ParamArray valores() As Object)
-        Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
-            cn.Open()
-            Using cm = comando(cn, sql, valores)
-                cm.ExecuteNonQuery()
+        Try
+            Using cn As New NpgsqlConnection(Dal.Pg.ConnString.ConString)
+                cn.Open()
+                Using cm = comando(cn, sql, valores)
+                    cm.ExecuteNonQuery()
+                End Using
             End Using
-        End Using
+        Catch ex As PostgresException When ex.SqlState = "23505"
+            Throw New LlaveDuplicadaException(ex)
+        Catch ex As PostgresException When ex.SqlState = "23503"
+            Throw New LlaveForaneaException(ex.Message)
+        End Try
     End Sub
 End Module

@@ -255,32 +255,19 @@ Public Class LineaCotizacion : Implements IHijoImportableXls
   ''' A name already taken throws LlaveDuplicadaException.
   ''' </summary>
   Public Shared Sub insertarUnidad(ByVal nombre As String)
-    ejecutarUnidad("INSERT INTO unidades_cotizaciones (nombre) VALUES (@p0)", nombre)
+    nonQueryParametros("INSERT INTO unidades_cotizaciones (nombre) VALUES (@p0)", nombre)
   End Sub
   ''' <summary>
   ''' Renames the unit nombre to nuevo; a name already taken throws LlaveDuplicadaException.
   ''' </summary>
   Public Shared Sub actualizarUnidad(ByVal nombre As String, ByVal nuevo As String)
-    ejecutarUnidad("UPDATE unidades_cotizaciones SET nombre = @p1 WHERE nombre = @p0", nombre, nuevo)
+    nonQueryParametros("UPDATE unidades_cotizaciones SET nombre = @p1 WHERE nombre = @p0", nombre, nuevo)
   End Sub
   ''' <summary>
   ''' A unit that other rows still refer to throws LlaveForaneaException.
   ''' </summary>
   Public Shared Sub eliminarUnidad(ByVal nombre As String)
-    ejecutarUnidad("DELETE FROM unidades_cotizaciones WHERE nombre = @p0", nombre)
-  End Sub
-  ''' <summary>
-  ''' Runs one statement on the units with the names as parameters, mapping a duplicate or a
-  ''' referenced key to the data layer's exceptions, as Query.non_query does.
-  ''' </summary>
-  Private Shared Sub ejecutarUnidad(ByVal comando As String, ByVal ParamArray nombres() As Object)
-    Try
-      nonQueryParametros(comando, nombres)
-    Catch ex As PostgresException When ex.SqlState = "23505"
-      Throw New LlaveDuplicadaException(ex)
-    Catch ex As PostgresException When ex.SqlState = "23503"
-      Throw New LlaveForaneaException(ex.Message)
-    End Try
+    nonQueryParametros("DELETE FROM unidades_cotizaciones WHERE nombre = @p0", nombre)
   End Sub
   Public Shared Function reader_lineas(ByVal cotizacion As Integer) As NpgsqlDataReader
     Return Query.reader(String.Format(My.Resources.qry_lineas_cotizacion, Utilidades.fix(cotizacion, False, False), ""))
