@@ -599,6 +599,9 @@ Public Class AsociacionGeneral
             Me.sueldos = Convert.ToInt32(padmin("sueldos"))
             Me.sueldos_por_pagar = Convert.ToInt32(padmin("sueldos_por_pagar"))
             Me.ventas = Convert.ToInt32(padmin("ventas"))
+        Catch ex As System.Exception
+            c.Close()
+            Throw
         End Try
     End Sub
 
