@@ -178,6 +178,7 @@ Public Class CategoriaServicio
                 padmin.cargar(c)
                 'asignamos sus valores a las variables
                 Me.servicio = Convert.ToInt32(padmin("servicio"))
+                Me.desactivado = ref_producto().desactivado
                 Me.orden = Convert.ToInt32(padmin("orden"))
                 Me.id = Convert.ToInt32(padmin("id"))
                 padmin.reset_modificado()
