@@ -1,7 +1,7 @@
 Option Explicit On
 
 ''' <summary>
-''' ESC/POS printer control sequences, sent as raw characters. Numeric parameters are ASCII digits.
+''' ESC/POS printer control sequences, sent as raw characters. Numeric parameters are ASCII digits, except the drawer pulse times, which are single bytes.
 ''' </summary>
 Public Module ComandosEpson
     Public ESC As Char = ChrW(27)
@@ -9,7 +9,7 @@ Public Module ComandosEpson
     ''' ESC @ resets the printer to its default settings.
     ''' </summary>
     Public INICIALIZAR As String = ESC & "@"
-    Public ABRIR_GAVETA As String = ESC & "p" & "0" & "100" & "250"
+    Public ABRIR_GAVETA As String = ESC & "p" & "0" & ChrW(100) & ChrW(250)
     ''' <summary>
     ''' Line feed, which advances the paper one line.
     ''' </summary>

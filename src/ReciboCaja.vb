@@ -823,7 +823,10 @@ Public Class ReciboCaja
 
             ' The drawer opens only after every earlier write has succeeded. If any write throws,
             ' the Finally block still closes the port, but the drawer stays shut.
-            p.Write(ComandosEpson.ABRIR_GAVETA)
+            ' The pulse times are raw bytes, so each character is sent as its own byte, not through
+            ' code page 437.
+            Dim gaveta As Byte() = Array.ConvertAll(ComandosEpson.ABRIR_GAVETA.ToCharArray(), Function(ch) CByte(AscW(ch)))
+            p.Write(gaveta, 0, gaveta.Length)
 
         Finally
             If p IsNot Nothing Then
