@@ -730,7 +730,7 @@ Public Class Compra
     ''' </summary>
     Public Shared Function busqueda(buscar As String) As DataTable
         Dim Q As String = String.Format(My.Resources.qry_busqueda_compras, Replace(buscar, "'", "''"))
-        Return Query.tabla(String.Format(Q), "tabla")
+        Return Query.tabla(Q, "tabla")
     End Function
 
     ''' <summary>
@@ -981,6 +981,7 @@ Public Class Compra
             Dim saldoTotal As Decimal = saldo
             Dim cuentaIva As Integer = New AsociacionGeneral().iva_cobrar()
             Dim r As NpgsqlDataReader = Me.reader_lineas()
+            Try
             If Not r.HasRows Then Exit Sub
             Do While (r.Read())
                 ' Reads columns 0, 4, 5 and 6 of qry_lineas_partida_compra as id, debe, haber and
@@ -996,6 +997,9 @@ Public Class Compra
                     Exit Do
                 End If
             Loop
+            Finally
+                r.Close()
+            End Try
         End If
     End Sub
 
@@ -1341,7 +1345,7 @@ Public Class Compra
     ''' Single quotes are doubled before the text is placed into the search query.
     ''' </summary>
     Public Shared Function busqueda_no_asociadas_a_ordenes_de_compra(buscar As String) As DataTable
-        Dim Q As String = String.Format(String.Format(My.Resources.qry_busqueda_no_asociadas_a_ordenes_de_compra, Replace(buscar, "'", "''")))
+        Dim Q As String = String.Format(My.Resources.qry_busqueda_no_asociadas_a_ordenes_de_compra, Replace(buscar, "'", "''"))
         Return Query.tabla(Q, "tabla")
     End Function
 
