@@ -480,7 +480,7 @@ Public Class CompraDolares
     ''' buscar is treated as empty.
     ''' </summary>
     Public Shared Function busqueda(ByVal buscar As String) As DataTable
-        Return Query.tabla(String.Format(String.Format(My.Resources.Resources.qry_busqueda_compras_dolares, If(buscar, "").Replace("'", "''"))), "tabla")
+        Return Query.tabla(String.Format(My.Resources.Resources.qry_busqueda_compras_dolares, If(buscar, "").Replace("'", "''")), "tabla")
     End Function
     ''' <summary>
     ''' Throws unless the session is allowed the ComprasDolares task.

@@ -2609,7 +2609,7 @@ Public Class Venta
     ' Listar ②
     Public Shared Function busqueda(ByVal buscar As String) As DataTable
         ' Single quotes are doubled before the text goes into the SQL.
-        Return tabla(String.Format(String.Format(My.Resources.qry_busqueda_ventas, If(buscar, "").Replace("'", "''"))), "tabla")
+        Return tabla(String.Format(My.Resources.qry_busqueda_ventas, If(buscar, "").Replace("'", "''")), "tabla")
     End Function
 
     ' Listar ③
