@@ -172,6 +172,9 @@ Public Class Conteo
                         Dim diferencia = Math.Abs(nz_decimal(linea("diferencia")))
                         Dim existenciasActuales = nz_decimal(linea("actual"))
                         Dim cantidad = nz_decimal(linea("cantidad"))
+                        If cantidad = existenciasActuales Then
+                            Continue For
+                        End If
                         Dim itemAjuste As New LineaAjuste(Integer.MinValue)
                         ' The header ids come from the inserts above, so headers must be inserted
                         ' before any line.
