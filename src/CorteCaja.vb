@@ -379,7 +379,7 @@ Public Class CorteCaja
     End Sub
 
     ''' <summary>
-    ''' usuario is compared with LIKE, so % or _ inside it act as wildcards.
+    ''' usuario is compared by equality, so % or _ inside it match only themselves.
     ''' </summary>
     Private Shared Function sql_corte(ByVal fecha As Date, usuario As Object) As String
 
@@ -388,7 +388,7 @@ Public Class CorteCaja
         qry = "SELECT   cortes_caja.id " &
               "FROM     cortes_caja " &
               "WHERE    cortes_caja.fecha = {0} " &
-              "         AND cortes_caja.usuario LIKE {1}"
+              "         AND cortes_caja.usuario = {1}"
 
         qry = String.Format(qry, fix(fecha, True, False), fix(CStr(usuario), True, False))
 
