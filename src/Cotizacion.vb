@@ -758,7 +758,7 @@ Public Class Cotizacion
                 Throw Chk
             End If
         Catch ex As Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw ex
         Finally
             c.Close()
@@ -927,7 +927,11 @@ Public Class Cotizacion
         End With
 
         'Insertar las líneas de la compra
-        insertar_lineas_venta(v.id)
+        If Not insertar_lineas_venta(v.id) AndAlso total_lineas() > 0 Then
+            ' The sale was saved without its lines: remove it so no empty sale is left.
+            v.deleteIgnorandoMes()
+            Throw New Exception("No se pudieron copiar las líneas de la cotización a la venta.")
+        End If
         Return v
     End Function
 
@@ -950,6 +954,7 @@ Public Class Cotizacion
 
         ' No lines: nothing is inserted and no transaction is opened.
         If Not dr.HasRows Then
+            dr.Close()
             Return False
         End If
 
@@ -1030,10 +1035,11 @@ Public Class Cotizacion
         Catch ex As NpgsqlException
             ' Only Npgsql errors are caught and turned into False. Any other exception propagates
             ' after Finally closes the connection.
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Return False
         Finally
             c.Close()
+            dr.Close()
         End Try
 
 
@@ -1073,6 +1079,10 @@ Public Class Cotizacion
             .monto = monto
             .monto_dolares = monto_dolares
             .serie = serie
+            .serie_id = serie_id
+            .forma_pago = forma_pago
+            .notas = notas
+            .plazo_entrega = plazo_entrega
             ' serie is assigned first because siguiente numbers within that series.
             .numero = Cotizacion.siguiente(.serie)
             .nombre = nombre
@@ -1156,6 +1166,7 @@ Public Class Cotizacion
         Dim faltantesMovimiento As New List(Of faltanteMovimiento)
         ' Quote without lines: throw before anything is built.
         If Not dr.HasRows Then
+            dr.Close()
             Throw New Exception("La cotización no tiene líneas.")
         Else
 
@@ -1215,6 +1226,7 @@ Public Class Cotizacion
         End If
 
 
+        dr.Close()
         Return New Tuple(Of MovimientoBodega, List(Of faltanteMovimiento))(mov, faltantesMovimiento)
     End Function
 

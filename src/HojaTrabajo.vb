@@ -613,7 +613,7 @@ Public Class HojaTrabajo
             End While
             t.Commit()
         Catch npe As Npgsql.NpgsqlException
-            t.Rollback()
+            If t IsNot Nothing Then t.Rollback()
             Return False
         Finally
             c.Close()

@@ -551,7 +551,7 @@ Public Class OrdenCompra
 			End While
 			tr.Commit()
 		Catch ex As Npgsql.NpgsqlException
-			tr.Rollback()
+			If tr IsNot Nothing Then tr.Rollback()
 			Return False
 		Finally
 			c.Close()

@@ -307,7 +307,7 @@ Public Class SalidaBodega : Implements IOperable
                 End While
                 t.Commit()
             Catch ex As NpgsqlException
-                t.Rollback()
+                If t IsNot Nothing Then t.Rollback()
                 Return False
             Finally
                 cn.Close()
