@@ -318,9 +318,9 @@ Public Class CuentaBancaria
   Public Function listaCheques() As DataView
     Dim sql As String
     ' Rows are ordered by the digits of numero read as a number, so "CH-0100" sorts as 100, above
-    ' "CH-099" at 99. A number with no digits leaves an empty string, which cannot be cast to
-    ' INT8.
-    sql = String.Format("SELECT id, numero FROM transacciones WHERE cuenta_bancaria={0} AND tipo_documento=5 ORDER BY regexp_replace(numero, E'\\D','','g')::INT8 DESC", Me.id)
+    ' "CH-099" at 99. A number with no digits leaves an empty string, which is read as NULL and
+    ' sorted last.
+    sql = String.Format("SELECT id, numero FROM transacciones WHERE cuenta_bancaria={0} AND tipo_documento=5 ORDER BY NULLIF(regexp_replace(numero, E'\\D','','g'), '')::INT8 DESC NULLS LAST", Me.id)
     Return New DataView(Query.tabla(sql, "tabla"))
   End Function
 
@@ -333,8 +333,8 @@ Public Class CuentaBancaria
     Using cn As New NpgsqlConnection(ConnString.ConString)
       cn.Open()
       Dim cmd As New NpgsqlCommand("SELECT id FROM transacciones WHERE cuenta_bancaria = @cuenta AND tipo_documento = 5 " &
-        "AND regexp_replace(numero, '\D', '', 'g')::int8 BETWEEN regexp_replace(@desde, '\D', '', 'g')::int8 AND regexp_replace(@hasta, '\D', '', 'g')::int8 " &
-        "ORDER BY regexp_replace(numero, '\D', '', 'g')::int8", cn)
+        "AND NULLIF(regexp_replace(numero, '\D', '', 'g'), '')::int8 BETWEEN regexp_replace(@desde, '\D', '', 'g')::int8 AND regexp_replace(@hasta, '\D', '', 'g')::int8 " &
+        "ORDER BY NULLIF(regexp_replace(numero, '\D', '', 'g'), '')::int8", cn)
       cmd.Parameters.AddWithValue("cuenta", Me.id)
       cmd.Parameters.AddWithValue("desde", desde)
       cmd.Parameters.AddWithValue("hasta", hasta)
