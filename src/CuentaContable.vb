@@ -402,6 +402,9 @@ Public Class CuentaContable
             tree.Sort()
         End If
 
+        'cerrar el datareader
+        rd.Close()
+
         'finalizar actualización del arbol
         tree.EndUpdate()
     End Sub
@@ -569,7 +572,8 @@ Public Class CuentaContable
             'obtener cantidad de hijos
             sql = "SELECT COUNT(hijo) " _
             & "FROM   relaciones " _
-            & "WHERE  padre = {0} "
+            & "WHERE  padre = {0} " _
+            & "       AND nivel > 0"
             sql = String.Format(sql, id)
 
             'ejecutar consulta
