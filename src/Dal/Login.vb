@@ -15,8 +15,8 @@ Public Class LoginException : Inherits Exception
     End Sub
 
     ''' <summary>
-    ''' ConnString.validar uses 1, 2 and 3 for an empty user, server or database. It uses 4 for both
-    ''' a missing database and a rejected password, and 1 for any other server error.
+    ''' ConnString.validar uses 1, 2 and 3 for an empty user, server or database. It uses 3 for
+    ''' a missing database, 4 for a rejected password, and 5 for any other server error.
     ''' </summary>
     Public Sub New(ByVal message As String, ByVal id As Integer)
         MyBase.New(message)
@@ -98,7 +98,9 @@ Public Module ConnString
         End If
         ' Timeout is the connect limit and CommandTimeout the per-command limit, both in seconds.
         ' Unqualified names are looked up in public first, then in conta.
-        Return "Server=" & servidor & ";Database=" & db & ";Port=" & puerto & ";User Id=" & usuario & ";Password=" & password & ";Pooling=true;MaxPoolSize=200;Enlist=false" & ";Timeout=3;CommandTimeout=500;Search Path=public,conta"
+        Dim clave As New System.Text.StringBuilder()
+        System.Data.Common.DbConnectionStringBuilder.AppendKeyValuePair(clave, "Password", password)
+        Return "Server=" & servidor & ";Database=" & db & ";Port=" & puerto & ";User Id=" & usuario & ";" & clave.ToString() & ";Pooling=true;MaxPoolSize=200;Enlist=false" & ";Timeout=3;CommandTimeout=500;Search Path=public,conta"
     End Function
 
     ''' <summary>
@@ -127,18 +129,19 @@ Public Module ConnString
         Catch ex As Net.Sockets.SocketException
             ' Npgsql 4 throws a server name that can't be resolved as a bare SocketException.
             Throw New ConexionException(ex.Message)
-        Catch ex As PostgresException
+        Catch ex As NpgsqlException
+            Dim pgEx As PostgresException = TryCast(ex, PostgresException)
             Dim mensaje As String
-            If IsNothing(ex.InnerException) Then
+            If pgEx IsNot Nothing AndAlso IsNothing(ex.InnerException) Then
                 ' SQLSTATE 3D000 means the database does not exist; 28P01 means password
                 ' authentication failed.
-                If ex.SqlState = "3D000" Then
+                If pgEx.SqlState = "3D000" Then
                     Throw New LoginException(String.Format("La base de datos {0} no existe en el servidor." & vbCrLf & vbCrLf &
                                                            "Por favor compruebe que el nombre de la base esté escrito correctamente y que el servidor {1} es con el que desea iniciar sesión." & vbCrLf & vbCrLf &
                                                            "Si sigue teniendo problemas para iniciar sesión, por favor, póngase en contacto con nuestro equipo de soporte técnico.",
-                                                           db, servidor), 4)
+                                                           db, servidor), 3)
                 End If
-                If ex.SqlState = "28P01" Then
+                If pgEx.SqlState = "28P01" Then
                     Throw New LoginException("No se pudo iniciar sesión con su cuenta." & vbCrLf & vbCrLf &
                                              "Por favor, compruebe que su nombre de usuario y contraseña estén escritos correctamente y vuelva a intentarlo." & vbCrLf &
                                              "Si sigue teniendo problemas para iniciar sesión, por favor, póngase en contacto con nuestro equipo de soporte técnico.", 4)
@@ -146,18 +149,18 @@ Public Module ConnString
                 mensaje = "Ha ocurrido un error de conexión." & vbCrLf & vbCrLf &
                           "Este problema no puede ser resuelto por el usuario y requiere la atención de nuestro equipo técnico." & vbCrLf &
                           "Por favor, póngase en contacto con nuestro equipo de soporte técnico y repórteles el siguiente código de error:"
-                Throw New LoginException(mensaje & vbCrLf & ex.SqlState & vbCrLf & "< " & ex.Message & " >", 1)
+                Throw New LoginException(mensaje & vbCrLf & pgEx.SqlState & vbCrLf & "< " & ex.Message & " >", 5)
             End If
             ' The new SocketException only supplies the type to compare. The match is exact, so
             ' subclasses fall through to Throw.
             Dim errorSocket As New Net.Sockets.SocketException()
-            If ex.InnerException.GetType().Equals(errorSocket.GetType()) Then
+            If ex.InnerException IsNot Nothing AndAlso ex.InnerException.GetType().Equals(errorSocket.GetType()) Then
                 Throw New ConexionException(String.Format("Se ha producido un error al conectar con el servidor {0}." & vbCrLf & vbCrLf &
                                                           "Por favor, verifique su conexión a internet y asegúrese de que el servidor esté encendido y conectado a la red." & vbCrLf &
                                                           "Si el problema persiste, por favor, póngase en contacto con nuestro equipo técnico.",
                                                           servidor))
             End If
-            ' Rethrows the original PostgresException with its stack trace.
+            ' Rethrows the original exception with its stack trace.
             Throw
         Finally
             conexion.Close()

@@ -61,6 +61,7 @@ Partial Public Class Login
             txtBase.AutoCompleteSource = AutoCompleteSource.CustomSource
             txtBase.AutoCompleteCustomSource = strCollection
         Catch ex As NpgsqlException
+        Catch ex As Net.Sockets.SocketException
         Finally
             If Conn.State = ConnectionState.Open Then Conn.Close()
             Cursor = Cursors.Default

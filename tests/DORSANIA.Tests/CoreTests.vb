@@ -26,7 +26,7 @@ Public Class CoreConexionTests
         Assert.IsType(Of Dal.LoginException)(ex)
         Assert.Equal(4, ex.id)
         ex = errorDe("127.0.0.1", "no_existe_" & baseDatos, "operador", "operador")
-        Assert.Equal(4, ex.id)
+        Assert.Equal(3, ex.id)
         Assert.Contains("no existe", ex.Message)
         ' A server name that doesn't resolve is a connection error, not a crash.
         Assert.IsType(Of Dal.ConexionException)(errorDe("servidor.invalid", baseDatos, "operador", "operador"))
