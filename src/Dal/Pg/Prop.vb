@@ -254,7 +254,7 @@ Public Class Prop
             Case "date"
                 Return Date.MinValue
             Case "time without time zone"
-                Return Date.MinValue
+                Return New TimeSpan(0, 0, 0)
             Case "time"
                 Return New TimeSpan(0, 0, 0)
             Case "timestamp"
