@@ -96,7 +96,7 @@ Public Class PropAdmin
     Public Sub asignar(objeto As Object)
         Dim tipo As Type = objeto.GetType()
         For Each value In _props.Values
-            tipo.GetProperty(value.campo) _
+            tipo.GetProperty(value.nombre) _
                  .SetValue(objeto, Convert.ChangeType(value.valor, value.typecode))
         Next
 
@@ -186,6 +186,7 @@ Public Class PropAdmin
         Try
             cnt = reader.GetValues(valores)
         Catch ex As InvalidOperationException
+            reader.Close()
             Throw New IdNoEncontradoException(comm.CommandText)
         End Try
         reader.Close()
@@ -210,6 +211,7 @@ Public Class PropAdmin
         Try
             cnt = reader.GetValues(valores)
         Catch ex As InvalidOperationException
+            reader.Close()
             Throw New IdNoEncontradoException(comm.CommandText)
         End Try
         reader.Close()
@@ -393,19 +395,31 @@ Public Class PropAdmin
             End If
             'Si no es una de las exceptions que mapea Q3.dal.pg se vuelve a lanzar
             Throw
+        Catch
+            If Not IsNothing(tx) Then
+                tx.Rollback()
+            End If
+            Throw
         End Try
         'Cargamos aquellas propiedades autonuméricas
-        If insert_devuelve_id Then
-            For Each prop As Prop In _props.Values
-                If prop.autonum Then
-                    co.CommandText = _get_current(prop.nombre)
-                    'Tenemos que convertir el valor del sequence al data type de la propiedad
-                    prop.valor = Convert.ChangeType(co.ExecuteScalar(), prop.typecode)
-                    'Esto no debería hacer falta
-                    prop.valor_inicial = prop.valor
-                End If
-            Next
-        End If
+        Try
+            If insert_devuelve_id Then
+                For Each prop As Prop In _props.Values
+                    If prop.autonum Then
+                        co.CommandText = _get_current(prop.nombre)
+                        'Tenemos que convertir el valor del sequence al data type de la propiedad
+                        prop.valor = Convert.ChangeType(co.ExecuteScalar(), prop.typecode)
+                        'Esto no debería hacer falta
+                        prop.valor_inicial = prop.valor
+                    End If
+                Next
+            End If
+        Catch
+            If Not IsNothing(tx) Then
+                tx.Rollback()
+            End If
+            Throw
+        End Try
         If usar_transaction Then
             tx.Commit()
         End If
@@ -457,7 +471,7 @@ Public Class PropAdmin
                 Case "23503"
                     Throw New LlaveForaneaException(ex.Message)
                 Case Else
-                    Throw New Exception("Error en PropAdmin.delete()")
+                    Throw New Exception("Error en PropAdmin.delete() " & ex.SqlState & ": " & ex.Message)
             End Select
         Catch ex As Exception
             Throw
