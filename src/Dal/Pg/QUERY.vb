@@ -33,7 +33,12 @@ Public Class Query
         comando = comando.Replace("= NULL", "IS NULL")
         Dim co As New NpgsqlCommand(comando, c)
         'Esto es para que se cierre solo si no te olvidas
-        Return co.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
+            Return co.ExecuteReader(CommandBehavior.CloseConnection)
+        Catch
+            c.Dispose()
+            Throw
+        End Try
     End Function 'Fin de reader
 
     Public Shared Function scalar(comando As String) As Object
