@@ -12,7 +12,13 @@ Public Module Servidor
         Catch ex As NpgsqlException
             'Esto podria ser por que no hay una tabla
             'con registros
-            Return Date.Now
+            Dim ahora As Date = Date.Now
+            Return New DateTime(Date.MinValue.Year,
+                       Date.MinValue.Month,
+                       Date.MinValue.Day,
+                       ahora.Hour,
+                       ahora.Minute,
+                       ahora.Second)
         Finally
             c.Close()
         End Try
