@@ -127,7 +127,7 @@ Public Sub insert()
     tran.Commit()
 
   Catch ex As Exception
-    tran.Rollback()
+    If tran IsNot Nothing Then tran.Rollback()
     Throw ex
   Finally
     c.Close()
@@ -175,7 +175,7 @@ Public Sub update()
 
 
     Catch ex As Exception
-      tran.Rollback()
+      If tran IsNot Nothing Then tran.Rollback()
       Throw ex
     Finally
       c.Close()
@@ -198,7 +198,7 @@ Public Sub delete()
 
 
   Catch ex As Exception
-    tran.Rollback()
+    If tran IsNot Nothing Then tran.Rollback()
     Throw ex
   Finally
     c.Close()

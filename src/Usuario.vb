@@ -387,7 +387,7 @@ Public Class Usuario
             tx.Rollback()
             Throw
         Catch postgresql_ex As Npgsql.PostgresException
-            tx.Rollback()
+            If tx IsNot Nothing Then tx.Rollback()
             Select Case postgresql_ex.SqlState
                 ' The failed transaction is already rolled back, so the row delete needs a fresh
                 ' connection.
