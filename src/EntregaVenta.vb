@@ -455,7 +455,7 @@ Public Class EntregaVenta : Implements IOperable
         Catch ex As Exception
             ' Any failure undoes the header and every line, then the exception goes back to the
             ' caller.
-            t.Rollback()
+            If t IsNot Nothing Then t.Rollback()
             Throw
         Finally
             c.Close()
