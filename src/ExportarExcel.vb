@@ -20,7 +20,7 @@ Public Class ExportarExcel
     End Sub
 
     Public Sub exportarXlsx()
-        Dim package As New ExcelPackage()
+        Using package As New ExcelPackage()
         Dim wb As ExcelWorkbook
         Dim ws As ExcelWorksheet
         Dim column_index As Integer
@@ -76,6 +76,7 @@ Public Class ExportarExcel
 
         package.File = New FileInfo(archivo)
         package.Save()
+        End Using
     End Sub
 
     ''' <summary>
