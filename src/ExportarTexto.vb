@@ -29,7 +29,7 @@ Public Class ExportarTexto
                 strWriter.WriteLine(lista_valores(row))
             Next
         Finally
-            strWriter.Close()
+            If strWriter IsNot Nothing Then strWriter.Close()
         End Try
     End Sub
 
