@@ -112,7 +112,7 @@ Public Class Formatos
         Dim flt As String = ""
         ' Uses the DataView LIKE syntax with * wildcards, and empty text clears the filter. Typing
         ' nota gives nombre LIKE '*nota*'.
-        If Not String.IsNullOrEmpty(txtFiltrar.Text) Then flt = "nombre LIKE '*" + txtFiltrar.Text.Replace("'", "''") + "*'"
+        If Not String.IsNullOrEmpty(txtFiltrar.Text) Then flt = "nombre LIKE '*" + txtFiltrar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "*'"
         tabla.RowFilter = flt
     End Sub
 

@@ -381,7 +381,7 @@ Public Class Bancos
 
         Dim filtro_general As String = ""
         If Not String.IsNullOrEmpty(Me.txtBuscar.Text) Then
-            Dim texto As String = Me.txtBuscar.Text.Replace("'", "''")
+            Dim texto As String = Me.txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             If Me.verCuentas Then
                 filtro_general = String.Format("numero like '*{0}*' OR nombre Like '*{0}*' ", texto)
                 ' The flow tables carry no numero column, so only nombre is searched there.

@@ -196,7 +196,7 @@ Public Class HistorialCuentaContable
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Doubling single quotes keeps the text inside the expression literal; typing O'Brien
             ' yields numero like '*O''Brien*'.
-            Dim texto As String = txtBuscar.Text.Replace("'", "''")
+            Dim texto As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             filtro = "numero like '*" & texto & "*' OR descripcion Like '*" & texto & "*'"
         End If
         ' SUM over no matching rows returns DBNull, as on an empty ledger or a filter with no

@@ -166,7 +166,7 @@ Public Class LimitesDescuentosProductos
         Dim filtro As String = ""
         ' Single quotes are doubled so the text stays inside the RowFilter literal, for example
         ' d'oro becomes d''oro.
-        Dim filtroSimple = txtBuscar.Text.Replace("'", "''")
+        Dim filtroSimple = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
 
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Each condition ends in " AND ", so a category condition can be appended or the
