@@ -8,7 +8,7 @@ Public Class CheckBox : Inherits System.Windows.Forms.CheckBox
 	Protected Overrides Sub OnCheckedChanged(ByVal e As System.EventArgs)
 		MyBase.OnCheckedChanged(e)
 		Dim f As Form = Me.FindForm
-		If f.inicializado Then
+		If f IsNot Nothing AndAlso f.inicializado Then
 			' Enabling save, tinting the control and setting modificado happen together, so the
 			' flag and what the user sees stay in step.
 			f.GuardarButton.Enabled = True
