@@ -8,9 +8,9 @@ Public Class ComboBox : Inherits System.Windows.Forms.ComboBox
 	''' </summary>
 	Protected Overrides Sub OnSelectedIndexChanged(ByVal e As System.EventArgs)
 		MyBase.OnSelectedIndexChanged(e)
-		Dim f As Form = Me.FindForm
+		Dim f As Form = TryCast(Me.FindForm, Form)
 
-		If f.inicializado Then
+		If f IsNot Nothing AndAlso f.inicializado Then
 			f.GuardarButton.Enabled = True
 			Me.BackColor = Constantes.CColorCambio
 
