@@ -50,11 +50,11 @@ Public Class TextBoxDecimal
         Try
             ' definir formula
             formula = Utilidades.limpiar_numero(Me.Text)
-            ' Only FormatException is caught below; other errors from Compute reach the caller.
+            ' Format and expression errors are caught below; other errors from Compute reach the caller.
             Me._numero = Utilidades.nz_decimal(New System.Data.DataTable().Compute(formula, Nothing))
             Me.Text = Me._numero.ToString(Me.Formato)
 
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is System.Data.DataException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is ArithmeticException
 
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un número mayor o igual a " & Me.Minimo.ToString(Me.Formato) & ".", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
