@@ -471,7 +471,8 @@ Public Class EditarContratoTrabajo
                 hf = groupHorarioDias.Controls(n)
                 Dim f As TimeSpan = hf.Hora
 
-                total_trabajo += f.Subtract(i).TotalHours
+                ' A blank time (TimeSpan.MinValue) adds no hours.
+                If i <> TimeSpan.MinValue AndAlso f <> TimeSpan.MinValue Then total_trabajo += f.Subtract(i).TotalHours
                 n = "txt" & dia & "Descanso"
                 tDescanso = groupHorarioDias.Controls(n)
                 total_descanso = Decimal.Add(total_descanso, tDescanso.numero)

@@ -17,7 +17,7 @@ Public Class TextBoxHora
         If Me.TextLength = 0 Then
             ' TimeSpan.MinValue marks a blank time.
             Me._hora = TimeSpan.MinValue
-            Me.Text = Me._hora.ToString(Me.Formato)
+            Me.Text = String.Empty
             Return False
         End If
 
@@ -27,7 +27,7 @@ Public Class TextBoxHora
             ' TimeSpan.Parse reads "8:30" as 8 hours 30 minutes, but a bare integer as days.
             Me._hora = TimeSpan.Parse(Me.Text)
             Me.Text = Me._hora.ToString(Me.Formato)
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese una hora válida, p.ej.: '8:30'", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return True
@@ -47,8 +47,12 @@ Public Class TextBoxHora
         End Get
         Set(ByVal value As TimeSpan)
             Me._hora = value
-            ' Sets the text directly without running validar.
-            Me.Text = Me._hora.ToString(Me.Formato)
+            ' Sets the text directly without running validar; TimeSpan.MinValue shows blank.
+            If Me._hora = TimeSpan.MinValue Then
+                Me.Text = String.Empty
+            Else
+                Me.Text = Me._hora.ToString(Me.Formato)
+            End If
         End Set
     End Property
 
