@@ -23,10 +23,12 @@ Public Class TextBoxMoneda
             Me.SelectAll()
             e.Cancel = True
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         Catch ex As FormatException
             Me.SelectAll()
             e.Cancel = True
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End Try
 
         If Me._monto < 0 Then
@@ -35,7 +37,7 @@ Public Class TextBoxMoneda
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
-        ' Runs on every non-blank path, including after e.Cancel was set above.
+        ' Runs on every non-blank path that parsed, including after e.Cancel was set above.
         Me.Text = Utilidades.fix(Me._monto, False, False)
     End Sub
 
