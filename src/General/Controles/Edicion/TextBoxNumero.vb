@@ -49,10 +49,10 @@ Public Class TextBoxNumero
 
         Try
             ' A decimal such as "2.5" fails with FormatException and is rejected. An
-            ' OverflowException for values outside Integer range is not caught here.
+            ' OverflowException for values outside Integer range is rejected the same way.
             Me._numero = Integer.Parse(Utilidades.limpiar_numero(Me.Text))
             Me.Text = Utilidades.fix(Me._numero, False, False)
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
 
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un número mayor o igual a " & Me.Minimo.ToString, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
