@@ -69,7 +69,7 @@ Public Class TextBoxPorcentaje
                 MessageBox.Show("Por favor ingrese un monto entre 0 y 100.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
                 Me._valor = value
-                MyBase.Text = Me._valor.ToString(Constantes.FPorcentaje(3))
+                MyBase.Text = Me._valor.ToString(Constantes.FPorcentaje(Me.Decimales))
             End If
         End Set
     End Property
