@@ -23,7 +23,13 @@ Public Class Hijos
             hijo.id = ultimo_id
         End If
 
+        If lista_hijos.ContainsKey(hijo.id) Then
+            desvincular(lista_hijos.Item(hijo.id))
+        End If
+
         AddHandler hijo.Actualizado, AddressOf hijo_actualizado
+        Dim formulario As System.Windows.Forms.Form = TryCast(hijo, System.Windows.Forms.Form)
+        If formulario IsNot Nothing Then AddHandler formulario.FormClosed, AddressOf hijo_cerrado
 
         If lista_hijos.ContainsKey(hijo.id) Then
             lista_hijos.Item(hijo.id) = hijo
@@ -49,7 +55,18 @@ Public Class Hijos
     End Sub
 
     Private Sub hijo_cerrado(sender As Object, e As FormClosedEventArgs)
-        lista_hijos.Clear()
+        Dim hijo As IFormEdicion = TryCast(sender, IFormEdicion)
+        If hijo Is Nothing Then Return
+        desvincular(hijo)
+        If lista_hijos.ContainsKey(hijo.id) AndAlso lista_hijos.Item(hijo.id) Is hijo Then
+            lista_hijos.Remove(hijo.id)
+        End If
+    End Sub
+
+    Private Sub desvincular(hijo As IFormEdicion)
+        RemoveHandler hijo.Actualizado, AddressOf hijo_actualizado
+        Dim formulario As System.Windows.Forms.Form = TryCast(hijo, System.Windows.Forms.Form)
+        If formulario IsNot Nothing Then RemoveHandler formulario.FormClosed, AddressOf hijo_cerrado
     End Sub
 
     ''' <summary>
@@ -57,7 +74,7 @@ Public Class Hijos
     ''' </summary>
     Private Sub cerrar_todos(sender As Object, e As FormClosedEventArgs) Handles _padre.FormClosed
 
-        For Each f As DORSANIA.General.Controles.Edicion.Form In lista_hijos.Values
+        For Each f As DORSANIA.General.Controles.Edicion.Form In New List(Of IFormEdicion)(lista_hijos.Values)
             f.Close()
         Next
 
