@@ -38,7 +38,7 @@ Public Class TextBoxDecimal
                 End If
 
                 Me.Text = _numero.ToString(Me.Formato)
-            Catch ex As System.FormatException
+            Catch ex As System.Exception When TypeOf ex Is System.FormatException OrElse TypeOf ex Is System.Data.InvalidExpressionException OrElse TypeOf ex Is System.InvalidCastException OrElse TypeOf ex Is System.ArithmeticException
                 Me.SelectAll()
                 MessageBox.Show("Por favor ingrese un número mayor o igual a " &
                                 Me.Minimo.ToString(Me.Formato) & ".",
