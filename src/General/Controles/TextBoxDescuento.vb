@@ -84,9 +84,13 @@ Public Class TextBoxDescuento
     End Property
 
     Public Sub setMonto(ByVal monto As Decimal, ByVal total As Decimal)
+        Dim anterior As Decimal = _monto
         _monto = monto
-        ' Checks the given amount against the total without reading the text.
-        validar(total, False)
+        ' Checks the given amount against the total without reading the text; a rejected amount
+        ' leaves the previous one in place.
+        If validar(total, False) Then
+            _monto = anterior
+        End If
 
     End Sub
 
