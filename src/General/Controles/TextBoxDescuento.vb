@@ -37,7 +37,7 @@ Public Class TextBoxDescuento
                 MessageBox.Show("Por favor ingrese un monto mayor o igual a 0.",
                                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return True
-            Catch ex As System.FormatException
+            Catch ex As System.Exception When TypeOf ex Is System.FormatException OrElse TypeOf ex Is System.OverflowException
                 Me.SelectAll()
                 MessageBox.Show("Por favor ingrese un monto mayor o igual a 0.",
                                 Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -139,7 +139,7 @@ Public Class TextBoxMoneda : Inherits TextBox
     ''' <summary>
     ''' The section after ';' formats negative amounts inside parentheses.
     ''' </summary>
-    Private _formato As String = "{0}#,##0.00;({0}#,##0.00)"
+    Private _formato As String = "#,##0.00;(#,##0.00)"
 
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
         MyBase.OnValidating(e)
@@ -158,6 +158,13 @@ Public Class TextBoxMoneda : Inherits TextBox
 
         Try
             Me._monto = Decimal.Parse(Utilidades.limpiar_numero(Me.Text))
+        Catch ex As OverflowException
+            Me.SelectAll()
+            MessageBox.Show("Por favor ingrese un monto válido.",
+                            Application.ProductName,
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Exclamation)
+            Return True
         Catch ex As ArgumentOutOfRangeException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0",
@@ -252,6 +259,13 @@ Public Class TextBoxPorcentaje : Inherits TextBox
             ' Text is rewritten before the range check, so a rejected value is shown reformatted
             ' and selected.
             MyBase.Text = Me._valor.ToString(Constantes.FPorcentaje(3))
+        Catch ex As OverflowException
+            Me.SelectAll()
+            MessageBox.Show("Por favor ingrese un monto entre 0 y 100.",
+                            Application.ProductName,
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Exclamation)
+            Return True
         Catch ex As ArgumentOutOfRangeException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto entre 0 y 100.",

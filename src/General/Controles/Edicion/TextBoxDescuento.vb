@@ -22,7 +22,7 @@ Public Class TextBoxDescuento
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False

@@ -24,7 +24,7 @@ Public Class TextBoxMoneda
             e.Cancel = True
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
             Me.SelectAll()
             e.Cancel = True
             MessageBox.Show("Por favor ingrese un monto mayor o igual a 0", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -33,7 +33,7 @@ Public Class TextBoxPorcentaje
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto entre 0 y 100.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return True
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto entre 0 y 100.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return True
