@@ -20,6 +20,11 @@ Public Class Asociaciones
     Private WithEvents hijos_categorias As Hijos
     Private WithEvents hijos_productos As Hijos
 
+    ''' <summary>
+    ''' Link type of the editor that raised the last Actualizar event.
+    ''' </summary>
+    Private tipo_actualizado As TipoAsociacion
+
     Public Sub New()
         InitializeComponent()
         Size = New Size(535, 570)
@@ -293,15 +298,30 @@ Public Class Asociaciones
     End Sub
 
     ''' <summary>
-    ''' Reloads the list and selects the row whose id matches the edited link. If the current filter
+    ''' Reloads the list and selects the row whose id and type match the edited link. If the current filter
     ''' hides that row, nothing is selected.
     ''' </summary>
-    Private Sub actualizar(id As Object) Handles hijos_productos.Actualizar, hijos_cuentas.Actualizar, hijos_categorias.Actualizar
+    Private Sub actualizar_productos(id As Object) Handles hijos_productos.Actualizar
+        tipo_actualizado = TipoAsociacion.Producto
+        actualizar(id)
+    End Sub
+
+    Private Sub actualizar_cuentas(id As Object) Handles hijos_cuentas.Actualizar
+        tipo_actualizado = TipoAsociacion.CuentaBancaria
+        actualizar(id)
+    End Sub
+
+    Private Sub actualizar_categorias(id As Object) Handles hijos_categorias.Actualizar
+        tipo_actualizado = TipoAsociacion.Categoria
+        actualizar(id)
+    End Sub
+
+    Private Sub actualizar(id As Object)
         cargar_lista()
         filtrar()
 
         For Each row As DataGridViewRow In dgvLista.Rows
-            If CInt(row.Cells(0).Value) = CInt(id) Then
+            If CInt(row.Cells(0).Value) = CInt(id) AndAlso CInt(row.Cells("tipo").Value) = CInt(tipo_actualizado) Then
                 row.Selected = True
                 dgvLista.CurrentCell = row.Cells(1)
             End If
