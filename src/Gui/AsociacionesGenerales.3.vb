@@ -262,7 +262,7 @@ Partial Public Class AsociacionesGenerales
     ''' with its own window field and model property.
     ''' </summary>
     Private Sub btnAguinaldo_Click(sender As Object, e As EventArgs) Handles btnAguinaldo.Click
-        If Not Utilidades.se_puede_abrir(f_aguinaldo) Then f_aguinaldo = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_aguinaldo) Then f_aguinaldo = New BusquedaCuentasContables("Asociar Aguinaldo")
         f_aguinaldo.Show()
         f_aguinaldo.Focus()
     End Sub
@@ -274,7 +274,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnBonificaciones_Click(sender As Object, e As EventArgs) Handles btnBonificaciones.Click
-        If Not Utilidades.se_puede_abrir(f_bonificaciones) Then f_bonificaciones = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_bonificaciones) Then f_bonificaciones = New BusquedaCuentasContables("Asociar Bonificaciones")
         f_bonificaciones.Show()
         f_bonificaciones.Focus()
     End Sub
@@ -286,7 +286,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnBono14_Click(sender As Object, e As EventArgs) Handles btnBono14.Click
-        If Not Utilidades.se_puede_abrir(f_bono14) Then f_bono14 = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_bono14) Then f_bono14 = New BusquedaCuentasContables("Asociar Bono 14")
         f_bono14.Show()
         f_bono14.Focus()
     End Sub
@@ -298,7 +298,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnComisiones_Click(sender As Object, e As EventArgs) Handles btnComisiones.Click
-        If Not Utilidades.se_puede_abrir(f_comisiones) Then f_comisiones = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_comisiones) Then f_comisiones = New BusquedaCuentasContables("Asociar Comisiones")
         f_comisiones.Show()
         f_comisiones.Focus()
     End Sub
@@ -310,7 +310,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnDescuentos_Click(sender As Object, e As EventArgs) Handles btnDescuentos.Click
-        If Not Utilidades.se_puede_abrir(f_descuentos) Then f_descuentos = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_descuentos) Then f_descuentos = New BusquedaCuentasContables("Asociar Descuentos")
         f_descuentos.Show()
         f_descuentos.Focus()
     End Sub

@@ -8,7 +8,7 @@ Partial Public Class AsociacionesGenerales
         ' When it fails, a new BusquedaCuentasContables is assigned. Because the field is declared
         ' WithEvents, the Handles clause on horas_dobles_seleccionado then moves to the new
         ' instance, and the old instance no longer reaches this form.
-        If Not Utilidades.se_puede_abrir(f_horas_dobles) Then f_horas_dobles = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_horas_dobles) Then f_horas_dobles = New BusquedaCuentasContables("Asociar Horas Dobles")
         ' Show is non-modal, so several lookups can be open at once while the user keeps working
         ' in this form. Focus brings the lookup to the front when it was already shown.
         f_horas_dobles.Show()
@@ -31,7 +31,7 @@ Partial Public Class AsociacionesGenerales
         ' This follows the same pattern as the horas_dobles lookup: an existing window is reused,
         ' and a replaced one stops sending selections here. Every open button below works the same
         ' way.
-        If Not Utilidades.se_puede_abrir(f_horas_extra) Then f_horas_extra = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_horas_extra) Then f_horas_extra = New BusquedaCuentasContables("Asociar Horas Extra")
         f_horas_extra.Show()
         f_horas_extra.Focus()
     End Sub
@@ -45,7 +45,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnIgss_Click(sender As Object, e As EventArgs) Handles btnIgss.Click
-        If Not Utilidades.se_puede_abrir(f_igss) Then f_igss = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_igss) Then f_igss = New BusquedaCuentasContables("Asociar IGSS")
         f_igss.Show()
         f_igss.Focus()
     End Sub
@@ -57,7 +57,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnIgssPatronal_Click(sender As Object, e As EventArgs) Handles btnIgssPatronal.Click
-        If Not Utilidades.se_puede_abrir(f_igss_patronal) Then f_igss_patronal = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_igss_patronal) Then f_igss_patronal = New BusquedaCuentasContables("Asociar IGSS Patronal")
         f_igss_patronal.Show()
         f_igss_patronal.Focus()
     End Sub
@@ -69,7 +69,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnIntecap_Click(sender As Object, e As EventArgs) Handles btnIntecap.Click
-        If Not Utilidades.se_puede_abrir(f_intecap) Then f_intecap = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_intecap) Then f_intecap = New BusquedaCuentasContables("Asociar INTECAP")
         f_intecap.Show()
         f_intecap.Focus()
     End Sub
@@ -81,7 +81,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnIrtra_Click(sender As Object, e As EventArgs) Handles btnIrtra.Click
-        If Not Utilidades.se_puede_abrir(f_irtra) Then f_irtra = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_irtra) Then f_irtra = New BusquedaCuentasContables("Asociar IRTRA")
         f_irtra.Show()
         f_irtra.Focus()
     End Sub
@@ -93,7 +93,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnIsr_Click(sender As Object, e As EventArgs) Handles btnIsr.Click
-        If Not Utilidades.se_puede_abrir(f_isr) Then f_isr = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_isr) Then f_isr = New BusquedaCuentasContables("Asociar ISR")
         f_isr.Show()
         f_isr.Focus()
     End Sub
@@ -105,7 +105,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnOtrasRetenciones_Click(sender As Object, e As EventArgs) Handles btnOtrasRetenciones.Click
-        If Not Utilidades.se_puede_abrir(f_otras_retenciones) Then f_otras_retenciones = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_otras_retenciones) Then f_otras_retenciones = New BusquedaCuentasContables("Asociar Otras Retenciones")
         f_otras_retenciones.Show()
         f_otras_retenciones.Focus()
     End Sub
@@ -117,7 +117,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnOtrosDescuentos_Click(sender As Object, e As EventArgs) Handles btnOtrosDescuentos.Click
-        If Not Utilidades.se_puede_abrir(f_otros_descuentos) Then f_otros_descuentos = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_otros_descuentos) Then f_otros_descuentos = New BusquedaCuentasContables("Asociar Otros Descuentos")
         f_otros_descuentos.Show()
         f_otros_descuentos.Focus()
     End Sub
@@ -129,7 +129,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnOtrosGastos_Click(sender As Object, e As EventArgs) Handles btnOtrosGastos.Click
-        If Not Utilidades.se_puede_abrir(f_otros_gastos) Then f_otros_gastos = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_otros_gastos) Then f_otros_gastos = New BusquedaCuentasContables("Asociar Otros Gastos")
         f_otros_gastos.Show()
         f_otros_gastos.Focus()
     End Sub
@@ -141,7 +141,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnOtrosIngresos_Click(sender As Object, e As EventArgs) Handles btnOtrosIngresos.Click
-        If Not Utilidades.se_puede_abrir(f_otros_ingresos) Then f_otros_ingresos = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_otros_ingresos) Then f_otros_ingresos = New BusquedaCuentasContables("Asociar Otros Ingresos")
         f_otros_ingresos.Show()
         f_otros_ingresos.Focus()
     End Sub
@@ -153,7 +153,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnPasivoLaboral_Click(sender As Object, e As EventArgs) Handles btnPasivoLaboral.Click
-        If Not Utilidades.se_puede_abrir(f_pasivo_laboral) Then f_pasivo_laboral = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_pasivo_laboral) Then f_pasivo_laboral = New BusquedaCuentasContables("Asociar Pasivo Laboral")
         f_pasivo_laboral.Show()
         f_pasivo_laboral.Focus()
     End Sub
@@ -165,7 +165,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnProvisionAguinaldo_Click(sender As Object, e As EventArgs) Handles btnProvisionAguinaldo.Click
-        If Not Utilidades.se_puede_abrir(f_provision_aguinaldo) Then f_provision_aguinaldo = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_provision_aguinaldo) Then f_provision_aguinaldo = New BusquedaCuentasContables("Asociar Provisión Aguinaldo")
         f_provision_aguinaldo.Show()
         f_provision_aguinaldo.Focus()
     End Sub
@@ -177,7 +177,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnProvisionBono14_Click(sender As Object, e As EventArgs) Handles btnProvisionBono14.Click
-        If Not Utilidades.se_puede_abrir(f_provision_bono14) Then f_provision_bono14 = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_provision_bono14) Then f_provision_bono14 = New BusquedaCuentasContables("Asociar Provisión Bono 14")
         f_provision_bono14.Show()
         f_provision_bono14.Focus()
     End Sub
@@ -189,7 +189,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnSueldos_Click(sender As Object, e As EventArgs) Handles btnSueldos.Click
-        If Not Utilidades.se_puede_abrir(f_sueldos) Then f_sueldos = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_sueldos) Then f_sueldos = New BusquedaCuentasContables("Asociar Sueldos")
         f_sueldos.Show()
         f_sueldos.Focus()
     End Sub
@@ -201,7 +201,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnSueldosPorPagar_Click(sender As Object, e As EventArgs) Handles btnSueldosPorPagar.Click
-        If Not Utilidades.se_puede_abrir(f_sueldos_por_pagar) Then f_sueldos_por_pagar = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_sueldos_por_pagar) Then f_sueldos_por_pagar = New BusquedaCuentasContables("Asociar Sueldos por Pagar")
         f_sueldos_por_pagar.Show()
         f_sueldos_por_pagar.Focus()
     End Sub
@@ -213,7 +213,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnCuotasPatronalesPorPagar_Click(sender As Object, e As EventArgs) Handles btnCuotasPatronalesPorPagar.Click
-        If Not Utilidades.se_puede_abrir(f_cuotas_patronales_por_pagar) Then f_cuotas_patronales_por_pagar = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_cuotas_patronales_por_pagar) Then f_cuotas_patronales_por_pagar = New BusquedaCuentasContables("Asociar Cuotas Patronales por Pagar")
         f_cuotas_patronales_por_pagar.Show()
         f_cuotas_patronales_por_pagar.Focus()
     End Sub
@@ -229,7 +229,7 @@ Partial Public Class AsociacionesGenerales
     ''' provision button. Both can be open at the same time, and each writes only its own field.
     ''' </summary>
     Private Sub btnProvisionesBono14_Click(sender As Object, e As EventArgs) Handles btnProvisionesBono14.Click
-        If Not Utilidades.se_puede_abrir(f_provisiones_bono14) Then f_provisiones_bono14 = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_provisiones_bono14) Then f_provisiones_bono14 = New BusquedaCuentasContables("Asociar Bono 14 Provisionado")
         f_provisiones_bono14.Show()
         f_provisiones_bono14.Focus()
     End Sub
@@ -243,7 +243,7 @@ Partial Public Class AsociacionesGenerales
     Private Sub btnProvisionesAguinaldo_Click(sender As Object, e As EventArgs) Handles btnProvisionesAguinaldo.Click
         ' This opens f_provisiones_aguinaldo, which is separate from f_provision_aguinaldo opened
         ' by btnProvisionAguinaldo.
-        If Not Utilidades.se_puede_abrir(f_provisiones_aguinaldo) Then f_provisiones_aguinaldo = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_provisiones_aguinaldo) Then f_provisiones_aguinaldo = New BusquedaCuentasContables("Asociar Aguinaldo Provisionado")
         f_provisiones_aguinaldo.Show()
         f_provisiones_aguinaldo.Focus()
     End Sub
@@ -255,7 +255,7 @@ Partial Public Class AsociacionesGenerales
     End Sub
 
     Private Sub btnProvisionPasivoLaboral_Click(sender As Object, e As EventArgs) Handles btnProvisionPasivoLaboral.Click
-        If Not Utilidades.se_puede_abrir(f_provision_pasivo_laboral) Then f_provision_pasivo_laboral = New BusquedaCuentasContables("Asociar Resultados")
+        If Not Utilidades.se_puede_abrir(f_provision_pasivo_laboral) Then f_provision_pasivo_laboral = New BusquedaCuentasContables("Asociar Pasivo Laboral Provisionado")
         f_provision_pasivo_laboral.Show()
         f_provision_pasivo_laboral.Focus()
     End Sub
