@@ -301,7 +301,7 @@ Public Class AsociadosComprasVentas
         Me.labelSaldoSel.Text = (totalHaber - totalDebe).ToString("#,##0.00;(#,##0.00);0.00")
     End Sub
 
-    Private Sub dgvLista_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvLista.CellFormatting
+    Private Sub dgvPartidas_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvPartidas.CellFormatting
         If cuentaContable = Integer.MinValue Then Exit Sub
         If e.RowIndex < 0 OrElse e.RowIndex >= dgvPartidas.Rows.Count Then Exit Sub
 
