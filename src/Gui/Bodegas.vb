@@ -123,6 +123,7 @@ Public Class Bodegas
     End Sub
 
     Private Sub lstCategorias_DoubleClick(sender As Object, e As EventArgs) Handles lstCategorias.DoubleClick
+        If lstCategorias.SelectedIndex = -1 Then Return
         editar()
     End Sub
 
