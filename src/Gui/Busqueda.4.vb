@@ -181,7 +181,7 @@ Partial Public Class Busqueda
                     Continue For
                 ElseIf respuesta = ReenviarVenta.Respuesta.Pendiente Then
                     Dim mensaje As String = String.Format("La venta {0} ya fue enviada por correo el {1} por el usuario {2}." & vbCrLf & "¿Desea reenviarla?", venta.get_numero_completo(False), venta.enviada_por_correo.ToString("dd/MM/yyyy"), venta.enviada_por_correo_usuario)
-                    Dim resp As New ReenviarVenta(mensaje)
+                    Using resp As New ReenviarVenta(mensaje)
                     resp.ShowDialog(Me)
                     If ReenviarVenta.Respuesta.No = resp.Seleccionado Then
                         row.DefaultCellStyle.SelectionBackColor = original_color
@@ -193,6 +193,7 @@ Partial Public Class Busqueda
                     ElseIf ReenviarVenta.Respuesta.TodoSi = resp.Seleccionado Then
                         respuesta = ReenviarVenta.Respuesta.TodoSi
                     End If
+                    End Using
                 End If
             End If
 
@@ -204,6 +205,7 @@ Partial Public Class Busqueda
             ' Finally below so the disposed report holds no delegate to this form.
             AddHandler rptVenta.GetReportParameter, AddressOf parametrosImpresionVenta
 
+            Try
             If serie.es_electronica Then
                 venta.template_fel(ReportManager1, rptVenta)
             Else
@@ -212,7 +214,6 @@ Partial Public Class Busqueda
 
             rptVenta.RenderDocument()
 
-            Try
                 exportFilter.Export(rptVenta.Document, Fel.ventaPDF(venta), False)
                 ' The printed flag is written only on the first export; later exports of the same
                 ' sale do not call update.
@@ -349,6 +350,7 @@ Partial Public Class Busqueda
             AddHandler rptVenta.GetReportParameter, AddressOf parametrosImpresionVenta
 
             ' Non-electronic series were skipped above, so only template_fel runs in this loop.
+            Try
             If serie.es_electronica Then
                 venta.template_fel(ReportManager1, rptVenta)
             Else
@@ -356,7 +358,6 @@ Partial Public Class Busqueda
             End If
 
             rptVenta.RenderDocument()
-            Try
                 ' A PDF failure here still leaves the sale counted as certified.
                 exportFilter.Export(rptVenta.Document, Fel.ventaPDF(venta), False)
                 If Not venta.impresa Then
