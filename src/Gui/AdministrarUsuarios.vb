@@ -40,7 +40,7 @@ Public Class AdministrarUsuarios
         If txtBuscar.TextLength > 0 Then
             ' Single quotes are doubled because the text goes inside a quoted DataView filter
             ' literal.
-            filtro = "nombre LIKE '*" & txtBuscar.Text.Replace("'", "''") & "*' AND "
+            filtro = "nombre LIKE '*" & Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''") & "*' AND "
         End If
 
         If chkDesactivados.Checked Then
@@ -68,7 +68,7 @@ Public Class AdministrarUsuarios
         disparar_itemcheck = False
         Dim filtro As String = "tipo=" + Utilidades.fix(CStr(cbbTipo.SelectedItem), True, False)
         If txtFiltrarPermisos.Text <> "" Then
-            filtro = filtro + String.Format(" AND nombre like '*{0}*'", txtFiltrarPermisos.Text.Replace("'", "''"))
+            filtro = filtro + String.Format(" AND nombre like '*{0}*'", Regex.Replace(txtFiltrarPermisos.Text, "[\[\]\*%]", "[$0]").Replace("'", "''"))
         End If
         b_tareas.Filter = filtro
         ' Check marks belong to item positions, not rows, so they are recalculated after every

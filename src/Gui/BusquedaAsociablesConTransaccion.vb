@@ -261,6 +261,8 @@ Public Class BusquedaAsociablesConTransaccion
                 ' Doubling single quotes keeps the typed text inside the quoted literal of the
                 ' filter expression.
                 Dim texto As String = txtBuscar.Text.Replace("'", "''")
+                ' Wildcard and bracket characters are wrapped in brackets so they match literally.
+                texto = Regex.Replace(texto, "[\[\]*%]", "[$0]")
                 ' The '*' at both ends makes this a contains match on name or number.
                 filtro = filtro & " AND (nombre LIKE '*" & texto & "*'"
                 filtro = filtro & " OR numero LIKE '*" & texto & "*')"

@@ -188,7 +188,7 @@ Public Class ListasPreciosAdmin
         Dim dv As DataView = dgvLista.DataSource
         Dim condiciones As String = ""
         ' Quotes are doubled so the search text stays inside the RowFilter string literal.
-        Dim texto_lista = txtBuscar.Text.Replace("'", "''")
+        Dim texto_lista = Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''")
 
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then condiciones = "(codigo like '*" & texto_lista & "*' OR nombre Like '*" & texto_lista & "*') AND "
         If Not IsNothing(cbbFiltro.SelectedItem) AndAlso Not cbbFiltro.SelectedItem.ToString = "< todos >" Then condiciones &= String.Format("aplicado_en = '{0}' AND ", cbbFiltro.SelectedItem.ToString)

@@ -29,7 +29,7 @@ Namespace Gui
                             'tipo de documento
                             If CStr(cbbDocumento.SelectedItem) <> "< todos >" Then condicion = $"tipo ={fix(CStr(cbbDocumento.SelectedItem))} AND "
                             'texto a buscar
-                            If Not String.IsNullOrEmpty(txtBuscar.Text) Then condicion &= $"(numero like '*{txtBuscar.Text.Replace("'", "''")}*' OR nombre Like '*{txtBuscar.Text.Replace("'", "''")}*') AND "
+                            If Not String.IsNullOrEmpty(txtBuscar.Text) Then condicion &= $"(numero like '*{Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''")}*' OR nombre Like '*{Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''")}*') AND "
                             'lote de operacion
                             If CStr(cbbLote.SelectedItem) <> "< todos >" Then condicion &= $"lote_operacion ={fix(CStr(cbbLote.SelectedItem))} AND "
                             ' Drop the trailing " AND " (5 characters). If no stamp is checked,
