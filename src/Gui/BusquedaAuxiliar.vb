@@ -53,6 +53,7 @@ Namespace Gui
             cargar_lista()
 
             inicializado = True
+            filtrar()
             If dgvLista.Rows.Count > 0 Then
                 dgvLista.Focus()
             End If
@@ -126,7 +127,7 @@ Namespace Gui
                 ' Quotes are doubled so the text stays inside the quoted literal of the RowFilter
                 ' expression. The surrounding * make it a substring match: "12" matches numero
                 ' "F-0012".
-                Dim texto As String = txtBuscar.Text.Replace("'", "''")
+                Dim texto As String = System.Text.RegularExpressions.Regex.Replace(txtBuscar.Text, "[\*%\[\]]", "[$0]").Replace("'", "''")
                 filtro &= " AND (nombre LIKE '*" & texto & "*'"
                 filtro &= " OR numero LIKE '*" & texto & "*')"
             End If
