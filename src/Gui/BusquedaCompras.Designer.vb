@@ -195,6 +195,7 @@ Partial Class BusquedaCompras
         '
         'StatusStrip1
         '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1, Me.TotalToolStripStatusLabel, Me.TotalToolStripLabel})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 411)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(652, 22)
