@@ -4,6 +4,7 @@ Public Class BusquedaCotizaciones
     Private inicializado As Boolean
     Public Event seleccionado(seleccion As List(Of Integer))
     Private _id_cliente As Integer
+    Private _recargar As Action
 
     Public Sub New(cliente As Contacto)
 
@@ -20,6 +21,7 @@ Public Class BusquedaCotizaciones
         crear_columnas()
         cargar_lista(cliente.id)
         _id_cliente = cliente.id
+        _recargar = Sub() cargar_lista(_id_cliente)
         MyBase.Size = New Size(475, 485)
         MyBase.Icon = My.Resources.busqueda
         inicializado = True
@@ -37,6 +39,7 @@ Public Class BusquedaCotizaciones
 
         crear_columnas()
         cargar_lista()
+        _recargar = Sub() cargar_lista()
         MyBase.Size = New Size(475, 485)
         MyBase.Icon = My.Resources.busqueda
         inicializado = True
@@ -54,6 +57,7 @@ Public Class BusquedaCotizaciones
 
         crear_columnas()
         cargar_lista_hojas()
+        _recargar = Sub() cargar_lista_hojas()
         MyBase.Size = New Size(475, 485)
         MyBase.Icon = My.Resources.busqueda
         ' Linking to a sheet allows a single row, so get_seleccion returns at most one id.
@@ -161,7 +165,7 @@ Public Class BusquedaCotizaciones
     Private Sub limpiar()
         Me.txtBuscar.Clear()
         Me.txtBuscar.Focus()
-        cargar_lista(_id_cliente)
+        _recargar.Invoke()
         filtrar()
     End Sub
 
