@@ -123,6 +123,7 @@ Public Class BusquedaAnticipos
 
         ' An empty filter shows every row again.
         data.RowFilter = filtro
+        TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
     End Sub
 
     Private Function get_seleccion() As List(Of Integer)

@@ -269,6 +269,7 @@ Public Class BusquedaAsociablesConTransaccion
             End If
 
             vw.RowFilter = filtro
+            Me.TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
             Me.dgvLista.ClearSelection()
         End If
     End Sub

@@ -105,8 +105,8 @@ Namespace Gui
             ' A new DataView carries no RowFilter, so the operator and text filters are dropped
             ' here until filtrar runs again.
             dgvLista.DataSource = dv
-            ' Counts the rows just loaded, before any RowFilter; filtrar does not update this
-            ' label.
+            ' Counts the rows just loaded, before any RowFilter; filtrar counts again after
+            ' filtering.
             TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString()
             dgvLista.ClearSelection()
 
@@ -133,6 +133,7 @@ Namespace Gui
             End If
 
             dv.RowFilter = filtro
+            TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString()
             dgvLista.ClearSelection()
         End Sub
 

@@ -137,6 +137,7 @@ Public Class BusquedaCotizaciones
                     filtro &= " OR numero LIKE '*" & texto & "*'"
                 End If
                 Fuente.RowFilter = filtro
+                Me.TotalToolStripStatusLabel.Text = Me.dgvLista.RowCount.ToString()
 
             End If
         End If

@@ -137,6 +137,7 @@ Public Class BusquedaHojasTrabajo
 
                 ' An empty filter removes filtering and shows all loaded rows.
                 lista.RowFilter = filtro
+                TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
             End If
         End If
     End Sub

@@ -91,6 +91,7 @@ Public Class BusquedaPrestamosCuotasPendientes
 
         ' An empty filter clears RowFilter and shows every row again.
         lst.RowFilter = filtro
+        TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
     End Sub
 
     Private Function escapar_like(texto As String) As String

@@ -93,6 +93,7 @@ Public Class BusquedaProyectos
                 End If
                 ' An empty filter string removes the filter and shows every loaded row.
                 dv.RowFilter = str
+                TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
             End If
         End If
     End Sub

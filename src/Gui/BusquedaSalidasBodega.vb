@@ -72,6 +72,7 @@ Public Class BusquedaSalidasBodega
 
                 ' An empty expression removes the filter and shows every row.
                 vista.RowFilter = expresion
+                TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString()
             End If
         End If
     End Sub
