@@ -224,6 +224,7 @@ Partial Class BusquedaVentas
         '
         'StatusStrip1
         '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TotalToolStripLabel, Me.ToolStripStatusLabel1, Me.TotalToolStripStatusLabel})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 459)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(969, 22)
