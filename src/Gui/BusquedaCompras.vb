@@ -121,6 +121,7 @@ Public Class BusquedaCompras
             ' With no date the filter stays empty, which removes any earlier date filter.
             If txtFecha.Fecha > Nothing Then filtro = "emitida = " & Utilidades.fix(txtFecha.Fecha, True)
             dv.RowFilter = filtro
+            TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
         End If
     End Sub
 

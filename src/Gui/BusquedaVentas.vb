@@ -122,6 +122,7 @@ Partial Public Class BusquedaVentas
 
 
         dv.RowFilter = filtro
+        TotalToolStripStatusLabel.Text = dgvLista.RowCount.ToString
 
     End Sub
 
