@@ -172,7 +172,7 @@ Public Class Caja
             .Columns(5).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             ' The third section makes a zero dollar amount show as "-".
-            .Columns(5).DefaultCellStyle.Format = "$#,##0.00;(Q#,##0.00);-"
+            .Columns(5).DefaultCellStyle.Format = "$#,##0.00;($#,##0.00);-"
             .Columns(5).Width = ancho_moneda
 
             ' tarjeta
@@ -956,7 +956,7 @@ Public Class Caja
             Case c_salida
                 e.CellStyle.ForeColor = Me.FORECOLOR_SALIDA
             Case c_venta
-                If Not CBool(Me.dgvLista.Rows(e.RowIndex).Cells(9).Value) Then
+                If CBool(Me.dgvLista.Rows(e.RowIndex).Cells(9).Value) Then
                     e.CellStyle.BackColor = Me.BACKCOLOR_IMPRESA
                     e.CellStyle.SelectionBackColor = Me.SELBACKCOLOR_IMPRESA
                 End If
@@ -965,7 +965,7 @@ Public Class Caja
                     e.CellStyle.ForeColor = Color.White
                 End If
             Case c_recibo
-                If Not CBool(Me.dgvLista.Rows(e.RowIndex).Cells(9).Value) Then
+                If CBool(Me.dgvLista.Rows(e.RowIndex).Cells(9).Value) Then
                     e.CellStyle.BackColor = Me.BACKCOLOR_IMPRESA
                     e.CellStyle.SelectionBackColor = Me.SELBACKCOLOR_IMPRESA
                 End If
@@ -1232,9 +1232,9 @@ Public Class Caja
             tCorte = DORSANIA.Dal.Pg.Query.tabla(Venta.corte_general(Me.dtFecha.Value), "tabla")
         Else
             Dim usuario_sesion As Usuario = Usuario.actual
-            ' The title names the logged-in session user, while the data come from the user
-            ' selected in the combo.
-            Me.usuario_actual = " de " + usuario_sesion.nombre
+            ' The title names the user selected in the combo, the same user the data come
+            ' from.
+            Me.usuario_actual = " de " + Me.cbbUsuario.Text
             tCorte = DORSANIA.Dal.Pg.Query.tabla(Venta.corte_usuario(Me.dtFecha.Value, Me.cbbUsuario.SelectedValue.ToString), "tabla")
         End If
         tCorte.TableName = "Corte"
@@ -1437,6 +1437,7 @@ Public Class Caja
                             End With
                         End While
                     End If
+                    lv.Close()
             End Select
         Next
 
