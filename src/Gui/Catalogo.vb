@@ -83,11 +83,11 @@ Public Class Catalogo
             CategorizarToolStripMenuItem.Enabled = False
         End If
         permitidoEditar = Sesion.permitidos().tareaPermitida(Tarea.Tareas.EditarFichaProducto)
-        AgregarNuevoToolStripMenuItem.Enabled = permitidoEditar
+        AgregarNuevoToolStripMenuItem.Enabled = permitidoEditar AndAlso Not parametros.es_sucursal
         AgregarLibroToolStripMenuItem.Enabled = permitidoEditar
         AgregarNuevoProductoConsignaciónToolStripMenuItem.Enabled = permitidoEditar
         AgregarNuevoLibroConsignaciónToolStripMenuItem.Enabled = permitidoEditar
-        CategorizarToolStripMenuItem.Enabled = permitidoEditar
+        CategorizarToolStripMenuItem.Enabled = permitidoEditar AndAlso Not parametros.es_sucursal
         SincronizarToolStripMenuItem.Enabled = permitidoEditar
         LímitesDeDescuentosToolStripMenuItem.Enabled = Sesion.permitidos().tareaPermitida(Tarea.Tareas.LimitesDescuentoProductos)
         ' Set last. Handlers that fire while the combos and grid are being set up check this flag
@@ -947,7 +947,7 @@ Public Class Catalogo
         Dim archivos As New List(Of String)
         For Each row As DataGridViewRow In dgvLista.SelectedRows
             Dim producto As New Producto(Utilidades.nz_integer(row.Cells("id").Value))
-            archivos.AddRange(Sesion.listarImagenes(String.Format("{0}-{1}*.jpg", producto.tabla, producto.id), True))
+            archivos.AddRange(Sesion.listarImagenes(String.Format("{0}-{1}-*.jpg", producto.tabla, producto.id), True))
         Next
         ' For each listed file, if a file of the same name no longer exists in the documents
         ' folder, the listed file is deleted. If it still exists, it is copied over the
@@ -987,7 +987,11 @@ Public Class Catalogo
         filtrar()
         mostrarColumnasFiltro()
 
-        MessageBox.Show("Sincronizado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("Sincronizado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
     End Sub
 
     Private Sub SincronizarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SincronizarToolStripMenuItem.Click
@@ -1040,7 +1044,11 @@ Public Class Catalogo
     Private Sub exportarSincronizarTerminado(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwExportar.RunWorkerCompleted
         ToolStripProgressBar1.Visible = False
         ToolStripProgressBar1.ToolTipText = ""
-        MessageBox.Show("Exportado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("Exportado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
     End Sub
 
     Private Sub ExportarParaSincronizarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportarParaSincronizarToolStripMenuItem.Click
@@ -1094,12 +1102,14 @@ Public Class Catalogo
             producto.update()
         Next
         cargarProductos(chkInactivos.Checked)
+        filtrar()
         MessageBox.Show("Categorías actualizadas con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub actualizar_cat() Handles f_cat.Actualizado
         cargarCbbs()
         cargarProductos(chkInactivos.Checked)
+        filtrar()
     End Sub
 
     ''' <summary>
@@ -1152,6 +1162,9 @@ Public Class Catalogo
     End Sub
     Private WithEvents ImpresionEtiquetasCatalogo As New PerpetuumSoft.Reporting.Components.InlineReportSlot
     Private Sub EtiquetasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EtiquetasToolStripMenuItem.Click
+        If dgvLista.SelectedRows.Count = 0 Then
+            Exit Sub
+        End If
         f_etiquetas = New General.Controles.ImprimirEtiquetas
         f_etiquetas.Icon = My.Resources.catalogo
         If DialogResult.OK = f_etiquetas.ShowDialog() Then
