@@ -158,8 +158,8 @@ Public Class Categorias
 
 		Select Case e.KeyCode
 			Case Keys.Enter
-				Dim ed = New EditarCategoria(mostrarGrupos, lstCategorias.SelectedValue.ToString)
-				ed.ShowDialog()
+				f_cat = New EditarCategoria(mostrarGrupos, lstCategorias.SelectedValue.ToString)
+				f_cat.ShowDialog()
 			Case Keys.Delete
 				If lstCategorias.SelectedItems.Count = 1 Then
 					eliminarCategoria()
@@ -183,8 +183,8 @@ Public Class Categorias
 
 		Select Case e.KeyCode
 			Case Keys.Enter
-				Dim ed = New EditarCategoriaGrupo(lstGrupos.SelectedValue.ToString)
-				ed.ShowDialog()
+				f_grupo = New EditarCategoriaGrupo(lstGrupos.SelectedValue.ToString)
+				f_grupo.ShowDialog()
 			Case Keys.Delete
 				eliminarGrupo()
 		End Select
@@ -193,6 +193,11 @@ Public Class Categorias
 	Private Sub lstCategorias_DoubleClick(sender As Object, e As EventArgs) Handles lstCategorias.DoubleClick
 		If esSucursal Then Exit Sub
 		If lstCategorias.SelectedIndex = -1 Then Exit Sub
+
+		If Not Permiso.permitido(Tarea.Tareas.EditarFichaProducto) Then
+			MessageBox.Show("No tiene permiso para editar fichas de productos.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+			Exit Sub
+		End If
 
 		f_cat = New EditarCategoria(mostrarGrupos, lstCategorias.SelectedValue.ToString)
 		f_cat.ShowDialog()
@@ -203,6 +208,11 @@ Public Class Categorias
 		If Not lstGrupos.SelectedIndex >= 0 Then Exit Sub
 		If lstGrupos.SelectedValue.ToString = "< general >" Then Exit Sub
 		If lstGrupos.SelectedValue.ToString = "*" Then Exit Sub
+
+		If Not Permiso.permitido(Tarea.Tareas.EditarFichaProducto) Then
+			MessageBox.Show("No tiene permiso para editar fichas de productos.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+			Exit Sub
+		End If
 
 		f_grupo = New EditarCategoriaGrupo(lstGrupos.SelectedValue.ToString)
 		f_grupo.ShowDialog()
@@ -298,6 +308,7 @@ Public Class Categorias
 
 			MessageBox.Show("Categorías actualizadas con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
 			cargarListas()
+			filtrar()
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
