@@ -77,7 +77,7 @@ Public Class CategoriasServicios
                 If Not String.IsNullOrEmpty(txtBuscar.Text) Then
                     ' Single quotes are doubled so the typed text stays inside the RowFilter
                     ' string literal.
-                    f = "nombre Like '*" & txtBuscar.Text.Replace("'", "''") & "*' AND "
+                    f = "nombre Like '*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*' AND "
 
                 End If
 
@@ -254,6 +254,7 @@ Public Class CategoriasServicios
         End Try
 
         cargar_lista()
+        filtrar()
 
         For Each i As DataGridViewRow In dgvLista.Rows
             If CInt(i.Cells(0).Value) = CInt(id) Then
