@@ -153,8 +153,12 @@ Public Class CategoriasTransacciones
                 dgvLista.Rows.RemoveAt(row.Index)
             Catch ex As Dal.LlaveForaneaException
                 If DialogResult.Yes = MessageBox.Show(String.Format("Hay transacciones asignadas a la categoría {0}, ¿desea categorizar estas transacciones como 'no asignada' y eliminar la categoría {0}?", nombre), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
-                    Transaccion.Categorias.eliminar_y_marcar_no_asignada(row.Cells("id").Value)
-                    dgvLista.Rows.RemoveAt(row.Index)
+                    Try
+                        Transaccion.Categorias.eliminar_y_marcar_no_asignada(row.Cells("id").Value)
+                        dgvLista.Rows.RemoveAt(row.Index)
+                    Catch ex2 As Exception
+                        MessageBox.Show(ex2.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    End Try
                 End If
             Catch ex As Exception
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
