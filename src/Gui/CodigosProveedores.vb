@@ -138,7 +138,7 @@ Public Class CodigosProveedores
         If MessageBox.Show(String.Format(My.Resources.DeseaEliminar, "el código", codigo.codigo), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Return
         Try
             codigo.delete()
-            cargar_lista()
+            cargar_lista(nz_integer(cbbFiltro.SelectedValue))
             filtrar()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -156,7 +156,7 @@ Public Class CodigosProveedores
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         Next
-        cargar_lista()
+        cargar_lista(nz_integer(cbbFiltro.SelectedValue))
         filtrar()
     End Sub
 
@@ -179,7 +179,10 @@ Public Class CodigosProveedores
         End If
     End Sub
     Private Sub cbbFiltro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFiltro.SelectedIndexChanged
-        If inicializado Then cargar_lista(nz_integer(cbbFiltro.SelectedValue))
+        If inicializado Then
+            cargar_lista(nz_integer(cbbFiltro.SelectedValue))
+            filtrar()
+        End If
     End Sub
     Private Sub dgvLista_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvLista.CellDoubleClick
         If e.RowIndex <> -1 Then editar()
@@ -204,7 +207,7 @@ Public Class CodigosProveedores
     End Sub
 
     Private Sub actualizar_producto(id As Object) Handles hijos.Actualizar
-        cargar_lista()
+        cargar_lista(nz_integer(cbbFiltro.SelectedValue))
         filtrar()
         For Each fila As DataGridViewRow In dgvLista.Rows
             If CInt(fila.Cells(0).Value) = CInt(id) Then
