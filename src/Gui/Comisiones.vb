@@ -146,6 +146,7 @@ Public Class Comisiones : Inherits Form
     End Sub
     Private Sub filtrar_fechas()
         cargar_lista()
+        filtrar()
     End Sub
     Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
         filtrar()
@@ -203,12 +204,14 @@ Public Class Comisiones : Inherits Form
                             vd = New Vendedor(CInt(fila.Cells(0).Value))
                             ' A salesperson with sales shows a message, and the loop continues
                             ' with the rest. The list is reloaded once, after all deletes.
-                            Try
-                                vd.delete()
-                            Catch ex As LlaveForaneaException
-                                MessageBox.Show("No se puede eliminar porque tiene ventas asociadas.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            If vd.id <> 1 Then
+                                Try
+                                    vd.delete()
+                                Catch ex As LlaveForaneaException
+                                    MessageBox.Show("No se puede eliminar porque tiene ventas asociadas.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-                            End Try
+                                End Try
+                            End If
                         Next
                         Me.cargar_lista()
                         Me.filtrar()
