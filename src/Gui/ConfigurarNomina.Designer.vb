@@ -601,7 +601,7 @@ Partial Class ConfigurarNomina
         '
         'btnQuitar
         '
-        Me.btnQuitar.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnQuitar.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnQuitar.Enabled = False
         Me.btnQuitar.Location = New System.Drawing.Point(20, 89)
         Me.btnQuitar.Name = "btnQuitar"
@@ -612,7 +612,7 @@ Partial Class ConfigurarNomina
         '
         'btnOriginal
         '
-        Me.btnOriginal.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnOriginal.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOriginal.Location = New System.Drawing.Point(20, 120)
         Me.btnOriginal.Name = "btnOriginal"
         Me.btnOriginal.Size = New System.Drawing.Size(89, 25)
@@ -622,7 +622,7 @@ Partial Class ConfigurarNomina
         '
         'btnSubir
         '
-        Me.btnSubir.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnSubir.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSubir.Location = New System.Drawing.Point(20, 27)
         Me.btnSubir.Name = "btnSubir"
         Me.btnSubir.Size = New System.Drawing.Size(89, 25)
@@ -632,7 +632,7 @@ Partial Class ConfigurarNomina
         '
         'btnBajar
         '
-        Me.btnBajar.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnBajar.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnBajar.Enabled = False
         Me.btnBajar.Location = New System.Drawing.Point(20, 58)
         Me.btnBajar.Name = "btnBajar"
