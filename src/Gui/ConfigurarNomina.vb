@@ -62,12 +62,13 @@ Public Class ConfigurarNomina
     Private Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
         ' A name made only of spaces trims to empty and is rejected before any other field is
         ' copied.
-        m.nombre = txtNombre.Text.Trim
-        If String.IsNullOrEmpty(m.nombre) Then
+        Dim nombre = txtNombre.Text.Trim
+        If String.IsNullOrEmpty(nombre) Then
             MessageBox.Show("El nombre no puede quedar vacío.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtNombre.Focus()
             Return
         End If
+        m.nombre = nombre
 
         m.col_sueldo = chkSueldo.Checked
         m.col_bonificacion = chkBonificacion.Checked
