@@ -82,12 +82,13 @@ Public Class ConsultaEntregas
 
     Private Sub cargar_lista()
 
-        ' Each load creates a new view with no RowFilter, so the count shown covers every delivery
-        ' for the day and type.
+        ' Each load creates a new view; the current search text is applied to it again, so the
+        ' count shown matches the rows shown for the day and type.
         Dim vista As New DataView(EntregaVenta.lista_del_dia(dtFecha.Value, cbbTipo.SelectedValue))
         With dgvLista
             .DataSource = vista
             ToolStripCuenta.Text = vista.Count.ToString()
+            filtrar()
             .ClearSelection()
         End With
         Me.Text = "Entregas del " & dtFecha.Value.ToString("dd/MM/yyyy")
