@@ -629,6 +629,7 @@ Public Class Contactos
 
         If Me.dgvLista.SelectedRows.Count = 0 Then Exit Sub
 
+        If Utilidades.se_puede_abrir(Me.f_fecha) Then Me.f_fecha.Dispose()
         f_fecha = New SeleccionarFecha("Estado de Proyectos")
 
         'fecha final
@@ -713,6 +714,7 @@ Public Class Contactos
 
         If Me.dgvLista.SelectedRows.Count = 0 Then Exit Sub
 
+        If Utilidades.se_puede_abrir(Me.f_fecha) Then Me.f_fecha.Dispose()
         f_fecha = New SeleccionarFecha("Estado de Préstamos")
 
         'fecha final
@@ -756,6 +758,7 @@ Public Class Contactos
 
         If Me.dgvLista.SelectedRows.Count = 0 Then Exit Sub
 
+        If Utilidades.se_puede_abrir(Me.f_rango) Then Me.f_rango.Dispose()
         f_rango = New SeleccionarRango("Movimiento de Préstamos", True)
 
         del = Nothing
@@ -919,7 +922,7 @@ Public Class Contactos
 
         Dim id As Integer = Me.dgvLista.SelectedRows(0).Cells("id").Value
 
-        If del = Nothing Or al = Nothing Then Exit Sub
+        If del = Nothing Or al = Nothing Then Me.Cursor = Cursors.Default : Exit Sub
 
         ' The warehouse list depends on the provider and the chosen range, so it is built after
         ' the range dialog. The picked ids reach seleccionBodegas through bodegasSeleccionadas.
@@ -992,7 +995,7 @@ Public Class Contactos
 
         Dim id As Integer = Me.dgvLista.SelectedRows(0).Cells("id").Value
 
-        If del = Nothing Or al = Nothing Then Exit Sub
+        If del = Nothing Or al = Nothing Then Me.Cursor = Cursors.Default : Exit Sub
 
         Try
             Formato.preparar(Me.ReportManager1, Me.ImpresionFondos, FondoBanco.reporte_movimiento_contacto(id, del, al), "movimiento_fondos_contacto")
