@@ -41,14 +41,14 @@ Partial Public Class ContratosTrabajo
             .Columns(2).DataPropertyName = "inicio"
             .Columns(2).Name = "inicio"
             .Columns(2).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-            .Columns(2).HeaderCell.Style.Format = "dd/MM/yyyy"
+            .Columns(2).DefaultCellStyle.Format = "dd/MM/yyyy"
             .Columns(2).Width = 70
 
             .Columns(3).HeaderText = "Fin"
             .Columns(3).DataPropertyName = "fin"
             .Columns(3).Name = "fin"
             .Columns(3).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-            .Columns(3).HeaderCell.Style.Format = "dd/MM/yyyy"
+            .Columns(3).DefaultCellStyle.Format = "dd/MM/yyyy"
             .Columns(3).Width = 70
 
             .Columns(4).HeaderText = "Sueldo Base"
@@ -84,6 +84,7 @@ Partial Public Class ContratosTrabajo
             ' picks a contract.
             .ClearSelection()
         End With
+        actualizar_status_strip()
     End Sub
 
     Private Sub actualizar_status_strip()
