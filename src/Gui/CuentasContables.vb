@@ -846,13 +846,25 @@ Public Class CuentasContables
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Single quotes are doubled so the text stays inside the filter expression's string
             ' literal.
-            Dim texto As String = txtBuscar.Text.Replace("'", "''")
+            Dim texto As String = escapar_like(txtBuscar.Text.Replace("'", "''"))
             ' The '*' at both ends makes this a "contains" match on code or name.
             filtro = "codigo like '*" + texto + "*' OR nombre Like '*" + texto + "*'"
         End If
         vista.RowFilter = filtro
 
     End Sub
+
+    Private Function escapar_like(texto As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In texto
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
     Private Sub ver_historial()
         If Me.dgvLista.SelectedRows.Count = 0 Then Return
         ' Rows whose code is empty do not open a history window.
@@ -975,6 +987,7 @@ Public Class CuentasContables
     Private Sub comboFiltro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles comboFiltro.SelectedIndexChanged
         If Not inicializado Then Exit Sub
         actualizar_filtros()
+        filtrar()
     End Sub
     ''' <summary>
     ''' Reloads data only. The column layout built by actualizar_filtros is kept, except for the
@@ -1006,6 +1019,7 @@ Public Class CuentasContables
                 Case 11 'resultados interanual
                     cargar_lista_estado_resultados_interanual()
             End Select
+            filtrar()
             Cursor = Cursors.Default
         End If
     End Sub
