@@ -174,7 +174,7 @@ Public Class DescuentosAdmin
         Dim filtro = ""
 
         ' Single quotes are doubled so the text can sit inside a quoted RowFilter literal.
-        Dim buscar As String = txtBuscar.Text.Replace("'", "''")
+        Dim buscar As String = escaparLike(txtBuscar.Text.Replace("'", "''"))
 
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             Dim search = buscar.Split(" "c)
@@ -191,6 +191,18 @@ Public Class DescuentosAdmin
         view.RowFilter = filtro
         actualizarLabels()
     End Sub
+
+    Private Function escaparLike(texto As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In texto
+            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
 
     Private Sub refrescarDatos()
         ' Selection and scroll position are restored by row index, not by id. If the reload
@@ -265,6 +277,9 @@ Public Class DescuentosAdmin
                 MessageBox.Show(String.Format("No se pudo eliminar el descuento: {0}" & vbNewLine & ex.Message, nz_string(row.Cells("nombre").Value)), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Next
+
+        cargarDatos()
+        filtrar()
     End Sub
 #End Region
 
@@ -321,6 +336,7 @@ Public Class DescuentosAdmin
     Private Sub actualizarFechas(desde As Object, hasta As Object)
         ' With both arguments Nothing there is nothing to update, so no command is run.
         If IsNothing(desde) And IsNothing(hasta) Then Return
+        If ids() = "" Then Return
 
         Dim qfdesde As String = ""
         Dim qfhasta As String = ""
@@ -352,11 +368,11 @@ Public Class DescuentosAdmin
             qComando = String.Format("update motor.descuentos_cantidad set fecha_fin={0} where id in ({1})", qfhasta, ids())
         End If
 
-        Dim cn As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
-        Dim cmm As New Npgsql.NpgsqlCommand(qComando, cn)
-        cn.Open()
-        cmm.ExecuteNonQuery()
-        cn.Close()
+        Using cn As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString), cmm As New Npgsql.NpgsqlCommand(qComando, cn)
+            cn.Open()
+            cmm.ExecuteNonQuery()
+            cn.Close()
+        End Using
         refrescarDatos()
     End Sub
 
