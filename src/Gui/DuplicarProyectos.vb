@@ -150,7 +150,7 @@ Public Class DuplicarProyectos
                     ' Storing a Date, not the typed text, lets the dd/MM/yyyy format apply.
                     dgvLineas.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = fecha
                 End If
-                dgvLineas.Rows(e.RowIndex).ErrorText = ""
+                dgvLineas.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
         End Select
     End Sub
 
@@ -202,11 +202,13 @@ Public Class DuplicarProyectos
         End If
 
         Dim conn As New Npgsql.NpgsqlConnection(Pg.ConnString.ConString)
+        Dim tx As Npgsql.NpgsqlTransaction = Nothing
+        Dim nuevos_ids As New List(Of Integer)
+        Try
         conn.Open()
 
         'Abrimos una transacción
-        Dim tx As Npgsql.NpgsqlTransaction = conn.BeginTransaction()
-        Dim nuevos_ids As New List(Of Integer)
+        tx = conn.BeginTransaction()
         For Each fila As DataGridViewRow In dgvLineas.Rows
             If fila.IsNewRow Then
                 Continue For
@@ -225,7 +227,7 @@ Public Class DuplicarProyectos
             ' The id and both dates go into the command text through Utilidades.fix, while the new
             ' code and description are sent as parameters. Every row runs on tx, so the copies are
             ' committed together only after the loop.
-            Dim comando As New Npgsql.NpgsqlCommand(String.Format("select duplicar_proyecto({0}, @codigo_nuevo, @descripcion_nueva, {1}, {2})",
+            Using comando As New Npgsql.NpgsqlCommand(String.Format("select duplicar_proyecto({0}, @codigo_nuevo, @descripcion_nueva, {1}, {2})",
                                                                   Utilidades.fix(id, True, False),
                                                                   Utilidades.fix(inicio_nuevo, True, False), Utilidades.fix(vence_nuevo, True, False)), conn, tx)
             comando.Parameters.AddWithValue("codigo_nuevo", codigo_nuevo)
@@ -233,10 +235,18 @@ Public Class DuplicarProyectos
             Dim nuevo_id As Integer = Utilidades.nz_integer(comando.ExecuteScalar())
 
             nuevos_ids.Add(nuevo_id)
+            End Using
         Next
         'Hacemos commit de la transacción
         tx.Commit()
-        conn.Close()
+        Catch
+            If tx IsNot Nothing Then tx.Rollback()
+            Cursor = Cursors.Default
+            Throw
+        Finally
+            If tx IsNot Nothing Then tx.Dispose()
+            conn.Close()
+        End Try
 
         ' Raised only after the commit, with one new id per grid row in grid order, before the
         ' form closes.
