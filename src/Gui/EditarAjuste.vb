@@ -118,7 +118,7 @@ Public Class EditarAjuste
                 m_ajuste.update()
             End If
             OnActualizado(m_ajuste.id)
-            If nuevo_registro Then btnLineas.Enabled = True
+            btnLineas.Enabled = True
             Text = m_ajuste(nuevo_registro)
             btnImprimir.Enabled = True
             Me.reset(btnLineas)
