@@ -58,8 +58,8 @@ Public Class EditarAsociacionProducto
     End Sub
 
     Protected Overloads Overrides Sub guardar()
-        ' Integer.MinValue means no product has been chosen.
-        If m_asociacion.producto = Integer.MinValue Then
+        ' Zero or negative means no product has been chosen; CType turns an empty selection into 0.
+        If m_asociacion.producto <= 0 Then
             MessageBox.Show(String.Format(My.Resources.CampoVacio, "Producto"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.cbbCodigo.Focus()
             Exit Sub
