@@ -227,12 +227,6 @@ Public Class EditarBaseVariaciones
                 e.SuppressKeyPress = True
             Case Keys.Delete
                 e.SuppressKeyPress = True
-                If Windows.Forms.DialogResult.No = MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"),
-                                                                   Application.ProductName,
-                                                                   MessageBoxButtons.YesNo,
-                                                                   MessageBoxIcon.Question) Then
-                    Exit Sub
-                End If
                 ' Delete ends in the same unlink as btnQuitar.
                 eliminarLineas()
         End Select
