@@ -127,7 +127,7 @@ Public Class EditarBoletaAusencia
             If nuevo_registro Then
                 m.insert()
                 nuevo_registro = False
-                id = id
+                id = m.id
             Else
                 m.update()
             End If
@@ -143,7 +143,7 @@ Public Class EditarBoletaAusencia
         End Try
     End Sub
     Private Sub EditarPrestamoEmpleado_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.P AndAlso e.Control Then ver_reporte()
+        If e.KeyCode = Keys.P AndAlso e.Control AndAlso Me.tipo = "Vacaciones" AndAlso btnImprimir.Enabled Then ver_reporte()
     End Sub
 
     Private Sub btnImprimir_Click(sender As Object, e As EventArgs) Handles btnImprimir.Click
