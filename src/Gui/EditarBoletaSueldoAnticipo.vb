@@ -87,7 +87,7 @@ Public Class EditarBoletaSueldoAnticipo
             MessageBox.Show(String.Format(My.Resources.CampoVacio, "Emisión"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtEmision.Focus()
             Return False
-        ElseIf m.monto = 0 Then
+        ElseIf m.monto <= 0 Then
             MessageBox.Show(String.Format(My.Resources.DebeSerMayorIgualA, "el monto", Constantes.Moneda & "0.00"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtMonto.Focus()
             Return False
