@@ -39,6 +39,7 @@ Partial Public Class EditarCategoria : Inherits FormEdicion
             If mostrarGrupos Then
                 ' Index 0 needs at least one group in the list.
                 cbbGrupo.SelectedIndex = 0
+                m_categoria.grupo = cbbGrupo.SelectedValue.ToString
             End If
         Else
             m_categoria = New Categoria(id)
@@ -103,8 +104,11 @@ Partial Public Class EditarCategoria : Inherits FormEdicion
             ' Raised before the name box is cleared, so listeners get the saved id.
             Me.OnActualizado(m_categoria.id)
 
-            ' Clearing fires TextChanged, which sets m_categoria.id to empty.
+            ' Clearing fires TextChanged, which sets m_categoria.id to empty, so the saved id is
+            ' put back afterwards.
+            Dim idGuardado As String = m_categoria.id
             txtCategoria.Clear()
+            m_categoria.id = idGuardado
             Me.reset(txtCategoria)
             Me.Text = m_categoria(nuevo_registro)
             ' Price lists are enabled only once the category has been saved.
