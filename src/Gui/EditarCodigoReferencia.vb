@@ -211,15 +211,15 @@ Public Class EditarCodigoReferencia
     End Sub
 
     Private Sub guardar_unidad()
-        ' Both fields are required. The check runs on the raw text, and the values are trimmed
+        ' Both fields are required. The check runs on the trimmed text, as the values are trimmed
         ' when assigned.
-        If txtUnidadCodigo.Text = String.Empty Then
+        If txtUnidadCodigo.Text.Trim() = String.Empty Then
             MessageBox.Show(String.Format(My.Resources.CampoVacio, "código"), My.Application.Info.Title,
                                           MessageBoxButtons.OK, MessageBoxIcon.Information)
             txtUnidadCodigo.Focus()
             Exit Sub
         End If
-        If txtUnidadDescripcion.Text = String.Empty Then
+        If txtUnidadDescripcion.Text.Trim() = String.Empty Then
             MessageBox.Show(String.Format(My.Resources.CampoVacio, "descripción"), My.Application.Info.Title,
                                           MessageBoxButtons.OK, MessageBoxIcon.Information)
             txtUnidadDescripcion.Focus()
