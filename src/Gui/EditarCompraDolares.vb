@@ -93,6 +93,7 @@ Public Class EditarCompraDolares
       cbbVence.SelectedValue = .vence
       txtMonto.Text = .monto.ToString("$#,##0.00;($#,##0.00)")
       txtDescripcion.Text = .concepto
+      chkanulado.Checked = .anulado
       cbbEmpresa.SelectedValue = .empresa
     End With
 
