@@ -32,6 +32,8 @@ Partial Public Class EditarContacto
                 ' Year = 2, shown as "2 años".
                 Dim años = DateDiff(DateInterval.Year, ContratoTrabajo.inicioRelacion(m_contacto.id), Dal.Pg.Servidor.fecha)
                 labelAntiguedad.Text = $"{años} años"
+            ElseIf meses > 1 Then
+                labelAntiguedad.Text = $"{meses} meses"
             End If
         End If
     End Sub
