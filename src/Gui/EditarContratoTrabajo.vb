@@ -259,14 +259,17 @@ Public Class EditarContratoTrabajo
     End Function
 
     ''' <summary>
-    ''' DateDiff by year counts year boundaries crossed, not full years lived. Someone born on 31
-    ''' December counts as one year older on the next 1 January. The default Date gives 0.
+    ''' Counts full years lived up to the server date. The year difference drops by one until this
+    ''' year's birthday arrives. The default Date gives 0.
     ''' </summary>
     Private Function edad(ByVal nacimiento As Date) As Integer
         If nacimiento = Nothing Then
             Return 0
         Else
-            Return DateDiff(DateInterval.Year, nacimiento, Dal.Pg.Servidor.fecha)
+            Dim hoy As Date = Dal.Pg.Servidor.fecha
+            Dim anios As Integer = DateDiff(DateInterval.Year, nacimiento, hoy)
+            If hoy.Date < nacimiento.Date.AddYears(anios) Then anios -= 1
+            Return anios
         End If
     End Function
 
