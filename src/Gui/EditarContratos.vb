@@ -487,8 +487,6 @@ Public Class EditarContratos
         With dgvRow
             Dim linea As New ContratoDetalle(CInt(.Cells.Item("id").Value))
             With linea
-                txtSubtotalDetalle.Numero = .monto
-                txtDescuentoDetalle.Numero = .monto_descontado
                 txtCantidadDetalle.Numero = .cantidad
                 ' Integer.MinValue in producto marks an open line with a free description and no
                 ' catalog product.
@@ -498,11 +496,13 @@ Public Class EditarContratos
                 If Not abierto Then
                     ' Clearing inicializado stops cbbCodigo_SelectedIndexChanged from reloading
                     ' the catalog price, which would overwrite the saved subtotal and discount
-                    ' just put in the fields.
+                    ' put in the fields below.
                     inicializado = False
                     cbbCodigo.SelectedValue = .producto
                     inicializado = True
                 End If
+                txtSubtotalDetalle.Numero = .monto
+                txtDescuentoDetalle.Numero = .monto_descontado
             End With
 
             txtCantidadDetalle.Focus()
@@ -875,8 +875,9 @@ Public Class EditarContratos
     ''' <remarks></remarks>
     Private Sub abrirVenta()
         Dim id_venta As Integer = Utilidades.nz_integer(dgvLineas.SelectedRows.Item(0).Cells.Item("venta").Value)
-        ' An Integer compared with Nothing is compared with 0, so only a zero sale id stops here.
-        If id_venta = Nothing Then
+        ' An Integer compared with Nothing is compared with 0, so a zero sale id stops here, as
+        ' does Integer.MinValue, which marks a contract without a sale.
+        If id_venta = Nothing OrElse id_venta = Integer.MinValue Then
             Exit Sub
         End If
         Dim f As EditarVentaOperacion
@@ -1139,6 +1140,10 @@ Public Class EditarContratos
         ' The inicializado guard skips reloads while Load is still binding the grid, since Load
         ' calls actualizarDetalles itself. When the selection becomes empty, the detail and
         ' printing grids keep their last contents.
+        btnGuardarDetalle.Enabled = Me.dgvLineas.SelectedRows.Count > 0
+        labelAvisoDetalle.Visible = Not btnGuardarDetalle.Enabled
+        btnGuardarImpresion.Enabled = btnGuardarDetalle.Enabled
+        labelAvisoImpresion.Visible = Not btnGuardarDetalle.Enabled
         If Not inicializado _
         OrElse Me.dgvLineas.SelectedRows.Count = 0 Then
             Exit Sub
@@ -1326,7 +1331,10 @@ Public Class EditarContratos
         Contrato.impresionDesdeDetalle(Utilidades.nz_integer(dgvLineas.SelectedRows.Item(0).Cells.Item("id").Value))
         cargar_lineas(False, False, True)
         ' The last displayed printing line is loaded into the printing fields after the copy.
-        editarImpresion(dgvImpresion.Rows(dgvImpresion.Rows.GetLastRow(DataGridViewElementStates.Displayed)))
+        Dim ultima As Integer = dgvImpresion.Rows.GetLastRow(DataGridViewElementStates.Displayed)
+        If ultima >= 0 Then
+            editarImpresion(dgvImpresion.Rows(ultima))
+        End If
     End Sub
 
     Private Sub seleccion_producto(id As Object) Handles f_busqueda.seleccionado
