@@ -181,7 +181,7 @@ Public Class EditarConversionesProducto
                 cp.delete()
             Catch ex As Dal.Exception
                 MessageBox.Show("No se puede eliminar porque aparece en compras.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Return
+                Exit For
             End Try
 
         Next
