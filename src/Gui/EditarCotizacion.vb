@@ -157,6 +157,7 @@ Public Class EditarCotizacion
         Me.txtNumero.SelectAll()
 
         Me.txtDescripcion.Clear()
+        Me.m.concepto = String.Empty
 
         Me.Text = Me.m.ToString(Me.nuevo_registro)
     End Sub
@@ -985,7 +986,7 @@ Public Class EditarCotizacion
         e.Parameters("vendedor").Value = v
 
         e.Parameters("dirigido_a").Value = Me.m.dirigida_a
-        e.Parameters("fecha_entrega").Value = Me.m.fecha_entrega.ToString("dd/MM/yyyy")
+        e.Parameters("fecha_entrega").Value = If(Me.m.fecha_entrega = Nothing, "", Me.m.fecha_entrega.ToString("dd/MM/yyyy"))
 
         ' The printed amounts use the same currency format as the screen. The rate always uses
         ' FMonedaTasa.
