@@ -284,7 +284,7 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
                 If s.Trim <> "" Then
                     ' Single quotes are doubled so a typed quote cannot end the RowFilter string
                     ' literal.
-                    filter &= String.Format("((categoria like '*{0}*') OR (codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", s.Trim.Replace("'", "''"))
+                    filter &= String.Format("((categoria like '*{0}*') OR (codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", escaparLike(s.Trim).Replace("'", "''"))
                 End If
             Next
             ' Each word must appear in the category, code or name, and all words must match. For
@@ -293,6 +293,19 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
             dv.RowFilter = filter.Remove(filter.Length - 4)
         End If
     End Sub
+
+    Private Function escaparLike(s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In s
+            Select Case ch
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(ch).Append("]")
+                Case Else
+                    sb.Append(ch)
+            End Select
+        Next
+        Return sb.ToString
+    End Function
 
 #End Region
 
@@ -335,7 +348,11 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
             txtPorcentaje.SelectAll()
             txtMonto.Numero = 0
         End If
-        If inicializado Then modificado = True
+        If inicializado Then
+            m.monto_descuento = txtMonto.Numero
+            m.porcentaje_descuento = txtPorcentaje.Valor
+            modificado = True
+        End If
     End Sub
 
     Private Sub rbMonto_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbMonto.CheckedChanged
@@ -458,11 +475,12 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
         sql = sql.TrimEnd(","c) & " on conflict do nothing"
 
         Try
-            Dim n As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
+            Using n As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
             n.Open()
             Dim c As New Npgsql.NpgsqlCommand(sql, n)
             c.ExecuteNonQuery()
             n.Close()
+            End Using
             cargarProductos()
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
