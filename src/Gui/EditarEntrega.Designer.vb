@@ -377,7 +377,7 @@ Partial Class EditarEntrega
         '
         'dtpEmpacado
         '
-        Me.dtpEmpacado.CustomFormat = "dd/MM/yyyy hh:mm"
+        Me.dtpEmpacado.CustomFormat = "dd/MM/yyyy HH:mm"
         Me.dtpEmpacado.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpEmpacado.Location = New System.Drawing.Point(332, 28)
         Me.dtpEmpacado.Name = "dtpEmpacado"
