@@ -171,6 +171,7 @@ Public Class EditarEntrega
             ' A Date set to Nothing is DateTime.MinValue, which means not packed yet. The
             ' two-space format makes the picker look empty.
             If DateTime.Compare(.empacada, Nothing) = 0 Then
+                Me.dtpEmpacado.Value = Me.dtpEmpacado.MinDate
                 Me.dtpEmpacado.CustomFormat = "  "
             Else
                 Me.dtpEmpacado.Value = .empacada
@@ -511,7 +512,7 @@ Public Class EditarEntrega
     Private Sub dtpEmpacado_ValueChanged(sender As Object, e As EventArgs) Handles dtpEmpacado.ValueChanged
         If (Me.inicializado) Then
             If DateTime.Compare(Me.dtpEmpacado.Value, Me.dtpEmpacado.MinDate) <> 0 Then
-                Me.dtpEmpacado.CustomFormat = "dd/MM/yy hh:mm"
+                Me.dtpEmpacado.CustomFormat = "dd/MM/yy HH:mm"
             End If
         End If
     End Sub
