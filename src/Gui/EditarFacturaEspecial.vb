@@ -341,7 +341,7 @@ Public Class EditarFacturaEspecial
                 If nuevo_registro Then
                     m.insert()
                     nuevo_registro = False
-                    id = id
+                    id = m.id
                     btnImagen.Enabled = True
                     btnVer.Enabled = True
                 Else
@@ -465,8 +465,8 @@ Public Class EditarFacturaEspecial
             txtDireccion.Clear()
             txtNombre.Clear()
             txtTelefono.Clear()
-            ' When the NIT is found the flag stays set, so leaving the field again repeats the
-            ' lookup and replaces any edited name, address and phone.
+            ' Either way the NIT is looked up only once, so leaving the field again keeps an
+            ' edited name, address and phone.
             If datosNit.existe Then
                 txtNombre.Text = datosNit.nombre
                 txtDireccion.Text = datosNit.direccion
@@ -475,6 +475,7 @@ Public Class EditarFacturaEspecial
                     m.libro_iva = datosNit.ultimo_libro(m.libro_iva)
                     cbbLibroIva.SelectedValue = m.libro_iva
                 End If
+                nit_modificado = False
                 txtSerie.Focus()
             Else
                 ' An unknown NIT is looked up only once; the user then types the name by hand.
@@ -600,6 +601,11 @@ Public Class EditarFacturaEspecial
     Private Sub imprimir()
         ' Continues when nothing is modified or the user answers OK; only Cancel stops printing.
         If Not modificado OrElse Not (DialogResult.Cancel = MessageBox.Show("Antes de imprimir se guardarán los cambios, ¿desea continuar?", Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question)) Then
+            If modificado Then
+                guardar()
+                ' A save that failed leaves the changes unsaved, so nothing is printed.
+                If modificado Then Exit Sub
+            End If
             impresion = New PerpetuumSoft.Reporting.Components.InlineReportSlot
             ' Cleared so the manager holds only the template this print adds.
             ReportManager1.Reports.Clear()
