@@ -93,8 +93,8 @@ Public Class EditarFondoBanco
 
             Try
                 If Me.nuevo_registro Then
-                    Me.nuevo_registro = False
                     m.insert()
+                    Me.nuevo_registro = False
                     ' Keep the id from the insert so OnActualizado and later saves refer to the
                     ' stored record.
                     Me.id = m.id
