@@ -13,6 +13,7 @@ Public Class EditarGasto
 #Region "Variables privadas"
     Dim m_compra As Compra
     Dim nit_modificado As Boolean
+    Dim guardado As Boolean
     Dim permisos As Permiso
     Private WithEvents f_lineas_poliza As EditarLineasPoliza
     Private WithEvents f_lineas As RepartirEnProyectos
@@ -234,7 +235,7 @@ Public Class EditarGasto
                 txtMonto.set_numero(.monto)
             Else
                 txtMonto.ReadOnly = False
-                cbbLibroIva.Enabled = True
+                cbbLibroIva.Enabled = .lleva_iva
             End If
         End With
         btnLineas.Enabled = True
@@ -403,19 +404,21 @@ Public Class EditarGasto
     ''' caught and shown; other exceptions propagate.
     ''' </summary>
     Protected Overrides Sub guardar()
+        guardado = False
 
         If validar() Then
             Try
                 If nuevo_registro Then
                     m_compra.insert()
                     nuevo_registro = False
-                    id = id
+                    id = m_compra.id
                 Else
                     m_compra.update(False, False)
                     ' Keeps an open project distribution window showing the amount still to assign
                     ' after the total changed.
                     If Utilidades.se_puede_abrir(f_lineas) Then f_lineas.lblTotal.moneda = m_compra.por_asignar_a_proyectos
                 End If
+                guardado = True
                 OnActualizado(m_compra.id)
                 ' These actions need a stored id, so they are enabled only after a successful
                 ' insert or update.
@@ -452,7 +455,8 @@ Public Class EditarGasto
 #Region "Eventos"
 
     Private Sub EditarGasto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.P And e.Control Then
+        If e.KeyCode = Keys.P And e.Control And Not e.Handled Then
+            e.Handled = True
             If btnImprimir.Enabled Then ver_reporte()
         End If
     End Sub
@@ -546,6 +550,7 @@ Public Class EditarGasto
                         m_compra.libro_iva = .ultimo_libro(m_compra.libro_iva)
                         cbbLibroIva.SelectedValue = m_compra.libro_iva
                     End If
+                    nit_modificado = False
                     cbbDoc.Focus()
                 Else
                     ' Resetting the flag for an unknown NIT keeps a later pass through this field
@@ -588,7 +593,8 @@ Public Class EditarGasto
         If e.KeyCode = Keys.F2 Then
             ver_lineas_poliza()
         End If
-        If e.KeyCode = Keys.P And e.Control Then
+        If e.KeyCode = Keys.P And e.Control And Not e.Handled Then
+            e.Handled = True
             If btnImprimir.Enabled Then ver_reporte()
         End If
     End Sub
@@ -700,7 +706,7 @@ Public Class EditarGasto
 
     Private Sub btnGuardarNuevo_Click(sender As Object, e As EventArgs) Handles btnGuardarNuevo.Click
         guardar()
-        nuevo()
+        If guardado Then nuevo()
     End Sub
 
 
