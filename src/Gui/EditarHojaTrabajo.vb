@@ -29,7 +29,7 @@ Public Class EditarHojaTrabajo
     Private WithEvents f_ventas As BusquedaVentas
 
     ''' <summary>
-    ''' Unit ids to mark or unmark as served on the next save of an existing sheet.
+    ''' Unit ids to mark or unmark as served on the next save of the sheet.
     ''' </summary>
     Private agregarUnidades As HashSet(Of Integer)
     Private quitarUnidades As HashSet(Of Integer)
@@ -110,6 +110,7 @@ Public Class EditarHojaTrabajo
 
             .costo_servicio = p.costo_actual
             .precio_servicio = p.precio
+            If .precio_servicio = Integer.MinValue Then .precio_servicio = 0
 
             txtCosto.set_numero(.costo_servicio)
             txtPrecio.set_numero(.precio_servicio)
@@ -445,19 +446,17 @@ Public Class EditarHojaTrabajo
                 If nuevo_registro Then
                     m.insert()
                     id = m.id
+                    nuevo_registro = False
                 Else
-                    ' Unit changes are written only for an existing sheet. After a first insert
-                    ' they stay in the sets, and the next save writes them because nuevo_registro
-                    ' is then False.
                     m.update()
-                    If quitarUnidades.Count > 0 Then m.quitarUnidades(quitarUnidades)
-                    If agregarUnidades.Count > 0 Then m.agregarUnidades(agregarUnidades)
-                    ' The sets are cleared only after every write succeeds. If one throws, they
-                    ' keep the pending changes for the next attempt.
-                    agregarUnidades = New HashSet(Of Integer)
-                    quitarUnidades = New HashSet(Of Integer)
                 End If
-                If nuevo_registro Then nuevo_registro = False
+                ' Unit changes are written after the sheet is inserted or updated.
+                If quitarUnidades.Count > 0 Then m.quitarUnidades(quitarUnidades)
+                If agregarUnidades.Count > 0 Then m.agregarUnidades(agregarUnidades)
+                ' The sets are cleared only after every write succeeds. If one throws, they
+                ' keep the pending changes for the next attempt.
+                agregarUnidades = New HashSet(Of Integer)
+                quitarUnidades = New HashSet(Of Integer)
                 Text = m.titulo(nuevo_registro)
 
                 OnActualizado(m.id)
@@ -508,9 +507,9 @@ Public Class EditarHojaTrabajo
     End Function
 
     Private Sub renumerar(ByVal archivos() As String)
-        ' Sorting first keeps the images in their existing order when they are given the numbers 1
-        ' to n.
-        Array.Sort(archivos)
+        ' Sorting by image number first keeps the images in their existing order when they are
+        ' given the numbers 1 to n.
+        Array.Sort(archivos, Function(x As String, y As String) numeroImagen(x).CompareTo(numeroImagen(y)))
         Dim r = archivos.GetLength(0)
 
         ' A single remaining file is renamed straight to "-1", since no other file can clash with
@@ -540,6 +539,13 @@ Public Class EditarHojaTrabajo
             My.Computer.FileSystem.RenameFile(f, Path.GetFileName(f).Replace("_", "-"))
         Next
     End Sub
+
+    Private Function numeroImagen(ByVal archivo As String) As Integer
+        Dim nombre As String = Path.GetFileNameWithoutExtension(archivo)
+        Dim numero As Integer
+        Integer.TryParse(nombre.Substring(nombre.LastIndexOf("-") + 1), numero)
+        Return numero
+    End Function
 
     Private Sub cargar(ByVal patron As String)
         Dim archivos() As String = Directory.GetFiles(Sesion.parametros.carpeta_imagenes_documentos, patron)
@@ -780,6 +786,14 @@ Public Class EditarHojaTrabajo
             Exit Sub
         End If
 
+        If nuevo_registro Then
+            MessageBox.Show("Debe guardar la hoja de trabajo antes de agregar imágenes.",
+                            My.Application.Info.Title,
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         Dim archivo As New OpenFileDialog
         archivo.Title = Application.ProductName
         archivo.InitialDirectory = Application.ExecutablePath
@@ -803,7 +817,11 @@ Public Class EditarHojaTrabajo
 
             If Not String.IsNullOrEmpty(a) Then
                 Dim caption As String = n
-                ImageList1.Images.Add(caption, Image.FromFile(a))
+                Using img As Image = Image.FromFile(a)
+                    ' The list keeps a copy: under Mono it reads the image only when it is first drawn,
+                    ' after img is disposed.
+                    ImageList1.Images.Add(caption, New Bitmap(img))
+                End Using
                 lstImagenes.Items.Add(New ListViewItem(caption, caption))
             End If
         End If
