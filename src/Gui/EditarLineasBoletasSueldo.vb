@@ -294,6 +294,7 @@ Public Class EditarLineasBoletasSueldo
             End Try
         Next
         Me.cargar_lineas()
+        m.actualizarMonto()
         actualizar_total()
         ' The row that was being edited may have just been deleted, so the form goes back to
         ' adding.
@@ -373,7 +374,7 @@ Public Class EditarLineasBoletasSueldo
             End If
             ' This check sits outside the chain above because Enter is handled at form level.
             ' KeyPreview is on, so this runs before the focused control's own KeyDown.
-            If e.KeyCode = Keys.Enter Then
+            If e.KeyCode = Keys.Enter AndAlso Not Me.dgvLineas.Focused Then
                 ' presionó la tecla enter, esta a nivel de formulario, porque muchos controles no la reciben
                 e.Handled = True
                 Me.btnGuardar.PerformClick()
