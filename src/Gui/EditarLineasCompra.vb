@@ -15,7 +15,7 @@ Public Class EditarLineasCompra
     cargar_cbbs()
     cargarLineas()
     ' Computed once when the form opens. Opening the month afterwards does not unlock this form.
-    mesCerrado = Not MesAbierto.permitido(m_compra.fecha_emision)
+    mesCerrado = Not MesAbierto.permitido(m_compra.fecha_contable)
     txtPrecio.Formato = Constantes.FMoneda
     txtSubtotal.Formato = Constantes.FMoneda
     parametros = Sesion.parametros
@@ -692,7 +692,8 @@ Seleccionar:
     End If
 
     For i As Integer = 1 To hojas
-
+      ' Each label goes into the table once, whatever the number of sheets.
+      If i > 1 Then Exit For
       For Each row As DataGridViewRow In dgvLineas.SelectedRows
 
         For index As Integer = 1 To CInt(row.Cells("cantidad").Value)

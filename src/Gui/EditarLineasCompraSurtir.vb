@@ -57,7 +57,7 @@ Public Class EditarLineasCompraSurtir
         cargarLineas()
 
         'Bloquear si mes cerrado
-        mesCerrado = Not MesAbierto.permitido(m_compra.fecha_emision)
+        mesCerrado = Not MesAbierto.permitido(m_compra.fecha_contable)
 
 
         ' Agregando a datagrid
@@ -990,6 +990,8 @@ Public Class EditarLineasCompraSurtir
 
             'Imprimiendo
             For i As Integer = 1 To hojas
+                ' Each label goes into the table once, whatever the number of sheets.
+                If i > 1 Then Exit For
                 'Agregandolas filas a la tabla a imprimir
                 For Each f As DataGridViewRow In dgvLineas.SelectedRows
                     Dim c As Integer = CType(f.Cells("cantidad").Value, Integer)
