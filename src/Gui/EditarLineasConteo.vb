@@ -400,6 +400,8 @@ Public Class EditarLineasConteo
 
         m_conteo.limpiarLineas()
         cargarLineas()
+        modo_agregar = True
+        RaiseEvent Actualizado()
     End Sub
 
     Private Sub seleccion_producto(id As Object) Handles f_busqueda.seleccionado
