@@ -803,9 +803,11 @@ Public Class EditarLineasCotizacion
 
     Private Sub txtSubtotal_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSubtotal.Validated
         ' Unit price is derived back from a typed subtotal. For example, 100 / 3 = 33.33, and the
-        ' subtotal is then recomputed as 99.99 less the discount. This relies on
-        ' txtCantidad.Numero not being zero.
-        txtPrecio.set_numero(Decimal.Round(txtSubtotal.Numero / txtCantidad.Numero, 2, MidpointRounding.ToEven))
+        ' subtotal is then recomputed as 99.99 less the discount. With a zero quantity the price
+        ' is left as it is.
+        If txtCantidad.Numero <> Decimal.Zero Then
+            txtPrecio.set_numero(Decimal.Round(txtSubtotal.Numero / txtCantidad.Numero, 2, MidpointRounding.ToEven))
+        End If
         calcular_subtotal()
     End Sub
 
@@ -823,7 +825,7 @@ Public Class EditarLineasCotizacion
             txtPrecio.set_numero(Decimal.Zero)
             txtDescuento.reset()
         Else
-            cbbCodigo.SelectedIndex = 0
+            If cbbCodigo.Items.Count > 0 Then cbbCodigo.SelectedIndex = 0
             cargar_precio()
         End If
 
