@@ -547,6 +547,7 @@ Public Class EditarLineasCotizacionImportacion
                 linea.delete()
             Catch ex As MesCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                cargar_lineas()
                 txtCantidad.Focus()
                 txtCantidad.SelectAll()
                 Exit Sub
@@ -657,7 +658,7 @@ Public Class EditarLineasCotizacionImportacion
         modo_abierto = chkAbierto.Checked
         modo_agregar = True
         txtDescripcion.Text = String.Empty
-        If modo_abierto = False Then
+        If modo_abierto = False AndAlso cbbCodigo.Items.Count > 0 Then
             cbbCodigo.SelectedIndex = 0
         End If
     End Sub
@@ -849,7 +850,7 @@ Public Class EditarLineasCotizacionImportacion
             End If
             e.Parameters("vendedor").Value = vendedor
             e.Parameters("dirigido_a").Value = .dirigida_a
-            e.Parameters("fecha_entrega").Value = .fecha_entrega.ToString("dd/MM/yyyy")
+            e.Parameters("fecha_entrega").Value = If(.fecha_entrega = Nothing, "", .fecha_entrega.ToString("dd/MM/yyyy"))
             ' For example, subtotal 1,250.00 and discount 50.00 give "$1,200.00" with the dollar
             ' format. It is sent as text, and "formato" carries the same format string for the
             ' report's own fields.
