@@ -226,6 +226,16 @@ Public Class EditarLineasDevolucionConsignacion
     End Function
 
     Private Sub eliminar_lineas()
+        If mesCerrado Then
+            MessageBox.Show("No puede continuar porque el mes está cerrado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
+        If devolucionImpresa Then
+            MessageBox.Show("No puede continuar porque la devolución ya fue impresa.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         If DialogResult.No = MessageBox.Show(
                     String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"),
                     Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question
