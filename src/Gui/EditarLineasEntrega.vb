@@ -310,20 +310,19 @@ Public Class EditarLineasEntrega
 			' is added back before the cap check. For example, if 6 are still available and the
 			' line holds 4, up to 10 may be saved.
 			disponibles += linea.cantidad
+		End If
 
-			If Me.txtCantidad.Numero > disponibles Then
-				MessageBox.Show(
-					 String.Format(
-						  "La cantidad puede ser máximo de {0}.", disponibles
-						 ),
-					 Application.ProductName,
-					 MessageBoxButtons.OK, MessageBoxIcon.Exclamation
-					 )
-				Me.txtCantidad.Focus()
-				Me.txtCantidad.SelectAll()
-				Return False
-			End If
-
+		If Me.txtCantidad.Numero > disponibles Then
+			MessageBox.Show(
+				 String.Format(
+					  "La cantidad puede ser máximo de {0}.", disponibles
+					 ),
+				 Application.ProductName,
+				 MessageBoxButtons.OK, MessageBoxIcon.Exclamation
+				 )
+			Me.txtCantidad.Focus()
+			Me.txtCantidad.SelectAll()
+			Return False
 		End If
 
 		With linea
@@ -518,11 +517,11 @@ Public Class EditarLineasEntrega
 
 			id_producto = linea.producto
 
-			' Only lines whose product is in a selected grid row produce labels. Column 5 is
-			' id_producto and column 1 is cantidad.
+			' Only lines that are selected in the grid produce labels. Column 0 is
+			' id and column 1 is cantidad.
 			For Each row As DataGridViewRow In Me.dgvLineas.SelectedRows
 
-				If CInt(row.Cells(5).Value) = id_producto Then
+				If CInt(row.Cells(0).Value) = linea.id Then
 
 					' Each unit of the line's quantity gives one label row, so a quantity of 3
 					' gives three rows and 0 gives none. CInt rounds a fractional quantity to the
@@ -625,6 +624,7 @@ Public Class EditarLineasEntrega
 					 Application.ProductName,
 					 MessageBoxButtons.OK, MessageBoxIcon.Hand
 					 )
+			Me.ImpresionEtiquetas = Nothing
 			Return
 		End If
 
