@@ -263,7 +263,7 @@ Public Class EditarLineasNotaVenta
 
             Return False
         Else
-            If (editando) Then
+            If (editando AndAlso m_linea.venta = CInt(Me.cbbCodigo.SelectedValue)) Then
 
                 ' This is the same add-back rule as calcular_subtotal. A line may be raised up to
                 ' its own old amount plus the sale's free balance.
@@ -326,6 +326,8 @@ Public Class EditarLineasNotaVenta
             Me.m_nota.monto = Me.m_nota.total
             Me.m_nota.update()
 
+            Dim id_venta As Integer = Me.m_linea.venta
+
             Me.limpiar()
 
             Me.cargar_lineas()
@@ -336,7 +338,7 @@ Public Class EditarLineasNotaVenta
 
             ' A sale is re-selected after limpiar cleared the combo. The saldo and remaining
             ' labels then show that sale's figures with the new note lines counted.
-            Me.cbbCodigo.SelectedIndex = 0
+            Me.cbbCodigo.SelectedValue = id_venta
 
             Me.calculos()
             Me.calcular_subtotal()
@@ -398,7 +400,7 @@ Public Class EditarLineasNotaVenta
                             lnv.delete()
                         Catch ex As MesCerradoException
                             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            Return
+                            Exit For
                         End Try
                     Next
 
