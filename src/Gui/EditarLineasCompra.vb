@@ -168,13 +168,13 @@ Public Class EditarLineasCompra
 
   ''' <summary>
   ''' True keeps the unit price and recomputes the total; False keeps the total and derives the unit
-  ''' price. Example: 3 × 12.50 = 37.50, and 37.50 / 3 = 12.50. The False branch needs a nonzero
-  ''' quantity.
+  ''' price. Example: 3 × 12.50 = 37.50, and 37.50 / 3 = 12.50. With a zero quantity the False
+  ''' branch leaves the price as it is.
   ''' </summary>
   Private Sub calcularSubtotal(ByVal mantener_fijo_precio As Boolean)
     If mantener_fijo_precio Then
       txtSubtotal.numero = txtCantidad.Numero * txtPrecio.Numero
-    Else
+    ElseIf txtCantidad.Numero <> 0 Then
       txtPrecio.numero = txtSubtotal.Numero / txtCantidad.numero
     End If
   End Sub

@@ -521,7 +521,7 @@ Public Class EditarLineasOrdenCompra
         If modo_abierto Then
             txtPrecio.numero = 0
         Else
-            cbbCodigo.SelectedIndex = 0
+            If cbbCodigo.Items.Count > 0 Then cbbCodigo.SelectedIndex = 0
             cargarPrecio()
         End If
 
@@ -663,6 +663,7 @@ Public Class EditarLineasOrdenCompra
         ' The typed subtotal is kept and the unit price is derived from it, rounding halves to
         ' even. For example, 10.00 / 3 = 3.33, so price × quantity (9.99) can differ from the
         ' stored subtotal.
+        If txtCantidad.Numero = 0 Then Exit Sub
         txtPrecio.numero = Decimal.Round(txtSubtotal.Numero / txtCantidad.Numero, 2,
                                             MidpointRounding.ToEven)
     End Sub
