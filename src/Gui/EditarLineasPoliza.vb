@@ -150,23 +150,24 @@ Public Class EditarLineasPoliza
         End With
     End Sub
     Private Sub cargar_lineas()
-        Dim r = m_poliza.reader_lineas()
-        If Not r.HasRows Then Exit Sub
-        Do While r.Read
-            With r
-                ' Reader columns: 0 id, 1 codigo, 2 nombre, 3 descripcion, 4 debe, 5 haber, 6
-                ' id_cuenta. The grid holds descripcion in column 5, so the values are reordered;
-                ' debe, haber and descripcion may be null.
-                dgvLineas.Rows.Add(.GetInt32(0),
-                                   .GetString(1),
-                                   .GetString(2),
-                                   nz_decimal(.GetValue(4)),
-                                   nz_decimal(.GetValue(5)),
-                                   nz_string(.GetValue(3)),
-                                   .GetInt32(6)
-                                   )
-            End With
-        Loop
+        Using r = m_poliza.reader_lineas()
+            If Not r.HasRows Then Exit Sub
+            Do While r.Read
+                With r
+                    ' Reader columns: 0 id, 1 codigo, 2 nombre, 3 descripcion, 4 debe, 5 haber, 6
+                    ' id_cuenta. The grid holds descripcion in column 5, so the values are reordered;
+                    ' debe, haber and descripcion may be null.
+                    dgvLineas.Rows.Add(.GetInt32(0),
+                                       .GetString(1),
+                                       .GetString(2),
+                                       nz_decimal(.GetValue(4)),
+                                       nz_decimal(.GetValue(5)),
+                                       nz_string(.GetValue(3)),
+                                       .GetInt32(6)
+                                       )
+                End With
+            Loop
+        End Using
     End Sub
 
     Private Sub editar_linea()
@@ -320,7 +321,7 @@ Public Class EditarLineasPoliza
                                 dgvLineas.Rows.Remove(row)
                             Catch ex As MesCerradoException
                                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                Exit Sub
+                                Exit For
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             End Try
