@@ -469,7 +469,8 @@ Public Class EditarLineasReciboConsignacion
   End Sub
 
   Private Sub txtSubtotal_Validated(sender As Object, e As EventArgs) Handles txtSubtotal.Validated
-    ' Quantity is divided here, so a zero quantity throws. For example, 25.00 / 4 = 6.25.
+    ' Quantity is divided here, so a zero quantity leaves the price as it is. For example, 25.00 / 4 = 6.25.
+    If txtCantidad.numero = 0 Then Exit Sub
     txtPrecio.numero = Decimal.Round(txtSubtotal.numero / txtCantidad.numero, 2, MidpointRounding.ToEven)
   End Sub
 
