@@ -158,8 +158,8 @@ Public Class EditarLineasRecibosCaja
 
         Else
             ' Editing a line: its stored amount is added back before subtracting the new payment.
-            ' For example, 100 - 60 + 30 - 35 = 35. validar and calculos use the same formula and
-            ' must stay consistent with it.
+            ' For example, 100 - 60 + 30 - 35 = 35. validar and calculos use the same formula for
+            ' the line's own sale and must stay consistent with it.
             Dim restante = total_factura - pagado + m_linea.monto - txtPago.Numero
             restante = Decimal.Round(restante, 5, MidpointRounding.ToEven)
             lblRestante.moneda = restante
@@ -265,7 +265,7 @@ Public Class EditarLineasRecibosCaja
                 Return False
             End If
         Else
-            If txtPago.Numero > total_factura - pagado + m_linea.monto Then
+            If txtPago.Numero > total_factura - pagado + If(m_linea.venta = CInt(cbbCodigo.SelectedValue), m_linea.monto, 0D) Then
                 MessageBox.Show($"El pago no puede ser mayor al saldo de la factura.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtPago.Focus()
                 txtPago.SelectAll()
@@ -322,7 +322,7 @@ Public Class EditarLineasRecibosCaja
 
         actualizar_total()
 
-        RaiseEvent actualizado(m_linea.id)
+        RaiseEvent actualizado(m_recibo.cliente)
 
         ' Selecting the first sale raises SelectedIndexChanged, which prefills the payment with
         ' that sale's balance.
@@ -406,7 +406,7 @@ Public Class EditarLineasRecibosCaja
                 ' so the deletions can change which sales it returns.
                 cargar_cbbs()
 
-                RaiseEvent actualizado(m_linea.id)
+                RaiseEvent actualizado(m_recibo.cliente)
 
         End Select
 
