@@ -157,10 +157,12 @@ Public Class EditarLineasRetencion
       cbbDocumento.SelectedIndex = -1
     Catch ex As MesCerradoException
       MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-      t.Rollback()
+      If t IsNot Nothing Then t.Rollback()
     Catch ex As Exception
       MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-      t.Rollback()
+      If t IsNot Nothing Then t.Rollback()
+    Finally
+      cn.Dispose()
     End Try
   End Sub
   Private Sub guardarEmitido()
@@ -194,10 +196,12 @@ Public Class EditarLineasRetencion
       cbbDocumento.SelectedIndex = -1
     Catch ex As MesCerradoException
       MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-      t.Rollback()
+      If t IsNot Nothing Then t.Rollback()
     Catch ex As Exception
       MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-      t.Rollback()
+      If t IsNot Nothing Then t.Rollback()
+    Finally
+      cn.Dispose()
     End Try
   End Sub
   Private Sub cbbCodigo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbDocumento.SelectedIndexChanged
@@ -224,8 +228,14 @@ Public Class EditarLineasRetencion
         Dim cn As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
         Dim t As Npgsql.NpgsqlTransaction = Nothing
 
-        cn.Open()
-        t = cn.BeginTransaction
+        Try
+          cn.Open()
+          t = cn.BeginTransaction
+        Catch ex As System.Exception
+          MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+          cn.Dispose()
+          Return
+        End Try
 
         ' All selected rows are unlinked in one transaction. If any row fails, every row is rolled
         ' back and the grid is not reloaded.
