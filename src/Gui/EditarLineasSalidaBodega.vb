@@ -137,6 +137,7 @@ Public Class EditarLineasSalidaBodega
             For i = 0 To lista.Rows.Count - 1
                 l(i) = lista.Rows(i)("codigo").ToString
             Next
+            .AutoCompleteCustomSource.Clear()
             .AutoCompleteCustomSource.AddRange(l)
         End With
 
@@ -150,6 +151,7 @@ Public Class EditarLineasSalidaBodega
             For i = 0 To lista.Rows.Count - 1
                 l(i) = lista.Rows(i)("nombre").ToString
             Next
+            .AutoCompleteCustomSource.Clear()
             .AutoCompleteCustomSource.AddRange(l)
         End With
     End Sub
@@ -217,8 +219,8 @@ Public Class EditarLineasSalidaBodega
         ' When editing a line that keeps the same product, its current quantity is already counted
         ' as delivered, so it is added back to the limit. For example, 3 still due and 5 on the
         ' line allow up to 8.
-        If salida_de_venta AndAlso ol.producto = producto.id Then
-            disponibles += ol.cantidad
+        If salida_de_venta Then
+            If ol.producto = producto.id Then disponibles += ol.cantidad
             If txtCantidad.Numero > disponibles Then
                 MessageBox.Show(String.Format("La cantidad puede ser máximo de {0}.", disponibles), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 setFocus()
@@ -280,7 +282,7 @@ Public Class EditarLineasSalidaBodega
         If DialogResult.No = MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then Return
 
         ' A closed-project or closed-month error stops the loop. Rows already deleted stay
-        ' deleted, but the grid is not reloaded and Actualizado is not raised. Any other error is
+        ' deleted, and the grid is still reloaded and Actualizado raised. Any other error is
         ' shown and the next row is still tried.
         For Each row As DataGridViewRow In dgvLineas.SelectedRows
             Dim ol As New LineaSalidaBodega(CInt(row.Cells(0).Value))
@@ -288,10 +290,10 @@ Public Class EditarLineasSalidaBodega
                 ol.delete()
             Catch ex As ProyectoCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Exit Sub
+                Exit For
             Catch ex As MesCerradoException
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Exit Sub
+                Exit For
             Catch ex As Exception
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End Try
@@ -490,8 +492,8 @@ Public Class EditarLineasSalidaBodega
             Me.Close()
         End If
 
-        ' Enter saves from anywhere on the form, because KeyPreview routes keys here first.
-        If e.KeyCode = Keys.Enter Then
+        ' Enter saves from anywhere on the form except the grid, because KeyPreview routes keys here first.
+        If e.KeyCode = Keys.Enter AndAlso Not dgvLineas.ContainsFocus Then
             e.Handled = True
             btnGuardar.PerformClick()
         End If
