@@ -223,7 +223,7 @@ Public Class EditarLineasTransaccion
     Private Sub actualizar_botones()
 
         ' A transaction with no positive saldo cannot take more allocations. The search form and
-        ' both project buttons follow this flag.
+        ' the charge button follow this flag.
         Dim se_puede_asociar = CBool(m_transaccion.saldo > 0)
 
         If Not IsNothing(f_busqueda_auxiliar) Then
@@ -231,7 +231,7 @@ Public Class EditarLineasTransaccion
         End If
 
         btnCobrarProyectos.Enabled = se_puede_asociar
-        btnDeshacerCobros.Enabled = se_puede_asociar
+        btnDeshacerCobros.Enabled = True
 
     End Sub
 
@@ -391,9 +391,9 @@ Public Class EditarLineasTransaccion
                         m_linea.delete(m_transaccion.fecha_contable, documento_asociable.fecha)
                     Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        ' Rows already deleted stay deleted, and this return skips the reload and
-                        ' the actualizado event below.
-                        Return
+                        ' Rows already deleted stay deleted, and the remaining rows are skipped
+                        ' before the reload and the actualizado event below.
+                        Exit For
                     End Try
                 Next
 
