@@ -60,6 +60,7 @@ Public Class EditarLineasTransacciones
         lblTotal.moneda = 0
         lblFecha.fecha = Date.Today()
         editando = False
+        limpiar()
         inicializado = True
         modo_agregar = True
         Me.Text = "Detalle " + transaccion(False)
@@ -362,7 +363,7 @@ Public Class EditarLineasTransacciones
         Select Case e.KeyCode
             Case Keys.Delete
                 ' Each selected row is deleted on its own. A closed-month error stops the loop,
-                ' but rows already deleted stay deleted, and the grid is not reloaded.
+                ' but rows already deleted stay deleted, and the grid is reloaded.
                 If DialogResult.No = MessageBox.Show("¿Desea eliminar las líneas seleccionadas?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then Exit Sub
 
                 Dim doc As IAsociableConTransaccion
@@ -373,7 +374,7 @@ Public Class EditarLineasTransacciones
                         linea.delete(m_transaccion.fecha_contable, doc.fecha)
                     Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Exit Sub
+                        Exit For
                     End Try
                 Next
                 limpiar()
@@ -391,11 +392,12 @@ Public Class EditarLineasTransacciones
     End Sub
 
     ''' <summary>
-    ''' Every close except one caused by the owner is cancelled and turned into Hide. This keeps the
+    ''' Every close except one caused by the owner, an application exit or a system shutdown is
+    ''' cancelled and turned into Hide. This keeps the
     ''' instance and its search window alive for reuse.
     ''' </summary>
     Private Sub EditarLineasTransacciones_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason <> CloseReason.FormOwnerClosing Then
+        If e.CloseReason <> CloseReason.FormOwnerClosing AndAlso e.CloseReason <> CloseReason.ApplicationExitCall AndAlso e.CloseReason <> CloseReason.WindowsShutDown Then
             e.Cancel = True
         End If
         If Not IsNothing(f_busqueda_auxiliar) Then
@@ -419,7 +421,8 @@ Public Class EditarLineasTransacciones
     End Sub
 
     ''' <summary>
-    ''' This runs only when the owner closes, because every other close is cancelled.
+    ''' This runs only when the owner closes, the application exits or the system shuts down,
+    ''' because every other close is cancelled.
     ''' </summary>
     Private Sub EditarLineasTransacciones_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent FormCerrado()
@@ -497,7 +500,12 @@ Public Class EditarLineasTransacciones
         For Each doc In docs
             m_linea = doc.nueva_linea(pago, todo_el_total_del_documento)
             m_linea.transaccion = m_transaccion.id
-            m_linea.insert(m_transaccion.fecha_contable, doc.fecha)
+            Try
+                m_linea.insert(m_transaccion.fecha_contable, doc.fecha)
+            Catch ex As MesCerradoException
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit For
+            End Try
             If Not todo_el_total_del_documento Then pago -= m_linea.monto
         Next
         limpiar()
