@@ -1031,7 +1031,7 @@ Disponible: {disponibles.ToString}, Faltante: {(cantidad - disponibles).ToString
         End If
         ' subtotalOriginal is captured when the box is entered. Tabbing through without changing
         ' the value therefore keeps the price, instead of replacing it with a rounded quotient.
-        If subtotalOriginal <> txtSubtotal.Numero Then
+        If subtotalOriginal <> txtSubtotal.Numero AndAlso cantidad <> Decimal.Zero Then
             ' The typed subtotal is divided by the quantity and rounded to the unit-price decimals
             ' setting, then the subtotal is rebuilt from that price. Example: subtotal 100.00,
             ' quantity 3, four price decimals gives 33.3333, and 3 × 33.3333 = 99.9999 rounds back
@@ -1059,7 +1059,7 @@ Disponible: {disponibles.ToString}, Faltante: {(cantidad - disponibles).ToString
                     txtCodigo.Focus()
                     txtCodigo.SelectAll()
                 Else
-                    cbbCodigo.SelectedIndex = 0
+                    If cbbCodigo.Items.Count > 0 Then cbbCodigo.SelectedIndex = 0
                     cargarPrecio(CInt(cbbCodigo.SelectedValue), False)
                 End If
             End If
