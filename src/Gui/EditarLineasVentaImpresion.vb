@@ -53,7 +53,7 @@ Public Class EditarLineasVentaImpresion
         Me.calcular_subtotal()
         Me.actualizar_total()
         ' This runs after dar_permisos and sets btnDescuentos.Enabled again, this time from the
-        ' editing flag and DescuentosVentas only.
+        ' editing flag, DescuentosVentas and ModificarSubtotal.
         Me.permitidoEditar(permitido_editar)
         Me.Icon = My.Resources.caja
         Me.modo_agregar = True
@@ -90,7 +90,7 @@ Public Class EditarLineasVentaImpresion
     Public Sub permitidoEditar(permitido As Boolean)
         _permitido_editar = permitido
         If permitido Then
-            btnDescuentos.Enabled = Sesion.permitidos.tareaPermitida(Tarea.Tareas.DescuentosVentas)
+            btnDescuentos.Enabled = Sesion.permitidos.tareaPermitida(Tarea.Tareas.DescuentosVentas) AndAlso Not Permiso.permitido(Tarea.Tareas.ModificarSubtotal)
         Else
             btnDescuentos.Enabled = False
         End If
@@ -512,7 +512,7 @@ Public Class EditarLineasVentaImpresion
         If Not Sesion.permitidos.tareaPermitida(Tarea.Tareas.ModificarSubtotal) Then Exit Sub
         Dim cantidad As Decimal = txtCantidad.Numero
 
-        If subtotalOriginal <> txtSubtotal.Numero Then
+        If cantidad <> 0 AndAlso subtotalOriginal <> txtSubtotal.Numero Then
             ' Back-computes the unit price from a subtotal typed by the user. For example subtotal
             ' 100 with quantity 3 and 4 price decimals gives 33.3333; calcular_subtotal then shows
             ' 99.9999 → 100.00.
@@ -601,6 +601,7 @@ Public Class EditarLineasVentaImpresion
         Venta.aplicar_descuento_impresion(Me.m_venta.id, porcentaje, m_venta.es_dolarizada)
         Me.cargar_lineas()
         Me.actualizar_total()
+        RaiseEvent Actualizado()
     End Sub
 End Class
 End Namespace
