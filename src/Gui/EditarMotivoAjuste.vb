@@ -104,6 +104,8 @@ Public Class EditarMotivoAjuste
                 If Me.nuevo_registro Then
                     m_motivo.insert()
 
+                    Dim id_insertado As Integer = m_motivo.id
+
                     txtNombre.Clear()
 
                     Me.reset(txtNombre)
@@ -113,7 +115,7 @@ Public Class EditarMotivoAjuste
                     ' The combo is not reset, so the next record keeps the last chosen saldo.
                     m_motivo.saldo = saldo_nombre(cbbSaldo.SelectedItem)
 
-                    RaiseEvent Actualizado(m_motivo.id)
+                    RaiseEvent Actualizado(id_insertado)
                 Else
                     m_motivo.update()
 
