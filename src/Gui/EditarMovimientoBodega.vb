@@ -259,14 +259,25 @@ Public Class EditarMovimientoBodega
 
             'Marcar como impreso.
             If Not m_movimiento.impreso Then
-                m_movimiento.impreso = True
-                ' The printed flag is saved at once, apart from the Save button, and then locks
-                ' the fields.
-                m_movimiento.update()
-                ' Stops chkImpreso_CheckedChanged while the box is matched to the value just
+                ' The printed flag is saved at once on a copy read from the database, apart from
+                ' the Save button, so unsaved header edits are not written; then it locks the fields.
+                Dim guardado As New MovimientoBodega(m_movimiento.id)
+                guardado.impreso = True
+                guardado.update()
+                ' The form goes on with the stored movement, so a later Save of a printed one is
+                ' refused as before, and the locked fields show what is stored.
+                m_movimiento = guardado
+                ' Stops the change handlers while the controls are matched to the values just
                 ' saved.
                 Me.inicializado = False
                 chkImpreso.Checked = True
+                With m_movimiento
+                    Me.txtNumero.Text = .numero
+                    Me.txtFecha.Fecha = .fecha_emision
+                    Me.txtDescripcion.Text = .descripcion
+                    Me.cbbOrigen.SelectedValue = .bodega_origen
+                    Me.cbbDestino.SelectedValue = .bodega_destino
+                End With
                 Me.inicializado = True
                 actualizarImpreso()
             End If
