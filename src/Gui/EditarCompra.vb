@@ -523,6 +523,7 @@ Public Class EditarCompra
         txtTelefono.Clear()
 
         If n.existe Then
+            nit_modificado = False
             txtNombre.Text = n.nombre
             txtDireccion.Text = n.direccion
             txtTelefono.Text = n.telefono

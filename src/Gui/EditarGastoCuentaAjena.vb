@@ -333,7 +333,7 @@ Public Class EditarGastoCuentaAjena
     ''' <summary>
     ''' Name, address and phone are cleared before the lookup, even if the NIT is not found.
     ''' Clearing fires their TextChanged handlers, which empties the matching fields in m. The flag
-    ''' stays set after a hit, so each later validation repeats the lookup.
+    ''' is cleared after the lookup, so a later pass keeps the fields edited by hand.
     ''' </summary>
     Private Sub txtNit_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtNit.Validating
         If nit_modificado Then
@@ -342,6 +342,7 @@ Public Class EditarGastoCuentaAjena
             txtNombre.Clear()
             txtTelefono.Clear()
             If Nit.existe Then
+                nit_modificado = False
                 txtNombre.Text = Nit.nombre
                 txtDireccion.Text = Nit.direccion
                 txtTelefono.Text = Nit.telefono

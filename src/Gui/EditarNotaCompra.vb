@@ -391,6 +391,7 @@ Public Class EditarNotaCompra
             Dim n As New Nit(txtNit.Text)
             txtNombre.Clear()
             If n.existe Then
+                nit_modificado = False
                 txtNombre.Text = n.nombre
                 cbbDoc.Focus()
             Else
