@@ -90,8 +90,8 @@ Public Class EditarPagoVenta
     Protected Overrides Sub guardar()
         ' Change is recomputed from the boxes rather than taken from m_venta: 100 handed over less
         ' 80 cash saves 20. The dollar line follows the same rule.
-        m_venta.vuelto_efectivo = txtPagoVuelto.Numero - txtEfectivo.Numero
-        m_venta.vuelto_dolares = txtVueltoDolares.Numero - txtDolares.Numero
+        m_venta.vuelto_efectivo = m_venta.get_vuelto(txtPagoVuelto.Numero, txtEfectivo.Numero)
+        m_venta.vuelto_dolares = m_venta.get_vuelto(txtVueltoDolares.Numero, txtDolares.Numero)
 
         m_venta.update(False)
 
