@@ -493,8 +493,9 @@ Public Class EditarPerfilImportacion
         ' does not reload anything. Changing it reloads the columns and drops any unsaved column
         ' edits.
         If Not inicializado OrElse
-                nuevo_registro OrElse
                 cbbDestino.SelectedValue.ToString = m.destino Then Exit Sub
+        m.destino = cbbDestino.SelectedValue.ToString
+        If nuevo_registro Then Exit Sub
         dgvColumnas.DataSource = Nothing
         dgvColumnas.Rows.Clear()
         m.cargarColumnas(cbbDestino.SelectedValue.ToString)
@@ -523,7 +524,7 @@ Public Class EditarPerfilImportacion
     Private Sub txtDelimitador_TextChanged(ByVal sender As Object, ByVal e As EventArgs) _
     Handles txtDelimitador.TextChanged
         If Not inicializado Then Exit Sub
-        m.delimitador = txtDelimitador.Text.Trim
+        m.delimitador = txtDelimitador.Text
     End Sub
 
     Private Sub txtDelimitadorTexto_TextChanged(ByVal sender As Object, ByVal e As EventArgs) _
