@@ -88,6 +88,7 @@ Public Class EditarPoliza
 
     Private WithEvents f_lineas As EditarLineasPoliza
     Private Sub ver_lineas()
+        If Not btnLineas.Enabled Then Exit Sub
         ' Reuses the editor already open instead of opening a second one.
         If Not Utilidades.se_puede_abrir(f_lineas) Then
             f_lineas = New EditarLineasPoliza(m_poliza)
