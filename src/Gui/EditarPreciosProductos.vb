@@ -82,7 +82,7 @@ Public Class EditarPreciosProductos
 
             .Columns(2).HeaderText = "Redondeo"
             .Columns(2).DataPropertyName = "nombre_redondeo"
-            .Columns(2).Name = "redondeo"
+            .Columns(2).Name = "nombre_redondeo"
             .Columns(2).Width = 150
 
             .Columns(3).HeaderText = "Porcentaje"
