@@ -89,15 +89,15 @@ Namespace Gui
 
             Dim permiso_editar As Boolean = Permiso.permitido(DORSANIA.Tarea.Tareas.EditarFichaProducto)
 
-            txtCodigo.ReadOnly = (permiso_editar = False)
+            txtCodigo.ReadOnly = (permiso_editar = False) OrElse (Not nuevo_registro AndAlso m.tiene_ventas)
             chkInactivo.Enabled = permiso_editar
             txtNombre.ReadOnly = (permiso_editar = False)
             cbbCategoria.Enabled = permiso_editar
             txtPrecio.ReadOnly = (permiso_editar = False)
             txtMensaje.ReadOnly = (permiso_editar = False)
             chkInsumo.Enabled = permiso_editar
-            rbProducto.Enabled = permiso_editar
-            rbServicio.Enabled = permiso_editar
+            rbProducto.Enabled = permiso_editar AndAlso (nuevo_registro OrElse Not m.tiene_compras)
+            rbServicio.Enabled = permiso_editar AndAlso (nuevo_registro OrElse Not m.tiene_compras)
             txtCosto.ReadOnly = (permiso_editar = False)
             txtMinimo.ReadOnly = (permiso_editar = False)
             txtMaximo.ReadOnly = (permiso_editar = False)
