@@ -50,7 +50,7 @@ Public Class EditarProductoConsignacion
         actualizarCostos()
         actualizarExistencias()
         Dim editar As Boolean = Permiso.permitido(Tarea.Tareas.EditarFichaProducto)
-        txtCodigo.ReadOnly = Not editar
+        txtCodigo.ReadOnly = Not editar OrElse (Not nuevo_registro AndAlso m.tiene_ventas)
         Me.chkInactivo.Enabled = editar
         txtNombre.ReadOnly = Not editar
         cbbCategoria.Enabled = editar
