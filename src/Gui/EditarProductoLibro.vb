@@ -81,7 +81,7 @@ Public Class EditarProductoLibro
         actualizar_existencias()
 
         Dim puede_editar = Permiso.permitido(Tarea.Tareas.EditarFichaProducto)
-        txtCodigo.ReadOnly = Not puede_editar
+        txtCodigo.ReadOnly = txtCodigo.ReadOnly OrElse Not puede_editar
         chkInactivo.Enabled = puede_editar
         txtNombre.ReadOnly = Not puede_editar
         cbbCategoria.Enabled = puede_editar
@@ -92,8 +92,8 @@ Public Class EditarProductoLibro
         txtPrecio.ReadOnly = Not puede_editar
         txtReseña.ReadOnly = Not puede_editar
         txtMensaje.ReadOnly = Not puede_editar
-        rbProducto.Enabled = puede_editar
-        rbServicio.Enabled = puede_editar
+        rbProducto.Enabled = rbProducto.Enabled AndAlso puede_editar
+        rbServicio.Enabled = rbServicio.Enabled AndAlso puede_editar
         txtCosto.ReadOnly = Not puede_editar
         txtMinimo.ReadOnly = Not puede_editar
         txtMaximo.ReadOnly = Not puede_editar
