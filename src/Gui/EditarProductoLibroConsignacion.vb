@@ -69,7 +69,7 @@ Public Class EditarProductoLibroConsignacion
 
         Dim permiso_editar As Boolean = Permiso.permitido(Tarea.Tareas.EditarFichaProducto)
 
-        txtCodigo.ReadOnly = Not permiso_editar
+        txtCodigo.ReadOnly = Not permiso_editar OrElse m.tiene_ventas
         chkInactivo.Enabled = permiso_editar
         txtNombre.ReadOnly = Not permiso_editar
         cbbCategoria.Enabled = permiso_editar
@@ -157,7 +157,7 @@ Public Class EditarProductoLibroConsignacion
             ' is saved with the next update.
             .minimo = 0
             .maximo = 0
-            Me.txtPrecio.Enabled = True
+            Me.txtPrecio.Enabled = Not .es_insumo
 
             Me.btnListas.Enabled = True
             Me.txtMensaje.Text = .mensaje
