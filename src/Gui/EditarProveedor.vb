@@ -61,6 +61,7 @@ Public Class EditarProveedor
             RaiseEvent Actualizado(Me.m_proveedor.id)
             Me.txtNombre.Clear()
             Me.txtComision.Clear()
+            Me.m_proveedor.comision = 0
             Me.reset(Me.txtNombre)
             Me.Text = Me.m_proveedor(Me.nuevo_registro)
         Catch ex As Dal.Exception
