@@ -379,8 +379,8 @@ Public Class EditarProyecto
         End If
         m_proyecto.supervisor = cbbSupervisor.SelectedValue
         Dim vSupervisor As New Vendedor(m_proyecto.supervisor)
-        If vSupervisor.comision < 0 Then
-            vSupervisor.comision = 0
+        If vSupervisor.comision_supervision < 0 Then
+            vSupervisor.comision_supervision = 0
         End If
         m_proyecto.comision_supervisor = vSupervisor.comision_supervision
         txtComisionSupervisor.Valor = m_proyecto.comision_supervisor
@@ -564,7 +564,9 @@ Public Class EditarProyecto
     ''' The follow-up project's name is read again after it was edited in its own window.
     ''' </summary>
     Public Sub siguiente_editado() Handles hijosProyectos.Actualizar
-        lblSiguienteProyecto.Text = m_proyecto.ref_siguiente.nombre_completo
+        If Not IsNothing(m_proyecto.ref_siguiente) Then
+            lblSiguienteProyecto.Text = m_proyecto.ref_siguiente.nombre_completo
+        End If
         Me.OnActualizado(Nothing)
     End Sub
 End Class
