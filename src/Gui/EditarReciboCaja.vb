@@ -25,6 +25,8 @@ Public Class EditarReciboCaja
         Dolares
     End Enum
     Private m_recibo As ReciboCaja
+    Private guardado As Boolean
+    Private formato_preparado As Boolean
     Private WithEvents f_lineas As EditarLineasRecibosCaja
     Private WithEvents f_cliente As EditarContacto
     Private WithEvents f_clientes As Contactos
@@ -162,10 +164,12 @@ Public Class EditarReciboCaja
         txtPagoVuelto.Numero = 0
         txtVueltoDolares.Numero = 0
         lblVuelto.Text = "Q0.00"
-        ' This raises SelectedIndexChanged while inicializado is still False, so m_recibo does not
-        ' change here. The list must have at least one item, or setting index 0 throws
+        ' This raises SelectedIndexChanged while inicializado is still False, so the provider is
+        ' copied into m_recibo below. The list must have at least one item, or setting index 0 throws
         ' ArgumentOutOfRangeException.
         cbbTarjeta.SelectedIndex = 0
+        m_recibo.proveedor_tarjeta = CType(cbbTarjeta.SelectedValue, String)
+        m_recibo.comision_tarjeta = New ProveedorTarjeta(m_recibo.proveedor_tarjeta).comision
 
     End Sub
     ''' <summary>
@@ -329,8 +333,8 @@ Public Class EditarReciboCaja
     ''' A receipt tied to a sale cannot change its client or its advance flag.
     ''' </summary>
     Private Sub desactivar_si_tiene_venta_asociada()
-        btnBuscarCliente.Enabled = Not m_recibo.venta_asociada
-        chbAnticipo.Enabled = Not m_recibo.venta_asociada
+        btnBuscarCliente.Enabled = permitido_editar AndAlso Not m_recibo.venta_asociada
+        chbAnticipo.Enabled = permitido_editar AndAlso Not m_recibo.venta_asociada
     End Sub
     ''' <summary>
     ''' Only the project is cleared; the client taken from it stays.
@@ -384,6 +388,7 @@ Public Class EditarReciboCaja
     ''' Each database error is shown, and the method returns without touching the form state.
     ''' </summary>
     Protected Overrides Sub guardar()
+        guardado = False
         If comprobar_datos() Then
             Try
                 If nuevo_registro Then
@@ -405,14 +410,14 @@ Public Class EditarReciboCaja
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End Try
-            'Actualizar los permisos del formulario
-            actualizar_anticipo()
             actualizar_totales()
             If nuevo_registro Then
                 ' Cleared only after the save succeeds, so a failed insert is attempted again as
                 ' an insert.
                 nuevo_registro = False
             End If
+            'Actualizar los permisos del formulario
+            actualizar_anticipo()
             Me.Text = m_recibo.Texto(nuevo_registro)
             OnActualizado(m_recibo.id)
             If m_recibo.es_anticipo Then
@@ -422,6 +427,7 @@ Public Class EditarReciboCaja
             End If
             actualizar_impreso()
             btnImprimir.Enabled = True
+            guardado = True
         End If
     End Sub
 
@@ -712,17 +718,24 @@ Public Class EditarReciboCaja
     ''' </summary>
     Private Sub imprimir()
 
-        If Decimal.Round(m_recibo.pago_efectivo + m_recibo.pago_tarjeta + m_recibo.pago_cheque, 2, MidpointRounding.ToEven) = Decimal.Round(m_recibo.total, 2, MidpointRounding.ToEven) OrElse
+        If Decimal.Round(m_recibo.pago_efectivo + m_recibo.pago_tarjeta + m_recibo.pago_cheque + (m_recibo.pago_dolares * m_recibo.tasa_dolares), 2, MidpointRounding.ToEven) = Decimal.Round(m_recibo.total, 2, MidpointRounding.ToEven) OrElse
         DialogResult.No <> MessageBox.Show("El total de pagos no es igual al total del recibo, ¿desea continuar?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             ' Without pending changes, it prints directly. Otherwise Cancel stops everything. The
             ' order is: render, mark as printed, save, then lock the controls.
             If Not modificado OrElse Windows.Forms.DialogResult.Cancel <> MessageBox.Show("Antes de imprimir se guardarán los cambios, ¿desea continuar?", Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) Then
+                Dim impresa_antes As Boolean = m_recibo.impresa
                 imprimir_formato()
-                m_recibo.impresa = True
-                ' This raises CheckedChanged, which applies the same printed flag and lock again.
-                chbImpreso.Checked = True
-                guardar()
-                actualizar_impreso()
+                If formato_preparado Then
+                    m_recibo.impresa = True
+                    ' This raises CheckedChanged, which applies the same printed flag and lock again.
+                    chbImpreso.Checked = True
+                    guardar()
+                    If Not guardado Then
+                        m_recibo.impresa = impresa_antes
+                        chbImpreso.Checked = impresa_antes
+                    End If
+                    actualizar_impreso()
+                End If
             End If
         End If
     End Sub
@@ -732,6 +745,7 @@ Public Class EditarReciboCaja
     ''' cursor is restored.
     ''' </summary>
     Private Sub imprimir_formato()
+        formato_preparado = False
         Me.Cursor = Cursors.WaitCursor
         Try
             If m_recibo.es_anticipo Then
@@ -741,6 +755,7 @@ Public Class EditarReciboCaja
             End If
 
             ImpresionRecibo.Prepare()
+            formato_preparado = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.Cursor = Cursors.Default

@@ -294,6 +294,8 @@ Public Class EditarVenta
         lblVuelto.moneda = 0
         txtTasa.Numero = m_venta.tasa_dolares
         cbbTarjeta.SelectedIndex = 0
+        m_venta.proveedor_tarjeta = cbbTarjeta.SelectedValue
+        m_venta.comision_tarjeta = New ProveedorTarjeta(m_venta.proveedor_tarjeta).comision
         txtNumCheque.Clear()
         lblDescuento.moneda = 0
 
