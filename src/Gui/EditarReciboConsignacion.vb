@@ -49,6 +49,7 @@ Public Class EditarReciboConsignacion
 
         With m_recibo
             .serie = ReciboConsignacion.ultimaSerie()
+            txtSerie.Text = .serie
             ' The next number depends on the series, so the series must be assigned first.
             .numero = ReciboConsignacion.siguiente(m_recibo.serie)
             txtNumero.Text = .numero
@@ -282,6 +283,7 @@ Public Class EditarReciboConsignacion
             ' Prepare only builds the report; the preview is shown from RenderCompleted.
             Formato.preparar(ReportManager1, Impresion, m_recibo.lineas_impresion, "recibos_consignacion")
             Impresion.Prepare()
+            MyBase.Cursor = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             MyBase.Cursor = Cursors.Default
