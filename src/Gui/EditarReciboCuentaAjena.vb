@@ -247,14 +247,15 @@ Public Class EditarReciboCuentaAjena
     End Sub
 
     Private Sub txtNit_Validating(sender As Object, e As CancelEventArgs) Handles txtNit.Validating
-        ' A lookup runs only after the NIT text changed. When the NIT exists, the flag stays set,
-        ' so leaving the field again repeats the lookup and replaces the name.
+        ' A lookup runs only after the NIT text changed. The flag is cleared after each lookup,
+        ' so leaving the field again without changes keeps the name.
         If Not nit_modificado Then Exit Sub
         Dim datosNit As New Nit(txtNit.Text)
         ' The name is cleared before the lookup, so a name typed earlier is lost when the NIT is
         ' changed.
         txtNombre.Clear()
         If datosNit.existe Then
+            nit_modificado = False
             txtNombre.Text = datosNit.nombre
             txtSerie.Focus()
         Else
