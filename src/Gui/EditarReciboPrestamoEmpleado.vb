@@ -104,7 +104,7 @@ Public Class EditarReciboPrestamoEmpleado
             If nuevo_registro Then
                 m.insert()
                 nuevo_registro = False
-                id = Me.id
+                Me.id = m.id
             Else
                 m.update()
             End If
