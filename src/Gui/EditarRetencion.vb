@@ -243,7 +243,7 @@ Public Class EditarRetencion
             btnVer.Enabled = True
             Me.Text = m(nuevo_registro)
             If se_puede_abrir(f_lineas_proyecto) Then
-                f_lineas.lblTotal.moneda = m.por_asignar_a_proyectos
+                f_lineas_proyecto.lblTotal.moneda = m.por_asignar_a_proyectos
             End If
             ' Offers to review the accounting entry only if one already has lines and the form has
             ' changes.
@@ -297,6 +297,7 @@ Public Class EditarRetencion
             txtNombre.Clear()
             If .existe Then
                 txtNombre.Text = .nombre
+                nit_modificado = False
                 txtNumero.Focus()
                 Exit Sub
             End If
@@ -311,6 +312,7 @@ Public Class EditarRetencion
     Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_lineas_poliza)
+        cerrar_si_se_puede(f_lineas_proyecto)
         cerrar_si_se_puede(f_contacto)
         cerrar_si_se_puede(f_contactos)
         cerrar_si_se_puede(f_imagen)
@@ -397,7 +399,7 @@ Public Class EditarRetencion
         OnActualizado(id)
     End Sub
     Private Sub proyectosActualizado() Handles f_lineas_proyecto.Actualizado
-        lblProyectos.numero = m.cantidad_lineas
+        lblProyectos.numero = m.cantidad_lineas_proyectos
     End Sub
 
 #End Region
