@@ -20,6 +20,8 @@ Public Class EditarRetencionIsr
     Protected WithEvents f_venta As EditarVentaOperacion
     Protected WithEvents f_buscarv As BusquedaVentas
     Private f_imagen As SeleccionarImagen
+    Private m_compra_quitada As Compra
+    Private m_venta_quitada As Venta
     ''' <summary>
     ''' Integer.MinValue as id means a new document. inicializado is set last, so the change
     ''' handlers ignore the control values filled in here.
@@ -180,7 +182,15 @@ Public Class EditarRetencionIsr
             ' The invoice is written after the retention because it stores m.id, which a new
             ' record only has after insert. These are separate calls. If the invoice update
             ' throws, the retention stays saved and the form is already in update mode.
-            If m.tipo_documento = 17 Then
+            If m_compra_quitada IsNot Nothing Then
+                m_compra_quitada.update(True, False)
+                m_compra_quitada = Nothing
+            End If
+            If m_venta_quitada IsNot Nothing Then
+                m_venta_quitada.update(True)
+                m_venta_quitada = Nothing
+            End If
+            If m.tipo_documento = 22 Or m.tipo_documento = 17 Then
                 m_compra.retencion_isr = m.id
                 m_compra.update(True, False)
             Else
@@ -253,6 +263,7 @@ Public Class EditarRetencionIsr
         Utilidades.cerrar_si_se_puede(f_imagen)
         Utilidades.cerrar_si_se_puede(f_venta)
         Utilidades.cerrar_si_se_puede(f_buscarv)
+        Utilidades.cerrar_si_se_puede(f_lineas_proyecto)
     End Sub
     Protected Sub EditarRetencion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F2 Then
@@ -320,10 +331,16 @@ Public Class EditarRetencionIsr
         If m.tipo_documento = 17 Then
             ' Integer.MinValue is the same "no id" value used for new records. Clearing the label
             ' makes guardar ask for another invoice.
-            m_compra.retencion_isr = Integer.MinValue
+            If m_compra IsNot Nothing Then
+                m_compra.retencion_isr = Integer.MinValue
+                m_compra_quitada = m_compra
+            End If
 
         Else
-            m_venta.retencion_isr = Integer.MinValue
+            If m_venta IsNot Nothing Then
+                m_venta.retencion_isr = Integer.MinValue
+                m_venta_quitada = m_venta
+            End If
 
         End If
         lblDocumento.Text = String.Empty
