@@ -234,6 +234,7 @@ Public Class EditarNotaVenta
     Private Sub EditarNotaVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_partida)
         Utilidades.cerrar_si_se_puede(f_lineas)
+        Utilidades.cerrar_si_se_puede(f_lineas_proyecto)
         Utilidades.cerrar_si_se_puede(f_clientes)
         Utilidades.cerrar_si_se_puede(f_cliente)
     End Sub

@@ -208,6 +208,7 @@ Public Class EditarRetencionIsrNoResidentes
     ''' </summary>
     Protected Sub EditarRetencion_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas_poliza)
+        Utilidades.cerrar_si_se_puede(f_lineas_proyecto)
         Utilidades.cerrar_si_se_puede(f_compra)
         Utilidades.cerrar_si_se_puede(f_buscar)
     End Sub
