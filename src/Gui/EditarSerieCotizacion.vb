@@ -60,8 +60,8 @@ Public Class EditarSerieCotizacion
             If nuevo_registro Then
                 ' The flag is cleared before actualizarBotones so the layout buttons turn on as
                 ' soon as the new series has a row.
-                nuevo_registro = False
                 m.insert()
+                nuevo_registro = False
                 ' Keeps the key assigned by insert, so later saves and layout changes update this
                 ' same row instead of inserting again.
                 id = m.id
