@@ -32,7 +32,9 @@ Public Class EditarTipoVehiculo
             ' The caller must be notified before clearing, because Clear raises TextChanged, which
             ' empties nombre.
             Me.OnActualizado(Me.m_tipo.id)
-            Me.txtCategoria.Clear()
+            If Me.nuevo_registro Then
+                Me.txtCategoria.Clear()
+            End If
             Me.reset(Me.txtCategoria)
             Me.Text = Me.m_tipo.et(Me.nuevo_registro)
         Catch ex As CampoRequeridoException
