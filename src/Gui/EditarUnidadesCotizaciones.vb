@@ -36,9 +36,9 @@ Public Class EditarUnidadesCotizaciones
         LineaCotizacion.insertarUnidad(txtNombre.Text.Trim())
 
         ' After an insert the form stays open and empty, ready for the next unit.
+        OnActualizado(txtNombre.Text)
         txtNombre.Clear()
         reset(txtNombre)
-        OnActualizado(txtNombre.Text)
       Else
         LineaCotizacion.actualizarUnidad(nombreOriginal, txtNombre.Text.Trim())
 
