@@ -106,9 +106,9 @@ Public Partial Class EditarUsuario
 		If inicializado Then
 			If txtUsuario.Text.Contains(" ") Then
 				pos = txtUsuario.Text.Length
-				' When Trim changes the text, this assignment raises TextChanged again and that
+				' Removing the spaces changes the text, so this assignment raises TextChanged again and that
 				' nested call stores the value, so this call exits without storing it.
-				txtUsuario.Text = txtUsuario.Text.Trim()
+				txtUsuario.Text = txtUsuario.Text.Replace(" ", String.Empty)
 				MessageBox.Show("El usuario no puede tener espacios.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				txtUsuario.Select(pos, 0)
 				Exit Sub
