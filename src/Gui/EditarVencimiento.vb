@@ -43,11 +43,13 @@ Public Class EditarVencimiento
                     ' A new record leaves the dialog open with a fresh Vencimiento for the next
                     ' entry; an edit closes it.
                     m.insert()
+                    Dim diasInsertados As Int32 = m.dias
                     txtNombre.Clear()
                     reset(txtNombre)
                     m = New Vencimiento
+                    m.dias = txtDias.Numero
 
-                    OnActualizado(m.dias)
+                    OnActualizado(diasInsertados)
                 Else
                     m.update()
 
