@@ -56,8 +56,9 @@ Partial Public Class EditarVendedor
                 txtComision.Valor = .comision
                 txtSupervision.Valor = .comision_supervision
                 ' Runs while inicializado is still False, so the selection handler ignores it;
-                ' supervisor stays 1 until the user picks another entry.
+                ' supervisor stays 1, and the list shows that entry, until the user picks another.
                 cbbSupervisor.SelectedIndex = 0
+                cbbSupervisor.SelectedValue = .supervisor
                 ckbDesactivar.Checked = .desactivado
             End With
         Else
