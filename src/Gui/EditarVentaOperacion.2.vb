@@ -128,6 +128,7 @@ Partial Public Class EditarVentaOperacion
     Private Sub EditarVentaOperacion_Load(sender As Object, e As EventArgs) Handles Me.Load
         If Me._cancelarLoad Then
             Me.Close()
+            Exit Sub
         End If
 
         If Me.nuevo_registro Then
@@ -637,7 +638,7 @@ Partial Public Class EditarVentaOperacion
                 Me.labelDatosFEL.Text = Utilidades.nz_string(Me.m_venta.fel_nit_certificador) + vbCrLf + Utilidades.nz_string(Me.m_venta.fel_nombre_certificador)
                 ' The certification timestamp line is added only when a timestamp is set.
                 If Me.m_venta.fel_timestamp_certificador <> Nothing Then
-                    Me.labelDatosFEL.Text += vbCrLf + Me.m_venta.fel_timestamp_certificador.ToString("dd/MM/yyyy hh:mm:ss")
+                    Me.labelDatosFEL.Text += vbCrLf + Me.m_venta.fel_timestamp_certificador.ToString("dd/MM/yyyy HH:mm:ss")
                 End If
             End If
         End If
