@@ -110,7 +110,9 @@ Public Class Egresos
   End Sub
 
   Private Sub lstCategorias_DoubleClick(sender As Object, e As EventArgs) Handles lstCategorias.DoubleClick
-    editar()
+    If lstCategorias.SelectedIndex <> -1 Then
+      editar()
+    End If
   End Sub
 
   Private Sub btnNuevo_Click(sender As Object, e As EventArgs) Handles btnNueva.Click
