@@ -95,7 +95,7 @@ Public Class EncargadosServicios
                 str = "nombre Like '*" & texto.ToString() & "*' AND "
             End If
             ' These strings must match the items added in cargar_cbb exactly.
-            If CStr(cbbFiltro.SelectedItem) = "Todos" Then
+            If cbbFiltro.SelectedIndex = -1 OrElse CStr(cbbFiltro.SelectedItem) = "Todos" Then
                 If Not String.IsNullOrEmpty(str) Then str = str.Remove(str.Length - 5, 5)
             Else
                 Dim estado As Boolean = CStr(cbbFiltro.SelectedItem) = "Inactivos"
@@ -256,6 +256,7 @@ Public Class EncargadosServicios
 
 
         cargar_lista()
+        filtrar()
 
         For Each row As DataGridViewRow In dgvLista.Rows
             If CInt(row.Cells(0).Value) = CInt(id) Then
