@@ -6,6 +6,7 @@ Public Class FormEdicion
     Private f_busqueda As BusquedaProductos
 
     Public Sub New()
+        InitializeComponent()
         Me.Icon = My.Resources.q3
     End Sub
 
