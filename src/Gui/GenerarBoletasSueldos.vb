@@ -143,7 +143,7 @@ Public Class GenerarBoletasSueldos
 
         Public ReadOnly Property totalPercepciones As Decimal
             Get
-                Return sueldo + extras + dobles + comisiones + bonificacion + otrosIngresos
+                Return sueldo + extras + dobles + comisiones + bonificacion + bono14 + aguinaldo + otrosIngresos
             End Get
         End Property
 
@@ -723,7 +723,7 @@ Public Class GenerarBoletasSueldos
             ' Thirteen arguments in this order: the period, the four earning flags, then the seven
             ' rates. Rows come back sorted by employee name, which fixes list order and slip
             ' numbering.
-            Dim datos As NpgsqlDataReader = Pg.Query.reader(String.Format("SELECT * FROM generar_boletas_sueldo({0}, {1}, {2}, {3}, {4}, {5}, {6}, {7}, {8}, {9}, {10}, {11}, {12}) ORDER BY nombre_empleado",
+            Using datos As NpgsqlDataReader = Pg.Query.reader(String.Format("SELECT * FROM generar_boletas_sueldo({0}, {1}, {2}, {3}, {4}, {5}, {6}, {7}, {8}, {9}, {10}, {11}, {12}) ORDER BY nombre_empleado",
                                                        Utilidades.fix(txtDesde.fecha, True, False),
                                                        Utilidades.fix(txtHasta.fecha, True, False),
                                                        Utilidades.fix(nomina.col_bonificacion, True, False),
@@ -775,6 +775,7 @@ Public Class GenerarBoletasSueldos
                 lista.Add(fila)
                 index += 1
             End While
+            End Using
 
             ' Must follow crearColumnasNomina, which resets the headers.
             calcularFilaTotales(lista)
@@ -912,6 +913,7 @@ Public Class GenerarBoletasSueldos
         Using cn As New NpgsqlConnection(ConnString.ConString)
             cn.Open()
             Using trans As NpgsqlTransaction = cn.BeginTransaction
+                Dim confirmado As Boolean = False
                 Try
                     Me.Cursor = Cursors.WaitCursor
                     validar()
@@ -934,6 +936,7 @@ Public Class GenerarBoletasSueldos
                     ' actualizarMonto runs only after the commit and is called without cn, so it
                     ' works on slips whose lines are already committed.
                     trans.Commit()
+                    confirmado = True
 
                     For Each bol As BoletaSueldo In boletas
                         bol.actualizarMonto()
@@ -945,7 +948,7 @@ Public Class GenerarBoletasSueldos
                     ' Raised only after a successful commit.
                     RaiseEvent Actualizado()
                 Catch ex As Exception
-                    trans.Rollback()
+                    If Not confirmado Then trans.Rollback()
                     MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Finally
                     Me.Cursor = Cursors.Default
