@@ -44,7 +44,7 @@ Public Class GenerarInformeEmpleador
             Exit Sub
         End If
         Try
-            Dim ep As New OfficeOpenXml.ExcelPackage
+            Using ep As New OfficeOpenXml.ExcelPackage
             Dim ws = ep.Workbook.Worksheets.Add("Empleado")
 
             ws.Cells("A1").Value = "Número de empleado"
@@ -103,6 +103,7 @@ Public Class GenerarInformeEmpleador
             ' Columns are read by position, so the query must keep this order: ordinal 0 goes to
             ' column A and ordinal 43 to AR. Ordinals 23 and 27 are never read, and X, AB and AS
             ' are always written empty, so the query must return at least 44 columns.
+            Try
             While reader.Read
                 ws.Cells(String.Format("A{0}", i)).Value = nz_integer(reader.GetValue(0))
                 ws.Cells(String.Format("B{0}", i)).Value = nz_string(reader.GetValue(1))
@@ -125,7 +126,9 @@ Public Class GenerarInformeEmpleador
                 ws.Cells(String.Format("P{0}", i)).Value = nz_string(reader.GetValue(15))
                 ws.Cells(String.Format("Q{0}", i)).Value = nz_string(reader.GetValue(16))
                 ws.Cells(String.Format("R{0}", i)).Value = nz_integer(reader.GetValue(17))
-                ws.Cells(String.Format("S{0}", i)).Value = nz_string(reader.GetValue(18))
+                If Not IsDBNull(reader.GetValue(18)) Then
+                    ws.Cells(String.Format("S{0}", i)).Value = nz_date(reader.GetValue(18))
+                End If
                 ws.Cells(String.Format("T{0}", i)).Value = nz_integer(reader.GetValue(19))
                 ws.Cells(String.Format("U{0}", i)).Value = nz_string(reader.GetValue(20))
                 ws.Cells(String.Format("V{0}", i)).Value = nz_integer(reader.GetValue(21))
@@ -159,7 +162,9 @@ Public Class GenerarInformeEmpleador
 
                 i = i + 1
             End While
-            reader.Close()
+            Finally
+                reader.Close()
+            End Try
             ' The range runs one row past the data. With three employees, i ends at 5 and the
             ' range is S2:S5; with none, it is just S2:S2.
             ws.Cells(String.Format("S2:S{0}", i)).Style.Numberformat.Format = "dd/MM/yyyy"
@@ -175,6 +180,7 @@ Public Class GenerarInformeEmpleador
             ' extension.
             Dim startInfo As New ProcessStartInfo() With {.FileName = filename, .UseShellExecute = True}
             Process.Start(startInfo)
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
