@@ -132,7 +132,7 @@ Public Class GenerarVariacionesProducto
         If (Not String.IsNullOrEmpty(txtFiltrar.Text)) Then
             ' Quotes are doubled to keep the text inside the RowFilter literal, e.g. O'Neil
             ' becomes O''Neil; the surrounding * make it a contains match.
-            Dim texto As String = txtFiltrar.Text.Replace("'", "''")
+            Dim texto As String = escaparLike(txtFiltrar.Text).Replace("'", "''")
             str = "((codigo like '*" & texto & "*') OR (nombre like '*" & texto & "*'))"
         End If
 
@@ -163,6 +163,19 @@ Public Class GenerarVariacionesProducto
 
         Me.actualizarTotales()
     End Sub
+
+    ' Encierra entre corchetes los comodines de LIKE para que se busquen literalmente
+    Private Shared Function escaparLike(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In s
+            If (c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c) Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
 
     ''' <summary>
     ''' Raised only after both insert batches succeed.
@@ -222,8 +235,8 @@ Public Class GenerarVariacionesProducto
             RaiseEvent Actualizado()
 
             Dim seleccionados As Integer = 0
-            For Each dr As DataGridViewRow In dgvLineas.Rows
-                If (dr.Cells("generar").Value) Then
+            For Each dr As DataRow In CType(dgvLineas.DataSource, DataView).Table.Rows
+                If (Utilidades.nz_boolean(dr("generar"))) Then
                     seleccionados += 1
                 End If
             Next
@@ -244,9 +257,13 @@ Public Class GenerarVariacionesProducto
     ''' </summary>
     Private Sub chkTodas_CheckedChanged(sender As Object, e As EventArgs) Handles chkTodas.CheckedChanged
         If (Not filtrando) Then
+            Dim filas As New List(Of DataRow)
             For Each dr As DataGridViewRow In dgvLineas.Rows
                 Dim dv As DataRowView = dr.DataBoundItem
-                dv.Row("generar") = chkTodas.Checked
+                filas.Add(dv.Row)
+            Next
+            For Each fila As DataRow In filas
+                fila("generar") = chkTodas.Checked
             Next
             ' Commits any pending checkbox edit so the counters read the new values.
             dgvLineas.EndEdit()
@@ -256,6 +273,12 @@ Public Class GenerarVariacionesProducto
 
     Private Sub txtFiltrar_TextChanged(sender As Object, e As EventArgs) Handles txtFiltrar.TextChanged
         filtrar()
+    End Sub
+
+    Private Sub dgvLineas_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles dgvLineas.CurrentCellDirtyStateChanged
+        If (dgvLineas.IsCurrentCellDirty AndAlso TypeOf dgvLineas.CurrentCell Is DataGridViewCheckBoxCell) Then
+            dgvLineas.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End If
     End Sub
 
     Private Sub dgvLineas_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvLineas.CellValueChanged
