@@ -16,6 +16,10 @@ Public Class Hijos
             ultimo_id += 1
             hijo.id = ultimo_id
         End If
+        If _hijos.ContainsKey(hijo.id) Then
+            RemoveHandler _hijos(hijo.id).Actualizado, AddressOf hijo_actualizado
+        End If
+        RemoveHandler hijo.Actualizado, AddressOf hijo_actualizado
         AddHandler hijo.Actualizado, AddressOf hijo_actualizado
         ' A repeated id replaces the earlier child.
         If _hijos.ContainsKey(hijo.id) Then
