@@ -282,7 +282,7 @@ Public Class HistorialContacto
                         Dim documento As IOperable = get_documento(fila.Cells("id").Value, fila.Cells("tipo").Value)
                         If IsNothing(documento) Then
                             MessageBox.Show("No tiene permitido eliminar documentos tipo " & CType(fila.Cells("tipo").Value, String), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                            Return
+                            Continue For
                         End If
                         documento.delete()
                     Catch ex As Dal.Exception
@@ -492,7 +492,7 @@ Public Class HistorialContacto
         Dim editar As EditarReciboConsignacion = hijos_consignacion.referencia(id)
         If Not Utilidades.se_puede_abrir(editar) Then
             editar = New EditarReciboConsignacion(id)
-            hijos_ventas.registrar(editar)
+            hijos_consignacion.registrar(editar)
         End If
         editar.Show()
         editar.Focus()
@@ -502,7 +502,7 @@ Public Class HistorialContacto
         Dim editar As EditarDevolucionConsignacion = hijos_devoluciones_consignacion.referencia(id)
         If Not Utilidades.se_puede_abrir(editar) Then
             editar = New EditarDevolucionConsignacion(id)
-            hijos_ventas.registrar(editar)
+            hijos_devoluciones_consignacion.registrar(editar)
         End If
         editar.Show()
         editar.Focus()
@@ -681,6 +681,7 @@ Public Class HistorialContacto
 
     Private Sub actualizar(id As Object) Handles hijos_compras.Actualizar, hijos_gastos.Actualizar, hijos_ventas.Actualizar, hijos_salidas.Actualizar, hijos_hojas.Actualizar, hijos_entregas.Actualizar, hijos_notas_ventas.Actualizar, hijos_ventas_dolares.Actualizar, hijos_consignacion.Actualizar, hijos_devoluciones_consignacion.Actualizar, hijos_boletas_sueldos.Actualizar, hijos_boletas_sueldos_anticipos.Actualizar, hijos_prestamos.Actualizar, hijos_recibos_prestamos.Actualizar, hijos_ausencias.Actualizar
         cargar_lista()
+        filtrar()
     End Sub
 
     ''' <summary>
