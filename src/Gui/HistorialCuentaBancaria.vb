@@ -365,6 +365,7 @@ Partial Public Class HistorialCuentaBancaria
         Sesion.rango_del = dtDel.Value
         cargar_listas()
         calcular_totales()
+        filtrar()
     End Sub
 
     Private Sub dtAl_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -373,6 +374,7 @@ Partial Public Class HistorialCuentaBancaria
         Sesion.rango_al = dtAl.Value
         cargar_listas()
         calcular_totales()
+        filtrar()
     End Sub
 
     Private Sub dgvIngresos_CellDoubleClick(ByVal sender As Object,
@@ -456,7 +458,7 @@ Partial Public Class HistorialCuentaBancaria
         If e.KeyCode = Keys.F1 Then
             btnDoc_Click(Nothing, Nothing)
         End If
-        If e.KeyCode = Keys.F2 Then
+        If e.KeyCode = Keys.F2 AndAlso btnPartida.Enabled Then
             btnPartida_Click(Nothing, Nothing)
         End If
         If e.KeyCode = Keys.Escape Then
@@ -824,6 +826,7 @@ Partial Public Class HistorialCuentaBancaria
         Handles hijos_partidas.Actualizar
         cargar_listas()
         calcular_totales()
+        filtrar()
     End Sub
 
     ''' <summary>

@@ -725,6 +725,7 @@ Public Class HistorialCuentaContable
             Sesion.rango_del = dtDel.Value
             cargar_listas()
             calcular_totales()
+            filtrar()
         End If
     End Sub
 
@@ -733,6 +734,7 @@ Public Class HistorialCuentaContable
             Sesion.rango_al = dtAl.Value
             cargar_listas()
             calcular_totales()
+            filtrar()
         End If
     End Sub
     Private Sub cbbEscenario_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbEscenario.SelectedIndexChanged

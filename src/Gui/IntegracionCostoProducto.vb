@@ -322,6 +322,7 @@ Public Class IntegracionCostoProducto
             Cursor.Current = Cursors.WaitCursor
             cargar_lista()
             calcular_totales()
+            filtrar()
             Cursor.Current = Cursors.Default
         End If
     End Sub
@@ -331,6 +332,7 @@ Public Class IntegracionCostoProducto
             Sesion.rango_al = dtAl.Value
             cargar_lista()
             calcular_totales()
+            filtrar()
         End If
     End Sub
 
