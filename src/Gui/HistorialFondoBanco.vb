@@ -258,6 +258,7 @@ Public Class HistorialFondoBanco
             Sesion.rango_del = dtDel.Value
             cargar_listas()
             calcular_totales()
+            filtrar()
         End If
     End Sub
 
@@ -266,6 +267,7 @@ Public Class HistorialFondoBanco
             Sesion.rango_al = dtAl.Value
             cargar_listas()
             calcular_totales()
+            filtrar()
         End If
     End Sub
 #End Region
@@ -410,6 +412,7 @@ Public Class HistorialFondoBanco
     Private Sub actualizar(id As Object) Handles hijos.Actualizar
         cargar_listas()
         calcular_totales()
+        filtrar()
     End Sub
 
     ''' <summary>
