@@ -357,7 +357,7 @@ Public Class BusquedaProductos
             Dim f As String = ""
             ' Single quotes are doubled so the typed text stays inside the quoted literal of the
             ' RowFilter expression.
-            Dim valor As String = txtBuscar.Text.Replace("'", "''")
+            Dim valor As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             If Not String.IsNullOrEmpty(txtBuscar.Text) Then
                 ' The asterisks on both sides match the text anywhere in the field. For example,
                 ' "ab" matches "xaby".

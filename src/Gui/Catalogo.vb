@@ -222,7 +222,7 @@ Public Class Catalogo
             Dim filtro_general As String = ""
             ' Single quotes are doubled because the text goes inside a quoted RowFilter literal,
             ' so O'Brien becomes O''Brien.
-            Dim buscar As String = txtBuscar.Text.Replace("'", "''")
+            Dim buscar As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             If Not String.IsNullOrEmpty(txtBuscar.Text) Then
                 filtro_general = "(codigo like '*" & buscar & "*' OR nombre Like '*" & buscar & "*') AND "
             End If

@@ -61,7 +61,7 @@ Public Class Categorias
 			If Not String.IsNullOrEmpty(txtBuscar.Text) Then
 				' Single quotes are doubled to keep the RowFilter literal intact, and * is the
 				' RowFilter wildcard. For example, O'Ne gives nombre like '*O''Ne*'.
-				filtro = "nombre like '*" & txtBuscar.Text.Replace("'", "''") & "*'"
+				filtro = "nombre like '*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*'"
 			End If
 
 			' Index 0 of the group list never narrows the categories.

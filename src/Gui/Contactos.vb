@@ -250,7 +250,7 @@ Public Class Contactos
             ' This branch also runs when the search text and the prefix are both empty; only the
             ' three like clauses with an empty pattern are left then. Quotes are doubled here and
             ' in the segment clause so text with an apostrophe stays inside its string literal.
-            Dim texto As String = Me.txtBuscar.Text.Replace("'", "''")
+            Dim texto As String = Me.txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             filtro &= " ((nombre like '*" & texto & "*')"
             filtro &= " OR (nombre_factura like '*" & texto & "*')"
             filtro &= " OR (nit like '*" & texto & "*'))"

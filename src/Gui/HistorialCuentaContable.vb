@@ -243,7 +243,7 @@ Public Class HistorialCuentaContable
         Dim vista As DataView = CType(lista.DataSource, DataView)
         Dim filtro As String = ""
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
-            Dim texto As String = txtBuscar.Text.Replace("'", "''")
+            Dim texto As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             filtro = "numero like '*" & texto & "*' OR descripcion Like '*" & texto & "*'"
         End If
         vista.RowFilter = filtro

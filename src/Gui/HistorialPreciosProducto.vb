@@ -199,13 +199,13 @@ Public Class HistorialPreciosProducto
         Close()
     End Sub
     Private Sub actualizar_titulo()
-        Me.Text = String.Format("Historial Precios de {0}: {1} - {2}", CVenta, _producto.codigo, _producto.nombre)
+        Me.Text = String.Format("Historial Precios de {0}: {1} - {2}", CStr(cbbTipo.SelectedItem), _producto.codigo, _producto.nombre)
     End Sub
     Private Sub filtrar()
         Dim data As DataView = Me.dgvLista.DataSource
         ' Doubles single quotes so the text stays inside the RowFilter literal, e.g. O'Brien
         ' becomes O''Brien.
-        Dim texto As String = txtBuscar.Text.Replace("'", "''")
+        Dim texto As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
         ' Wildcards on both sides match the text anywhere in the number or the contact name.
         Dim expresion As String = "(numero like '*" + texto + "*' OR contacto Like '*" + texto + "*')"
         data.RowFilter = expresion
@@ -286,6 +286,7 @@ Public Class HistorialPreciosProducto
                 ' The reload drops the RowFilter; filtrar restores the search text on the new
                 ' view.
                 cargar_lista()
+                Me.calcular_totales()
                 Me.filtrar()
             Catch ex As Dal.Exception
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -311,6 +312,7 @@ Public Class HistorialPreciosProducto
             Sesion.rango_del = dtDel.Value
             Me.cargar_lista()
             Me.calcular_totales()
+            Me.filtrar()
 
         End If
 
@@ -321,6 +323,7 @@ Public Class HistorialPreciosProducto
             Sesion.rango_al = dtAl.Value
             Me.cargar_lista()
             Me.calcular_totales()
+            Me.filtrar()
 
         End If
 
@@ -346,13 +349,16 @@ Public Class HistorialPreciosProducto
     End Sub
     Private Sub cbbTipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbTipo.SelectedIndexChanged
         If Me.inicializado Then
+            actualizar_titulo()
             cargar_lista()
             calcular_totales()
+            filtrar()
 
         End If
     End Sub
 
     Private Sub dgvLista_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvLista.KeyDown
+        If dgvLista.SelectedRows.Count = 0 Then Exit Sub
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             If CStr(cbbTipo.SelectedItem) = CVenta Then
@@ -400,6 +406,9 @@ Public Class HistorialPreciosProducto
 
         Me.Close()
 
+    End Sub
+    Private Sub HistorialPreciosProducto_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        hijos_ventas = Nothing
     End Sub
     ''' <summary>
     ''' Ctrl+P prints the rows the grid shows; the preview's Export goes to exportar_excel.

@@ -39,7 +39,7 @@ Public Class ListaReportesContablesPersonalizados
         Dim dt As DataView = Me.lstReportes.DataSource
         ' Single quotes are doubled so a search containing an apostrophe still forms a valid
         ' filter expression; the text matches anywhere in "nombre".
-        dt.RowFilter = "nombre like '*" & Me.txtBuscar.Text.Replace("'", "''") & "*'"
+        dt.RowFilter = "nombre like '*" & Me.txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*'"
         Me.lstReportes.DataSource = dt
         Me.lstReportes.ClearSelected()
     End Sub

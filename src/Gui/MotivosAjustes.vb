@@ -42,7 +42,7 @@ Public Class MotivosAjustes
         Dim dv As DataView = lstMotivos.DataSource
         ' Doubling single quotes keeps a name with an apostrophe from breaking the RowFilter
         ' expression. The asterisks match the text anywhere in the name.
-        dv.RowFilter = dv.Table.Columns(1).ColumnName & " like '*" & txtBuscar.Text.Replace("'", "''") & "*'"
+        dv.RowFilter = dv.Table.Columns(1).ColumnName & " like '*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*'"
         lstMotivos.DataSource = dv
         ' Clearing the selection stops Enter or Delete from acting on a row the user did not pick.
         lstMotivos.ClearSelected()

@@ -168,7 +168,7 @@ Partial Public Class Operacion
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Single quotes are doubled because the search text is placed inside a quoted filter
             ' literal. For example, O'Hara becomes O''Hara.
-            Dim buscar As String = txtBuscar.Text.Replace("'", "''")
+            Dim buscar As String = txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
             where += "(numero like " & "'*" & buscar & "*' OR nombre Like '*" & buscar & "*') AND "
         End If
         If CStr(cbbLote.SelectedItem) <> "< todos >" Then

@@ -283,7 +283,7 @@ Partial Public Class Proyectos
                 ' Single quotes are doubled for the DataView expression and the text is wrapped in
                 ' '*' wildcards. Searching O'Brien gives '*O''Brien*', which is matched against
                 ' codigo, cliente and descripcion.
-                Dim f_filtro As String = "'*" & txtBuscar.Text.Replace("'", "''") & "*'"
+                Dim f_filtro As String = "'*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*'"
 
                 s = "codigo like " & f_filtro
                 s += "OR cliente like " & f_filtro

@@ -273,7 +273,7 @@ Public Class Reportes
         For Each p As String In s.Split(" ")
             ' Single quotes are doubled because the word goes inside a quoted DataView expression
             ' literal.
-            filtro &= "filtrar LIKE '*" & p.Replace("'", "''") & "*' AND "
+            filtro &= "filtrar LIKE '*" & p.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*' AND "
         Next
         ' Removing the last 4 characters drops the trailing "AND " but keeps one space. For "caja
         ' venta" the filter is "filtrar LIKE '*caja*' AND filtrar LIKE '*venta*' ". Every word

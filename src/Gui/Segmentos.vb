@@ -34,7 +34,7 @@ Public Class Segmentos
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Single quotes are doubled so a typed code cannot break the RowFilter string. For
             ' example, O'N becomes id like '*O''N*'. Empty text clears the filter.
-            filtro = "id like '*" + txtBuscar.Text.Replace("'", "''") + "*'"
+            filtro = "id like '*" + txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "*'"
         End If
 
         dv.RowFilter = filtro

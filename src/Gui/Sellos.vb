@@ -42,7 +42,7 @@ Public Class Sellos
             If Not String.IsNullOrEmpty(txtBuscar.Text) Then
                 ' Doubling single quotes keeps the name inside the RowFilter literal, and the
                 ' stars make it a contains match: O'Bri gives nombre like '*O''Bri*'.
-                f = "nombre like '*" & txtBuscar.Text.Replace("'", "''") & "*'"
+                f = "nombre like '*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*'"
             End If
             If lstCategorias.SelectedIndex >= 0 Then
                 If f <> "" Then

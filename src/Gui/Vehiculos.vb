@@ -82,7 +82,7 @@ Public Class Vehiculos
             ' Single quotes are doubled so the text stays inside the literal, and '*' on both
             ' sides matches anywhere in the name. For example, O'Brien becomes " (nombre like
             ' '*O''Brien*')". Empty text clears the filter.
-            filtro = " (nombre like '*" & txtBuscar.Text.Replace("'", "''") & "*')"
+            filtro = " (nombre like '*" & txtBuscar.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*')"
         End If
 
         dv.RowFilter = filtro
