@@ -234,10 +234,9 @@ Public Class HistorialProyecto
                     Dim linea As IOperable = TipoDocumento.get_documento(row.Cells("id").Value, row.Cells("tipo").Value, row.Cells("tipo_documento").Value)
                     If IsNothing(linea) Then
                         MessageBox.Show("No tiene permitido eliminar documentos tipo " & CStr(row.Cells("tipo").Value), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        ' Exit Sub stops the loop at the first row that is not allowed and skips
-                        ' the reload below. Rows already deleted in this pass stay listed until
-                        ' the next load.
-                        Exit Sub
+                        ' A row that is not allowed is skipped and the loop goes on. The reload
+                        ' below still runs, so rows deleted in this pass leave the list.
+                        Continue For
                     End If
                     linea.delete()
                 Catch ex As DORSANIA.Dal.Exception
@@ -382,6 +381,7 @@ Public Class HistorialProyecto
     End Sub
     Private Sub actualizar(ByVal id As Object) Handles hijos.Actualizar
         cargar_lista()
+        filtrar()
     End Sub
     Private Sub padre_cerrado(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles padre.FormClosed
 
