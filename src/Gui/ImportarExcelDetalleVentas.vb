@@ -203,6 +203,7 @@ Public Class ImportarExcelDetalleVentas
     End Function
 
     Private Sub btnRepetir_Click(sender As Object, e As EventArgs) Handles btnRepetir.Click
+        If IsNothing(m_importar) Then Return
         m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.DetalleVentas))
 
         If IsNothing(m_importar.mapeoColumnas) Then

@@ -374,7 +374,7 @@ Public Class ImportarExcelVentas
         Return Me.m_importar.getColumna(nombreColumna).Index + 1
     End Function
     Private Sub btnRepetir_Click(sender As Object, e As EventArgs) Handles btnRepetir.Click
-
+        If IsNothing(Me.m_importar) Then Return
         Me.m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.Ventas))
 
         If IsNothing(Me.m_importar.mapeoColumnas) Then
