@@ -279,6 +279,7 @@ Public Class ImportarExcelFacturasEspeciales
     Private Sub btnRepetir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRepetir.Click
         ' Loads the mapping stored by btnImportar_Click. That mapping is saved before rows are
         ' checked, so it may come from an import that then failed.
+        If m_importar Is Nothing Then Exit Sub
         m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.FacturasEspeciales))
         If Microsoft.VisualBasic.IsNothing(m_importar.mapeoColumnas) OrElse m_importar.mapeoColumnas.Count = 0 Then
             MessageBox.Show("No hay nada guardado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
