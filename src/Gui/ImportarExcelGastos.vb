@@ -426,7 +426,8 @@ Public Class ImportarExcelGastos
 
     ''' <summary>
     ''' Builds one document per row that is not voided, choosing the creator from the tipo column.
-    ''' Rows whose creator throws InvalidCastException are reported and left out; any other
+    ''' Rows whose creator throws InvalidCastException, FormatException or ArgumentOutOfRangeException
+    ''' are reported and left out; any other
     ''' exception ends the loop and propagates to the caller.
     ''' </summary>
     Public Function crearDocs() As List(Of IImportableXls)
@@ -456,7 +457,9 @@ Public Class ImportarExcelGastos
                 End If
 
                 docs.Add(doc)
-            Catch ex As InvalidCastException
+            Catch ex As System.Exception When TypeOf ex Is InvalidCastException OrElse
+                                       TypeOf ex Is FormatException OrElse
+                                       TypeOf ex Is ArgumentOutOfRangeException
                 ' The message shows the sheet row number so the user can locate the bad cell.
                 MessageBox.Show("Error en la fila: " & filaActual.ToString("###,###,##0;-###,###,##0") & vbNewLine &
                                 ex.Message,
