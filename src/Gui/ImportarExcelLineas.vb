@@ -60,6 +60,7 @@ Public Class ImportarExcelLineas
         Dim cmd As Npgsql.NpgsqlCommand
 
         con.Open()
+        Try
         trans = con.BeginTransaction
         cmd = con.CreateCommand
         cmd.Transaction = trans
@@ -118,7 +119,7 @@ Public Class ImportarExcelLineas
                 Else
                     fallos = String.Format("Fila:{0} {1}", r.GetInt32(0), cod)
                 End If
-                If i <= 5 Then
+                If i < 5 Then
                     primeros = primeros & fallos & vbCrLf
                 End If
                 i = i + 1
@@ -140,7 +141,7 @@ Public Class ImportarExcelLineas
             Dim i As Integer = 0
             Dim primeros = ""
             While r.Read()
-                If i <= 5 Then
+                If i < 5 Then
                     primeros = primeros & String.Format("Fila:{0} {1}", r.GetInt32(0), r.GetString(1)) & vbCrLf
                 End If
                 i = i + 1
@@ -164,7 +165,7 @@ Public Class ImportarExcelLineas
             Dim i As Integer = 0
             Dim primeros = ""
             While r.Read()
-                If i <= 5 Then
+                If i < 5 Then
                     primeros = primeros & String.Format("Fila:{0} {1} -> {2}", r.GetInt32(0), r.GetString(1), r.GetDecimal(2)) & vbCrLf
                 End If
                 i = i + 1
@@ -189,6 +190,9 @@ Public Class ImportarExcelLineas
         ' is.
         trans.Commit()   ' finalizar la transaccion
         con.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
 
 
