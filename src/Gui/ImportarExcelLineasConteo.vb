@@ -65,9 +65,9 @@ Public Class ImportarExcelLineasConteo
     Public Function crearLineas() As List(Of IHijoImportableXls)
         Dim lse As New List(Of IHijoImportableXls)
 
-        Dim fila As Integer = 0
-        ' With a title row the first data row is reported as 1; without one it is reported as 0.
-        If m.titulosPrimeraFila Then fila = 1
+        Dim fila As Integer = 1
+        ' With a title row the first data row is reported as 2; without one it is reported as 1.
+        If m.titulosPrimeraFila Then fila = 2
         Dim codigo As String
         Dim codigoId As Integer
 

@@ -120,10 +120,10 @@ Public Class ImportarExcelProductos
     ''' </summary>
     Public Function crearProductos() As List(Of IImportableXls)
         Dim lista As New List(Of IImportableXls)
-        Dim fila As Integer = 0
+        Dim fila As Integer = 1
 
-        ' fila only labels error messages, and with titles in the first row counting starts at 1.
-        If m_importar.titulosPrimeraFila Then fila = 1
+        ' fila only labels error messages, and with titles in the first row counting starts at 2.
+        If m_importar.titulosPrimeraFila Then fila = 2
 
         Dim tasa_dolares As Decimal = Sesion.parametros.tasa_dolares
         Dim precios_en_dolares As Boolean = Sesion.parametros.precios_en_dolares
