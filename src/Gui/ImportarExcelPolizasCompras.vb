@@ -123,9 +123,9 @@ Public Class ImportarExcelPolizasCompras
                                                                     .debe = Math.Round(nz_decimal(m_importar.valor(Columnas.debe, fActiva)), 2, MidpointRounding.ToEven), _
                                                                     .haber = Math.Round(nz_decimal(m_importar.valor(Columnas.haber, fActiva)), 2, MidpointRounding.ToEven)}
                 lineas.Add(linea)
-                fila += 1
                 fila_actual += 1
             End If
+            fila += 1
         Next
         Return lineas
     End Function
@@ -148,6 +148,7 @@ Public Class ImportarExcelPolizasCompras
     ''' This restores the last saved column mapping into the combos.
     ''' </summary>
     Private Sub btnRepetir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRepetir.Click
+        If IsNothing(m_importar) Then Exit Sub
         m_importar.cargarMapeo(Sesion.ultimaImportacionExcel(Sesion.ImportarExcelTipo.DetalleVentas))
 
         If IsNothing(m_importar.mapeoColumnas) Then
