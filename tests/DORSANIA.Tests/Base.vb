@@ -22,6 +22,9 @@ Public Module Base
         Dal.Pg.ConnString.usuario = usuario
         Dal.Pg.ConnString.password = password
         Dal.Pg.ConnString.validar()
+        ' Gui.Login saves its data in the user's settings folder, and so creates the folder where the
+        ' Excel imports keep their column mappings.
+        IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DORSANIA"))
 
         Sesion.recargarPermisos()
         Sesion.recargarParametros()
