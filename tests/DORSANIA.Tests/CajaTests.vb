@@ -505,6 +505,23 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' Detalle (F1) of a sale: a subtotal typed while the quantity is 0 leaves the price as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub Subtotal_de_linea_de_venta_con_cantidad_cero_deja_el_precio()
+        Using f As New Gui.EditarLineasVenta(nuevaVenta(diaLibre(), nuevaSerie("T")), True)
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", producto(40D)))
+            Dim precio As Object = ctl(Of Object)(f, "txtPrecio")
+            Dim antes As Decimal = precio.Numero
+            ctl(Of Object)(f, "txtCantidad").Numero = 0D
+            ctl(Of Object)(f, "txtSubtotal").Numero = 25D
+            llamar(f, "txtSubtotal_Validated", f, EventArgs.Empty)
+            Assert.Equal(antes, CDec(precio.Numero))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Editar → Anticipos (F10) of a sale: F1 lists the client's advance receipts not yet applied;
     ''' the one chosen pays part of the sale until its line is deleted.
     ''' </summary>
