@@ -646,6 +646,43 @@ Public Class CajaTests
             Assert.Contains(codigo, texto)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Detalle of a delivery: a line switched to another product takes no more than is left of it.
+    ''' </summary>
+    <Fact>
+    Public Sub Linea_de_entrega_cambiada_de_producto_no_pasa_de_lo_que_falta()
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"))
+        v.idReferenciaContacto = nuevoCliente(unico("ENTREGA "))
+        v.entrega_inmediata = False
+        v.update(False)
+        Dim ids As New List(Of Integer)
+        For Each cantidad In {2D, 3D}
+            Dim l As New LineaVenta() With {.idRelacion = v.id, .producto = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", producto(30D))),
+                .descripcion = "PRODUCTO", .cantidad = cantidad, .monto = 30 * cantidad, .monto_dolares = 3.85D * cantidad}
+            l.insert()
+            ids.Add(l.producto)
+        Next
+        Using f As New Gui.EditarEntrega(venta:=New Venta(v.id))
+            f.Show()
+            ctl(Of Control)(f, "txtDireccion").Text = "4 CALLE 3-20 ZONA 1"
+            Assert.Empty(conMensajes(Sub() llamar(f, "guardar")))
+        End Using
+        Dim id = CInt(sql("SELECT id FROM entregas_ventas WHERE venta = @p0", v.id))
+        ' 2 of the second product are left to deliver.
+        sql("UPDATE lineas_entregas_ventas SET cantidad = 1 WHERE entrega = @p0 AND producto = @p1", id, ids(1))
+        Using f As New Gui.EditarLineasEntrega(New EntregaVenta(id))
+            f.Show()
+            Dim grilla = ctl(Of DataGridView)(f, "dgvLineas")
+            grilla.ClearSelection()
+            grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id_producto").Value) = ids(0)).Selected = True
+            llamar(f, "editar_linea")
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = ids(1)
+            ctl(Of Object)(f, "txtCantidad").Numero = 3D
+            Assert.Contains("máximo de 2", conMensajes(Sub() ctl(Of Button)(f, "btnGuardar").PerformClick()).Single())
+        End Using
+        Assert.Equal(1D, CDec(sql("SELECT sum(cantidad) FROM lineas_entregas_ventas WHERE entrega = @p0 AND producto = @p1", id, ids(1))))
+    End Sub
 #End Region
 
 #Region "Factura electrónica"
