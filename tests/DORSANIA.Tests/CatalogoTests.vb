@@ -555,6 +555,15 @@ Public Class CatalogoTests
         llamar(f, "guardar")
         Assert.Equal(1L, sql("SELECT count(*) FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%"))
         Assert.Equal(nombre & " editado", sql("SELECT descripcion FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%"))
+        ' An amount discount switched to percentage keeps no amount.
+        ctl(Of RadioButton)(f, "rbMonto").Checked = True
+        ctl(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtMonto").Numero = 5
+        llamar(f, "txtMonto_Validated", Nothing, EventArgs.Empty)
+        llamar(f, "guardar")
+        Assert.Equal(5D, CDec(sql("SELECT monto_descuento FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%")))
+        ctl(Of RadioButton)(f, "rbPorcentaje").Checked = True
+        llamar(f, "guardar")
+        Assert.Equal(0D, CDec(sql("SELECT monto_descuento FROM motor.descuentos_cantidad WHERE descripcion LIKE @p0", nombre & "%")))
         f.Close()
     End Sub
 
