@@ -731,7 +731,9 @@ Public Class ContaContratosTests
     Inherits Prueba
     <Fact>
     Public Sub Contrato_con_horario_se_guarda_e_imprime()
-        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo, dpi) VALUES ('Marta CT', 'Lima', 'F', '2345678901234') RETURNING id"))
+        ' Born on 31 December thirty years ago: she turns thirty only on the last day of the year.
+        Dim hoy = Dal.Pg.Servidor.fecha
+        Dim id = CInt(sql("INSERT INTO contactos (nombres, apellidos, sexo, dpi, nacimiento) VALUES ('Marta CT', 'Lima', 'F', '2345678901234', @p0) RETURNING id", New Date(hoy.Year - 30, 12, 31)))
         Dim f As New Gui.EditarContratoTrabajo(New Contacto(id))
         f.Show()
         ctl(Of TextBox)(f, "txtPuesto").Text = "Contadora"
@@ -748,6 +750,7 @@ Public Class ContaContratosTests
         conMensajes(Sub() llamar(f, "guardar"))
         Dim contrato = CInt(sql("SELECT id FROM contratos_trabajo WHERE contacto = @p0", id))
         Assert.Equal(3500D, CDec(sql("SELECT sueldo_base FROM contratos_trabajo WHERE id = @p0", contrato)))
+        Assert.Equal(If(hoy.Month = 12 AndAlso hoy.Day = 31, 30, 29), CInt(sql("SELECT edad_empleado FROM contratos_trabajo WHERE id = @p0", contrato)))
         Assert.Equal(New TimeSpan(17, 0, 0), CType(sql("SELECT lunes_fin FROM horarios_contrato_trabajo WHERE contrato = @p0", contrato), TimeSpan))
         Assert.Equal(contrato, Contacto.contratoVigente(id, Date.Today, Date.Today))
         f.Close()
