@@ -838,15 +838,21 @@ Public Class BancosProyectosTests
     Public Sub Hoja_de_trabajo_de_proyecto_suma_mano_de_obra()
         Dim p = nuevoProyecto("HT-2020", Date.Today.AddDays(-1))
         servicio("SRV-HT", 40)
+        ' A unit of a reference code linked to the project, checked on the new sheet.
+        Dim codigo = CInt(sql("INSERT INTO referencias.codigos (tipo, codigo, descripcion) VALUES (1, @p0, 'Lote') RETURNING id", unico("RC")))
+        Dim unidad = CInt(sql("INSERT INTO referencias.unidades (padre, codigo, descripcion) VALUES (@p0, 'U1', 'Unidad 1') RETURNING id", codigo))
+        sql("INSERT INTO referencias.proyectos_codigos (proyecto, codigo) VALUES (@p0, @p1)", p.id, codigo)
         Using f As New Gui.EditarHojaTrabajo()
             conMensajes(Sub() f.Show())
             Dim tipo = ctl(Of ComboBox)(f, "cbbTipo")
             tipo.SelectedValue = CInt(HojaTrabajo.TipoCobro.Proyecto)
             f.proyecto_seleccionado(New Proyecto(p.id))
+            ctl(Of ListView)(f, "lstvCodigos").Items(CStr(unidad)).Checked = True
             ctl(Of General.Controles.Edicion.TextBoxDecimal)(f, "txtHoras").Numero = 3
             llamar(f, "txtHoras_Validated", Nothing, EventArgs.Empty)
             ctl(Of ComboBox)(f, "cbbTipoServicio").SelectedIndex = ctl(Of ComboBox)(f, "cbbTipoServicio").Items.Count - 1
             llamar(f, "guardar")
+            Assert.Equal(1L, CLng(sql("SELECT count(*) FROM referencias.unidades_hojas WHERE hoja_trabajo = @p0 AND unidad = @p1", f.id, unidad)))
         End Using
         Dim mo = Proyecto.imprimir_mano_de_obra(p.id, Date.Today)
         Assert.Equal(120D, CDec(mo.Rows.Cast(Of DataRow).Single()("monto")))
