@@ -514,6 +514,40 @@ Public Class ContaNominaTests
     End Sub
 
     ''' <summary>
+    ''' A July run pays the bono 14 as an earning: the net pay on screen takes it in, as the slip's
+    ''' own lines do.
+    ''' </summary>
+    <Fact>
+    Public Sub Nomina_de_julio_suma_el_bono_14_al_liquido()
+        abrirAño(2019)
+        Dim bea = empleado("Bea B14", "Luna")
+        contrato(bea, New Date(2018, 1, 1), 3000D)
+        Dim conf = ConfiguracionNomina.inicial()
+        conf.nombre = "Quincena B14"
+        conf.col_sueldo = True
+        conf.col_bono14 = True
+        conf.col_aguinaldo = False
+        conf.col_comisiones = False
+        conf.insert()
+
+        Dim liquido As Decimal
+        Using f As New Gui.GenerarBoletasSueldos()
+            ctl(Of Object)(f, "txtDesde").fecha = New Date(2019, 7, 1)
+            ctl(Of Object)(f, "txtHasta").fecha = New Date(2019, 7, 15)
+            ctl(Of ComboBox)(f, "comboNominas").SelectedValue = conf.id
+            llamar(f, "actualizar")
+            llamar(f, "actualizar")
+            Dim fila = ctl(Of DataGridView)(f, "dgvBoletas").Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("empleado").Value) = "Bea B14 Luna")
+            Assert.Equal(3000D, CDec(fila.Cells("bono14").Value))
+            liquido = CDec(fila.Cells("liquidoRecibir").Value)
+            conMensajes(Sub() llamar(f, "btnGenerar_Click", Nothing, EventArgs.Empty))
+        End Using
+
+        Dim b As New BoletaSueldo(CInt(sql("SELECT id FROM boletas_sueldos WHERE empleado = @p0", bea)))
+        Assert.Equal(b.monto_pago, liquido)
+    End Sub
+
+    ''' <summary>
     ''' The base figures of a run: a whole month pays 30 days, a fortnight 15, a contract that
     ''' starts in the period pays its days, IGSS suspensions don't count as worked and vacation
     ''' days are counted apart; the advance already on a slip isn't taken again. A July run pays
