@@ -567,6 +567,31 @@ Public Class CatalogoTests
         f.Close()
     End Sub
 
+    ''' <summary>On the discounts screen a date action with no row selected changes nothing, and a deleted discount leaves the list.</summary>
+    <Fact>
+    Public Sub Catalogo_DescuentosAdmin_fechas_sin_seleccion_y_eliminar()
+        Dim d As New DescuentoCantidad()
+        d.descripcion = "Admin " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        d.por_cada = 2
+        d.incluye = 1
+        d.porcentaje_descuento = 1
+        d.monto_descuento = 0
+        d.fecha_inicio = Hoy.AddDays(-1)
+        d.fecha_fin = Hoy.AddDays(30)
+        d.insert()
+        Dim f As New Gui.DescuentosAdmin()
+        f.Show()
+        Dim dgv = ctl(Of DataGridView)(f, "dgvLista")
+        dgv.ClearSelection()
+        llamar(f, "QuitarFechasToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(Hoy.AddDays(30).Date, CDate(sql("SELECT fecha_fin FROM motor.descuentos_cantidad WHERE id = @p0", d.id)))
+        ctl(Of TextBox)(f, "txtBuscar").Text = d.descripcion
+        seleccionar(dgv, "id", d.id)
+        conMensajes(Sub() llamar(f, "eliminar"))
+        Assert.DoesNotContain(CType(dgv.DataSource, DataView).Cast(Of DataRowView), Function(r) CInt(r("id")) = d.id)
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub Catalogo_limites_de_descuento_por_producto_categoria_y_catalogo()
         Dim c = nuevaCategoria("LIMITE")

@@ -99,6 +99,10 @@ Public Class ContaCuentasContablesTests
             Dim intermensual = filas(f).Cast(Of DataRowView).Single(Function(r) CInt(r("id")) = l.caja)
             Assert.Equal(1000D, CDec(intermensual("saldo2")))
             Assert.Equal(800D, CDec(intermensual("saldo3")))
+
+            ' An asterisk typed in the search box is looked for as such.
+            ctl(Of TextBox)(f, "txtBuscar").Text = "Caja*CC"
+            Assert.Equal(0, filas(f).Count)
         End Using
     End Sub
 
@@ -706,6 +710,14 @@ Public Class ContaNominaTests
         llamar(g, "btnGuardar_Click", Nothing, EventArgs.Empty)
         Assert.False(New ConfiguracionNomina(id).col_aguinaldo)
         Assert.Equal(1, CInt(sql("SELECT count(*) FROM configuracion_nomina WHERE nombre = @p0", nombre)))
+
+        ' A name refused by Guardar does not reach the row when removing the template saves at once.
+        Dim h As New Gui.ConfigurarNomina(id)
+        h.Show()
+        ctl(Of TextBox)(h, "txtNombre").Text = ""
+        conMensajes(Sub() llamar(h, "btnGuardar_Click", Nothing, EventArgs.Empty))
+        conMensajes(Sub() llamar(h, "btnQuitar_Click", Nothing, EventArgs.Empty))
+        Assert.Equal(nombre, New ConfiguracionNomina(id).nombre)
     End Sub
 
     ''' <summary>An advance and a vacation slip made on their screens, each refused first without its amount or days.</summary>
