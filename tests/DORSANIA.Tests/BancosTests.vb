@@ -268,6 +268,11 @@ Public Class BancosHistorialTests
         Dim r = ds.Tables("Transacciones").Rows.Cast(Of DataRow).Single()
         Assert.Equal(spell_numero(150.5D, "QUETZAL", "QUETZALES"), CStr(r("monto_letras")))
         Assert.Equal(4, ds.Relations.Count)
+        ' A cheque numbered without digits neither stops the list of cheques to print nor the printing.
+        Dim sinDigitos = nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 5, 2), 10D)
+        sql("UPDATE transacciones SET numero = 'SN' WHERE id = @p0", sinDigitos.id)
+        Assert.Equal(2, c.listaCheques().Count)
+        Assert.Equal(t.id, CInt(c.chequesImpresion(t.numero, t.numero).Tables("Transacciones").Rows.Cast(Of DataRow).Single()("id_transaccion")))
     End Sub
 End Class
 
