@@ -635,6 +635,17 @@ Public Class BancosProyectosTests
         Return cs.id
     End Function
 
+    ''' <summary>Saving a service category with a new order leaves its deactivated product deactivated.</summary>
+    <Fact>
+    Public Sub Categoria_de_servicio_conserva_su_producto_desactivado()
+        Dim cs As New CategoriaServicio(servicio("SRV-DS", 10))
+        sql("UPDATE productos SET desactivado = true WHERE id = @p0", cs.servicio)
+        Dim cargada As New CategoriaServicio(cs.id)
+        cargada.orden = cargada.orden + 1
+        cargada.update()
+        Assert.True(CBool(sql("SELECT desactivado FROM productos WHERE id = @p0", cs.servicio)))
+    End Sub
+
     ''' <summary>
     ''' Open projects, closed ones (with an end date) and expired ones (due date passed and no
     ''' following project) each have their list.
