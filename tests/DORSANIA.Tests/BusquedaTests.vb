@@ -635,6 +635,9 @@ Public Class BusquedaTests
         elegir(fc)
         Assert.Equal(compra, CInt(elegida))
         Assert.True(fc.IsDisposed)
+        ' Text with a brace is searched as it is typed.
+        Assert.Empty(DORSANIA.Venta.busqueda(nombre & "{").Rows)
+        Assert.Empty(DORSANIA.Compra.busqueda(nombre & "{").Rows)
     End Sub
 
     <Fact>
