@@ -788,6 +788,20 @@ Public Class ContaContratosTests
         Dim sinSueldo = conMensajes(Sub() llamar(f, "guardar"))
         Assert.Contains(sinSueldo, Function(m) m.Contains("Debe ingresar un sueldo"))
 
+        ' A sum typed with a trailing operator is refused with the message, not a crash.
+        Dim txtSueldo = ctl(Of TextBox)(f, "txtSueldo")
+        txtSueldo.Text = "3500+"
+        Dim rechazado As Object = Nothing
+        Assert.Contains(conMensajes(Sub() rechazado = llamar(txtSueldo, "validar")), Function(m) m.Contains("Por favor ingrese un número"))
+        Assert.True(CBool(rechazado))
+        ' Times left blank stay blank when their boxes are left again, and are stored as no time.
+        For Each nombre In {"txtMartesInicio", "txtMartesFin"}
+            Dim hora = ctl(Of TextBox)(f, nombre)
+            hora.Text = ""
+            llamar(hora, "validar")
+            llamar(hora, "validar")
+            Assert.Equal("", hora.Text)
+        Next
         ctl(Of Object)(f, "txtSueldo").Numero = 3500D
         ctl(Of Object)(f, "txtDesde").Fecha = New Date(2020, 1, 1)
         ctl(Of Object)(f, "txtLunesInicio").Hora = New TimeSpan(8, 0, 0)
@@ -798,7 +812,10 @@ Public Class ContaContratosTests
         Assert.Equal(3500D, CDec(sql("SELECT sueldo_base FROM contratos_trabajo WHERE id = @p0", contrato)))
         Assert.Equal(If(hoy.Month = 12 AndAlso hoy.Day = 31, 30, 29), CInt(sql("SELECT edad_empleado FROM contratos_trabajo WHERE id = @p0", contrato)))
         Assert.Equal(New TimeSpan(17, 0, 0), CType(sql("SELECT lunes_fin FROM horarios_contrato_trabajo WHERE contrato = @p0", contrato), TimeSpan))
+        Assert.IsType(Of DBNull)(sql("SELECT coalesce(martes_inicio, martes_fin) FROM horarios_contrato_trabajo WHERE contrato = @p0", contrato))
         Assert.Equal(contrato, Contacto.contratoVigente(id, Date.Today, Date.Today))
+        ' Leaving Monday's end copies it to the days after; the totals then skip Tuesday's blank start.
+        llamar(f, "actualizarHorariosSiguientesDias", ctl(Of Control)(f, "txtLunesFin"), EventArgs.Empty)
         f.Close()
 
         Dim guardado As New ContratoTrabajo(contrato)
