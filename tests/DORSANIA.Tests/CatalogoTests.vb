@@ -259,6 +259,14 @@ Public Class CatalogoTests
         excepcion.insert()
         Assert.Equal(40D, Producto.precio_actual(p.id, lista.id))
         Assert.Equal(1, ListaPreciosProducto.lineas(p.id).Rows.Count)
+        ' Editing the line loads its rounding id into the combo, not the rounding's name.
+        sql("UPDATE listas_precios_productos SET redondeo = 3 WHERE id = @p0", excepcion.id)
+        Using fp As New Gui.EditarPreciosProductos(p)
+            fp.Show()
+            ctl(Of DataGridView)(fp, "dgvLineas").Rows(0).Selected = True
+            llamar(fp, "editar_linea")
+            Assert.Equal(3, CInt(ctl(Of ComboBox)(fp, "cbbRedondeo").SelectedValue))
+        End Using
     End Sub
 #End Region
 
