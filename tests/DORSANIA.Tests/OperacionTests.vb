@@ -657,6 +657,29 @@ Public Class OperacionTests
         Assert.Equal(c.id, r.ref_compra_dolares().id)
         Assert.Equal("Retención ISR No Residentes", CStr(sql("SELECT tipo FROM operaciones WHERE id = @p0", r.id)))
     End Sub
+
+    <Fact>
+    Public Sub Retencion_isr_cambiada_de_factura_suelta_la_anterior()
+        Dim s = nuevaSerie("V")
+        Dim v1 = nuevaVenta(s, "CLIENTE ISR", 1000)
+        Dim v2 = nuevaVenta(s, "CLIENTE ISR", 2000)
+        Dim r As New Retencion
+        r.tipo_documento = 16
+        r.numero = unico("RS")
+        r.emision = hoy
+        r.fecha_contable = hoy
+        r.monto = 50
+        r.insert()
+        v1.retencion_isr = r.id
+        v1.update(True)
+        Using f As New Gui.EditarRetencionIsr(r.id)
+            llamar(f, "btnQuitar_Click", f, EventArgs.Empty)
+            llamar(f, "venta_seleccionada", v2.id)
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Assert.Equal(r.id, CInt(sql("SELECT retencion_isr FROM ventas WHERE id = @p0", v2.id)))
+        Assert.True(IsDBNull(sql("SELECT retencion_isr FROM ventas WHERE id = @p0", v1.id)))
+    End Sub
 #End Region
 
 #Region "Pólizas"
