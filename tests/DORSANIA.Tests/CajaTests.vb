@@ -1358,6 +1358,23 @@ Public Class CajaTests
         Assert.Equal(50D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0", v.id)))
     End Sub
 
+    <Fact>
+    Public Sub Serie_de_cotizacion_repetida_se_guarda_al_corregir_el_nombre()
+        Dim nombre = unico("Q")
+        Using f As New Gui.EditarSerieCotizacion()
+            ctl(Of Control)(f, "txtSerie").Text = nombre
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Dim otro = unico("Q")
+        Using f As New Gui.EditarSerieCotizacion()
+            ctl(Of Control)(f, "txtSerie").Text = nombre
+            Assert.Single(conMensajes(Sub() llamar(f, "guardar")))
+            ctl(Of Control)(f, "txtSerie").Text = otro
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM series WHERE serie = @p0", otro)))
+    End Sub
+
     ''' <summary>
     ''' Operación → Importar → Excel de Ventas: "Ignorar primera fila" takes the first row as the
     ''' columns' titles and leaves it out of the rows; unticked, the first row is a row of data.
