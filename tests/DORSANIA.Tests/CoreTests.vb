@@ -30,6 +30,8 @@ Public Class CoreConexionTests
         Assert.Contains("no existe", ex.Message)
         ' A server name that doesn't resolve is a connection error, not a crash.
         Assert.IsType(Of Dal.ConexionException)(errorDe("servidor.invalid", baseDatos, "operador", "operador"))
+        ' A password with a semicolon is only a wrong password, not a broken connection string.
+        Assert.Equal(4, errorDe("127.0.0.1", baseDatos, "operador", "otra;x").id)
     End Sub
 End Class
 
