@@ -259,13 +259,6 @@ Public Class TextBoxPorcentaje : Inherits TextBox
             ' Text is rewritten before the range check, so a rejected value is shown reformatted
             ' and selected.
             MyBase.Text = Me._valor.ToString(Constantes.FPorcentaje(3))
-        Catch ex As OverflowException
-            Me.SelectAll()
-            MessageBox.Show("Por favor ingrese un monto entre 0 y 100.",
-                            Application.ProductName,
-                            MessageBoxButtons.OK,
-                            MessageBoxIcon.Exclamation)
-            Return True
         Catch ex As ArgumentOutOfRangeException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto entre 0 y 100.",
@@ -273,7 +266,7 @@ Public Class TextBoxPorcentaje : Inherits TextBox
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Exclamation)
             Return True
-        Catch ex As FormatException
+        Catch ex As System.Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
             Me.SelectAll()
             MessageBox.Show("Por favor ingrese un monto entre 0 y 100.",
                             Application.ProductName,
