@@ -179,6 +179,7 @@ Public Class ImportarExcelProductos
                 fila += 1
             Catch ex As InvalidCastException
                 MessageBox.Show("Error en la fila: " + fila.ToString("###,###,##0;-###,###,##0") + vbNewLine + ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                fila += 1
             End Try
         Next
         Return lista
@@ -273,6 +274,7 @@ Public Class ImportarExcelProductos
                     .setValorDefault(Columnas.maximo, txtMaximo.numero)
                     .setValorDefault(Columnas.mensaje, txtMensaje.Text)
                     .setValorDefault(Columnas.observaciones, txtObservaciones.Text)
+                    .setValorDefault(Columnas.costo, txtCosto.numero)
                     ' validar runs before guardarMapeo, so a mapping that fails validation throws
                     ' and is never saved for btnRepetir. crearProductos is evaluated before
                     ' crearCategorias because arguments run left to right.
@@ -289,8 +291,8 @@ Public Class ImportarExcelProductos
     End Sub
 
     Private Sub chkLlevaInventario_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkLlevaInventario.CheckedChanged
-        cbbOpcionCosto.Enabled = Not chkLlevaInventario.Checked
-        txtCosto.Enabled = Not chkLlevaInventario.Checked
+        cbbOpcionCosto.Enabled = chkLlevaInventario.Checked
+        txtCosto.Enabled = chkLlevaInventario.Checked
         chkConsignacion.Enabled = chkLlevaInventario.Checked
         txtMinimo.Enabled = chkLlevaInventario.Checked
         txtMaximo.Enabled = chkLlevaInventario.Checked
