@@ -177,6 +177,7 @@ Public Class ImportarExcelVentas
         Dim row_index As Integer = 1
         If Me.m_importar.titulosPrimeraFila Then row_index = 2
         Dim correlativo As String = ""
+        Dim correlativos As New Dictionary(Of String, String)
         For Each row As DataRow In Me.m_importar.filas
             Try
                 Dim nv As New Venta(Integer.MinValue)
@@ -192,14 +193,17 @@ Public Class ImportarExcelVentas
                         ' the type must be read first.
                         .serie_id = SerieVenta.por_serie(.serie, CType(.tipo_documento, TiposDocumento)).id
                         If String.IsNullOrEmpty(.numero) Then
-                            ' Only the first blank number is asked from Venta.siguiente. Later
-                            ' blank rows increment the last one assigned in memory, because no
+                            ' Only the first blank number of each series and type is asked from
+                            ' Venta.siguiente. Later blank rows of that series and type increment
+                            ' the last one assigned to it in memory, because no
                             ' sale is stored until the whole list is imported.
-                            If String.IsNullOrEmpty(correlativo) Then
+                            Dim claveSerie As String = CStr(.tipo_documento) & "|" & .serie
+                            If Not correlativos.ContainsKey(claveSerie) Then
                                 correlativo = Venta.siguiente(Date.Today, .tipo_documento, .serie)
                             Else
-                                correlativo = Utilidades.inc_correl(correlativo)
+                                correlativo = Utilidades.inc_correl(correlativos(claveSerie))
                             End If
+                            correlativos(claveSerie) = correlativo
                             .numero = correlativo
                         End If
 
@@ -319,6 +323,7 @@ Public Class ImportarExcelVentas
                             libroSeleccionado = CInt(m_importar.getColumna(Columnas.libroDefault).ValorDefault)
                         End If
                         .libro_iva = libroSeleccionado
+                        If .tipo_documento = TiposDocumento.FacturaVenta AndAlso .libro_iva = 8 Then .iva = Decimal.Zero
 
                     End With
 
@@ -348,7 +353,7 @@ Public Class ImportarExcelVentas
                     row_index += 1
                 End With
             Catch ex As InvalidCastException
-                MessageBox.Show("Error en la fila: " & row_index.ToString("###,###,##0;-###,###,##0") & vbNewLine & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Throw New ImportarXlsException("Error en la fila: " & row_index.ToString("###,###,##0;-###,###,##0") & vbNewLine & ex.Message)
             End Try
         Next
         Return r_importados
