@@ -64,6 +64,7 @@ Public Class ImportarPerfil
                 End If
             Case Else
                 MessageBox.Show(String.Format("No encontré el tipo de archivo {0}", m.tipo_archivo), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
         End Select
         ' Picking a file imports it at once; a cancelled dialog exits above.
         importar()
