@@ -33,6 +33,7 @@ Public Class ImportarVentas
     End Sub
 
     Private Sub btnArchivo_Click(sender As Object, e As EventArgs) Handles btnArchivo.Click
+        If BgWorkerImportar.IsBusy Then Return
         Dim nuevo_archivo = General.Controles.Dialogos.open_exportar("Seleccione el archivo para importar...")
         If Not String.IsNullOrEmpty(nuevo_archivo) Then
             txtArchivo.Text = nuevo_archivo
@@ -91,7 +92,7 @@ Public Class ImportarVentas
     End Sub
 
     Private Sub btnComprobar_Click(sender As Object, e As EventArgs) Handles btnComprobar.Click
-        If Not String.IsNullOrEmpty(txtArchivo.Text) Then
+        If Not String.IsNullOrEmpty(txtArchivo.Text) AndAlso Not BgWorkerImportar.IsBusy Then
             m_importar.reset()
             ProgressComprobar.Value = 0
             labelComprobar.Text = ""
