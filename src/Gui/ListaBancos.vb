@@ -130,6 +130,7 @@ Public Class ListaBancos
     End Sub
 
     Private Sub lstBancos_DoubleClick(sender As Object, e As EventArgs) Handles lstBancos.DoubleClick
+        If Me.lstBancos.SelectedIndex = -1 Then Return
         editar()
     End Sub
 

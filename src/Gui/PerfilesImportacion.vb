@@ -133,6 +133,7 @@ Public Class PerfilesImportacion
     End Sub
 
     Private Sub lstPerfiles_DoubleClick(sender As Object, e As EventArgs) Handles lstPerfiles.DoubleClick
+        If lstPerfiles.SelectedIndex = -1 Then Exit Sub
         Editar()
     End Sub
 

@@ -186,6 +186,7 @@ Public Class RubrosProyectos
     End Sub
 
     Private Sub lstCategorias_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCategorias.DoubleClick
+        If lstCategorias.SelectedIndex = -1 Then Return
         editar()
     End Sub
     Private Sub btnNueva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNueva.Click

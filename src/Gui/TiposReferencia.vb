@@ -153,6 +153,7 @@ Public Class TiposReferencia
     End Sub
 
     Private Sub lstPerfiles_DoubleClick(sender As Object, e As EventArgs) Handles lstTipos.DoubleClick
+        If Me.lstTipos.SelectedIndex = -1 Then Return
         Me.editar()
     End Sub
 
