@@ -121,8 +121,8 @@ Public Class ListasOpcionesCampos
         If lista.SelectedIndex <> -1 Then
             Select Case e.KeyCode
                 Case Windows.Forms.Keys.Enter
-                    Dim f As EditarListaTipoProducto = New EditarListaTipoProducto(lista.SelectedValue)
-                    f.ShowDialog()
+                    f_editar = New EditarListaTipoProducto(lista.SelectedValue)
+                    f_editar.ShowDialog()
                 Case Windows.Forms.Keys.Delete
                     If (lista.SelectedItems.Count = 1) Then
                         eliminar_una()
