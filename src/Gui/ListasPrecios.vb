@@ -107,6 +107,7 @@ Public Class ListasPrecios
     End Sub
 
     Private Sub Lista_DoubleClick(sender As Object, e As EventArgs) Handles Lista.DoubleClick
+        If Lista.SelectedIndex = -1 Then Exit Sub
         editar()
     End Sub
 
