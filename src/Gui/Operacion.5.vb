@@ -156,6 +156,7 @@ Partial Public Class Operacion
         cerrar_si_se_puede(f_generar_informe_empleador)
         cerrar_si_se_puede(f_importar_hojas)
         cerrar_si_se_puede(f_generar_isr_empleados)
+        cerrar_si_se_puede(f_generar_isr_retenido_empleados)
         cerrar_si_se_puede(f_sellos)
     End Sub
 
