@@ -613,11 +613,12 @@ Partial Public Class ParametrosGenerales
     End Sub
 
     Private Sub btnBuscarDocs_Click(sender As Object, e As EventArgs) Handles btnBuscarDocs.Click
-        Dim folder As New FolderBrowserDialog
-        folder.Description = "Seleccione la carpeta para imágenes de documentos"
-        If folder.ShowDialog = DialogResult.OK Then
-            txtDocumentos.Text = folder.SelectedPath
-        End If
+        Using folder As New FolderBrowserDialog
+            folder.Description = "Seleccione la carpeta para imágenes de documentos"
+            If folder.ShowDialog = DialogResult.OK Then
+                txtDocumentos.Text = folder.SelectedPath
+            End If
+        End Using
     End Sub
 
 

@@ -250,6 +250,7 @@ Partial Public Class ParametrosGenerales
         If decision = DialogResult.OK Then
             txtPdfFelCarpeta.Text = dialogo.SelectedPath
         End If
+        dialogo.Dispose()
     End Sub
 
     Private Sub cbbPdfFelAgrupar_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbbPdfFelAgrupar.SelectedIndexChanged
