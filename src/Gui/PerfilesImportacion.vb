@@ -153,6 +153,7 @@ Public Class PerfilesImportacion
         Dim id As Integer = PerfilImportacion.duplicar(Utilidades.nz_integer(lstPerfiles.SelectedValue))
         lstPerfiles.ClearSelected()
         Cargar_Lista()
+        Filtrar()
         lstPerfiles.SelectedValue = id
     End Sub
 
@@ -290,6 +291,7 @@ Public Class PerfilesImportacion
 
             MessageBox.Show("Importado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Cargar_Lista()
+            Filtrar()
         Catch ex As IO.IOException
             MessageBox.Show("No se pudo accesar el archivo." + vbCrLf + ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
