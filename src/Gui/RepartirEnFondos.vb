@@ -3,6 +3,8 @@ Public Class RepartirEnFondos
     Private m As Transaccion
     Private registrar_rowleave As Boolean
     Private editando As Boolean
+    Private id_editando As Integer
+    Private monto_editando As Decimal
     Private permitido_editar As Boolean
     Private inicializado As Boolean
     Private dolarizada As Boolean
@@ -151,6 +153,8 @@ Public Class RepartirEnFondos
         With dgvLineas.SelectedRows(0)
             Dim LineaFondoBanco As New LineaFondoBanco(.Cells(0).Value)
             editando = True
+            id_editando = CInt(.Cells(0).Value)
+            monto_editando = If(dolarizada, LineaFondoBanco.monto_dolares, LineaFondoBanco.monto)
 
             cbbFondo.SelectedValue = LineaFondoBanco.fondo_bancos
 
@@ -177,6 +181,7 @@ Public Class RepartirEnFondos
 
         editando = False
         lblEditando.Visible = False
+        modo_agregar = True
 
         cbbFondo.Focus()
         If Not permitido_editar Then btnGuardar.Enabled = permitido_editar
@@ -203,7 +208,7 @@ Public Class RepartirEnFondos
 
         Dim por_asignar As Decimal = m.total_asignado_a_fondos
         If editando Then
-            If txtMonto.Numero > m.monto - por_asignar + txtMonto.Numero Then
+            If txtMonto.Numero > m.monto - por_asignar + monto_editando Then
                 MessageBox.Show(String.Format("El monto no puede ser mayor al de la transacción."), Application.ProductName, MessageBoxButtons.OK,
                         MessageBoxIcon.Exclamation)
                 txtMonto.Focus()
@@ -252,11 +257,11 @@ Public Class RepartirEnFondos
         Dim LineaFondoBanco As LineaFondoBanco
 
         ' A new line is built with Integer.MinValue and inserted; an edited line is reloaded by
-        ' the id in the selected row.
+        ' the id of the line being edited.
         If Not editando Then
             LineaFondoBanco = New LineaFondoBanco(Integer.MinValue)
         Else
-            LineaFondoBanco = New LineaFondoBanco(dgvLineas.SelectedRows(0).Cells(0).Value)
+            LineaFondoBanco = New LineaFondoBanco(id_editando)
         End If
 
         With LineaFondoBanco
@@ -284,6 +289,7 @@ Public Class RepartirEnFondos
         Catch ex As ProyectoCerradoException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK,
                         MessageBoxIcon.Exclamation)
+            Exit Sub
         Catch ex As MesCerradoException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK,
                         MessageBoxIcon.Exclamation)
@@ -340,7 +346,7 @@ Public Class RepartirEnFondos
         If dgvLineas.SelectedRows.Count = 0 Then Exit Sub
         Select Case e.KeyCode
             Case Keys.Enter
-                e.SuppressKeyPress = False
+                e.SuppressKeyPress = True
                 editar_linea()
             Case Keys.Delete
                 If DialogResult.No = MessageBox.Show("¿Desea eliminar las líneas seleccionadas?", Application.ProductName,

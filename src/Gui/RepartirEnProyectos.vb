@@ -11,6 +11,7 @@ Public Class RepartirEnProyectos
 
     'Estado Interno
     Private editando As Boolean
+    Private id_editando As Integer
     Private permitido_editar As Boolean
     Private inicializado As Boolean
 
@@ -211,6 +212,7 @@ Public Class RepartirEnProyectos
                 'Obtiene la linea
                 Dim linea As ILineaRepartibleEnProyectos = m.linea(CInt(row.Cells(0).Value))
                 editando = True
+                id_editando = CInt(row.Cells(0).Value)
 
                 ' The project must be set before the amount. Changing the project fires
                 ' SelectedIndexChanged, which fills the amount with the whole remaining total, and
@@ -236,6 +238,7 @@ Public Class RepartirEnProyectos
 
         editando = False
         lblEditando.Visible = False
+        modo_agregar = True
         cbbProyecto.Focus()
 
         actualizarPresupuesto()
@@ -266,7 +269,7 @@ Public Class RepartirEnProyectos
         ' When editing, the entered amount replaces the line's previous amount instead of adding
         ' to the total, so this branch applies its own limit.
         If m.validar_contra_total And editando = True Then
-            If txtMonto.Numero > (m.monto - total_asignado_actual + m.linea(CInt(dgvLineas.SelectedRows(0).Cells(0).Value)).monto) Then
+            If txtMonto.Numero > (m.monto - total_asignado_actual + m.linea(id_editando).monto) Then
                 MessageBox.Show("El monto no puede ser mayor al total por repartir.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtMonto.Focus()
                 txtMonto.SelectAll()
@@ -332,8 +335,7 @@ Public Class RepartirEnProyectos
             If editando = False Then
                 linea = m.nueva_linea()
             Else
-                ' This relies on the selected row still being the line that editar_linea loaded.
-                linea = m.linea(CInt(dgvLineas.SelectedRows(0).Cells(0).Value))
+                linea = m.linea(id_editando)
             End If
             linea.proyecto = cbbProyecto.SelectedValue
             linea.monto = txtMonto.Numero
@@ -401,7 +403,7 @@ Public Class RepartirEnProyectos
             If dgvLineas.SelectedRows.Count Then
                 Select Case e.KeyCode
                     Case Keys.Enter
-                        e.SuppressKeyPress = False
+                        e.SuppressKeyPress = True
 
                         editar_linea()
                     Case Keys.Delete
