@@ -43,6 +43,7 @@ Public Class Reportes
     Private WithEvents hijos_polizas As Hijos
     Private WithEvents hijos_retenciones As Hijos
     Private WithEvents hijos_retenciones_isr As Hijos
+    Private WithEvents hijos_retenciones_isr_emitidas As Hijos
     Private WithEvents hijos_entregas As Hijos
     Private WithEvents hijos_ordenes_compra As Hijos
     Private WithEvents hijos_notas_ventas As Hijos
@@ -69,6 +70,7 @@ Public Class Reportes
         hijos_contactos = New Hijos(Me)
         hijos_retenciones = New Hijos(Me)
         hijos_retenciones_isr = New Hijos(Me)
+        hijos_retenciones_isr_emitidas = New Hijos(Me)
         hijos_ordenes_compra = New Hijos(Me)
         hijos_notas_ventas = New Hijos(Me)
         hijos_notas_compras = New Hijos(Me)
@@ -173,8 +175,9 @@ Public Class Reportes
             Try
                 Formato.prepararReporte(ReportManager1, r, CStr(id))
                 fuente = r
+                reportes_cargados(CInt(id)) = r
             Catch ex As Exception
-                fuente = reportes_cargados(id)
+                If Not reportes_cargados.TryGetValue(CInt(id), fuente) Then MessageBox.Show(ex.Message)
             End Try
         End If
         If Not IsNothing(fuente) Then
@@ -254,7 +257,7 @@ Public Class Reportes
                 End If
             Case Keys.Up
                 e.SuppressKeyPress = True
-                If Lista.SelectedIndex <> 0 Then
+                If Lista.SelectedIndex > 0 Then
                     Lista.SelectedIndex -= 1
                 End If
         End Select
@@ -510,8 +513,10 @@ Public Class Reportes
                 editar_poliza(d_id)
             Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIvaEmitida
                 editar_retencion(d_id)
-            Case TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida
+            Case TiposDocumento.RetencionIsrRecibida
                 editar_retencion_isr(d_id)
+            Case TiposDocumento.RetencionIsrEmitida
+                editar_retencion_isr_emitida(d_id)
             Case TiposDocumento.NotaCreditoVenta
                 editar_nota_venta(d_id)
             Case TiposDocumento.NotaCreditoCompra
@@ -747,10 +752,10 @@ Public Class Reportes
 
     Private Sub editar_retencion_isr_emitida(ByVal id As Int32)
         If Permiso.permitido(Tarea.Tareas.RetencionesEmitidas) Then
-            Dim r As EditarRetencionIsrEmitida = hijos_retenciones_isr.referencia(id)
+            Dim r As EditarRetencionIsrEmitida = hijos_retenciones_isr_emitidas.referencia(id)
             If Not Utilidades.se_puede_abrir(r) Then
                 r = New EditarRetencionIsrEmitida(id)
-                hijos_retenciones_isr.registrar(r)
+                hijos_retenciones_isr_emitidas.registrar(r)
             End If
             r.Show()
             r.Focus()
