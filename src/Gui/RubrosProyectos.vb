@@ -127,6 +127,7 @@ Public Class RubrosProyectos
             Rubro_proyecto.update()
             ' Reloading drops the selection, so the moved entry is found again by its "id" column.
             cargar_lista()
+            filtrar()
             Me.lstCategorias.ClearSelected()
             For Each item In Me.lstCategorias.Items
                 If item("id") = Rubro_proyecto.id Then
@@ -143,10 +144,11 @@ Public Class RubrosProyectos
             Return
         End If
         Dim Rubro_proyecto As New RubroProyecto(lstCategorias.SelectedValue)
-        If Not Rubro_proyecto.orden = lstCategorias.Items.Count Then
+        If Not Rubro_proyecto.orden = DirectCast(lstCategorias.DataSource, DataView).Table.Rows.Count Then
             Rubro_proyecto.orden += 1
             Rubro_proyecto.update()
             cargar_lista()
+            filtrar()
             Me.lstCategorias.ClearSelected()
             For Each item In Me.lstCategorias.Items
                 If item("id") = Rubro_proyecto.id Then
