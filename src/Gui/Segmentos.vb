@@ -108,8 +108,10 @@ Public Class Segmentos
         If lstLista.SelectedIndex = -1 OrElse (New ParametroGeneral).es_sucursal Then Exit Sub
         Select Case (e.KeyCode)
             Case Keys.Enter
-                Dim bp As New EditarSegmento(lstLista.SelectedValue.ToString)
-                bp.ShowDialog()
+                f_segmento = New EditarSegmento(lstLista.SelectedValue.ToString)
+                f_segmento.ShowDialog()
+                f_segmento.Dispose()
+                f_segmento = Nothing
             Case Keys.Delete
                 If lstLista.SelectedItems.Count = 1 Then
                     eliminar_una()
@@ -122,6 +124,8 @@ Public Class Segmentos
         If lstLista.SelectedIndex = -1 Then Exit Sub
         f_segmento = New EditarSegmento(lstLista.SelectedValue.ToString)
         f_segmento.ShowDialog()
+        f_segmento.Dispose()
+        f_segmento = Nothing
     End Sub
 
 #End Region
