@@ -85,7 +85,9 @@ Public Class SeleccionarChequesImprimir
             ' The name "Datos" must match the data source the cheque template expects. The range
             ' is passed as the selected numbers.
             ReportManager1.DataSources("Datos") = m_cuenta.chequesImpresion(CType(comboDesde.SelectedValue, String), CType(comboHasta.SelectedValue, String))
-            ReportManager1.Reports.Add(ImpresionTransaccion)
+            If Not ReportManager1.Reports.Contains(ImpresionTransaccion) Then
+                ReportManager1.Reports.Add(ImpresionTransaccion)
+            End If
             ' Once rendering finishes, RenderCompleted opens the preview.
             ImpresionTransaccion.Prepare()
         Catch ex As Exception
@@ -112,6 +114,7 @@ Public Class SeleccionarChequesImprimir
             p.Show(Me)
 
         Catch ex As InvalidOperationException
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
