@@ -28,15 +28,19 @@ Public Class SeleccionarImagen
 		Me.pathDocs = Sesion.parametros.carpeta_imagenes_documentos
 		If String.IsNullOrEmpty(pathDocs) Then
 			MessageBox.Show("Para asignar imágenes debe configurar la carpeta para documentos en los Parámetros Generales.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-			Me.Close()
 		End If
 		Me.Icon = My.Resources.busqueda
 	End Sub
 
+	Protected Overrides Sub OnLoad(e As EventArgs)
+		MyBase.OnLoad(e)
+		If String.IsNullOrEmpty(pathDocs) Then Me.Close()
+	End Sub
+
 	Private Sub btnBuscar_Click(sender As Object, e As EventArgs) Handles btnBuscar.Click
-		Dim archivoBuscado As New OpenFileDialog
+		Using archivoBuscado As New OpenFileDialog
 		archivoBuscado.Title = Application.ProductName
-		archivoBuscado.InitialDirectory = Application.ExecutablePath
+		archivoBuscado.InitialDirectory = Application.StartupPath
 
 		Dim ext As String
 		If tipo = tipoImagen.PDF Then
@@ -67,6 +71,7 @@ Public Class SeleccionarImagen
 				nuevoNombre = $"{padre.tabla}-{padre.id}{ext}"
 			End If
 		End If
+		End Using
 
 	End Sub
 	Public Shadows Event Guardado()
