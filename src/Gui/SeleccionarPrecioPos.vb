@@ -86,25 +86,27 @@ Public Class SeleccionarPrecioPos
         ' A supervisor must approve through SeleccionarUsuarioPermiso; any result other than Yes
         ' stops before the events are raised.
         If Me.txtPrecio.Modified And Not Permiso.permitido(Tarea.Tareas.ModificarPrecios) Then
-            Dim s = New SeleccionarUsuarioPermiso("Autorizar el cambio de precios", Tarea.Tareas.ModificarPrecios)
-            s.ShowDialog(Me)
+            Using s = New SeleccionarUsuarioPermiso("Autorizar el cambio de precios", Tarea.Tareas.ModificarPrecios)
+                s.ShowDialog(Me)
 
-            If s.DialogResult <> Windows.Forms.DialogResult.Yes Then
-                MessageBox.Show("No tiene permitido modificar precios.", Application.ProductName, MessageBoxButtons.OK,
-                                MessageBoxIcon.Information)
-                Exit Sub
-            End If
+                If s.DialogResult <> Windows.Forms.DialogResult.Yes Then
+                    MessageBox.Show("No tiene permitido modificar precios.", Application.ProductName, MessageBoxButtons.OK,
+                                    MessageBoxIcon.Information)
+                    Exit Sub
+                End If
+            End Using
         End If
 
         If Me.txtDescuento.Modified And Not Permiso.permitido(Tarea.Tareas.DescuentosVentas) Then
-            Dim s = New SeleccionarUsuarioPermiso("Autorizar el descuento", Tarea.Tareas.DescuentosVentas)
-            s.ShowDialog(Me)
+            Using s = New SeleccionarUsuarioPermiso("Autorizar el descuento", Tarea.Tareas.DescuentosVentas)
+                s.ShowDialog(Me)
 
-            If s.DialogResult <> Windows.Forms.DialogResult.Yes Then
-                MessageBox.Show("No tiene permitido hacer descuentos.", Application.ProductName, MessageBoxButtons.OK,
-                                MessageBoxIcon.Information)
-                Exit Sub
-            End If
+                If s.DialogResult <> Windows.Forms.DialogResult.Yes Then
+                    MessageBox.Show("No tiene permitido hacer descuentos.", Application.ProductName, MessageBoxButtons.OK,
+                                    MessageBoxIcon.Information)
+                    Exit Sub
+                End If
+            End Using
         End If
 
         ' Both events are raised in either mode. Callers of the price-only constructor should read
