@@ -67,7 +67,7 @@ Partial Class SeleccionarUsuario
         Me.comboUsuarios.Location = New System.Drawing.Point(35, 37)
         Me.comboUsuarios.Name = "comboUsuarios"
         Me.comboUsuarios.Size = New System.Drawing.Size(259, 21)
-        Me.comboUsuarios.Sorted = True
+        Me.comboUsuarios.Sorted = False
         Me.comboUsuarios.TabIndex = 5
         '
         'SeleccionarUsuario
