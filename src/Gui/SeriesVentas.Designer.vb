@@ -419,7 +419,7 @@ Partial Class SeriesVentas
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnCerrar.Location = New System.Drawing.Point(575, 20)
         Me.btnCerrar.Name = "btnCerrar"
-        Me.btnCerrar.Size = New System.Drawing.Size(89, 0)
+        Me.btnCerrar.Size = New System.Drawing.Size(89, 74)
         Me.btnCerrar.TabIndex = 6
         Me.btnCerrar.Text = "Cerrar"
         Me.btnCerrar.UseVisualStyleBackColor = True
