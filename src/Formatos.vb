@@ -170,7 +170,7 @@ Public Class Formatos
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubirDetalle.Click, btnSubir.Click
         Dim od As New OpenFileDialog
         od.Title = Application.ProductName
-        od.InitialDirectory = Application.ExecutablePath
+        od.InitialDirectory = Application.StartupPath
         od.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         od.RestoreDirectory = True
 
@@ -186,7 +186,7 @@ Public Class Formatos
         Dim esDetalle As Boolean = (CType(sender, Button).Name = "btnBajarDetalle")
 
         sd.Title = Application.ProductName
-        sd.InitialDirectory = Application.ExecutablePath
+        sd.InitialDirectory = Application.StartupPath
         sd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sd.RestoreDirectory = True
 
@@ -235,7 +235,7 @@ Public Class Formatos
         Dim esDetalle As Boolean = (CType(sender, Button).Name = "btnDetalleOriginal")
 
         sd.Title = Application.ProductName
-        sd.InitialDirectory = Application.ExecutablePath
+        sd.InitialDirectory = Application.StartupPath
         sd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sd.RestoreDirectory = True
 

@@ -1135,7 +1135,7 @@ Public Class Bancos
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click, btnSubirOtros.Click
         Dim archivo As New OpenFileDialog
         archivo.Title = Application.ProductName
-        archivo.InitialDirectory = Application.ExecutablePath
+        archivo.InitialDirectory = Application.StartupPath
         archivo.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         archivo.RestoreDirectory = True
         If archivo.ShowDialog = DialogResult.OK Then
@@ -1145,7 +1145,7 @@ Public Class Bancos
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click, btnBajarOtros.Click
         Dim archivo As New SaveFileDialog
         archivo.Title = Application.ProductName
-        archivo.InitialDirectory = Application.ExecutablePath
+        archivo.InitialDirectory = Application.StartupPath
         archivo.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         archivo.RestoreDirectory = True
         Dim selRow = Me.dgvLista.SelectedRows(0)
@@ -1179,7 +1179,7 @@ Public Class Bancos
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click, btnOriginalOtros.Click
         Dim archivo As New SaveFileDialog
         archivo.Title = Application.ProductName
-        archivo.InitialDirectory = Application.ExecutablePath
+        archivo.InitialDirectory = Application.StartupPath
         archivo.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         archivo.RestoreDirectory = True
         archivo.FileName = "formato original cheques.rst"

@@ -136,7 +136,7 @@ Public Class ConfigurarNomina
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click
         Dim dlg As New OpenFileDialog
         dlg.Title = Application.ProductName
-        dlg.InitialDirectory = Application.ExecutablePath
+        dlg.InitialDirectory = Application.StartupPath
         dlg.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlg.RestoreDirectory = True
         If Windows.Forms.DialogResult.OK = dlg.ShowDialog Then
@@ -150,7 +150,7 @@ Public Class ConfigurarNomina
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click
         Dim dlg As New SaveFileDialog
         dlg.Title = Application.ProductName
-        dlg.InitialDirectory = Application.ExecutablePath
+        dlg.InitialDirectory = Application.StartupPath
         dlg.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlg.RestoreDirectory = True
         ' Example: name "Planta/Norte" gives "formato nómina planta_norte.rst"; each invalid
@@ -179,7 +179,7 @@ Public Class ConfigurarNomina
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click
         Dim dlg As New SaveFileDialog
         dlg.Title = Application.ProductName
-        dlg.InitialDirectory = Application.ExecutablePath
+        dlg.InitialDirectory = Application.StartupPath
         dlg.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlg.RestoreDirectory = True
         dlg.FileName = "formato original nómina.rst"

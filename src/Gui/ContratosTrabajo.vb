@@ -270,7 +270,7 @@ Partial Public Class ContratosTrabajo
 
         With Nombre
             .Title = Application.ProductName
-            .InitialDirectory = Application.ExecutablePath
+            .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
             .RestoreDirectory = True
             If .ShowDialog() = DialogResult.OK Then
@@ -286,7 +286,7 @@ Partial Public Class ContratosTrabajo
 
         With Nombre
             .Title = Application.ProductName
-            .InitialDirectory = Application.ExecutablePath
+            .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
             .RestoreDirectory = True
 
@@ -321,7 +321,7 @@ Partial Public Class ContratosTrabajo
 
         With Nombre
             .Title = Application.ProductName
-            .InitialDirectory = Application.ExecutablePath
+            .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
             .RestoreDirectory = True
             .FileName = "formato-original-contrato-trabajo.rst"

@@ -181,7 +181,7 @@ Public Class EditarSerieCotizacion
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click
         Dim openFileDlg = New OpenFileDialog()
         openFileDlg.Title = Application.ProductName
-        openFileDlg.InitialDirectory = Application.ExecutablePath
+        openFileDlg.InitialDirectory = Application.StartupPath
         openFileDlg.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         openFileDlg.RestoreDirectory = True
         If openFileDlg.ShowDialog = DialogResult.OK Then
@@ -192,7 +192,7 @@ Public Class EditarSerieCotizacion
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click
         Dim dialogo = New SaveFileDialog
         dialogo.Title = Application.ProductName
-        dialogo.InitialDirectory = Application.ExecutablePath
+        dialogo.InitialDirectory = Application.StartupPath
         dialogo.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         dialogo.RestoreDirectory = True
         dialogo.FileName = String.Format("formato {0} serie {1}.rst", m.tipo, m.serie).ToLower()
@@ -221,7 +221,7 @@ Public Class EditarSerieCotizacion
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click
         Dim dialogo = New SaveFileDialog
         dialogo.Title = Application.ProductName
-        dialogo.InitialDirectory = Application.ExecutablePath
+        dialogo.InitialDirectory = Application.StartupPath
         dialogo.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         dialogo.RestoreDirectory = True
         dialogo.FileName = String.Format("formato original {0}.rst", m.tipo, m.serie).ToLower()

@@ -475,7 +475,7 @@ Public Class EditarSerieVenta
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click
         Dim dlgAbrir As New OpenFileDialog
         dlgAbrir.Title = Application.ProductName
-        dlgAbrir.InitialDirectory = Application.ExecutablePath
+        dlgAbrir.InitialDirectory = Application.StartupPath
         dlgAbrir.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         ' RestoreDirectory puts the process current directory back after the dialog closes.
         dlgAbrir.RestoreDirectory = True
@@ -487,7 +487,7 @@ Public Class EditarSerieVenta
     Private Sub btnSubirDetalle_Click(sender As Object, e As EventArgs) Handles btnSubirDetalle.Click
         Dim dlgAbrir As New OpenFileDialog
         dlgAbrir.Title = Application.ProductName
-        dlgAbrir.InitialDirectory = Application.ExecutablePath
+        dlgAbrir.InitialDirectory = Application.StartupPath
         dlgAbrir.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlgAbrir.RestoreDirectory = True
         If dlgAbrir.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -498,7 +498,7 @@ Public Class EditarSerieVenta
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click
         Dim dlgGuardar As New SaveFileDialog
         dlgGuardar.Title = Application.ProductName
-        dlgGuardar.InitialDirectory = Application.ExecutablePath
+        dlgGuardar.InitialDirectory = Application.StartupPath
         dlgGuardar.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlgGuardar.RestoreDirectory = True
         dlgGuardar.FileName = String.Format("formato {0} serie {1}.rst", m.tipo, m.serie).ToLower()
@@ -513,7 +513,7 @@ Public Class EditarSerieVenta
     Private Sub btnBajarDetalle_Click(sender As Object, e As EventArgs) Handles btnBajarDetalle.Click
         Dim dlgGuardar As New SaveFileDialog
         dlgGuardar.Title = Application.ProductName
-        dlgGuardar.InitialDirectory = Application.ExecutablePath
+        dlgGuardar.InitialDirectory = Application.StartupPath
         dlgGuardar.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlgGuardar.RestoreDirectory = True
         dlgGuardar.FileName = String.Format("formato detalle {0} serie {1}.rst", m.tipo, m.serie).ToLower()
@@ -553,7 +553,7 @@ Public Class EditarSerieVenta
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click
         Dim dlgGuardar As New SaveFileDialog
         dlgGuardar.Title = Application.ProductName
-        dlgGuardar.InitialDirectory = Application.ExecutablePath
+        dlgGuardar.InitialDirectory = Application.StartupPath
         dlgGuardar.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlgGuardar.RestoreDirectory = True
         dlgGuardar.FileName = String.Format("formato original {0}.rst", m.tipo, m.serie).ToLower()
@@ -565,7 +565,7 @@ Public Class EditarSerieVenta
     Private Sub btnOriginalDetalle_Click(sender As Object, e As EventArgs) Handles btnOriginalDetalle.Click
         Dim dlgGuardar As New SaveFileDialog
         dlgGuardar.Title = Application.ProductName
-        dlgGuardar.InitialDirectory = Application.ExecutablePath
+        dlgGuardar.InitialDirectory = Application.StartupPath
         dlgGuardar.Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
         dlgGuardar.RestoreDirectory = True
         dlgGuardar.FileName = String.Format("formato original detalle {0}.rst", m.tipo, m.serie).ToLower()

@@ -269,6 +269,9 @@ Public Class SeriesVentas
             ' Ticket.
             chkTicket.Checked = serie.imprimir_ticket
 
+            ' Cambiaria.
+            chkCambiaria.Checked = serie.cambiaria
+
             ' Donación.
             chkDonacion.Checked = serie.donacion
 
@@ -334,13 +337,14 @@ Public Class SeriesVentas
         End If
 
         ' Establecimiento.
-        If String.IsNullOrEmpty(txtEstablecimiento.Text) Then
+        If String.IsNullOrEmpty(txtEstablecimiento.Text.Trim) Then
             ' Blank stores Integer.MinValue, which the message below describes as using the
             ' establishment from general parameters.
             serie.establecimiento = Integer.MinValue
         Else
             Try
                 serie.establecimiento = Utilidades.nz_integer(txtEstablecimiento.Text.Trim)
+                If serie.establecimiento <= 0 Then Throw New FormatException()
             Catch ex As Exception
                 MessageBox.Show("Por favor ingrese un número mayor que cero o deje la casilla en blanco para usar el establecimiento configurado en Parámetros Generales.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtEstablecimiento.Focus()
@@ -663,7 +667,7 @@ Public Class SeriesVentas
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click
         Dim ofd As New OpenFileDialog
         ofd.Title = Application.ProductName
-        ofd.InitialDirectory = Application.ExecutablePath
+        ofd.InitialDirectory = Application.StartupPath
         ofd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         ofd.RestoreDirectory = True
         If ofd.ShowDialog() = DialogResult.OK Then
@@ -674,7 +678,7 @@ Public Class SeriesVentas
     Private Sub btnSubirDetalle_Click(sender As Object, e As EventArgs) Handles btnSubirDetalle.Click
         Dim ofd As New OpenFileDialog
         ofd.Title = Application.ProductName
-        ofd.InitialDirectory = Application.ExecutablePath
+        ofd.InitialDirectory = Application.StartupPath
         ofd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         ofd.RestoreDirectory = True
         If ofd.ShowDialog = DialogResult.OK Then
@@ -685,7 +689,7 @@ Public Class SeriesVentas
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click
         Dim sfd As New SaveFileDialog
         sfd.Title = Application.ProductName
-        sfd.InitialDirectory = Application.ExecutablePath
+        sfd.InitialDirectory = Application.StartupPath
         sfd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sfd.RestoreDirectory = True
         Dim row As DataGridViewRow = dgvLineas.SelectedRows(0)
@@ -701,7 +705,7 @@ Public Class SeriesVentas
     Private Sub btnBajarDetalle_Click(sender As Object, e As EventArgs) Handles btnBajarDetalle.Click
         Dim sfd As New SaveFileDialog
         sfd.Title = Application.ProductName
-        sfd.InitialDirectory = Application.ExecutablePath
+        sfd.InitialDirectory = Application.StartupPath
         sfd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sfd.RestoreDirectory = True
         Dim row As DataGridViewRow = dgvLineas.SelectedRows(0)
@@ -739,7 +743,7 @@ Public Class SeriesVentas
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click
         Dim sfd As New SaveFileDialog
         sfd.Title = Application.ProductName
-        sfd.InitialDirectory = Application.ExecutablePath
+        sfd.InitialDirectory = Application.StartupPath
         sfd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sfd.RestoreDirectory = True
         Dim row As DataGridViewRow = dgvLineas.SelectedRows(0)
@@ -753,7 +757,7 @@ Public Class SeriesVentas
     Private Sub btnOriginalDetalle_Click(sender As Object, e As EventArgs) Handles btnOriginalDetalle.Click
         Dim sfd As New SaveFileDialog
         sfd.Title = Application.ProductName
-        sfd.InitialDirectory = Application.ExecutablePath
+        sfd.InitialDirectory = Application.StartupPath
         sfd.Filter = "Formatos de impresión DORSANIA (*.rst)|*.rst"
         sfd.RestoreDirectory = True
         Dim row As DataGridViewRow = dgvLineas.SelectedRows(0)
