@@ -125,9 +125,10 @@ Public Class TiposProducto
         If lista.SelectedIndex <> -1 Then
             Select Case e.KeyCode
                 Case Keys.Enter
-                    With New EditarTipoProducto(CInt(lista.SelectedValue))
-                        .ShowDialog()
-                    End With
+                    f_editar = New EditarTipoProducto(CInt(lista.SelectedValue))
+                    f_editar.ShowDialog()
+                    f_editar.Dispose()
+                    f_editar = Nothing
                 Case Keys.Delete
                     If lista.SelectedItems.Count = 1 Then
                         eliminar_una()
