@@ -126,7 +126,7 @@ Public Class TiposVehiculo
         Select Case e.KeyCode
             Case Keys.Enter
                 ' editar ficha
-                Dim f_cat As New EditarTipoVehiculo(lstCategorias.SelectedValue)
+                f_cat = New EditarTipoVehiculo(lstCategorias.SelectedValue)
                 f_cat.ShowDialog()
 
             Case Keys.Delete
