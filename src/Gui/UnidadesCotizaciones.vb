@@ -141,6 +141,7 @@ Public Class UnidadesCotizaciones
   End Sub
 
   Private Sub lstMotivos_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles listaUnidades.DoubleClick
+    If Me.listaUnidades.SelectedIndex = -1 Then Return
     editar()
   End Sub
 
