@@ -127,6 +127,7 @@ Public Class Vencimientos
     End Sub
 
     Private Sub lstMotivos_DoubleClick(sender As Object, e As EventArgs) Handles lstVencimientos.DoubleClick
+        If lstVencimientos.SelectedIndex = -1 Then Return
         editar()
     End Sub
 
