@@ -91,6 +91,8 @@ Partial Public Class Login
             ' is skipped here and runs later on Leave.
             Pg.ConnString.password = txtPasswd.Text
             listarBasesAutocomplete()
+        Catch ex As InvalidOperationException
+            ' A damaged file is ignored, and the fields stay empty.
         Finally : stream.Close() : End Try
     End Sub
     Protected Function Guardar() As Boolean
@@ -101,6 +103,7 @@ Partial Public Class Login
         Catch ex As IOException
             lblAccesando.Visible = False
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         Catch ex As Dal.Exception
             lblAccesando.Visible = False
             ' The focus moves to the field that matches the error id: 1 is the password, 2 the
@@ -135,9 +138,18 @@ Partial Public Class Login
         Dim serial As New XmlSerializer(GetType(ConnString))
 
         Dim carpeta As String = My.Computer.FileSystem.GetParentPath(filePath)
-        If Not My.Computer.FileSystem.DirectoryExists(carpeta) Then My.Computer.FileSystem.CreateDirectory(carpeta)
+        Dim stream As FileStream
+        Try
+            If Not My.Computer.FileSystem.DirectoryExists(carpeta) Then My.Computer.FileSystem.CreateDirectory(carpeta)
 
-        Dim stream As FileStream = New FileStream(filePath, FileMode.Create)
+            stream = New FileStream(filePath, FileMode.Create)
+        Catch ex As IOException
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return True
+        Catch ex As UnauthorizedAccessException
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return True
+        End Try
         Dim writer As New Xml.XmlTextWriter(stream, System.Text.Encoding.UTF8)
         writer.Formatting = Xml.Formatting.Indented
         ' A failure to write the file does not block sign-in.
