@@ -252,6 +252,8 @@ Public Class ImportarSqlite
             nueva.fel_nit_certificador = nz_string(rdr.GetValue(48))
             nueva.fel_nombre_certificador = nz_string(rdr.GetValue(49))
         End While
+        rdr.Close()
+        cmd.Dispose()
 
         Return nueva
     End Function
@@ -359,6 +361,7 @@ Public Class ImportarSqlite
             cliente.lista_precios = nz_integer(rdr.GetValue(31))
             cliente.telefono_factura = nz_string(rdr.GetValue(32))
         End While
+        rdr.Close()
 
         Return cliente
     End Function
@@ -427,6 +430,7 @@ Public Class ImportarSqlite
             p.limite_descuento = nz_decimal(rdr.GetValue(13))
             p.limite_descuento_tipo = nz_string(rdr.GetValue(14))
         End While
+        rdr.Close()
 
         Return p
     End Function
@@ -438,6 +442,7 @@ Public Class ImportarSqlite
         While rdr.Read()
             ' A category's id is its name, so an unknown name becomes a new Categoria whose id is
             ' that text. Categories do not count toward progress.
+            If rdr.IsDBNull(0) Then Continue While
             Dim c As Categoria = Categoria.por_nombre(rdr.GetString(0))
             If c Is Nothing Then
                 c = New Categoria("")
@@ -501,6 +506,14 @@ Public Class ImportarSqlite
                     p.insert(cn_pg)
                     codigos.Add(p.codigo)
                     idProductosExistentes.Add(idProductoOriginal, p.id)
+                Else
+                    For Each q As Producto In productos_nuevos
+                        If q.codigo = p.codigo Then
+                            idProductosExistentes.Add(p.id, q.id)
+                            p.id = q.id
+                            Exit For
+                        End If
+                    Next
                 End If
 
                 imported_items = imported_items + 1
@@ -563,6 +576,7 @@ Public Class ImportarSqlite
 
                 End While
                 rdr2.Close()
+                cmd2.Dispose()
 
 
                 imported_items = imported_items + 1
