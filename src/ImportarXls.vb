@@ -44,11 +44,15 @@ Public Class ImportarXls
 
 		Me.titulosPrimeraFila = titulosPrimeraFila
 		' delegar
-		Dim excelReader As ExcelBinaryReader = DirectCast(ExcelReaderFactory.CreateBinaryReader(stream), ExcelBinaryReader)
-		' This must be set before AsDataSet, which consumes the reader.
-		excelReader.IsFirstRowAsColumnNames = Me.titulosPrimeraFila
-		datos = excelReader.AsDataSet()
-		excelReader.Close()
+		Try
+			Dim excelReader As ExcelBinaryReader = DirectCast(ExcelReaderFactory.CreateBinaryReader(stream), ExcelBinaryReader)
+			' This must be set before AsDataSet, which consumes the reader.
+			excelReader.IsFirstRowAsColumnNames = Me.titulosPrimeraFila
+			datos = excelReader.AsDataSet()
+			excelReader.Close()
+		Finally
+			stream.Close()
+		End Try
 		' Only the first worksheet is imported.
 		filas = datos.Tables(0).Rows
 		columnas = datos.Tables(0).Columns
@@ -242,6 +246,7 @@ Public Class ImportarXls
            ' Guardar siempre en el archivo
            sesion = mapeoColumnas
            ' FileMode.Create replaces any mapping saved earlier.
+           Directory.CreateDirectory(Path.GetDirectoryName(filePath))
            Dim stream As New FileStream(filePath, FileMode.Create)
 		Dim serializer As New XmlSerializer(GetType(List(Of ColumnaXls)))
 		Dim writer As New XmlTextWriter(stream, System.Text.Encoding.UTF8)
