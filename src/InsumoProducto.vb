@@ -42,7 +42,7 @@ Public Class InsumoProducto
             trans.Commit()
             Exit Sub
         Catch ex As Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw
         Finally
             c.Close()
