@@ -73,14 +73,14 @@ Public Class LineaCompra
     Public Sub delete()
         Dim com As New Compra(idRelacion)
         If Not MesAbierto.permitido(com.fecha_contable) Then Throw New MesCerradoException
-        Dim trans As Npgsql.NpgsqlTransaction
+        Dim trans As Npgsql.NpgsqlTransaction = Nothing
         Try
             c.Open()
             trans = c.BeginTransaction
             padmin.delete(c)
             trans.Commit()
         Catch ex As Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw (ex)
         Finally
             c.Close()
