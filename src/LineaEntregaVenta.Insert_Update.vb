@@ -65,7 +65,7 @@ Private Sub insert_compuesto()
     tran.Commit()
 
   Catch ex As Exception
-    tran.Rollback()
+    If tran IsNot Nothing Then tran.Rollback()
     Throw 
 
   Finally
@@ -108,7 +108,7 @@ Private Sub update_normal()
 
 
   Catch ex As Exception
-    tran.Rollback()
+    If tran IsNot Nothing Then tran.Rollback()
     Throw ex
   Finally
     c.Close()
@@ -128,7 +128,7 @@ Private Sub update_compuesto()
 
 
   Catch ex As Exception
-    tran.Rollback()
+    If tran IsNot Nothing Then tran.Rollback()
     Throw ex
   Finally
     c.Close()
