@@ -76,6 +76,9 @@ Public Class LineaGasto
 
     Public Sub insert() Implements ILineaRepartibleEnProyectos.insert
         If Not MesAbierto.permitido(New Compra(padre).fecha_contable) Then Throw New MesCerradoException()
+        If New Proyecto(proyecto).cerrado Then
+            Throw New ProyectoCerradoException("No se permite guardar porque el proyecto está cerrado.")
+        End If
         Try
             c.Open()
             padmin.insert(c, True)
