@@ -194,10 +194,12 @@ Public Class LineaOrdenCompra : Implements IHijoImportableXls
     Public Shared Sub actualizarTasa(ByVal orden As OrdenCompra, ByVal c As NpgsqlConnection)
         Using cmd As NpgsqlCommand = c.CreateCommand
             If orden.es_dolarizada Then
-                cmd.CommandText = String.Format("UPDATE lineas_cotizaciones SET monto=ROUND(monto_dolares * {0}, 5), descuento=ROUND(descuento_dolares * {0}, 5) WHERE cotizacion={1}", Utilidades.fix(orden.tasa, True, False), Utilidades.fix(orden.id, True, False))
+                cmd.CommandText = "UPDATE lineas_ordenes_compra SET monto=ROUND(monto_dolares * @tasa, 5) WHERE orden_compra=@orden"
             Else
-                cmd.CommandText = String.Format("UPDATE lineas_cotizaciones SET monto_dolares=ROUND(monto / {0}, 5), descuento_dolares=ROUND(descuento / {0}, 5) WHERE cotizacion={1}", Utilidades.fix(orden.tasa, True, False), Utilidades.fix(orden.id, True, False))
+                cmd.CommandText = "UPDATE lineas_ordenes_compra SET monto_dolares=ROUND(monto / @tasa, 5) WHERE orden_compra=@orden"
             End If
+            cmd.Parameters.AddWithValue("tasa", orden.tasa)
+            cmd.Parameters.AddWithValue("orden", orden.id)
             cmd.ExecuteNonQuery()
         End Using
     End Sub
