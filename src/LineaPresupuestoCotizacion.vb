@@ -150,13 +150,13 @@ Public Class LineaPresupuestoCotizacion
     End Sub
 
     ''' <summary>
-    ''' For a GASTOS rubro the line is open when no expense category is set. For any other tipo it
+    ''' For a GASTOS or IMPUESTOS rubro the line is open when no expense category is set. For any other tipo it
     ''' is open when it carries its own description.
     ''' </summary>
     Public ReadOnly Property codigo_abierto As Boolean
         Get
             Dim obj_rub As New RubroProyecto(rubro)
-            If obj_rub.tipo = "GASTOS" Then
+            If obj_rub.tipo = "GASTOS" OrElse obj_rub.tipo = "IMPUESTOS" Then
                 Return categoria_gastos = Integer.MinValue
             Else
                 Return Not String.IsNullOrEmpty(descripcion)
@@ -237,7 +237,7 @@ Public Class LineaPresupuestoCotizacion
     End Sub
     ''' <summary>
     ''' The reset must run before costo is written, or costo would be left at Decimal.MinValue.
-    ''' descripcion is emptied, which makes a non-GASTOS line closed in codigo_abierto. An unlisted
+    ''' descripcion is emptied, which makes a line other than GASTOS or IMPUESTOS closed in codigo_abierto. An unlisted
     ''' tipo leaves all category fields at Integer.MinValue.
     ''' </summary>
     Public Sub asignar_segun_rubro(ByVal rubro As Integer, ByVal categoria As Integer, ByVal costo As Decimal)

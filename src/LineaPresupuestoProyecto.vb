@@ -149,12 +149,13 @@ Public Class LineaPresupuestoProyecto
     End Sub
 
     ''' <summary>
-    ''' A GASTOS line counts as open when it has no categoria_gastos; any other line counts as open
-    ''' when it has a description.
+    ''' A GASTOS or IMPUESTOS line counts as open when it has no categoria_gastos; any other line
+    ''' counts as open when it has a description.
     ''' </summary>
     ReadOnly Property codigo_abierto As Boolean
         Get
-            If New RubroProyecto(rubro).tipo = "GASTOS" Then
+            Dim tipo = New RubroProyecto(rubro).tipo
+            If tipo = "GASTOS" OrElse tipo = "IMPUESTOS" Then
                 Return categoria_gastos = Integer.MinValue
             Else
                 Return Not String.IsNullOrEmpty(descripcion)
