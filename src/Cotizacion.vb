@@ -842,7 +842,7 @@ Public Class Cotizacion
             cmd.ExecuteNonQuery()
             trans.Commit()
         Catch ex As Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw ex
         Finally
             c.Close()

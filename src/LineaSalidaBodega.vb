@@ -85,7 +85,7 @@ Public Class LineaSalidaBodega
 			t.Commit()
 		Catch ex As Exception
 			' On any failure the update is rolled back and the exception is raised again.
-			t.Rollback()
+			If t IsNot Nothing Then t.Rollback()
 			Throw ex
 		Finally
 			c.Close()

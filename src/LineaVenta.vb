@@ -271,7 +271,7 @@ Public Class LineaVenta
             padmin.update(c)
             t.Commit()
         Catch ex As Exception
-            t.Rollback()
+            If t IsNot Nothing Then t.Rollback()
             Throw ex
         Finally
             c.Close()
@@ -289,7 +289,7 @@ Public Class LineaVenta
             padmin.delete(c)
             t.Commit()
         Catch ex As Exception
-            t.Rollback()
+            If t IsNot Nothing Then t.Rollback()
             Throw ex
         Finally
             c.Close()

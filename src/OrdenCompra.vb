@@ -400,7 +400,7 @@ Public Class OrdenCompra
 			padmin.update(c)
 			tr.Commit()
 		Catch ex As Exception
-			tr.Rollback()
+			If tr IsNot Nothing Then tr.Rollback()
 			Throw ex
 		Finally
 			c.Close()

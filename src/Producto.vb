@@ -570,7 +570,7 @@ Public Class Producto
 
             trans.Commit()
         Catch ex As Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw ex
         Finally
             c.Close()
