@@ -216,10 +216,11 @@ Public Class LineaCotizacion : Implements IHijoImportableXls
 	''' <summary>
 	''' Monto less the per-unit discount, rounded to 2 places with banker's rounding. Example: monto
 	''' 100, descuento 25, cantidad 4 gives 100 - 6.25 = 93.75. A per-unit discount of 0.125 rounds
-	''' to 0.12. cantidad must not be zero, or the Decimal division throws.
+	''' to 0.12. A cantidad of zero gives monto.
 	''' </summary>
 	Public ReadOnly Property precio_unitario() As Decimal
 		Get
+			If Me.cantidad = 0 Then Return monto
 			Return monto - Decimal.Round((Me.descuento / Me.cantidad), 2, MidpointRounding.ToEven)
 		End Get
 	End Property

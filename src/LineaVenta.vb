@@ -195,8 +195,8 @@ Public Class LineaVenta
     Public ReadOnly Property precio_unitario As Decimal
         Get
             ' Worked example: monto 10.00, descuento 1.00, cantidad 3 gives 1/3 rounded to 0.33,
-            ' so 9.67. A midpoint rounds to even (0.125 becomes 0.12). A cantidad of 0 throws
-            ' DivideByZeroException.
+            ' so 9.67. A midpoint rounds to even (0.125 becomes 0.12). A cantidad of 0 gives monto.
+            If Me.cantidad = 0 Then Return monto
             Return monto - Decimal.Round(Me.descuento / Me.cantidad, 2, MidpointRounding.ToEven)
         End Get
     End Property

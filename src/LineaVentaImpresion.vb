@@ -216,6 +216,7 @@ Public Class LineaVentaImpresion : Implements IHijoImportableXls
     ''' </summary>
     Public ReadOnly Property precio_unitario() As Decimal
         Get
+            If cantidad = 0 Then Return monto
             Return monto - Math.Round(descuento / cantidad, 2, MidpointRounding.ToEven)
         End Get
     End Property
@@ -279,7 +280,7 @@ Public Class LineaVentaImpresion : Implements IHijoImportableXls
             padmin.delete(c)
             t.Commit()
         Catch ex As Exception
-            t.Rollback()
+            If t IsNot Nothing Then t.Rollback()
             Throw ex
         Finally
             c.Close()
