@@ -41,6 +41,7 @@ Public Class OrigenVenta
             c.Open()
             padmin.insert(c, True)
             id = Me.padmin("id")
+            listaOrigenes = Nothing
         Finally
             c.Close()
         End Try
@@ -51,6 +52,7 @@ Public Class OrigenVenta
             Try
                 c.Open()
                 padmin.update(c)
+                listaOrigenes = Nothing
             Finally
                 c.Close()
             End Try
@@ -61,6 +63,7 @@ Public Class OrigenVenta
         Try
             c.Open()
             padmin.delete(c)
+            listaOrigenes = Nothing
         Finally
             c.Close()
         End Try
