@@ -74,6 +74,7 @@ Public Class ParseFecha
         Dim fecha = "30" 'No puede ser; febrero no tiene 30 días
         Try
             Dim fechaParse = Utilidades.ParseFecha(fecha, hoy)
+            Assert.Fail(String.Format("Se esperaba FormatException para '{0}'", fecha))
         Catch ex As FormatException
             Assert.Equal(String.Format(msg, fecha), ex.Message)
         End Try
@@ -81,6 +82,7 @@ Public Class ParseFecha
         fecha = "1-30" 'No puede ser; no existe el mes 30
         Try
             Dim fechaParse = Utilidades.ParseFecha(fecha, hoy)
+            Assert.Fail(String.Format("Se esperaba FormatException para '{0}'", fecha))
         Catch ex As FormatException
             Assert.Equal(String.Format(msg, fecha), ex.Message)
         End Try
@@ -89,6 +91,7 @@ Public Class ParseFecha
         fecha = "30-1-1" 'No puede ser; no hay frmato dd-mm-aa
         Try
             Dim fechaParse = Utilidades.ParseFecha(fecha, hoy)
+            Assert.Fail(String.Format("Se esperaba FormatException para '{0}'", fecha))
         Catch ex As FormatException
             Assert.Equal(String.Format(msg, fecha), ex.Message)
         End Try
@@ -97,6 +100,7 @@ Public Class ParseFecha
         fecha = "30.1" 'Formato inválido
         Try
             Dim fechaParse = Utilidades.ParseFecha(fecha, hoy)
+            Assert.Fail(String.Format("Se esperaba FormatException para '{0}'", fecha))
         Catch ex As FormatException
             Assert.Equal(String.Format(msg, fecha), ex.Message)
         End Try
@@ -105,6 +109,7 @@ Public Class ParseFecha
         fecha = "31" 'No puede ser, el mes no es 31 días
         Try
             Dim fechaParse = Utilidades.ParseFecha(fecha, hoy)
+            Assert.Fail(String.Format("Se esperaba FormatException para '{0}'", fecha))
         Catch ex As FormatException
             Assert.Equal(String.Format(msg, fecha), ex.Message)
         End Try
