@@ -128,7 +128,7 @@ Public Class PolizaProyecto
     Public Sub delete() Implements ILineaRepartibleEnProyectos.delete
         ' Both checks run before the connection opens, so a refused delete never touches the
         ' table.
-        If MesAbierto.permitido(New Poliza(padre).emision) = False Then
+        If MesAbierto.permitido(New Poliza(padre).fecha_contable) = False Then
             Throw New MesCerradoException
         End If
         If New Proyecto(proyecto).cerrado Then
