@@ -72,7 +72,7 @@ Public Class ProductoLibro
 			trans.Commit()
 
 		Catch ex As Exception
-			trans.Rollback()
+			If trans IsNot Nothing Then trans.Rollback()
 			Throw ex
 		Finally
 			c.Close()
@@ -106,7 +106,7 @@ Public Class ProductoLibro
 
 			trans.Commit()
 		Catch ex As Exception
-			trans.Rollback()
+			If trans IsNot Nothing Then trans.Rollback()
 			Throw ex
 		Finally
 			c.Close()
@@ -144,10 +144,11 @@ Public Class ProductoLibro
 	Private Shared Function listaAutocomplete(ByVal nombreCampo As String) As AutoCompleteStringCollection
 		Dim coll As New AutoCompleteStringCollection
 
-		Dim dr As NpgsqlDataReader = Query.reader(String.Format("SELECT DISTINCT {0} FROM productos_libros WHERE {0} IS NOT NULL ORDER BY {0}", nombreCampo))
-		Do While dr.Read
-			coll.Add(nz_string(dr.GetValue(0)))
-		Loop
+		Using dr As NpgsqlDataReader = Query.reader(String.Format("SELECT DISTINCT {0} FROM productos_libros WHERE {0} IS NOT NULL ORDER BY {0}", nombreCampo))
+			Do While dr.Read
+				coll.Add(nz_string(dr.GetValue(0)))
+			Loop
+		End Using
 
 		Return coll
 

@@ -770,6 +770,7 @@ Public Class Transaccion
 			While .Read
 				s.Add(nz_string(.GetValue(0)))
 			End While
+			.Close()
 		End With
 		Return s
 	End Function
