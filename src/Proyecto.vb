@@ -563,27 +563,29 @@ Public Class Proyecto
 
     Public Function nombresUnidadesAsociadas() As List(Of String)
         Dim r As New List(Of String)
-        Dim dr = Query.reader(String.Format("select distinct plural_unidades from referencias.codigos_proyecto({0}) where plural_unidades is not null order by 1", fix(id)))
-        Do While dr.read
-            r.Add(dr.GetString(0))
-        Loop
+        Using dr = Query.reader(String.Format("select distinct plural_unidades from referencias.codigos_proyecto({0}) where plural_unidades is not null order by 1", fix(id)))
+            Do While dr.read
+                r.Add(dr.GetString(0))
+            Loop
+        End Using
 
         Return r
     End Function
 
     Public Function codigosAsociados() As List(Of CodigoReferencia)
         Dim r As New List(Of CodigoReferencia)
-        Dim _dr = Query.reader(String.Format("select id, codigo, descripcion, desactivado, encargado, id_tipo from referencias.codigos_proyecto({0})", fix(id)))
-        Do While _dr.read
-            Dim o As New CodigoReferencia()
-            o.id = _dr.GetInt32(0)
-            o.codigo = _dr.GetString(1)
-            o.descripcion = _dr.GetString(2)
-            o.desactivado = _dr.GetBoolean(3)
-            o.encargado = _dr.GetInt32(4)
-            o.tipo = _dr.GetInt32(5)
-            r.Add(o)
-        Loop
+        Using _dr = Query.reader(String.Format("select id, codigo, descripcion, desactivado, encargado, id_tipo from referencias.codigos_proyecto({0})", fix(id)))
+            Do While _dr.read
+                Dim o As New CodigoReferencia()
+                o.id = _dr.GetInt32(0)
+                o.codigo = _dr.GetString(1)
+                o.descripcion = _dr.GetString(2)
+                o.desactivado = _dr.GetBoolean(3)
+                o.encargado = _dr.GetInt32(4)
+                o.tipo = _dr.GetInt32(5)
+                r.Add(o)
+            Loop
+        End Using
 
         Return r
     End Function
