@@ -131,11 +131,12 @@ Public Class Sello
 
             Dim res As String = ""
 
-            Dim rd As NpgsqlDataReader = Dal.Pg.Query.reader(
+            Using rd As NpgsqlDataReader = Dal.Pg.Query.reader(
                         String.Format(My.Resources.qry_sin_sellos, String.Join(", ", params)))
-            While rd.Read
-                res &= String.Format("(id={0} and tipo_doc={1}) OR ", rd.GetInt32(0), rd.GetInt32(1))
-            End While
+                While rd.Read
+                    res &= String.Format("(id={0} and tipo_doc={1}) OR ", rd.GetInt32(0), rd.GetInt32(1))
+                End While
+            End Using
             ' Cuts the trailing " OR " (4 characters) that the loop leaves after the last match.
             If res <> "" Then res = res.Remove(res.Length - 4, 4)
             docsSinSellos = res
@@ -167,9 +168,11 @@ Public Class Sello
             String.Format(My.Resources.qry_con_sellos, String.Join(", ", params), String.Join(", ", sellos)))
             End If
 
-            While rd.Read
-                res &= String.Format("(id={0} and tipo_doc={1}) OR ", rd.GetInt32(0), rd.GetInt32(1))
-            End While
+            Using rd
+                While rd.Read
+                    res &= String.Format("(id={0} and tipo_doc={1}) OR ", rd.GetInt32(0), rd.GetInt32(1))
+                End While
+            End Using
 
             ' Same trimming as in docsSinSellos, so both functions return text of the same shape.
             If res <> "" Then res = res.Remove(res.Length - 4, 4)
