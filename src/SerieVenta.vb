@@ -283,8 +283,8 @@ Public Class SerieVenta
     End Sub
 
     ''' <summary>
-    ''' Integer.MinValue means a new, unsaved series: nothing is read and the properties keep
-    ''' their type defaults. Any other value, 0 included, is loaded.
+    ''' Integer.MinValue means a new, unsaved series: nothing is read, id keeps Integer.MinValue
+    ''' and the other properties keep their type defaults. Any other value, 0 included, is loaded.
     ''' </summary>
     Public Sub New(Optional id As Integer = Integer.MinValue)
         Me.c = New NpgsqlConnection(ConnString.ConString)
@@ -328,6 +328,8 @@ Public Class SerieVenta
                 ' properties may already hold loaded values while others do not.
                 c.Close()
             End Try
+        Else
+            Me._id = id
         End If
     End Sub
 
