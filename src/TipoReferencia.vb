@@ -297,9 +297,13 @@ Public Class TipoReferencia
         Dim rd As NpgsqlDataReader = Dal.Pg.Query.reader(
             "select menu_codigos from referencias.tipos order by menu_codigos")
         Dim res As New List(Of String)
-        While rd.Read()
-            res.Add(rd.GetString(0))
-        End While
+        Try
+            While rd.Read()
+                res.Add(rd.GetString(0))
+            End While
+        Finally
+            rd.Close()
+        End Try
         listaMenuCodigos = res
 
     End Function
