@@ -22,22 +22,31 @@ Public Class Titulo
 
     Public Sub insert()
         c.Open()
-        padmin.insert(c, True)
-        c.Close()
+        Try
+            padmin.insert(c, True)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Sub update()
         If padmin.dirty Then
             c.Open()
-            padmin.update(c)
-            c.Close()
+            Try
+                padmin.update(c)
+            Finally
+                c.Close()
+            End Try
         End If
     End Sub
 
     Public Sub delete()
         c.Open()
-        padmin.delete(c)
-        c.Close()
+        Try
+            padmin.delete(c)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Shared Function lista() As DataTable
