@@ -50,8 +50,8 @@ Partial Public Class Login
         Dim Deserializer = New XmlSerializer(GetType(ConnString))
         Dim datos As ConnString
 
-        ' A malformed file raises InvalidOperationException, which is passed on after Finally
-        ' closes the stream.
+        ' A malformed file raises InvalidOperationException, which leaves the boxes empty after
+        ' Finally closes the stream.
         Try
             datos = CType(Deserializer.Deserialize(archivo), ConnString)
             txtServidor.Text = datos.servidor
@@ -64,7 +64,7 @@ Partial Public Class Login
             usuario = datos.usuario
             password = txtPasswd.Text
         Catch ex As InvalidOperationException
-            Throw
+            Return
         Finally
             archivo.Close()
         End Try
