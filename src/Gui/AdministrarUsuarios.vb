@@ -225,8 +225,9 @@ Public Class AdministrarUsuarios
 
     Private Sub BtnCambiarPasswdClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnCambiarPasswd.Click
 
-        Dim f As New CambiarPassword()
-        f.ShowDialog()
+        Using f As New CambiarPassword()
+            f.ShowDialog()
+        End Using
 
     End Sub
 

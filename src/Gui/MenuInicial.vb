@@ -129,8 +129,9 @@ Public Class MenuInicial : Implements IFormPadre
         Cursor = Cursors.Default
     End Sub
     Private Sub BtnCambiarPasswdClick(sender As System.Object, e As EventArgs) Handles btnCambiarPasswd.Click
-        Dim t As New CambiarPassword
-        t.ShowDialog()
+        Using t As New CambiarPassword
+            t.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnReportes_Click(sender As Object, e As EventArgs) Handles btnReportes.Click

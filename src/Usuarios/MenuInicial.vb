@@ -60,8 +60,9 @@ Public Class MenuInicial
     End Sub
 
     Private Sub BtnCambiarPasswdClick(sender As Object, e As EventArgs) Handles btnCambiarPasswd.Click
-        Dim f = New CambiarPassword
-        f.ShowDialog()
+        Using f As New CambiarPassword
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub lstTareas_ItemActivate(sender As Object, e As EventArgs) Handles lstTareas.ItemActivate

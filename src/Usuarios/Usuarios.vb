@@ -184,8 +184,9 @@ Public Class Usuarios
     End Sub
 
     Private Sub BtnCambiarPasswdClick(sender As Object, e As EventArgs) Handles btnCambiarPasswd.Click
-        Dim f As New CambiarPassword
-        f.ShowDialog()
+        Using f As New CambiarPassword
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
