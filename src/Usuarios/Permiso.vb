@@ -7,22 +7,31 @@ Public Class Permiso
     Private c As New Npgsql.NpgsqlConnection(ConnString.ConString())
 
     Public Sub insert()
-        c.Open()
-        padmin.insert(c, True)
-        c.Close()
+        Try
+            c.Open()
+            padmin.insert(c, True)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Sub update()
         If padmin.dirty = False Then Exit Sub
-        c.Open()
-        padmin.update(c)
-        c.Close()
+        Try
+            c.Open()
+            padmin.update(c)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Sub delete()
-        c.Open()
-        padmin.delete(c)
-        c.Close()
+        Try
+            c.Open()
+            padmin.delete(c)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Shared Function permitida(tarea As Integer) As Boolean

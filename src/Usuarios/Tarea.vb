@@ -6,22 +6,31 @@ Public Class Tarea
     Private c As New Npgsql.NpgsqlConnection(ConnString.ConString())
 
     Public Sub insert()
-        c.Open()
-        padmin.insert(c, True)
-        c.Close()
+        Try
+            c.Open()
+            padmin.insert(c, True)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Sub update()
         If padmin.dirty = False Then Exit Sub
-        c.Open()
-        padmin.update(c)
-        c.Close()
+        Try
+            c.Open()
+            padmin.update(c)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Sub delete()
-        c.Open()
-        padmin.delete(c)
-        c.Close()
+        Try
+            c.Open()
+            padmin.delete(c)
+        Finally
+            c.Close()
+        End Try
     End Sub
 
     Public Shared Function lista() As List(Of Tarea)
