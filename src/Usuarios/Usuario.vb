@@ -12,9 +12,12 @@ Public Class Usuario
         nombre = String.Empty
         desactivado = False
         If usuario <> "" Then
-            c.Open()
-            padmin.cargar(c)
-            c.Close()
+            Try
+                c.Open()
+                padmin.cargar(c)
+            Finally
+                c.Close()
+            End Try
             Me.usuario = padmin("usuario")
             nombre = padmin("nombre")
             desactivado = padmin("desactivado")
@@ -41,7 +44,7 @@ Public Class Usuario
             Catch ex As Npgsql.PostgresException
                 t.Rollback()
                 Select Case ex.SqlState
-                    Case ex.SqlState
+                    Case "42710"
                         'Una vez creado el usario retomo la transacción, la deshago y lo añado
                         insertar_usuario_independientemente()
                         Exit Sub
@@ -84,11 +87,14 @@ Public Class Usuario
                 Case Else
                     Throw New Dal.Exception(ex.SqlState & vbCrLf & ex.Message)
             End Select
+        Finally
+            cn.Close()
         End Try
     End Sub
 
     Public Sub update(Optional Password As String = "", Optional Confirmacion As String = "")
         Dim t As Npgsql.NpgsqlTransaction = Nothing
+        Dim revertida As Boolean = False
         Try
             c.Open()
             t = c.BeginTransaction
@@ -98,7 +104,7 @@ Public Class Usuario
                 padmin.update(c)
                 If padmin.modificado("usuario") Then
                     cmd.CommandText = "ALTER ROLE " &
-                        quote(padmin.inicial("usuario").ToString) & " RENAME TO " & fix(padmin("usuario"), True, False)
+                        quote(padmin.inicial("usuario").ToString) & " RENAME TO " & quote(padmin("usuario").ToString)
                     cmd.ExecuteNonQuery()
                 End If
             End If
@@ -115,6 +121,7 @@ Public Class Usuario
                     Throw
                 Catch ex As Npgsql.PostgresException
                     t.Rollback()
+                    revertida = True
                     Select Case ex.SqlState
                         Case "42501"
                             Throw New SinPrivilegiosException(ex.Message)
@@ -127,7 +134,7 @@ Public Class Usuario
             End If
             t.Commit()
         Catch ex As Exception
-            t.Rollback()
+            If Not revertida Then t.Rollback()
             Throw
         Finally
             c.Close()
