@@ -250,6 +250,7 @@ Public Class Usuarios
             prev.WindowState = FormWindowState.Maximized
             prev.Show(Me)
         Catch ex As InvalidOperationException
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
