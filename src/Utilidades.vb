@@ -87,7 +87,7 @@ Public Class Utilidades
         Next
 
         ' Drops the comma after the last item.
-        _criterio = _criterio.Remove(_criterio.Length - 1, 1)
+        If lista.Count > 0 Then _criterio = _criterio.Remove(_criterio.Length - 1, 1)
         _criterio += fin
 
         Return _criterio
@@ -102,7 +102,7 @@ Public Class Utilidades
             _criterio += Utilidades.fix(item, True) + ","
         Next
 
-        _criterio = _criterio.Remove(_criterio.Length - 1, 1)
+        If lista.Count > 0 Then _criterio = _criterio.Remove(_criterio.Length - 1, 1)
         _criterio += fin
 
         Return _criterio
@@ -141,7 +141,8 @@ Public Class Utilidades
                 Return fix(CInt(Objeto), ParaSQL)
 
             Case "System.Int64"
-                Return fix(Convert.ToInt64(Objeto), ParaSQL)
+                If CLng(Objeto) = Long.MinValue Then Return fix(String.Empty, ParaSQL)
+                Return CLng(Objeto).ToString
 
             Case "System.Boolean"
                 ' CInt(True) is -1 in VB, so True is written as -1 and False as 0.
@@ -269,8 +270,8 @@ Public Class Utilidades
     End Function
 
     Private Shared Function fix(Numero As Double, ParaSQL As Boolean) As String
-        ' A Double equal to Integer.MinValue is treated as null.
-        If Numero = Integer.MinValue Then
+        ' A Double equal to Integer.MinValue or Double.MinValue is treated as null.
+        If Numero = Integer.MinValue OrElse Numero = Double.MinValue Then
             If ParaSQL Then
                 Return "NULL"
             Else
