@@ -418,7 +418,7 @@ Public Class Retencion
         ElseIf Me.tipo_documento = 22 Then
             qry = String.Concat("SELECT COUNT(id) FROM compras ", "WHERE retencion = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion")
         ElseIf Me.tipo_documento = 16 Then
-            qry = String.Concat("SELECT COUNT(id) FROM ventas ", "WHERE retencion_isr = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion")
+            qry = String.Concat("SELECT COUNT(id) FROM ventas ", "WHERE retencion_isr = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion_isr")
         End If
 
 
