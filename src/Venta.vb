@@ -1265,6 +1265,9 @@ Public Class Venta
         Get
             ' True means the payments do not match what is owed; any difference, even 0.01,
             ' counts.
+            If es_dolarizada Then
+                Return validarPago(Nz_decimal(total_pagos), Moneda.deDolares(total_a_pagar, tasa_dolares, 2))
+            End If
             Return validarPago(Nz_decimal(total_pagos), Nz_decimal(total_a_pagar))
         End Get
     End Property
@@ -1726,10 +1729,6 @@ Public Class Venta
                 Else
                     Me.monto_dolares = Moneda.aDolares(Me.monto, tasa_dolares, 2)
                 End If
-            Catch ex As Exception
-                ' Any exception in this branch is shown in a message box and not rethrown, so the
-                ' caller carries on as though the save succeeded.
-                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 c.Close()
             End Try
@@ -3987,42 +3986,48 @@ Public Class Venta
         Dim tr As NpgsqlTransaction = Nothing
 
         Try
-            cn.Open()
-            tr = cn.BeginTransaction()
+            Try
+                cn.Open()
+                tr = cn.BeginTransaction()
 
-            'Se crea el documento
-            nueva.guardar(cn)
-        Catch ex As Exception
-            Throw New Exception("Error al crear la venta:" & vbCrLf & ex.Message)
+                'Se crea el documento
+                nueva.guardar(cn)
+            Catch ex As Exception
+                Throw New Exception("Error al crear la venta:" & vbCrLf & ex.Message)
+            End Try
+
+            Dim contrato As New Contrato(idContrato)
+
+            Try
+                contrato.crearDetalle(cn, nueva.id)
+                contrato.crearImpresion(cn, nueva.id)
+            Catch ex As Exception
+                Throw New Exception("Error al crear el detalle de la venta:" & vbCrLf & ex.Message)
+            End Try
+
+            Dim linea As New LineaVentaProyecto(Integer.MinValue)
+            linea.venta = nueva.id
+            linea.monto = contrato.monto
+            linea.proyecto = idProyecto
+            Try
+                linea.guardar(cn)
+            Catch ex As Exception
+                Throw New Exception("Error al asociar proyecto a la venta:" & vbCrLf & ex.Message)
+            End Try
+
+            contrato.venta = nueva.id
+            contrato.update(cn, True)
+
+            ' The commit is the point where the sale, its lines and the contract link become visible
+            ' together.
+            tr.Commit()
+        Catch
+            If tr IsNot Nothing Then tr.Rollback()
+            Throw
+        Finally
+            cn.Close()
         End Try
 
-        Dim contrato As New Contrato(idContrato)
-
-        Try
-            contrato.crearDetalle(cn, nueva.id)
-            contrato.crearImpresion(cn, nueva.id)
-        Catch ex As Exception
-            Throw New Exception("Error al crear el detalle de la venta:" & vbCrLf & ex.Message)
-        End Try
-
-        Dim linea As New LineaVentaProyecto(Integer.MinValue)
-        linea.venta = nueva.id
-        linea.monto = contrato.monto
-        linea.proyecto = idProyecto
-        Try
-            linea.guardar(cn)
-        Catch ex As Exception
-            Throw New Exception("Error al asociar proyecto a la venta:" & vbCrLf & ex.Message)
-        End Try
-
-        contrato.venta = nueva.id
-        contrato.update(cn, True)
-
-        ' The commit is the point where the sale, its lines and the contract link become visible
-        ' together.
-        tr.Commit()
-
-        cn.Close()
         Return nueva
 
     End Function
