@@ -469,6 +469,24 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' A saved sale given the number of another sale of its series is refused with the editor's
+    ''' message, and keeps its own number.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_guardada_cambiada_a_un_numero_repetido_no_se_guarda()
+        Dim fecha = diaLibre()
+        Dim s = nuevaSerie("T")
+        Dim v1 = nuevaVenta(fecha, s)
+        Dim v2 = nuevaVenta(fecha, s)
+        Using f As New Gui.EditarVentaOperacion(v2.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNumero").Text = v1.numero
+            Assert.Contains(conMensajes(Sub() llamar(f, "guardar")), Function(m) m.Contains("Este número ya existe"))
+        End Using
+        Assert.Equal(v2.numero, CStr(sql("SELECT numero FROM ventas WHERE id = @p0", v2.id)))
+    End Sub
+
+    ''' <summary>
     ''' Detalle (F1) of a sale: a line whose category has a discount limit (Catálogo › Límites de
     ''' Descuentos, 10 %) is refused with a 50 % discount, unless the user has the task "Ignorar
     ''' límites de descuento".
