@@ -487,6 +487,21 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' A dollar sale paid in full in cash (Efectivo takes the rest, in quetzales) shows no payment
+    ''' difference.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_en_dolares_pagada_en_efectivo_no_tiene_diferencia_de_pago()
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 78D, 0D}})
+        v.es_dolarizada = True
+        v.update(False)
+        v = New Venta(v.id)
+        Assert.Equal(10D, v.total_a_pagar)
+        Assert.Equal(78D, v.manejar_pagos(Pago.Efectivo))
+        Assert.False(v.diferencia_pago)
+    End Sub
+
+    ''' <summary>
     ''' Detalle (F1) of a sale: a line whose category has a discount limit (Catálogo › Límites de
     ''' Descuentos, 10 %) is refused with a 50 % discount, unless the user has the task "Ignorar
     ''' límites de descuento".
