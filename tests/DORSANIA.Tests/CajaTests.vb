@@ -869,6 +869,26 @@ Public Class CajaTests
         Assert.Equal(0, Venta.lista_recibo_caja(cliente, -1).Rows.Count)
     End Sub
 
+    ''' <summary>
+    ''' A receipt's printed header gives the sales it pays under concepto and their internal
+    ''' numbers under numero_interno.
+    ''' </summary>
+    <Fact>
+    Public Sub Encabezado_impreso_del_recibo_de_caja_lleva_el_concepto_de_sus_ventas()
+        Dim fecha = diaLibre()
+        Dim cliente = nuevoCliente("ROSA")
+        Dim v = nuevaVenta(fecha, nuevaSerie("T"), vence:=30, lineas:={{1D, 40D, 0D}})
+        v.idReferenciaContacto = cliente
+        v.update(False)
+        Dim r As New ReciboCaja() With {.numero = unico("RC"), .fecha = fecha, .cliente = cliente, .descuento = 0, .usuario = "operador"}
+        r.insert()
+        Dim l As New LineaReciboCaja() With {.recibo_caja = r.id, .venta = v.id, .monto = 40}
+        l.insert()
+        Dim e = New ReciboCaja(r.id).impresion_encabezado().Rows(0)
+        Assert.Equal(v.get_numero_completo(False), CStr(e("concepto")))
+        Assert.Equal(v.numero, CStr(e("numero_interno")))
+    End Sub
+
     <Fact>
     Public Sub Linea_de_recibo_no_se_guarda_en_un_mes_cerrado()
         Dim r As New ReciboCaja()
