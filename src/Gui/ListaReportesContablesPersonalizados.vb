@@ -156,6 +156,7 @@ Public Class ListaReportesContablesPersonalizados
     End Sub
 
     Private Sub lstBancos_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstReportes.DoubleClick
+        If Me.lstReportes.SelectedIndex = -1 Then Return
         Me.editar()
     End Sub
 
