@@ -915,6 +915,12 @@ Public Class BusquedaTests
         ' A document without entry opens by its type; a purchase order by its "OC/" prefix.
         seguir(f, 262, dia, dia, Function(r) CInt(r("id")) = gasto AndAlso CStr(r("tabla")) = "compras")
         Assert.Single(abiertas(Of Gui.EditarGasto)().Where(Function(x) x.id = gasto))
+        ' An issued ISR withholding opens in the issued withholding's editor.
+        Dim retencion = CInt(sql("INSERT INTO retenciones (tipo_documento, numero, nombre, fecha_emision, fecha_contable, monto) VALUES (@p0, @p1, @p1, @p2, @p2, 5) RETURNING id",
+                                 CInt(TiposDocumento.RetencionIsrEmitida), nombre, dia))
+        sql("UPDATE compras SET retencion_isr = @p0 WHERE id = @p1", retencion, compra)
+        seguir(f, 262, dia, dia, Function(r) CInt(r("id")) = retencion)
+        Assert.Single(abiertas(Of Gui.EditarRetencionIsrEmitida)().Where(Function(x) x.id = retencion))
         seguir(f, 223, dia, dia, Function(r) CInt(r("id")) = orden)
         Assert.Single(abiertas(Of Gui.EditarOrdenCompra)().Where(Function(x) x.id = orden))
 
