@@ -800,6 +800,18 @@ Public Class BusquedaTests
     End Sub
 
     <Fact>
+    Public Sub Reportes_flecha_arriba_sin_reportes_que_coincidan_no_falla()
+        Dim f As New Gui.Reportes()
+        f.Show()
+        ctl(Of TextBox)(f, "txtBuscar").Text = unico("ninguno")
+        Dim lista = ctl(Of ListBox)(f, "Lista")
+        Assert.Equal(0, lista.Items.Count)
+        llamar(f, "txtBuscar_KeyDown", ctl(Of TextBox)(f, "txtBuscar"), New KeyEventArgs(Keys.Up))
+        Assert.Equal(-1, lista.SelectedIndex)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Reportes_pide_rango_y_folio_y_arma_el_libro_con_dos_fuentes()
         Dim dia = diaLibre()
         Dim nombre = unico("BQ")
