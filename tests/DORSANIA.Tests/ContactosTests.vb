@@ -579,6 +579,26 @@ Public Class ContactosTests
     End Sub
 
     <Fact>
+    Public Sub TiposVehiculo_un_tipo_editado_con_Enter_se_ve_en_la_lista()
+        Dim tipo As New TipoVehiculo()
+        tipo.nombre = unico("Tipo ")
+        tipo.insert()
+        Using f As New Gui.TiposVehiculo()
+            f.Show()
+            Dim lst = ctl(Of ListBox)(f, "lstCategorias")
+            lst.SelectedValue = tipo.id
+            conDialogos(Of Gui.EditarTipoVehiculo)(
+                Sub() llamar(f, "lstCategorias_KeyDown", lst, New KeyEventArgs(Keys.Enter)),
+                Sub(d)
+                    ctl(Of Control)(d, "txtCategoria").Text = tipo.nombre & " editado"
+                    llamar(d, "btnGuardar_Click", Nothing, EventArgs.Empty)
+                    d.Close()
+                End Sub)
+            Assert.Equal(tipo.nombre & " editado", lst.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditarVehiculo_sin_linea_ni_tipo_se_guarda_al_corregir_la_placa_repetida()
         Dim placa = unico("P")
         Dim otro As New Vehiculo()
