@@ -144,6 +144,19 @@ Public Class BancosEdicionTests
         Assert.Equal("BEB", CStr(fila(lista, "nombre", "Banco del Editor")("abreviatura")))
     End Sub
 
+    <Fact>
+    Public Sub ListaBancos_doble_clic_tras_buscar_sin_seleccion_no_abre_editor()
+        sql("INSERT INTO bancos (nombre, abreviatura) VALUES ('Banco Lista Doble', 'BLD')")
+        Using f As New Gui.ListaBancos()
+            f.Show()
+            ctl(Of TextBox)(f, "txtBuscar").Text = "Lista Doble"
+            Dim lst = ctl(Of ListBox)(f, "lstBancos")
+            Assert.Equal(-1, lst.SelectedIndex)
+            llamar(f, "lstBancos_DoubleClick", lst, EventArgs.Empty)
+            Assert.Empty(Application.OpenForms.OfType(Of Gui.EditarBanco)())
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Subir stores a layout file on the selected account, Bajar writes it back, Quitar removes it,
     ''' and Bajar Original writes the document type's original layout.
