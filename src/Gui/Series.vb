@@ -197,7 +197,7 @@ Public Class Series
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Single quotes are doubled so typed text cannot close the literal; e.g. O'Hara
             ' becomes O''Hara.
-            filtroNombre = String.Format(" (serie like '*{0}*') OR (direccion_fiscal like '*{0}*')", Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''"))
+            filtroNombre = String.Format(" ((serie like '*{0}*') OR (direccion_fiscal like '*{0}*'))", Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''"))
         End If
 
         ' SelectedItem is only read after the combo has items, which the SelectedIndexChanged
@@ -236,6 +236,7 @@ Public Class Series
             End Try
         Next
         cargar_lista()
+        filtrar()
 
     End Sub
 
