@@ -268,6 +268,30 @@ Public Class ContactosTests
         Assert.Throws(Of Dal.LlaveForaneaException)(Sub() Call New Segmento("Mayoristas GT").delete())
         Assert.ThrowsAny(Of CampoRequeridoException)(Sub() Call New Segmento("").insert())
     End Sub
+
+    ''' <summary>
+    ''' Segmentos: a segment renamed in the editor that Enter opens shows under its new name in
+    ''' the list.
+    ''' </summary>
+    <Fact>
+    Public Sub Segmento_editado_con_Enter_se_ve_en_la_lista()
+        Dim nombre = unico("Minoristas ")
+        Dim s As New Segmento("")
+        s.id = nombre
+        s.insert()
+        Using f As New Gui.Segmentos()
+            f.Show()
+            Dim lista = ctl(Of ListBox)(f, "lstLista")
+            lista.SelectedValue = nombre
+            conDialogos(Of Gui.EditarSegmento)(Sub() llamar(f, "lstSegmentos_KeyDown", lista, New KeyEventArgs(Keys.Enter)),
+                                               Sub(d)
+                                                   ctl(Of Control)(d, "txtSegmento").Text = nombre & " GT"
+                                                   llamar(d, "guardar")
+                                                   d.Close()
+                                               End Sub)
+            Assert.Contains(nombre & " GT", lista.Items.Cast(Of DataRowView).Select(Function(r) CStr(r(0))))
+        End Using
+    End Sub
 #End Region
 
 #Region "Historial y estados de cuenta"
