@@ -1411,6 +1411,25 @@ Public Class CajaTests
         Assert.Equal(50D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0", v.id)))
     End Sub
 
+    ''' <summary>
+    ''' Series: with a type chosen, a search by name lists only that type's series, even where a
+    ''' series of another type bears the same name.
+    ''' </summary>
+    <Fact>
+    Public Sub Series_buscadas_por_nombre_respetan_el_tipo_elegido()
+        Dim factura = nuevaSerie("B")
+        Dim cotizacion As New SerieVenta() With {.serie = factura.serie, .tipo = SerieVenta.Tipos.Cotizacion,
+            .tipo_documento = TiposDocumento.Cotizacion, .lineas = 1000, .inactiva = False}
+        cotizacion.insert()
+        Using series As New Gui.Series()
+            series.Show()
+            ctl(Of ComboBox)(series, "comboTipo").SelectedItem = SerieVenta.Series.Factura
+            ctl(Of Control)(series, "txtBuscar").Text = factura.serie
+            Dim filas = ctl(Of DataGridView)(series, "dgvLista").Rows.Cast(Of DataGridViewRow)()
+            Assert.Equal({factura.id}, filas.Select(Function(r) CInt(r.Cells("id").Value)).ToArray())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Serie_de_cotizacion_repetida_se_guarda_al_corregir_el_nombre()
         Dim nombre = unico("Q")
