@@ -800,6 +800,28 @@ Public Class BancosProyectosTests
     End Sub
 
     ''' <summary>
+    ''' RubrosProyectos with a search typed: Bajar moves the chosen heading down, also where its
+    ''' place equals the number of headings found (MATERIALES, second of the two with "ma"), and
+    ''' the list stays filtered with that heading chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub Rubro_buscado_baja_y_la_lista_sigue_filtrada()
+        Using f As New Gui.RubrosProyectos()
+            f.Show()
+            ctl(Of TextBox)(f, "txtBuscar").Text = "ma"
+            Dim lista = ctl(Of ListBox)(f, "lstCategorias")
+            Assert.Equal(2, lista.Items.Count)
+            lista.SelectedValue = 2
+            ctl(Of Button)(f, "btnBajar").PerformClick()
+            Assert.Equal(3, New RubroProyecto(2).orden)
+            Assert.Equal(2, lista.Items.Count)
+            Assert.Equal(2, CInt(lista.SelectedValue))
+            ctl(Of Button)(f, "btnSubir").PerformClick()
+        End Using
+        Assert.Equal(2, New RubroProyecto(2).orden)
+    End Sub
+
+    ''' <summary>
     ''' DuplicarProyectos copies each project under its new code and dates, with its budget and
     ''' contracts, and the original points to the copy.
     ''' </summary>
