@@ -576,7 +576,10 @@ Public Class HojaTrabajo
         Dim linea_venta As DORSANIA.LineaVenta
         ' This early return happens before any connection or transaction is opened, so no lines
         ' are written.
-        If Not rs.HasRows Then Return False
+        If Not rs.HasRows Then
+            rs.Close()
+            Return False
+        End If
 
         Dim c As New Npgsql.NpgsqlConnection(Dal.Pg.ConnString.ConString)
         Dim t As Npgsql.NpgsqlTransaction = Nothing
@@ -616,6 +619,7 @@ Public Class HojaTrabajo
             If t IsNot Nothing Then t.Rollback()
             Return False
         Finally
+            rs.Close()
             c.Close()
         End Try
 
@@ -645,6 +649,7 @@ Public Class HojaTrabajo
         While dr.Read
             ids.Add(dr.GetInt32(0))
         End While
+        dr.Close()
 
         Return ids
 
