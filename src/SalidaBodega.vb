@@ -104,7 +104,7 @@ Public Class SalidaBodega : Implements IOperable
         Catch ex As Exception
             ' The exception is rethrown after the rollback so the caller still sees why the save
             ' failed.
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             Throw
         Finally
             ' The connection is closed on every path, so the next method on this instance can open
@@ -116,6 +116,7 @@ Public Class SalidaBodega : Implements IOperable
     Private Sub llenar_lineas(ByVal c As NpgsqlConnection)
         'Preparar la transaccion master para insertar la salida, las lineas 
         Dim reader As NpgsqlDataReader = LineaVenta.lista_productos(Me.venta, Nothing)
+        Try
         While reader.Read
             Dim id_producto As Integer = nz_integer(reader.GetValue(0))
 
@@ -145,6 +146,9 @@ Public Class SalidaBodega : Implements IOperable
             End If
 
         End While
+        Finally
+            reader.Close()
+        End Try
     End Sub
 
     Public Sub insert()
@@ -273,6 +277,7 @@ Public Class SalidaBodega : Implements IOperable
     Public Function insertar_lineas_venta(ByVal id_venta As Integer) As Boolean
         'recibe el id de la venta a donde se pasan las lineas no cobradas de la salida actual
         Dim reader As NpgsqlDataReader = Dal.Pg.Query.reader(String.Format(My.Resources.qry_productos_por_cobrar_salida, Utilidades.fix(id, True, False)))
+        Try
         ' False means the issue has nothing left to bill, so the sale is not touched.
         If Not reader.HasRows Then
             Return False
@@ -317,6 +322,9 @@ Public Class SalidaBodega : Implements IOperable
 
             Return True
         End If
+        Finally
+            reader.Close()
+        End Try
     End Function
 
 
