@@ -510,6 +510,26 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Orden_dolarizada_recalcula_sus_lineas_al_cambiar_la_tasa()
+        Dim o As New OrdenCompra
+        o.numero = unico("OC")
+        o.fecha_emision = hoy
+        o.es_dolarizada = True
+        o.tasa = 7.5D
+        o.insert()
+        Dim l As New LineaOrdenCompra
+        l.idRelacion = o.id
+        l.producto = producto(unico("O"))
+        l.cantidad = 1
+        l.monto_dolares = 10
+        l.monto = 75
+        l.insert()
+        o.tasa = 8
+        o.update()
+        Assert.Equal(80D, CDec(sql("SELECT monto FROM lineas_ordenes_compra WHERE id = @p0", l.id)))
+    End Sub
+
+    <Fact>
     Public Sub Orden_nueva_conserva_su_total_al_crear_su_compra()
         Dim proveedor = CInt(sql("INSERT INTO contactos (nombres, nit, nombre_factura) VALUES ('Ana', @p0, 'ANA SA') RETURNING id", unico()))
         Dim p = producto(unico("O"))
