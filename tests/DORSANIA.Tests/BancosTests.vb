@@ -547,6 +547,24 @@ Public Class BancosTransaccionesTests
     End Sub
 
     ''' <summary>
+    ''' A purchase's expense is not split into a project that is already closed.
+    ''' </summary>
+    <Fact>
+    Public Sub Gasto_no_se_reparte_en_un_proyecto_cerrado()
+        Dim p = nuevoProyecto("GC-2018", New Date(2018, 1, 1))
+        p.fecha_fin = New Date(2018, 6, 30)
+        p.update()
+        Dim compra = CInt(sql("INSERT INTO compras (tipo_documento, es_compra, serie, numero, nit, nombre, fecha_emision, fecha_contable, monto, anulado, usuario) " &
+                              "VALUES (4, true, 'GC', '1', 'CF', 'Proveedor GC', '2018-07-02', '2018-07-02', 250, false, 'operador') RETURNING id"))
+        Dim lg As New LineaGasto()
+        lg.padre = compra
+        lg.proyecto = p.id
+        lg.monto = 250
+        Assert.Throws(Of ProyectoCerradoException)(Sub() lg.insert())
+        Assert.Equal(0L, sql("SELECT count(*) FROM lineas_gastos WHERE compra = @p0", compra))
+    End Sub
+
+    ''' <summary>
     ''' F4 of a transaction (RepartirEnProyectos): after each saved line the editor's projects
     ''' counter shows the transaction's project lines, not its journal lines.
     ''' </summary>
