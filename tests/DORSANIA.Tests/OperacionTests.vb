@@ -961,6 +961,23 @@ Public Class OperacionTests
         Return ruta
     End Function
 
+    ''' <summary>
+    ''' Exports the sale to a new .q3 file as Búsqueda does with its selected rows; gives the file.
+    ''' </summary>
+    Private Shared Function exportarQ3(v As Venta) As String
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), unico("ventas-") & ".q3")
+        Using g As New Form()
+            Dim grid As New DataGridView With {.Parent = g, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
+            grid.Columns.Add("id", "id")
+            grid.Columns.Add("tipo_doc", "tipo_doc")
+            grid.Rows.Add(v.id, CInt(TiposDocumento.FacturaVenta))
+            g.Show()
+            grid.Rows(0).Selected = True
+            Call New ExportarSqlite(archivo).ventas(grid.SelectedRows)
+        End Using
+        Return archivo
+    End Function
+
     <Fact>
     Public Sub Archivo_q3_de_otra_instalacion_importa_las_ventas_que_no_estan()
         ' The import's background work reports to the window through this thread's messages.
@@ -972,16 +989,7 @@ Public Class OperacionTests
         Dim v = nuevaVenta(s, nombre, 250, p)
         sql("UPDATE ventas SET cliente = @p0 WHERE id = @p1", cliente, v.id)
         ' The other installation's Búsqueda exports its selected sales to the file.
-        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), unico("ventas-") & ".q3")
-        Using g As New Form()
-            Dim grid As New DataGridView With {.Parent = g, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
-            grid.Columns.Add("id", "id")
-            grid.Columns.Add("tipo_doc", "tipo_doc")
-            grid.Rows.Add(v.id, CInt(TiposDocumento.FacturaVenta))
-            g.Show()
-            grid.Rows(0).Selected = True
-            Call New ExportarSqlite(archivo).ventas(grid.SelectedRows)
-        End Using
+        Dim archivo = exportarQ3(v)
 
         Using f As New Gui.Operacion()
             f.Show()
@@ -1018,6 +1026,47 @@ Public Class OperacionTests
         Assert.Equal(cliente, CInt(sql("SELECT cliente FROM ventas WHERE id = @p0", nueva)))
         Assert.Equal(250D, CDec(sql("SELECT sum(monto) FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", nueva, p)))
         Assert.Equal("operador", CStr(sql("SELECT usuario FROM ventas WHERE id = @p0", nueva)))
+        IO.File.Delete(archivo)
+    End Sub
+
+    <Fact>
+    Public Sub Archivo_q3_con_dos_productos_de_un_codigo_importa_sus_lineas_en_uno()
+        Dim s = nuevaSerie("V")
+        Dim v = nuevaVenta(s, unico("Cliente "), 250, producto(unico("Q")))
+        Dim archivo = exportarQ3(v)
+        sql("DELETE FROM lineas_ventas WHERE venta = @p0", v.id)
+        sql("DELETE FROM ventas WHERE id = @p0", v.id)
+        ' The other installation made its product twice under one code that is new here, and the
+        ' sale has a line on each.
+        Dim codigo = unico("Q")
+        Using cn As New SQLite.SQLiteConnection("Data Source=" & archivo)
+            cn.Open()
+            Using cm As New SQLite.SQLiteCommand("UPDATE productos SET codigo = @codigo; " &
+                                                 "INSERT INTO productos SELECT * FROM productos; UPDATE productos SET id = id + 1000000 WHERE rowid > (SELECT min(rowid) FROM productos); " &
+                                                 "INSERT INTO lineas_ventas SELECT * FROM lineas_ventas; UPDATE lineas_ventas SET producto = producto + 1000000 WHERE rowid > (SELECT min(rowid) FROM lineas_ventas)", cn)
+                Dim valor = cm.CreateParameter()
+                valor.ParameterName = "@codigo"
+                valor.Value = codigo
+                cm.Parameters.Add(valor)
+                cm.ExecuteNonQuery()
+            End Using
+        End Using
+
+        Dim importar As New ImportarSqlite()
+        Dim trabajo As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        Using cn As New SQLite.SQLiteConnection("Data Source=" & archivo)
+            cn.Open()
+            importar.leer_archivo(cn, trabajo)
+        End Using
+        Assert.Equal(2, importar.productos_nuevos.Count)
+        importar.archivo = archivo
+        importar.bodegaOrigen = 1
+        importar.vendedor = 1
+        importar.importar(trabajo)
+
+        Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie = @p0 AND numero = @p1", s.serie, v.numero))
+        Dim nuevo = CInt(sql("SELECT id FROM productos WHERE codigo = @p0", codigo))
+        Assert.Equal(2L, CLng(sql("SELECT count(*) FROM lineas_ventas WHERE venta = @p0 AND producto = @p1", nueva, nuevo)))
         IO.File.Delete(archivo)
     End Sub
 
