@@ -1127,6 +1127,17 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Excel_de_ventas_con_un_monto_ilegible_no_importa_nada()
+        Dim s = nuevaSerie("V")
+        Dim ruta = libroXls({"Serie", "Numero", "Fecha", "Nombre", "NIT", "Monto", "Tipo", "Bienes", "Servicios"},
+                            {s.serie, "301", hoy.ToOADate(), "ANA", "CF", 10, 1, 10, 0},
+                            {s.serie, "302", hoy.ToOADate(), "LUIS", "CF", "diez", 1, 10, 0})
+        ' One message names the row; the sheet's other sale is not imported without it.
+        Assert.Equal(1, importarVentasExcel(ruta))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE serie = @p0", s.serie)))
+    End Sub
+
+    <Fact>
     Public Sub Excel_de_detalle_agrega_lineas_a_las_ventas_y_rechaza_un_codigo_que_no_existe()
         Dim s = nuevaSerie("V")
         Dim v = nuevaVenta(s, unico("Detalle "), 100)
