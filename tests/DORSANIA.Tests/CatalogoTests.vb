@@ -696,6 +696,37 @@ Public Class CatalogoTests
     End Sub
 
     <Fact>
+    Public Sub Catalogo_ImportarExcelProductos_con_inventario_da_el_costo_escrito_a_los_productos()
+        Dim sufijo = Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "productos-" & sufijo & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim r = libro.CreateSheet("Productos").CreateRow(0)
+        r.CreateCell(0).SetCellValue("COS-" & sufijo)
+        r.CreateCell(1).SetCellValue("Brocha")
+        r.CreateCell(2).SetCellValue(20)
+        Using fs As New IO.FileStream(archivo, IO.FileMode.Create)
+            libro.Write(fs)
+        End Using
+
+        Dim f As New Gui.ImportarExcelProductos()
+        ctl(Of TextBox)(f, "txtArchivo").Text = archivo
+        conMensajes(Sub() llamar(f, "leerArchivo"))
+        ctl(Of ComboBox)(f, "cbbOpcionCodigo").SelectedIndex = 1
+        ctl(Of ComboBox)(f, "cbbOpcionNombre").SelectedIndex = 2
+        ctl(Of ComboBox)(f, "cbbOpcionPrecio").SelectedIndex = 3
+        ' With no cost column, the cost typed beside it is every product's cost.
+        ctl(Of CheckBox)(f, "chkLlevaInventario").Checked = True
+        Dim costo = ctl(Of General.Controles.TextBoxDecimal)(f, "txtCosto")
+        Assert.True(costo.Enabled)
+        costo.numero = 12.5D
+        conMensajes(Sub() llamar(f, "btnImportar_Click", f, EventArgs.Empty))
+        Dim p = Producto.por_codigo("COS-" & sufijo)
+        Assert.True(p.lleva_inventario)
+        Assert.Equal(12.5D, p.costo_servicio)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Catalogo_exporta_para_sincronizar_y_sincroniza_desde_el_archivo()
         Dim sufijo = Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper
         Dim c = nuevaCategoria("SYNC")
