@@ -364,6 +364,47 @@ Public Class BancosFondosTests
         Assert.Equal(60D, New Transaccion(t.id).por_asignar_a_fondos)
     End Sub
 
+    ''' <summary>
+    ''' Editing a line in RepartirEnFondos saves the line being edited, even after another row is
+    ''' clicked, and refuses more than the transaction has left plus the line's own amount.
+    ''' </summary>
+    <Fact>
+    Public Sub Editar_una_linea_del_reparto_en_fondos()
+        Dim c = nuevaCuenta("FE-2017")
+        Dim t = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2017, 4, 1), 100)
+        Dim f = fondo("Fondo edición 2017", 1)
+        For Each monto In {60D, 30D}
+            Dim l As New LineaFondoBanco()
+            l.fondo_bancos = f.id
+            l.transaccion = t.id
+            l.monto = monto
+            l.insert()
+        Next
+        Dim montos = Function() New Transaccion(t.id).lineas_fondos().Rows.Cast(Of DataRow).Select(Function(x) CDec(x("monto"))).OrderBy(Function(x) x).ToArray()
+        Using r As New Gui.RepartirEnFondos(New Transaccion(t.id), True)
+            r.Show()
+            Dim grid = ctl(Of DataGridView)(r, "dgvLineas")
+            Dim fila = Function(monto As Decimal) grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CDec(x.Cells(4).Value) = monto)
+            Dim txtMonto = ctl(Of General.Controles.TextBoxDecimal)(r, "txtMonto")
+
+            ' 10 are left, so the line of 30 may grow to 40 and no further.
+            grid.CurrentCell = fila(30D).Cells(1)
+            llamar(r, "editar_linea")
+            txtMonto.Numero = 50
+            Assert.Single(conMensajes(Sub() llamar(r, "guardar")))
+            Assert.Equal({30D, 60D}, montos())
+
+            ' The line of 60 is edited; a click on the other row before saving changes nothing.
+            llamar(r, "limpiar")
+            grid.CurrentCell = fila(60D).Cells(1)
+            llamar(r, "editar_linea")
+            grid.CurrentCell = fila(30D).Cells(1)
+            txtMonto.Numero = 55
+            Assert.Empty(conMensajes(Sub() llamar(r, "guardar")))
+        End Using
+        Assert.Equal({30D, 55D}, montos())
+    End Sub
+
     Private Shared Function CuentaBancariaFondo(transaccion As Integer) As DataRow
         Return New Transaccion(transaccion).lineas_fondos().Rows.Cast(Of DataRow).Single()
     End Function
