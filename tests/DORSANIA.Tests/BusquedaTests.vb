@@ -345,6 +345,39 @@ Public Class BusquedaTests
     End Sub
 
     <Fact>
+    Public Sub Filtrar_por_sellos_no_retiene_conexiones()
+        Dim s1 As New Sello() With {.nombre = "Filtro " & unico("BQ"), .categoria = "< general >"}
+        s1.insert()
+        Dim docs As New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-6, 0), Tuple.Create(-6, 4)}
+        SelloDocumento.sellar(New List(Of Tuple(Of Integer, Integer)) From {Tuple.Create(-6, 0)}, New List(Of Integer) From {s1.id})
+        ' Idle pooled connections are closed first, so what is left open is what is still held.
+        Dim abiertas = Function()
+                           NpgsqlConnection.ClearAllPools()
+                           Threading.Thread.Sleep(500)
+                           Return CLng(sql("SELECT count(*) FROM pg_stat_activity WHERE datname = current_database() AND pid <> pg_backend_pid()"))
+                       End Function
+        Dim antes = abiertas()
+        For i = 1 To 3
+            Assert.Equal("(id=-6 and tipo_doc=4)", Sello.docsSinSellos(docs))
+            Assert.Equal("(id=-6 and tipo_doc=0)", Sello.docsConSellos(docs, New List(Of Integer) From {s1.id}))
+        Next
+        Assert.Equal(antes, abiertas())
+        s1.delete()
+    End Sub
+
+    <Fact>
+    Public Sub Categorizar_sellos_muestra_la_lista_de_categorias()
+        Dim f As New Gui.SeleccionarCategoriasSellos("Seleccione la categoría deseada", False, CategoriaSello.lista)
+        f.Show()
+        Application.DoEvents()
+        ' The list takes the middle row, between the choice of all and the buttons.
+        Dim lista = ctl(Of Panel)(f, "pnlLista")
+        Assert.True(lista.Height > 0)
+        Assert.True(lista.Bottom <= ctl(Of Panel)(f, "Panel1").Top)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Busqueda_muestra_y_abre_las_transacciones_del_documento()
         Dim dia = diaLibre()
         Dim nombre = unico("BQ")
