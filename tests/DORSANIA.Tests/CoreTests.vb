@@ -258,6 +258,29 @@ Public Class CoreUsuariosTests
 
         borrarUsuario("core_permisos")
     End Sub
+
+    <Fact>
+    Public Sub SeleccionarUsuario_devuelve_el_usuario_elegido()
+        conectar("admin", "admin")
+        For Each n In {"core_alba", "core_zoe"}
+            borrarUsuario(n)
+        Next
+        Dim alba As New Usuario() With {.usuario = "core_alba", .nombre = "alba"}
+        alba.insert("clave1", "clave1")
+        Dim zoe As New Usuario() With {.usuario = "core_zoe", .nombre = "Zoe"}
+        zoe.insert("clave1", "clave1")
+        Dim elegido As Integer
+        Using f As New Gui.SeleccionarUsuario("Copiar permisos de...")
+            AddHandler f.Seleccion, Sub(u) elegido = u
+            f.Show()
+            Dim combo = ctl(Of ComboBox)(f, "comboUsuarios")
+            combo.SelectedIndex = combo.FindStringExact("alba (core_alba)")
+            ctl(Of Button)(f, "btnAceptar").PerformClick()
+        End Using
+        borrarUsuario("core_alba")
+        borrarUsuario("core_zoe")
+        Assert.Equal(alba.id, elegido)
+    End Sub
 End Class
 
 ''' <summary>
