@@ -626,6 +626,18 @@ Public Class BancosTransaccionesTests
             Assert.Equal("2", ctl(Of Control)(f, "lblProyectos").Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Imagen_sin_carpeta_de_documentos_avisa_y_no_falla()
+        sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
+        Sesion.recargarParametros()
+        Dim t = nuevaTransaccion(nuevaCuenta("IM-2018"), TiposDocumento.Deposito, New Date(2018, 5, 3), 50)
+        Using f As New Gui.EditarTransaccion(t.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            Dim avisos = conMensajes(Sub() llamar(f, "btnImagen_Click", Nothing, EventArgs.Empty))
+            Assert.StartsWith("Para asignar imágenes", Assert.Single(avisos))
+        End Using
+    End Sub
 End Class
 
 ''' <summary>Employee loans: their instalments.</summary>
