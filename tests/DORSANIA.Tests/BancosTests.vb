@@ -627,6 +627,34 @@ Public Class BancosTransaccionesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' RepartirEnProyectos saves the line being edited, even after another row is clicked.
+    ''' </summary>
+    <Fact>
+    Public Sub Editar_una_linea_del_reparto_en_proyectos()
+        Dim t = nuevaTransaccion(nuevaCuenta("EP-2018"), TiposDocumento.Cheque, New Date(2018, 5, 4), 300)
+        Dim norte = nuevoProyecto("EPN-2018", New Date(2018, 1, 1)), sur = nuevoProyecto("EPS-2018", New Date(2018, 1, 1))
+        Dim lineas = Function() New Transaccion(t.id).lineas_proyectos().Rows.Cast(Of DataRow).Select(Function(x) CStr(x("codigo")) & " " & CDec(x("monto")).ToString("0")).ToArray()
+        Using f As New Gui.EditarTransaccion(t.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            llamar(f, "ver_lineas_proyecto")
+            Dim r = ctl(Of Gui.RepartirEnProyectos)(f, "f_lineas_proyecto")
+            Dim monto As Object = ctl(Of Object)(r, "txtMonto")
+            For Each p In {norte, sur}
+                ctl(Of ComboBox)(r, "cbbProyecto").SelectedValue = p.id
+                monto.Numero = 100D
+                Assert.Empty(conMensajes(Sub() llamar(r, "guardar")))
+            Next
+            Dim grid = ctl(Of DataGridView)(r, "dgvLineas")
+            grid.CurrentCell = grid.Rows(0).Cells(1)
+            llamar(r, "editar_linea")
+            grid.CurrentCell = grid.Rows(1).Cells(1)
+            monto.Numero = 150D
+            Assert.Empty(conMensajes(Sub() llamar(r, "guardar")))
+        End Using
+        Assert.Equal({"EPN-2018 150", "EPS-2018 100"}, lineas())
+    End Sub
+
     <Fact>
     Public Sub Imagen_sin_carpeta_de_documentos_avisa_y_no_falla()
         sql("UPDATE parametros SET carpeta_imagenes_documentos = NULL")
