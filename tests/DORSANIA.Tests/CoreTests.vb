@@ -183,6 +183,33 @@ Public Class CoreLoginTests
             End Using
         Next
     End Sub
+
+    <Fact>
+    Public Sub ArchivoDanadoDejaLosCamposVacios()
+        Dim ruta As String
+        Using f As New LoginPrueba()
+            ruta = ctl(Of String)(f, "filePath")
+        End Using
+        ' A save that was cut off leaves only the start of the file.
+        IO.File.WriteAllText(ruta, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf & "<ConnString>" & vbCrLf & "  <servidor>127.0")
+        Using siguiente As New LoginPrueba()
+            Assert.Equal("", ctl(Of TextBox)(siguiente, "txtServidor").Text)
+            Assert.Equal("", ctl(Of TextBox)(siguiente, "txtUsuario").Text)
+            Assert.True(siguiente.firmar("operador", "operador"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArchivoEnUsoNoImpideFirmar()
+        Using f As New LoginPrueba()
+            ' Another program holds the settings file open while the user signs in.
+            Using bloqueo As New IO.FileStream(ctl(Of String)(f, "filePath"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                Dim firmo As Boolean
+                conMensajes(Sub() firmo = f.firmar("operador", "operador"))
+                Assert.True(firmo)
+            End Using
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
