@@ -106,18 +106,6 @@ Public Class BusquedaProductosSimple
         End With
     End Sub
 
-    Private Function escaparLike(ByVal texto As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In texto
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
-
     Private Sub filtrar()
         ' Binding the category combo raises SelectedIndexChanged during the constructor, before
         ' the empty selection is set. This guard keeps that from filtering.
@@ -134,7 +122,7 @@ Public Class BusquedaProductosSimple
                 ' Every word must match the code or the name. For example, "tor 12" gives two
                 ' clauses joined by AND. Quotes are doubled to keep the RowFilter expression
                 ' valid.
-                filtro += String.Format("((codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", escaparLike(palabra.Trim.Replace("'", "''")))
+                filtro += String.Format("((codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", Regex.Replace(palabra.Trim.Replace("'", "''"), "[\[\]\*%]", "[$0]"))
             Next
 
             ' verificar categoria

@@ -225,20 +225,6 @@ Public Class CodigosReferencia
             End If
         Next
     End Sub
-    Private Function escaparLike(texto As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In texto
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
     Private Sub filtrar()
         If Not inicializado Then Exit Sub
 
@@ -256,7 +242,7 @@ Public Class CodigosReferencia
             ' Quotes are doubled so the text stays inside the RowFilter literal, e.g. O'Neil
             ' becomes 'O''Neil'. The * on both sides makes it a contains match across the four
             ' columns.
-            filtro = String.Format("(codigo like '*{0}*' or descripcion like '*{0}*' or cliente like '*{0}*' or proyecto like '*{0}*')", escaparLike(txtBuscar.Text))
+            filtro = String.Format("(codigo like '*{0}*' or descripcion like '*{0}*' or cliente like '*{0}*' or proyecto like '*{0}*')", Regex.Replace(txtBuscar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''"))
         End If
 
         If nz_integer(cbbEncargado.SelectedValue) <> 0 Then

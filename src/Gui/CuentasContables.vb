@@ -846,7 +846,7 @@ Public Class CuentasContables
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             ' Single quotes are doubled so the text stays inside the filter expression's string
             ' literal.
-            Dim texto As String = escapar_like(txtBuscar.Text.Replace("'", "''"))
+            Dim texto As String = Regex.Replace(txtBuscar.Text.Replace("'", "''"), "[\[\]\*%]", "[$0]")
             ' The '*' at both ends makes this a "contains" match on code or name.
             filtro = "codigo like '*" + texto + "*' OR nombre Like '*" + texto + "*'"
         End If
@@ -854,17 +854,6 @@ Public Class CuentasContables
 
     End Sub
 
-    Private Function escapar_like(texto As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In texto
-            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
     Private Sub ver_historial()
         If Me.dgvLista.SelectedRows.Count = 0 Then Return
         ' Rows whose code is empty do not open a history window.

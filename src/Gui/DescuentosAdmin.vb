@@ -174,7 +174,7 @@ Public Class DescuentosAdmin
         Dim filtro = ""
 
         ' Single quotes are doubled so the text can sit inside a quoted RowFilter literal.
-        Dim buscar As String = escaparLike(txtBuscar.Text.Replace("'", "''"))
+        Dim buscar As String = Regex.Replace(txtBuscar.Text.Replace("'", "''"), "[\[\]\*%]", "[$0]")
 
         If Not String.IsNullOrEmpty(txtBuscar.Text) Then
             Dim search = buscar.Split(" "c)
@@ -191,18 +191,6 @@ Public Class DescuentosAdmin
         view.RowFilter = filtro
         actualizarLabels()
     End Sub
-
-    Private Function escaparLike(texto As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In texto
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
 
     Private Sub refrescarDatos()
         ' Selection and scroll position are restored by row index, not by id. If the reload

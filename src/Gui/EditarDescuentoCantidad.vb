@@ -284,7 +284,7 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
                 If s.Trim <> "" Then
                     ' Single quotes are doubled so a typed quote cannot end the RowFilter string
                     ' literal.
-                    filter &= String.Format("((categoria like '*{0}*') OR (codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", escaparLike(s.Trim).Replace("'", "''"))
+                    filter &= String.Format("((categoria like '*{0}*') OR (codigo like '*{0}*') OR (nombre like '*{0}*')) AND ", Regex.Replace(s.Trim, "[\[\]\*%]", "[$0]").Replace("'", "''"))
                 End If
             Next
             ' Each word must appear in the category, code or name, and all words must match. For
@@ -293,19 +293,6 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
             dv.RowFilter = filter.Remove(filter.Length - 4)
         End If
     End Sub
-
-    Private Function escaparLike(s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each ch As Char In s
-            Select Case ch
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(ch).Append("]")
-                Case Else
-                    sb.Append(ch)
-            End Select
-        Next
-        Return sb.ToString
-    End Function
 
 #End Region
 

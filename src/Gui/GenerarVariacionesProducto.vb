@@ -132,7 +132,7 @@ Public Class GenerarVariacionesProducto
         If (Not String.IsNullOrEmpty(txtFiltrar.Text)) Then
             ' Quotes are doubled to keep the text inside the RowFilter literal, e.g. O'Neil
             ' becomes O''Neil; the surrounding * make it a contains match.
-            Dim texto As String = escaparLike(txtFiltrar.Text).Replace("'", "''")
+            Dim texto As String = Regex.Replace(txtFiltrar.Text, "[\[\]\*%]", "[$0]").Replace("'", "''")
             str = "((codigo like '*" & texto & "*') OR (nombre like '*" & texto & "*'))"
         End If
 
@@ -163,19 +163,6 @@ Public Class GenerarVariacionesProducto
 
         Me.actualizarTotales()
     End Sub
-
-    ' Encierra entre corchetes los comodines de LIKE para que se busquen literalmente
-    Private Shared Function escaparLike(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In s
-            If (c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c) Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString()
-    End Function
 
     ''' <summary>
     ''' Raised only after both insert batches succeed.
