@@ -379,6 +379,18 @@ Public Class PropAdmin
         Dim co As New Npgsql.NpgsqlCommand(_get_insert(), c)
         Try
             co.ExecuteNonQuery()
+            'Cargamos aquellas propiedades autonuméricas
+            If insert_devuelve_id Then
+                For Each prop As Prop In _props.Values
+                    If prop.autonum Then
+                        co.CommandText = _get_current(prop.nombre)
+                        'Tenemos que convertir el valor del sequence al data type de la propiedad
+                        prop.valor = Convert.ChangeType(co.ExecuteScalar(), prop.typecode)
+                        'Esto no debería hacer falta
+                        prop.valor_inicial = prop.valor
+                    End If
+                Next
+            End If
         Catch ex As Npgsql.PostgresException
             If Not IsNothing(tx) Then
                 tx.Rollback()
@@ -395,25 +407,6 @@ Public Class PropAdmin
             End If
             'Si no es una de las exceptions que mapea Q3.dal.pg se vuelve a lanzar
             Throw
-        Catch
-            If Not IsNothing(tx) Then
-                tx.Rollback()
-            End If
-            Throw
-        End Try
-        'Cargamos aquellas propiedades autonuméricas
-        Try
-            If insert_devuelve_id Then
-                For Each prop As Prop In _props.Values
-                    If prop.autonum Then
-                        co.CommandText = _get_current(prop.nombre)
-                        'Tenemos que convertir el valor del sequence al data type de la propiedad
-                        prop.valor = Convert.ChangeType(co.ExecuteScalar(), prop.typecode)
-                        'Esto no debería hacer falta
-                        prop.valor_inicial = prop.valor
-                    End If
-                Next
-            End If
         Catch
             If Not IsNothing(tx) Then
                 tx.Rollback()
