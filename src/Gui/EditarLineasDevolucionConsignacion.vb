@@ -226,15 +226,7 @@ Public Class EditarLineasDevolucionConsignacion
     End Function
 
     Private Sub eliminar_lineas()
-        If mesCerrado Then
-            MessageBox.Show("No puede continuar porque el mes está cerrado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-
-        If devolucionImpresa Then
-            MessageBox.Show("No puede continuar porque la devolución ya fue impresa.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
+        If Not puede_modificar() Then Exit Sub
 
         If DialogResult.No = MessageBox.Show(
                     String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"),
@@ -270,20 +262,28 @@ Public Class EditarLineasDevolucionConsignacion
         Next
     End Sub
 
+    ''' <summary>
+    ''' False, after saying why, when the month is closed or the return was printed.
+    ''' </summary>
+    Private Function puede_modificar() As Boolean
+        If mesCerrado Then
+            MessageBox.Show("No puede continuar porque el mes está cerrado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+
+        If devolucionImpresa Then
+            MessageBox.Show("No puede continuar porque la devolución ya fue impresa.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+        Return True
+    End Function
+
     Private Sub guardar()
         If Not validar_linea() Then Exit Sub
 
         ' Month and print checks come after quantity validation, so an invalid quantity is
         ' reported first.
-        If mesCerrado Then
-            MessageBox.Show("No puede continuar porque el mes está cerrado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-
-        If devolucionImpresa Then
-            MessageBox.Show("No puede continuar porque la devolución ya fue impresa.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
+        If Not puede_modificar() Then Exit Sub
 
         Dim producto As New Producto(cbbCodigo.SelectedValue)
         If New ParametroGeneral().requerir_existencias_al_vender Then
