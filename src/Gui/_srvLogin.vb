@@ -143,10 +143,7 @@ Partial Public Class Login
             If Not My.Computer.FileSystem.DirectoryExists(carpeta) Then My.Computer.FileSystem.CreateDirectory(carpeta)
 
             stream = New FileStream(filePath, FileMode.Create)
-        Catch ex As IOException
-            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return True
-        Catch ex As UnauthorizedAccessException
+        Catch ex As System.Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return True
         End Try
