@@ -118,7 +118,7 @@ Public Class BoletaAusencia
       Return "la boleta de " & Me.tipo.ToLower
     End Get
   End Property
-  Private ReadOnly Property _tipo1 As String
+  Private ReadOnly Property nombre_documento As String
     Get
       Return "Boleta de " & Me.tipo
     End Get
