@@ -315,7 +315,7 @@ Public Class Compra
     ReadOnly Property tipo_egreso As String
         Get
             If es_compra Then Return "Compra"
-            If tipo_documento = 21 Then Return "Factura Especial"
+            If tipo_documento = TiposDocumento.FacturaEspecial Then Return "Factura Especial"
             Return "Gasto"
         End Get
     End Property
@@ -444,7 +444,7 @@ Public Class Compra
     Public ReadOnly Property totalPago As Decimal
 
         Get
-            If tipo_documento = 21 Then
+            If tipo_documento = TiposDocumento.FacturaEspecial Then
                 Return monto - calcularISR() - total_iva()
             End If
             Return monto
@@ -457,10 +457,10 @@ Public Class Compra
     ''' </summary>
     Public ReadOnly Property ivaDividido As Boolean
         Get
-            If libro_iva = 0 Then
+            If libro_iva = LibroIva.Tipos.Ninguno Then
                 Return False
 
-            ElseIf libro_iva = 7 Then
+            ElseIf libro_iva = LibroIva.Tipos.PequenoContribuyente Then
                 Return False
 
             ElseIf bienes <> 0 Then
@@ -484,11 +484,11 @@ Public Class Compra
     Public ReadOnly Property rubro_proyecto_default As Integer Implements IRepartibleEnProyectos.rubro_proyecto_default
         Get
             Select Case tipo_documento
-                Case 3
+                Case TiposDocumento.ReciboCompra
                     Return Sesion.parametros.rubro_gastos
-                Case 4
+                Case TiposDocumento.FacturaCompra
                     Return Sesion.parametros.rubro_gastos
-                Case 21
+                Case TiposDocumento.FacturaEspecial
                     Return Sesion.parametros.rubro_facturas_especiales
                 Case Else
                     Return 0
@@ -575,7 +575,7 @@ Public Class Compra
         If Not MesAbierto.permitido(fecha_contable) Then
             Throw New MesCerradoException
         End If
-        If tipo_documento = 21 And impresa Then
+        If tipo_documento = TiposDocumento.FacturaEspecial And impresa Then
             Throw New ImpresoException
         End If
         If tiene_transacciones Then
@@ -644,7 +644,7 @@ Public Class Compra
                 Throw New MesCerradoException
             End If
         End If
-        If tipo_documento = 21 And impresa And
+        If tipo_documento = TiposDocumento.FacturaEspecial And impresa And
                 nz_boolean(padmin.inicial("impresa")) = True And Not ignorar_impresa Then
             Throw New ImpresoException
         End If
@@ -766,7 +766,7 @@ Public Class Compra
     ''' </summary>
     Sub calcular_iva()
         iva = 0
-        If libro_iva = 0 OrElse libro_iva = 7 Then Return
+        If libro_iva = LibroIva.Tipos.Ninguno OrElse libro_iva = LibroIva.Tipos.PequenoContribuyente Then Return
         iva = Sesion.iva
     End Sub
 
@@ -877,7 +877,7 @@ Public Class Compra
             Return New Gui.EditarCompra(id)
 
         Else
-            If Me.tipo_documento = 21 Then
+            If Me.tipo_documento = TiposDocumento.FacturaEspecial Then
                 If Not Sesion.permitidos().tareaPermitida(Tarea.Tareas.FacturasEspeciales) Then
                     Throw New Exception("No tiene permitido editar Facturas Especiales.")
                 End If
@@ -1004,7 +1004,7 @@ Public Class Compra
     End Sub
 
     Public Sub generar_lineas() Implements IPoliza.generar_lineas
-        If Me.tipo_documento = 21 Then
+        If Me.tipo_documento = TiposDocumento.FacturaEspecial Then
             Me.generar_partida_factura_especial()
         Else
             Me.generar_partida_compra()
@@ -1191,7 +1191,7 @@ Public Class Compra
     ''' qry_impresion_compra.
     ''' </summary>
     Public Function impresion() As DataTable
-        If tipo_documento = 21 Then
+        If tipo_documento = TiposDocumento.FacturaEspecial Then
             Return Query.tabla(String.Format("SELECT * FROM impresion_factura_especial({0});", id), "tabla")
         End If
 

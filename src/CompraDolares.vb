@@ -560,7 +560,7 @@ Public Class CompraDolares
         MyBase.new()
         padmin = New Pg.PropAdmin(Me, "compras_dolares", "public")
         If id = Integer.MinValue Then
-            tipo_documento = 19
+            tipo_documento = TiposDocumento.CompraDolares
             fiscal = True
             vence = 0
             anulado = False
