@@ -1436,9 +1436,9 @@ Public Class Cotizacion
             End Try
         Else
             ' Defaults for a new quote. tipo_documento also sets fiscal through its setter.
-            tipo_documento = 15
+            tipo_documento = TiposDocumento.Cotizacion
             monto = 0D
-            vendedor = 1
+            vendedor = DORSANIA.Vendedor.Ninguno
             ' No client, project or sale yet: the editor checks these against Integer.MinValue.
             cliente = Integer.MinValue
             proyecto = Integer.MinValue
