@@ -138,7 +138,7 @@ Public Class Conteo
                             .numero = Ajuste.siguiente()
                             .descripcion = String.Format("AJUSTE POR DIFERENCIAS SEGÚN CONTEO {0} DEL {1}", Me.numero, Me.fecha_emision.ToString("dd/MM/yyyy"))
                             ' Positive adjustments use motivo 2, negative ones motivo 1.
-                            .motivo = 2
+                            .motivo = MotivoAjuste.POSITIVO
                             .fecha = Me.fecha_emision
                             .usuario = Me.usuario
                             .fecha_operacion = Servidor.fecha
@@ -158,7 +158,7 @@ Public Class Conteo
                                 .numero = inc_correl(.numero)
                             End If
                             .descripcion = String.Format("AJUSTE POR DIFERENCIAS SEGÚN CONTEO {0} DEL {1}", Me.numero, Me.fecha_emision.ToString("dd/MM/yyyy"))
-                            .motivo = 1
+                            .motivo = MotivoAjuste.NEGATIVO
                             .fecha = Me.fecha_emision
                             .usuario = Me.usuario
                             .fecha_operacion = Servidor.fecha
