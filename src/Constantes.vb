@@ -107,6 +107,6 @@ Public Module Constantes
   ''' <summary>
   ''' Color para indicar que un control ha sufrido cambios
   ''' </summary>
-  Public ReadOnly CColorCambio As Color = Color.FromArgb(&HFF, CType(CType(&HFF, Byte), Integer), CType(CType(173, Byte), Integer))
+  Public ReadOnly CColorCambio As Color = Color.FromArgb(&HFF, &HFF, 173)
   Public ReadOnly CIsr As Decimal = 0.05
 End Module
