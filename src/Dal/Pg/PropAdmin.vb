@@ -18,7 +18,6 @@ Public Class PropAdmin
 
     Default Public Property valor(key As String) As Object
         Get
-            Dim p = _props(key)
             Return _props(key).valor
         End Get
         Set(ByVal value As Object)
