@@ -170,8 +170,7 @@ Public Class Contacto
                                 Utilidades.fix(al, True, False), _
                                 Utilidades.fix(idContacto, True, False))
         ' Callers should read 0 as no contract, the same value por_nombres treats as not found.
-        Dim idCont = Utilidades.nz_integer(Dal.Pg.Query.scalar(qryContrato))
-        Return idCont
+        Return Utilidades.nz_integer(Dal.Pg.Query.scalar(qryContrato))
     End Function
     ''' <summary>
     ''' Merges duplicate contacts into destino. Every reference to each other id in the listed
@@ -380,8 +379,7 @@ Public Class Contacto
             "FROM   contactos " & _
             "WHERE  nit={0}"
         ' As with por_nombres, 0 is the value for a nit that matches no contact.
-        Dim id = Utilidades.nz_integer(Dal.Pg.Query.scalar(String.Format(qry, Utilidades.fix(nit, True, False))))
-        Return id
+        Return Utilidades.nz_integer(Dal.Pg.Query.scalar(String.Format(qry, Utilidades.fix(nit, True, False))))
     End Function
     Public Shared Function listaEmpleados() As DataTable
         ' Only contacts with a service assignment are listed, each once, with the same name
@@ -537,8 +535,7 @@ Public Class Contacto
                                 cri,
                                 criSal
                                 )
-        Dim tbl = Dal.Pg.Query.tabla(qry, "tabla")
-        Return tbl
+        Return Dal.Pg.Query.tabla(qry, "tabla")
     End Function
     Public Shared Function reporteMesCumple(seleccion_categorias As List(Of String), ByVal del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
         Dim cri As String = Utilidades.build_criterio(" (", seleccion_ids, ") ")
