@@ -47,10 +47,8 @@ Public Class Query
         comando = comando.Replace("= NULL", "IS NULL")
         Dim co As New NpgsqlCommand(comando, c)
         Try
-            Dim o As Object
             c.Open()
-            o = co.ExecuteScalar()
-            Return o
+            Return co.ExecuteScalar()
         Catch ex As Npgsql.PostgresException
             'ORBSERVAMOS LA EXCEPTION Y ESCUPIMOS UNA PROPIA
             If ex.SqlState.StartsWith("Q3") Then
