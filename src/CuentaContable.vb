@@ -652,18 +652,18 @@ Public Class CuentaContable
     'hace toda la mierda al insertar cuenta, crear relaciones, actualizar padre
     Public Sub insert(Optional ByVal conn As NpgsqlConnection = Nothing)
         Dim t As NpgsqlTransaction = Nothing
-        ' tp is True only when this method owns the connection. Only then does it open, begin,
+        ' conexion_propia is True only when this method owns the connection. Only then does it open, begin,
         ' commit, roll back and close. With a caller's connection, the caller owns the transaction
         ' and the connection.
-        Dim tp As Boolean = IsNothing(conn)
+        Dim conexion_propia As Boolean = IsNothing(conn)
 
-        If Not tp Then
+        If Not conexion_propia Then
             'si se llamó con una conexión de parámetro, asignar la conexion de la instancia a la que mando a llamar
             c = conn
         End If
 
         Try
-            If tp Then
+            If conexion_propia Then
                 c.Open()
                 t = c.BeginTransaction
             End If
@@ -682,7 +682,7 @@ Public Class CuentaContable
             If padre = 0 Then
                 ' The commit has to happen before Exit Sub. The Finally block still closes the
                 ' connection.
-                If tp Then
+                If conexion_propia Then
                     t.Commit()
                 End If
                 Exit Sub
@@ -709,17 +709,17 @@ Public Class CuentaContable
                 nivel += 1
             Loop
 
-            If tp Then
+            If conexion_propia Then
                 t.Commit()
             End If
 
         Catch ex As Dal.Exception
-            If tp Then
+            If conexion_propia Then
                 t.Rollback()
             End If
             Throw ex
         Finally
-            If tp Then
+            If conexion_propia Then
                 c.Close()
             End If
         End Try
