@@ -771,11 +771,11 @@ Public Class CuentaContable
         Select Case input
             ' Any input not listed here, including Nothing, maps to "D".
             Case cDeudor, "Debe", "debe", "deudor"
-                Return "D"
+                Return cDebe
             Case cAcreedor, "Haber", "haber", "acreedor"
-                Return "H"
+                Return cHaber
             Case Else
-                Return "D"
+                Return cDebe
         End Select
     End Function
 
