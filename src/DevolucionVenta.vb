@@ -214,9 +214,7 @@ End Function
 ''' lista and reader_lineas share qry_lineas_devoluciones, with the sale id as its only placeholder.
 ''' </summary>
 Public Shared Function lista(ByVal venta As Integer) As DataTable
-  Dim dt As DataTable
-  dt = Query.tabla(String.Format(qry_lineas_devoluciones, fix(venta, True, False)), "tabla")
-  Return dt
+  Return Query.tabla(String.Format(qry_lineas_devoluciones, fix(venta, True, False)), "tabla")
 End Function
 
 Public Shared Function reader_lineas(ByVal venta As Integer) As Npgsql.NpgsqlDataReader
