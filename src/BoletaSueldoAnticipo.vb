@@ -239,12 +239,12 @@ Public Class BoletaSueldoAnticipo
     Public Shared Function siguiente() As String
         ' Max is taken over varchar, so numbers compare as text. "00010" ranks above "00009"
         ' only while every number has the same width.
-        Dim x As String = nz_string(Query.scalar("SELECT Max(numero) FROM boletas_sueldos_anticipos"))
-        If String.IsNullOrEmpty(x) Then
+        Dim ultimo As String = nz_string(Query.scalar("SELECT Max(numero) FROM boletas_sueldos_anticipos"))
+        If String.IsNullOrEmpty(ultimo) Then
             ' An empty table starts the sequence at "00001".
             Return "00001"
         End If
-        Return inc_correl(x)
+        Return inc_correl(ultimo)
     End Function
 
 
