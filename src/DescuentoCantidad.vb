@@ -199,14 +199,14 @@ Public Class DescuentoCantidad
         Return New String() {DescuentoCantidad.VIGENTES, DescuentoCantidad.POR_INICIAR, DescuentoCantidad.VENCIDOS, DescuentoCantidad.TODOS}
     End Function
     Public Shared Function listaDescuentos(ByVal estado As String) As DataTable
-        Dim sqlit As String = ""
+        Dim filtro As String = ""
         If estado <> DescuentoCantidad.TODOS Then
             ' The state is worked out against now()::date on the database server, not the client's
             ' clock.
-            sqlit = String.Format("WHERE motor.estado_descuento_cantidad(now()::date, fecha_inicio, fecha_fin)={0} ", Utilidades.fix(estado, True, False))
+            filtro = String.Format("WHERE motor.estado_descuento_cantidad(now()::date, fecha_inicio, fecha_fin)={0} ", Utilidades.fix(estado, True, False))
         End If
 
-        Return Pg.Query.tabla(String.Format("SELECT id, descripcion as nombre, fecha_inicio, fecha_fin, motor.estado_descuento_cantidad(now()::date, fecha_inicio, fecha_fin) as estado, por_cada, incluye, porcentaje_descuento, monto_descuento FROM motor.descuentos_cantidad {0} ORDER BY descripcion, fecha_inicio", sqlit), "tabla")
+        Return Pg.Query.tabla(String.Format("SELECT id, descripcion as nombre, fecha_inicio, fecha_fin, motor.estado_descuento_cantidad(now()::date, fecha_inicio, fecha_fin) as estado, por_cada, incluye, porcentaje_descuento, monto_descuento FROM motor.descuentos_cantidad {0} ORDER BY descripcion, fecha_inicio", filtro), "tabla")
 
 
     End Function
