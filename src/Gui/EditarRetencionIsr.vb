@@ -49,7 +49,7 @@ Public Class EditarRetencionIsr
     Private Sub inicializar()
         Me.m = New Retencion(Integer.MinValue)
         With m
-            .tipo_documento = 16
+            .tipo_documento = TiposDocumento.RetencionIsrRecibida
             .emision = Servidor.fecha()
             ' The period list depends on m.emision, so emision must be assigned first.
             ' fecha_contable then takes the period the combo selects after binding.
@@ -86,7 +86,7 @@ Public Class EditarRetencionIsr
             txtDescripcion.Text = .concepto
 
             ' Types 22 and 17 load the purchase link. Any other type loads the sale link.
-            If m.tipo_documento = 22 Or m.tipo_documento = 17 Then
+            If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Or m.tipo_documento = TiposDocumento.RetencionIsrEmitida Then
                 m_compra = .ref_compra
                 If Not IsNothing(m_compra) Then
                     lblDocumento.Text = m_compra.numero_completo & " " & Utilidades.nz_string(m_compra.nombre)
@@ -190,7 +190,7 @@ Public Class EditarRetencionIsr
                 m_venta_quitada.update(True)
                 m_venta_quitada = Nothing
             End If
-            If m.tipo_documento = 22 Or m.tipo_documento = 17 Then
+            If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Or m.tipo_documento = TiposDocumento.RetencionIsrEmitida Then
                 m_compra.retencion_isr = m.id
                 m_compra.update(True, False)
             Else
@@ -278,7 +278,7 @@ Public Class EditarRetencionIsr
     End Sub
     Protected Sub btnBuscar_Click(sender As Object, e As EventArgs) Handles btnBuscar.Click
         ' Type 17 searches purchases. Any other type searches sales.
-        If m.tipo_documento = 17 Then
+        If m.tipo_documento = TiposDocumento.RetencionIsrEmitida Then
             If Not Utilidades.se_puede_abrir(f_buscarc) Then
                 f_buscarc = New BusquedaCompras(False, False, False)
             End If
@@ -296,7 +296,7 @@ Public Class EditarRetencionIsr
     End Sub
 
     Protected Sub btnEditar_Click(sender As Object, e As EventArgs)
-        If m.tipo_documento = 17 Then
+        If m.tipo_documento = TiposDocumento.RetencionIsrEmitida Then
             If m_compra IsNot Nothing Then
                 If m_compra.es_compra Then
                     If Not Utilidades.se_puede_abrir(f_compra) Then
@@ -328,7 +328,7 @@ Public Class EditarRetencionIsr
         End If
     End Sub
     Protected Sub btnQuitar_Click(sender As Object, e As EventArgs) Handles btnQuitar.Click
-        If m.tipo_documento = 17 Then
+        If m.tipo_documento = TiposDocumento.RetencionIsrEmitida Then
             ' Integer.MinValue is the same "no id" value used for new records. Clearing the label
             ' makes guardar ask for another invoice.
             If m_compra IsNot Nothing Then

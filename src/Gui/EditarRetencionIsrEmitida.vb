@@ -49,7 +49,7 @@ Public Class EditarRetencionIsrEmitida
     Private Sub inicializar()
         m_retencion = New Retencion
         With m_retencion
-            .tipo_documento = 17 'No significa ningún documento
+            .tipo_documento = TiposDocumento.RetencionIsrEmitida 'No significa ningún documento
             .emision = Dal.Pg.Servidor.fecha
             actualizar_periodos_iva()
             ' Periods must be loaded for the new emission date before this read. The accounting
