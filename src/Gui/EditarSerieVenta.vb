@@ -54,7 +54,7 @@ Public Class EditarSerieVenta
             res.m.cambiaria = False
             res.m.donacion = False
             res.m.tipo = SerieVenta.Tipos.FYDUCA
-            res.m.tipo_documento = 30
+            res.m.tipo_documento = TiposDocumento.FYDUCA
             res.m.es_electronica = False
             res.m.imprimir_ticket = False
             res.m.lineas = 100
@@ -85,7 +85,7 @@ Public Class EditarSerieVenta
             res.m.cambiaria = False
             res.m.donacion = False
             res.m.tipo = SerieVenta.Tipos.DTO2989
-            res.m.tipo_documento = 31
+            res.m.tipo_documento = TiposDocumento.DTO2989
             res.m.es_electronica = True
             res.m.imprimir_ticket = True
             res.m.lineas = 1000
@@ -161,7 +161,7 @@ Public Class EditarSerieVenta
         Me.cargarDatos(m)
         ' Only electronic receipts (tipo_documento 2) show the phrase selector. The taller size
         ' leaves room for cbbFrase at y 180.
-        If m.tipo_documento = 2 And m.es_electronica Then
+        If m.tipo_documento = TiposDocumento.ReciboVenta And m.es_electronica Then
             Me.Size = New Size(505, 395)
             labelFrase.Visible = True
             cbbFrase.Visible = True
@@ -184,7 +184,7 @@ Public Class EditarSerieVenta
         m.donacion = donacion
         If recibo Then
             m.tipo = SerieVenta.Tipos.Recibo
-            m.tipo_documento = 2
+            m.tipo_documento = TiposDocumento.ReciboVenta
             If reciboVenta Then
                 m.es_electronica = False
                 m.imprimir_ticket = False
@@ -199,7 +199,7 @@ Public Class EditarSerieVenta
             m.imprimir_ticket = True
             m.lineas = 1000
             m.tipo = SerieVenta.Tipos.Factura
-            m.tipo_documento = 1
+            m.tipo_documento = TiposDocumento.FacturaVenta
         End If
     End Sub
 

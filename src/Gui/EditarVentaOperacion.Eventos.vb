@@ -51,7 +51,7 @@ Namespace Gui
             Else
                 ' Without VAT, document types 30 and 31 go to the exempt sales book. Every other
                 ' type gets book 0.
-                If m_venta.tipo_documento = 30 Or m_venta.tipo_documento = 31 Then
+                If m_venta.tipo_documento = TiposDocumento.FYDUCA Or m_venta.tipo_documento = TiposDocumento.DTO2989 Then
                     cbbLibroIva.SelectedValue = LibroIva.Tipos.VentasExento
                 Else
                     m_venta.libro_iva = 0
