@@ -278,7 +278,7 @@ Public Class EditarVenta
         If m_venta.lleva_iva Then
             m_venta.libro_iva = Venta.ultimoLibroIVA(m_venta.serie)
         Else
-            m_venta.libro_iva = 0
+            m_venta.libro_iva = LibroIva.Tipos.Ninguno
         End If
 
         chkInmediata.Checked = m_venta.entrega_inmediata
@@ -1508,7 +1508,7 @@ Public Class EditarVenta
             e.Parameters("observaciones_en_detalle").Value = p.mostrar_observaciones_en_lugar_de_detalles_en_ventas
 
             e.Parameters("anulado").Value = m_venta.anulado
-            e.Parameters("es_exenta").Value = (m_venta.libro_iva = 8)
+            e.Parameters("es_exenta").Value = (m_venta.libro_iva = LibroIva.Tipos.VentasExento)
             e.Parameters("es_exportacion").Value = m_venta.es_exportacion
         Catch ex As NullReferenceException
             MessageBox.Show("Falta un parámetro en el formato del reporte.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

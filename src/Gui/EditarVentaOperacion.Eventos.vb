@@ -54,7 +54,7 @@ Namespace Gui
                 If m_venta.tipo_documento = TiposDocumento.FYDUCA Or m_venta.tipo_documento = TiposDocumento.DTO2989 Then
                     cbbLibroIva.SelectedValue = LibroIva.Tipos.VentasExento
                 Else
-                    m_venta.libro_iva = 0
+                    m_venta.libro_iva = LibroIva.Tipos.Ninguno
                 End If
             End If
         End Sub

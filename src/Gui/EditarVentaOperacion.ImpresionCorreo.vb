@@ -328,7 +328,7 @@ Partial Public Class EditarVentaOperacion
 
             e.Parameters("observaciones_en_detalle").Value = Sesion.parametros.mostrar_observaciones_en_lugar_de_detalles_en_ventas
             e.Parameters("anulado").Value = m_venta.anulado
-            e.Parameters("es_exenta").Value = m_venta.libro_iva = 8
+            e.Parameters("es_exenta").Value = m_venta.libro_iva = LibroIva.Tipos.VentasExento
             e.Parameters("es_exportacion").Value = m_venta.es_exportacion
         Catch hell As NullReferenceException
             MessageBox.Show("Falta un parámetro en el formato del reporte.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
