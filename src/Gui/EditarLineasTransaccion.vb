@@ -78,7 +78,7 @@ Public Class EditarLineasTransaccion
         formato = Constantes.FMoneda
         ' Only moneda id 2 switches to the dollar format. Every other currency uses
         ' Constantes.FMoneda.
-        es_dolares = (moneda.id = 2)
+        es_dolares = (moneda.id = Monedas.Dolares)
         If es_dolares Then
             formato = "$#,##0.00;($#,##0.00)"
         End If

@@ -49,7 +49,7 @@ Public Class EditarLineasTransacciones
         _padre = padre
         formato = Constantes.FMoneda
         ' When moneda.id is 2, amounts use the dollar format and the search is told es_dolares.
-        es_dolares = moneda.id = 2
+        es_dolares = moneda.id = Monedas.Dolares
         If es_dolares Then
             formato = "$#,##0.00;($#,##0.00)"
         End If

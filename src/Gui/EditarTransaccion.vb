@@ -110,7 +110,7 @@ Public Class EditarTransaccion
         moneda = New CuentaBancaria(m.cuenta_bancaria).ref_moneda
         ' Currency id 2 uses the "$" pattern, e.g. 1500 shows as $1,500.00 and -1500 as
         ' ($1,500.00).
-        If moneda.id = 2 Then
+        If moneda.id = Monedas.Dolares Then
             formatoMoneda = "$#,##0.00;($#,##0.00)"
         End If
 
