@@ -613,7 +613,7 @@ Public Class EditarTransaccion
         _no_negociable = False
         ' Only type 5 is offered the non-negotiable option and uses the account's formato_cheques
         ' layout; other types use formato_otros.
-        If m.tipo_documento = 5 Then
+        If m.tipo_documento = TiposDocumento.Cheque Then
             If DialogResult.Yes = MessageBox.Show("¿Imprimir como no negociable?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
                 _no_negociable = True
             End If
@@ -623,7 +623,7 @@ Public Class EditarTransaccion
             ReportManager1.DataSources.Clear()
             ReportManager1.DataSources.Add("Datos", CuentaBancaria.imprimirTransacciones(m.id))
             Dim cuenta_bancaria As New CuentaBancaria(m.cuenta_bancaria)
-            If m.tipo_documento = 5 Then
+            If m.tipo_documento = TiposDocumento.Cheque Then
                 ImpresionTransaccion.DocumentStream = cuenta_bancaria.formato_cheques
             Else
                 ImpresionTransaccion.DocumentStream = cuenta_bancaria.formato_otros
