@@ -209,7 +209,7 @@ Public Class GenerarBoletasSueldos
                 .fiscal = True
                 .impresa = False
                 .numero = numero
-                .tipo_documento = 24
+                .tipo_documento = TiposDocumento.BoletaSueldo
 
                 .nomina = nomina
 
