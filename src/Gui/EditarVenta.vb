@@ -243,7 +243,7 @@ Public Class EditarVenta
             .vendedor = Sesion.ultimoVendedor
             cbbVendedores.SelectedValue = .vendedor
             ' A new sale from this screen is always stored with origen 1.
-            .origen = 1
+            .origen = OrigenesVentas.Mostrador
             .tasa_dolares = nz_decimal(p.tasa_dolares)
 
             Dim serie As SerieVenta
