@@ -30,7 +30,7 @@ Public Class EditarOrdenCompra
         ' by index or value.
         cargarCbbs()
         ' This overrides the designer's two decimals so the exchange rate keeps five.
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         txtTasa.Formato = Constantes.FMonedaTasa
 
         If nuevoRegistro Then

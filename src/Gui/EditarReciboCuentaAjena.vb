@@ -36,7 +36,7 @@ Public Class EditarReciboCuentaAjena
             Exit Sub
         End Try
         ' This overrides the designer's 2 decimals; the rate is edited and shown with 5.
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         txtTasa.Formato = Constantes.FMonedaTasa
 
         If nuevo_registro Then
