@@ -63,7 +63,7 @@ Public Class EditarReciboCaja
         txtVueltoDolares.Formato = "#,##0.00;(#,##0.00);0.00"
         txtTasa.Formato = Constantes.FMonedaTasa
         ' The rate keeps five decimals, unlike the two used by the other amount boxes.
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         Icon = My.Resources.caja
     End Sub
 

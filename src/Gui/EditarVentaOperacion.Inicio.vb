@@ -36,7 +36,7 @@ Partial Public Class EditarVentaOperacion
         Me.nuevo_registro = (id = Integer.MinValue)
         Me.txtTasa.Formato = Constantes.FMonedaTasa
         ' The exchange rate keeps five decimals.
-        Me.txtTasa.decimales = 5
+        Me.txtTasa.decimales = Constantes.decimales_tasa
 
         Me.aplicar_permisos()
         Me.cargar_cbbs()
