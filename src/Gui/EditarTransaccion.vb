@@ -28,7 +28,7 @@ Public Class EditarTransaccion
         txtMonto.Formato = "#,##0.00;(#,##0.00);0.00"
 
         ' The rate keeps 5 decimals, unlike the 2 set in the designer.
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         txtTasa.Formato = FMonedaTasa
 
 
