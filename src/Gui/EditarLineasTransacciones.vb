@@ -250,18 +250,18 @@ Public Class EditarLineasTransacciones
         If IsNothing(m_linea) Then
             MessageBox.Show(String.Format("Por favor seleccione un documento para asociar."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtPago.Focus() : txtPago.SelectAll() : Return False
-        ElseIf CDec(txtPago.Numero) = 0 Then
+        ElseIf txtPago.Numero = 0 Then
             MessageBox.Show("El pago debe ser mayor que 0.00.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtPago.Focus() : txtPago.SelectAll() : Return False
 
         ElseIf Not editando Then
             ' Me.saldo is set only by llenar_datos, so a new line is checked against the last
             ' document that was loaded.
-            If CDec(txtPago.Numero) > Me.saldo Then
+            If txtPago.Numero > Me.saldo Then
                 MessageBox.Show(String.Format("El pago no puede ser mayor al saldo."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtPago.Focus() : txtPago.SelectAll() : Return False
             End If
-        ElseIf CDec(txtPago.Numero) > CDec(Me.total - asociado + CDec(m_linea.monto)) Then
+        ElseIf txtPago.Numero > Me.total - asociado + m_linea.monto Then
             MessageBox.Show(String.Format("El pago no puede ser mayor al saldo."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtPago.Focus() : txtPago.SelectAll() : Return False
         End If
