@@ -87,7 +87,7 @@ Public Class EditarReciboCuentaAjena
             ' A negative value, Integer.MinValue here, means no client is linked; btnQuitar_Click
             ' uses the same value.
             If .cliente >= 0 Then
-                lblCliente.Text = CType(.ref_cliente, Contacto).nombre_completo
+                lblCliente.Text = .ref_cliente.nombre_completo
                 btnEditar.Enabled = True
                 btnQuitar.Enabled = True
             Else
