@@ -224,7 +224,7 @@ Public Class EditarLineasTransaccion
 
         ' A transaction with no positive saldo cannot take more allocations. The search form and
         ' the charge button follow this flag.
-        Dim se_puede_asociar = CBool(m_transaccion.saldo > 0)
+        Dim se_puede_asociar = m_transaccion.saldo > 0
 
         If Not IsNothing(f_busqueda_auxiliar) Then
             f_busqueda_auxiliar.inicializar(se_puede_asociar, es_dolares, m_transaccion.monto, m_transaccion.tasa_dolares)
