@@ -18,7 +18,7 @@ Public Class EditarMarcaVehiculo
         InitializeComponent()
 
         ' Integer.MinValue means no id was given, so a new brand is created.
-        nuevo_registro = CBool(id = Integer.MinValue)
+        nuevo_registro = (id = Integer.MinValue)
 
         If nuevo_registro Then
             m_marca = New MarcaVehiculo
