@@ -104,8 +104,8 @@ Public Class GenerarBancaEnLinea
                                         Utilidades.fix(Me.txtAhorro.Text.Trim(), True, False), Utilidades.fix(Me.txtMonetario.Text.Trim(), True, False), Utilidades.fix(Me.txtDesde.Fecha, True, False), Utilidades.fix(Me.txtHasta.Fecha, True, False), cuenta.banco, Utilidades.fix(Me.cbbNomina.SelectedValue.ToString, True, False)), "tabla")
         Try
             ' The export uses a comma separator.
-            Dim exp2excel As New ExportarTexto(file, tabla, False, ",")
-            exp2excel.exportar()
+            Dim exp2csv As New ExportarTexto(file, tabla, False, ",")
+            exp2csv.exportar()
             Process.Start(New ProcessStartInfo With {.FileName = file, .UseShellExecute = True})
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
