@@ -454,21 +454,21 @@ Public Class EditarReporteContablePersonalizado
         parametros("certificacion") = ReporteContable.actualizarTextoCertificacionContable(Sesion.parametros.texto_nic, CType(sender, InlineReportSlot).ReportName, Me.fecha_final)
 
         'Parámetros integer
-        Dim parametros4 As New Dictionary(Of String, Integer)
-        parametros4("folio") = 1
+        Dim parametros_enteros As New Dictionary(Of String, Integer)
+        parametros_enteros("folio") = 1
 
-        Dim parametros5 As New Dictionary(Of String, Boolean)
-        parametros5("mostrar") = Sesion.parametros.mostrar_administrativo_estados_financieros
+        Dim parametros_booleanos As New Dictionary(Of String, Boolean)
+        parametros_booleanos("mostrar") = Sesion.parametros.mostrar_administrativo_estados_financieros
 
         ' Names are looked up in the string, then integer, then boolean table; any report
         ' parameter missing from all three shows one message each.
         For Each par As Parameter In e.Parameters
             If parametros.ContainsKey(par.Name) Then
                 par.Value = parametros(par.Name)
-            ElseIf parametros4.ContainsKey(par.Name) Then
-                par.Value = parametros4(par.Name)
-            ElseIf parametros5.ContainsKey(par.Name) Then
-                par.Value = parametros5(par.Name)
+            ElseIf parametros_enteros.ContainsKey(par.Name) Then
+                par.Value = parametros_enteros(par.Name)
+            ElseIf parametros_booleanos.ContainsKey(par.Name) Then
+                par.Value = parametros_booleanos(par.Name)
             Else
                 MessageBox.Show("No se pudo asignar el parámetro: " & par.Name, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
