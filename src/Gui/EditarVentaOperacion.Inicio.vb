@@ -415,7 +415,6 @@ Partial Public Class EditarVentaOperacion
     ''' Muestra los totales de la venta
     ''' </summary>
     Private Sub actualizar_totales()
-        Dim simboloMoneda = Constantes.FMoneda
         Dim dolarizada As Boolean = Me.m_venta.es_dolarizada
         ' Totals are recalculated from stored data for this sale id on every call, so unsaved
         ' changes are not reflected until they are stored.
