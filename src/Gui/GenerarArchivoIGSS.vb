@@ -210,10 +210,10 @@ Public Class GenerarArchivoIGSS
 
         ' Suspensions and leaves are queried here, but the employee lines come from the grid as it
         ' was last filled. Llenar Planilla must have been run for this same month first.
-        Dim igs = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_suspensiones_igss, Utilidades.fix(desde, True, False), Utilidades.fix(hasta, True, False)), "tabla")
-        Dim igl = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_licencias_igss, Utilidades.fix(desde, True, False), Utilidades.fix(hasta, True, False)), "tabla")
+        Dim suspensiones = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_suspensiones_igss, Utilidades.fix(desde, True, False), Utilidades.fix(hasta, True, False)), "tabla")
+        Dim licencias = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_licencias_igss, Utilidades.fix(desde, True, False), Utilidades.fix(hasta, True, False)), "tabla")
 
-        Dim template As IGSS = New IGSS(dgvLineas.Rows, igs, igl)
+        Dim template As IGSS = New IGSS(dgvLineas.Rows, suspensiones, licencias)
 
         With template
             ' In a custom format "/" is the current culture's date separator, so the output text
