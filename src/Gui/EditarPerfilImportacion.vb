@@ -206,10 +206,10 @@ Public Class EditarPerfilImportacion
     Private Sub editarAccion()
         If dgvAcciones.SelectedRows.Count = 0 Then Exit Sub
         For Each r As DataGridViewRow In dgvAcciones.SelectedRows
-            Dim idel As Integer = nz_integer(r.Cells("id").Value)
-            Dim p As EditarPerfilAccion = CType(hijos.referencia(idel), EditarPerfilAccion)
+            Dim idAccion As Integer = nz_integer(r.Cells("id").Value)
+            Dim p As EditarPerfilAccion = CType(hijos.referencia(idAccion), EditarPerfilAccion)
             If Not se_puede_abrir(p) Then
-                p = New EditarPerfilAccion(m, idel)
+                p = New EditarPerfilAccion(m, idAccion)
                 hijos.registrar(p)
             End If
             p.Show()
