@@ -122,12 +122,9 @@ Public Class EditarReciboCaja
     ''' Builds a blank receipt and mirrors each default into its control.
     ''' </summary>
     Private Sub inicializar()
-        Dim recibo As ReciboCaja
-
         m_recibo = New ReciboCaja(Integer.MinValue)
-        recibo = m_recibo
 
-        With recibo
+        With m_recibo
             ' The date must be set before the number, because siguiente takes the date.
             .fecha = Servidor.fecha
             txtEmision.Fecha = .fecha
