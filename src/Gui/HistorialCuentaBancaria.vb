@@ -587,7 +587,7 @@ Partial Public Class HistorialCuentaBancaria
             ' Once the flag is set, the remaining rows only add their ids, and tipo_documento is
             ' no longer read.
             If mostrar_pregunta Then Continue For
-            If CInt(fila.Cells("tipo_documento").Value) <> 5 Then Continue For
+            If CInt(fila.Cells("tipo_documento").Value) <> TiposDocumento.Cheque Then Continue For
             mostrar_pregunta = True
         Next
 
