@@ -51,28 +51,28 @@ Public Class Egresos
     f.Focus()
   End Sub
   Private Sub eliminar()
-    Dim banco As New Egreso(lstCategorias.SelectedValue)
-    If DialogResult.Yes = MessageBox.Show(String.Format("Desea eliminar la categoría '{0}'?", banco.nombre), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
+    Dim categoria As New Egreso(lstCategorias.SelectedValue)
+    If DialogResult.Yes = MessageBox.Show(String.Format("Desea eliminar la categoría '{0}'?", categoria.nombre), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
       Try
-        banco.delete()
+        categoria.delete()
         ' cargar_lista builds a fresh unfiltered view, so the search filter has to be applied
         ' again after it.
         cargar_lista()
         filtrar()
       Catch ex As Exception
-        MessageBox.Show("No se pudo eliminar la categoría " & banco.nombre & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        MessageBox.Show("No se pudo eliminar la categoría " & categoria.nombre & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
       End Try
     End If
   End Sub
   Private Sub eliminar_varios()
     If DialogResult.No <> MessageBox.Show("Desea eliminar las categorías seleccionadas?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
       For Each row As Data.DataRowView In lstCategorias.SelectedItems
-        Dim banco As New Egreso(row(0))
+        Dim categoria As New Egreso(row(0))
         Try
-          banco.delete()
+          categoria.delete()
         Catch ex As Exception
           ' Answering No reloads and stops here; categories already deleted stay deleted.
-          If DialogResult.No = MessageBox.Show("No se puede eliminar la categoría " & banco.nombre & vbCrLf & ex.Message & vbCrLf & "¿Desea continuar eliminando el resto de la selección?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) Then
+          If DialogResult.No = MessageBox.Show("No se puede eliminar la categoría " & categoria.nombre & vbCrLf & ex.Message & vbCrLf & "¿Desea continuar eliminando el resto de la selección?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) Then
             cargar_lista()
             filtrar()
             Return
