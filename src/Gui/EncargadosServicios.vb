@@ -169,16 +169,16 @@ Public Class EncargadosServicios
                     editar()
                 Case Keys.Delete
                     If dgvLista.SelectedRows.Count = 1 Then
-                        Dim mae As New EncargadoServicio(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
+                        Dim encargado As New EncargadoServicio(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
 
                         If DialogResult.Yes = MessageBox.Show(
-                            String.Format(My.Resources.DeseaEliminar, "el encargado ", mae.ref_contacto.nombre_persona),
+                            String.Format(My.Resources.DeseaEliminar, "el encargado ", encargado.ref_contacto.nombre_persona),
                             Application.ProductName,
                             MessageBoxButtons.YesNo,
                             MessageBoxIcon.Question) Then
 
                             Try
-                                mae.delete()
+                                encargado.delete()
 
                                 ' cargar_lista binds a new DataView with no RowFilter, so the
                                 ' current search and state filter must be applied again.
@@ -200,10 +200,10 @@ Public Class EncargadosServicios
                             ' loop goes on with the remaining rows. The list is reloaded once at
                             ' the end.
                             For Each eli As DataGridViewRow In dgvLista.SelectedRows
-                                Dim mae As New EncargadoServicio(CInt(eli.Cells(0).Value))
+                                Dim encargado As New EncargadoServicio(CInt(eli.Cells(0).Value))
 
                                 Try
-                                    mae.delete()
+                                    encargado.delete()
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message, Application.ProductName,
                                                     MessageBoxButtons.OK, MessageBoxIcon.Warning)
