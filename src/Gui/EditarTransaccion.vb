@@ -213,11 +213,11 @@ Public Class EditarTransaccion
     ''' </summary>
     Private Sub actualizarCategorias()
         Dim tipo As String = Transaccion.CategoriaTipo.Egresos
-        Dim id As Integer = -2
+        Dim id As Integer = Transaccion.CategoriaNoAsociada.Egresos
         Dim tipo_doc As New TipoDocumento(Utilidades.nz_integer(cbbTipo.SelectedValue))
         If tipo_doc.saldo > 0 Then
             tipo = Transaccion.CategoriaTipo.Ingresos
-            id = -1
+            id = Transaccion.CategoriaNoAsociada.Ingresos
         End If
         With cbbCategoria
             .DataSource = Transaccion.lista_categorias(tipo)
