@@ -458,8 +458,8 @@ Public Class EditarLineasVenta
                 seleccionar_linea(linea.id)
             End With
         Else
-            Dim nuevo As New LineaVenta(dgvLineas.SelectedRows(0).Cells("id").Value)
-            With nuevo
+            Dim linea As New LineaVenta(dgvLineas.SelectedRows(0).Cells("id").Value)
+            With linea
                 .cantidad = txtCantidad.Numero
                 If m.es_dolarizada Then
                     .monto_dolares = txtPrecio.Numero
@@ -482,7 +482,7 @@ Public Class EditarLineasVenta
                 End Try
                 'actualizar datagridview
                 cargar_lineas()
-                seleccionar_linea(nuevo.id)
+                seleccionar_linea(linea.id)
                 modo_agregar = True
                 dgvLineas.Focus()
             End With
@@ -565,8 +565,8 @@ Public Class EditarLineasVenta
             txtCantidad.Numero = 1
             setFocus()
         Else
-            Dim nuevo As New LineaVenta(dgvLineas.SelectedRows(0).Cells("id").Value)
-            With nuevo
+            Dim linea As New LineaVenta(dgvLineas.SelectedRows(0).Cells("id").Value)
+            With linea
                 If usarLector Then
                     .cantidad = Decimal.One
                 Else
@@ -600,7 +600,7 @@ Public Class EditarLineasVenta
                 End Try
                 'actualizar datagridview
                 cargar_lineas()
-                seleccionar_linea(nuevo.id)
+                seleccionar_linea(linea.id)
                 modo_agregar = True
                 dgvLineas.Focus()
             End With
