@@ -65,30 +65,30 @@ Public Class EditarMotivoAjuste
 
 #Region "Métodos de procesamiento"
     Private Function nombre_saldo(saldo As Integer) As String
-        Dim m_nombre As String
+        Dim nombre As String
 
         If saldo < 0 Then
-            m_nombre = "Negativo"
+            nombre = "Negativo"
         Else
-            m_nombre = "Positivo"
+            nombre = "Positivo"
         End If
 
-        Return m_nombre
+        Return nombre
     End Function
 
     ''' <summary>
     ''' Any item other than "Negativo" gives 1; nombre_saldo maps zero and above to "Positivo".
     ''' </summary>
     Private Function saldo_nombre(nombre As String) As Integer
-        Dim m_saldo As Integer
+        Dim saldo As Integer
 
         If nombre = "Negativo" Then
-            m_saldo = -1
+            saldo = -1
         Else
-            m_saldo = 1
+            saldo = 1
         End If
 
-        Return m_saldo
+        Return saldo
     End Function
 #End Region
 
