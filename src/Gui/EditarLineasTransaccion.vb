@@ -385,10 +385,10 @@ Public Class EditarLineasTransaccion
                             renglon.Cells("doc").Value, _
                             renglon.Cells("tipodoc").Value, _
                             renglon.Cells("tipodoc_nombre").Value)
-                    Dim m_linea = documento_asociable.linea(CInt(renglon.Cells("linea").Value))
+                    Dim linea = documento_asociable.linea(CInt(renglon.Cells("linea").Value))
 
                     Try
-                        m_linea.delete(m_transaccion.fecha_contable, documento_asociable.fecha)
+                        linea.delete(m_transaccion.fecha_contable, documento_asociable.fecha)
                     Catch ex As MesCerradoException
                         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         ' Rows already deleted stay deleted, and the remaining rows are skipped
