@@ -39,8 +39,7 @@ Public Class Permiso
         Dim cmd As New Npgsql.NpgsqlCommand(ConstantesSql.permitido(Dal.Pg.ConnString.usuario, tarea), cn)
         Try
             cn.Open()
-            Dim Tiene As Boolean = cmd.ExecuteReader.HasRows
-            Return Tiene
+            Return cmd.ExecuteReader.HasRows
         Catch ex As Npgsql.NpgsqlException
             Throw New Dal.ConexionException(ex.Message)
         Finally
