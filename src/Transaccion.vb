@@ -823,8 +823,8 @@ Public Class Transaccion
 	''' "00001", otherwise it continues from the last number through inc_correl.
 	''' </summary>
 	Public Shared Function siguiente(ByVal tipo As Object, ByVal cuenta As Object) As String
-		Dim s As String = nz_string(nz_string(DORSANIA.Dal.Pg.Query.scalar(String.Format(My.Resources.qry_siguiente_transaccion,
-			fix(CType(tipo, Integer), True, False), fix(CType(cuenta, Integer), True, False)))))
+		Dim s As String = nz_string(DORSANIA.Dal.Pg.Query.scalar(String.Format(My.Resources.qry_siguiente_transaccion,
+			fix(CType(tipo, Integer), True, False), fix(CType(cuenta, Integer), True, False))))
 
 		If String.IsNullOrEmpty(s) Then
 			Return "00001"
