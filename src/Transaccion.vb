@@ -281,8 +281,7 @@ Public Class Transaccion
 	''' </summary>
 	Private Property numero_doc As String Implements IOperable.numero
 		Get
-			Dim td As New TipoDocumento(tipo_documento)
-			Return td.abreviatura & " " & numero
+			Return New TipoDocumento(tipo_documento).abreviatura & " " & numero
 		End Get
 		Set(value As String)
 
@@ -411,8 +410,7 @@ Public Class Transaccion
 	''' </summary>
 	Public ReadOnly Property saldo As Integer
 		Get
-			Dim tu As New TipoDocumento(tipo_documento)
-			Return tu.saldo
+			Return New TipoDocumento(tipo_documento).saldo
 		End Get
 	End Property
 
@@ -886,9 +884,8 @@ Public Class Transaccion
 	Public Shared Function reporte_asociados(ByVal cuentas As List(Of Integer),
 			ByVal del As Date, ByVal al As Date) As DataTable
 		Dim cq As String = build_criterio("(", cuentas, ")")
-		Dim dt As DataTable = DORSANIA.Dal.Pg.Query.tabla(String.Format(My.Resources.qry_asociados_transacciones,
+		Return DORSANIA.Dal.Pg.Query.tabla(String.Format(My.Resources.qry_asociados_transacciones,
 				cq, fix(del, True, False), fix(al, True, False)), "tabla")
-		Return dt
 	End Function
 
 	Public Function nueva_linea() As ILineaRepartibleEnProyectos Implements IRepartibleEnProyectos.nueva_linea
