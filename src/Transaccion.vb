@@ -451,7 +451,7 @@ Public Class Transaccion
 		End Get
 	End Property
 
-	Private ReadOnly Property saldo1 As Decimal Implements IPoliza.saldo
+	Private ReadOnly Property saldo_poliza As Decimal Implements IPoliza.saldo
 		Get
 			Return total_debe - total_haber
 		End Get
