@@ -475,7 +475,7 @@ Public Class Poliza
 
     End Sub
 
-    ReadOnly Property titulo1 As String Implements IRepartibleEnProyectos.titulo
+    ReadOnly Property titulo_proyectos As String Implements IRepartibleEnProyectos.titulo
         Get
             Return "Proyectos Póliza " & numero
         End Get
