@@ -346,7 +346,7 @@ Public Class Transaccion
 	Public ReadOnly Property dolarizado As Boolean Implements IRepartibleEnProyectos.dolarizado
 		Get
 			Dim cb As New CuentaBancaria(cuenta_bancaria)
-			Return cb.moneda = 2
+			Return cb.moneda = Monedas.Dolares
 		End Get
 	End Property
 
@@ -860,7 +860,7 @@ Public Class Transaccion
 		Dim cb As New CuentaBancaria(cuenta_bancaria)
 		Dim archivo As String = cb.formato_cheques
 
-		If tipo_documento = 5 Then
+		If tipo_documento = TiposDocumento.Cheque Then
 			archivo = cb.formato_cheques
 		Else
 			archivo = cb.formato_otros
