@@ -123,7 +123,7 @@ Public Class Retencion
             If Me._tipo_documento > Integer.MinValue Then
                 Return New TipoDocumento(_tipo_documento).nombre
             Else
-                Return New TipoDocumento(11).nombre
+                Return New TipoDocumento(TiposDocumento.RetencionIvaRecibida).nombre
             End If
         End Get
 
@@ -222,7 +222,7 @@ Public Class Retencion
 
     Public ReadOnly Property es_isr() As Boolean
         Get
-            Return Me.tipo_documento = 16
+            Return Me.tipo_documento = TiposDocumento.RetencionIsrRecibida
         End Get
     End Property
 
@@ -365,7 +365,7 @@ Public Class Retencion
     ''' </summary>
     Public Sub actualizarMonto(c As Npgsql.NpgsqlConnection)
         Dim tabla_ = "ventas"
-        If Me.tipo_documento = 22 Then tabla_ = "compras"
+        If Me.tipo_documento = TiposDocumento.RetencionIvaEmitida Then tabla_ = "compras"
         Using cmd = c.CreateCommand
             ' When no row references this retention, the subquery is empty and the UPDATE changes
             ' nothing. RETURNING then yields no value, so the stored monto stays as it was while
@@ -413,11 +413,11 @@ Public Class Retencion
 
         Dim qry As String = ""
 
-        If Me.tipo_documento = 11 Then
+        If Me.tipo_documento = TiposDocumento.RetencionIvaRecibida Then
             qry = String.Concat("SELECT COUNT(id) FROM ventas ", "WHERE retencion = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion")
-        ElseIf Me.tipo_documento = 22 Then
+        ElseIf Me.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
             qry = String.Concat("SELECT COUNT(id) FROM compras ", "WHERE retencion = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion")
-        ElseIf Me.tipo_documento = 16 Then
+        ElseIf Me.tipo_documento = TiposDocumento.RetencionIsrRecibida Then
             qry = String.Concat("SELECT COUNT(id) FROM ventas ", "WHERE retencion_isr = ", Utilidades.fix(Me.id, True, False), " GROUP BY retencion_isr")
         End If
 
@@ -430,9 +430,9 @@ Public Class Retencion
     ''' Returns Nothing for types other than 11 and 22, so callers must check before binding.
     ''' </summary>
     Public Function lineas() As DataTable
-        If Me.tipo_documento = 11 Then
+        If Me.tipo_documento = TiposDocumento.RetencionIvaRecibida Then
             Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_lineas_retencion, Utilidades.fix(Me.id, True, False)), "tabla")
-        ElseIf Me.tipo_documento = 22 Then
+        ElseIf Me.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
             Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_lineas_retencion_emitida, Utilidades.fix(Me.id, True, False)), "tabla")
         Else
             Return Nothing
@@ -444,9 +444,9 @@ Public Class Retencion
     ''' and 22.
     ''' </summary>
     Public Function documentos_por_asociar() As DataTable
-        If Me.tipo_documento = 11 Then
+        If Me.tipo_documento = TiposDocumento.RetencionIvaRecibida Then
             Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_ventas_retenciones, Utilidades.fix(Me.nit, True, False)), "tabla")
-        ElseIf Me.tipo_documento = 22 Then
+        ElseIf Me.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
             Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_compras_retenciones, Utilidades.fix(Me.nit, True, False)), "tabla")
         Else
             Return Nothing
@@ -467,19 +467,19 @@ Public Class Retencion
     End Function
 
     Public Shared Function retenciones_recibidas(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
-        Return reporte(11, del, al)
+        Return reporte(TiposDocumento.RetencionIvaRecibida, del, al)
     End Function
 
     Public Shared Function retenciones_emitidas(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
-        Return reporte(22, del, al)
+        Return reporte(TiposDocumento.RetencionIvaEmitida, del, al)
     End Function
 
     Public Shared Function retenciones_isr_recibidas(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
-        Return reporte(16, del, al)
+        Return reporte(TiposDocumento.RetencionIsrRecibida, del, al)
     End Function
 
     Public Shared Function retenciones_isr_emitidas(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
-        Return reporte(17, del, al)
+        Return reporte(TiposDocumento.RetencionIsrEmitida, del, al)
     End Function
 
 
