@@ -818,7 +818,7 @@ Public Class Venta
                 iva = 0
             End If
 
-            If value = 8 Then
+            If value = LibroIva.Tipos.VentasExento Then
                 iva = 0
             End If
         End Set
@@ -956,7 +956,7 @@ Public Class Venta
     Function numero_completo(Optional ByVal interno As Boolean = False) As String
             Dim numero_ As String
 
-            If tipo_documento = 30 Then
+            If tipo_documento = TiposDocumento.FYDUCA Then
                 numero_ = serie & " " & numero
             Else
                 Dim td As New TipoDocumento(tipo_documento)
@@ -1196,7 +1196,7 @@ Public Class Venta
                 Return 0
             Else
                 ' Libro 8 gives no VAT even when the document type carries it.
-                If libro_iva = 8 Then
+                If libro_iva = LibroIva.Tipos.VentasExento Then
                     Return 0
                 Else
                     ' VAT is included in total, so it is extracted as iva × total / (1 + iva).
@@ -1213,7 +1213,7 @@ Public Class Venta
             If Not lleva_iva Then
                 Return 0
             Else
-                If libro_iva = 8 Then
+                If libro_iva = LibroIva.Tipos.VentasExento Then
                     Return 0
                 Else
                     Return Math.Round(iva * (total_quetzales / (1 + iva)), 2, MidpointRounding.ToEven)
@@ -1227,7 +1227,7 @@ Public Class Venta
             If Not lleva_iva Then
                 Return 0
             Else
-                If libro_iva = 8 Then
+                If libro_iva = LibroIva.Tipos.VentasExento Then
                     Return 0
                 Else
                     Return Math.Round(iva * (total_dolares / (1 + iva)), 2, MidpointRounding.ToEven)
@@ -3616,7 +3616,7 @@ Public Class Venta
             Me.es_dolarizada = False
             Me.anulado = False
             Me.bodega = 0
-            Me.vendedor = 1
+            Me.vendedor = DORSANIA.Vendedor.Ninguno
             Me.usuario = ConnString.usuario
             Me.fiscal = True
             Me.apertura = False
@@ -3629,7 +3629,7 @@ Public Class Venta
             Me.vuelto_efectivo = 0
             Me.vuelto_dolares = 0
             Me.descuento = 0
-            Me.origen = 1
+            Me.origen = OrigenesVentas.Mostrador
             Me.empresa = Sesion.empresa.id
             Me.pago_dolares = 0
             Me.impresa = False
@@ -3687,16 +3687,16 @@ Public Class Venta
         ' Rules in order, first match wins: type 2 gives 0; libro 0 or 8 gives 0; libro 7 gives a
         ' fixed 0.05; an export gives 0; otherwise the session rate. A libro 7 export therefore
         ' keeps 0.05.
-        If tipo_documento = 2 Then
+        If tipo_documento = TiposDocumento.ReciboVenta Then
             iva = 0
             Return
         End If
 
         Select Case libro_iva
-            Case 0, 8
+            Case LibroIva.Tipos.Ninguno, LibroIva.Tipos.VentasExento
                 iva = 0
                 Return
-            Case 7
+            Case LibroIva.Tipos.PequenoContribuyente
                 iva = 0.05D
                 Return
         End Select
@@ -3978,7 +3978,7 @@ Public Class Venta
         nueva.direccion = cliente.direccion_factura
 
         nueva.numero = Venta.siguiente(nueva.fecha_emision, nueva.tipo_documento, nueva.serie)
-        nueva.vendedor = 1
+        nueva.vendedor = DORSANIA.Vendedor.Ninguno
         nueva.comision = 0
         nueva.vence = par.vencimiento
 
