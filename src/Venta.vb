@@ -1266,9 +1266,9 @@ Public Class Venta
             ' True means the payments do not match what is owed; any difference, even 0.01,
             ' counts.
             If es_dolarizada Then
-                Return validarPago(Nz_decimal(total_pagos), Moneda.deDolares(total_a_pagar, tasa_dolares, 2))
+                Return validarPago(total_pagos, Moneda.deDolares(total_a_pagar, tasa_dolares, 2))
             End If
-            Return validarPago(Nz_decimal(total_pagos), Nz_decimal(total_a_pagar))
+            Return validarPago(total_pagos, total_a_pagar)
         End Get
     End Property
 
@@ -3446,8 +3446,8 @@ Public Class Venta
 
                     ' Lines with a product keep only the product id; lines without one (id 0) keep
                     ' the name as free text.
-                    If Nz_integer(dr.GetInt32(subcampos("id_producto"))) <> 0 Then
-                        linea.producto = Nz_integer(dr.GetInt32(subcampos("id_producto")))
+                    If dr.GetInt32(subcampos("id_producto")) <> 0 Then
+                        linea.producto = dr.GetInt32(subcampos("id_producto"))
                     Else
                         linea.descripcion = dr.GetString(subcampos("nombre"))
                     End If
@@ -3478,7 +3478,7 @@ Public Class Venta
 
                     nlinea.idRelacion = nuevo.id
                     nlinea.codigo = Nz_string(dr_lineas_impresion.GetValue(subcampos_impresion("codigo")))
-                    nlinea.descripcion = subirMeses(Nz_string(dr_lineas_impresion.GetString(subcampos_impresion("descripcion"))))
+                    nlinea.descripcion = subirMeses(dr_lineas_impresion.GetString(subcampos_impresion("descripcion")))
                     nlinea.guardar(cn)
                 End While
 
