@@ -1185,8 +1185,7 @@ Public Class Venta
 
     Public ReadOnly Property lleva_iva() As Boolean
         Get
-            Dim tipo_documento_ As New TipoDocumento(tipo_documento)
-            Return tipo_documento_.lleva_iva
+            Return New TipoDocumento(tipo_documento).lleva_iva
         End Get
     End Property
 
