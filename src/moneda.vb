@@ -145,11 +145,11 @@ Public Class Moneda
     ''' Relies on rows with id 1 and 2 existing, and each call queries the database again.
     ''' </summary>
     Public Shared Function Quetzales() As Moneda
-        Return New Moneda(1)
+        Return New Moneda(Monedas.Quetzales)
     End Function
 
     Public Shared Function Dolares() As Moneda
-        Return New Moneda(2)
+        Return New Moneda(Monedas.Dolares)
     End Function
 
     Public Shared Function lista() As DataTable
