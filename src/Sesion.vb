@@ -132,7 +132,7 @@ Public Module Sesion
     Public rango_al As Date = Today
     Public fecha_al As Date = Today
     Public ultimaSerieVenta As Integer
-    Public ultimoVendedor As Integer = 1
+    Public ultimoVendedor As Integer = Vendedor.Ninguno
     Public ultimaBodega As Integer
 
     Private _importaciones As New Dictionary(Of ImportarExcelTipo, List(Of ColumnaXls))
