@@ -548,7 +548,7 @@ Public Class Usuario
 
         ' A cheap change signal: the sum of inserted, updated and deleted tuples of usuarios from
         ' PostgreSQL statistics. The list is reloaded only when this number moves.
-        Dim tmp As Integer = Utilidades.nz_integer( _
+        Dim cambios As Integer = Utilidades.nz_integer( _
         Dal.Pg.Query.scalar("select COALESCE(n_tup_ins + n_tup_upd + n_tup_del, 0) AS cambios " & _
                             "FROM pg_stat_user_tables WHERE schemaname='public' AND relname='usuarios'"))
 
@@ -560,11 +560,11 @@ Public Class Usuario
 
         If IsNothing(listaUsuarios) Then
             listaUsuarios = Dal.Pg.Query.tabla(query_)
-            cambiosListaUsuarios = tmp
+            cambiosListaUsuarios = cambios
         Else
             'hay algo cambiado. 
-            If tmp <> cambiosListaUsuarios Then
-                cambiosListaUsuarios = tmp
+            If cambios <> cambiosListaUsuarios Then
+                cambiosListaUsuarios = cambios
                 listaUsuarios = Dal.Pg.Query.tabla(query_)
             End If
         End If
@@ -573,7 +573,7 @@ Public Class Usuario
         Return listaUsuarios
     End Function
     Shared Function lista_todos() As DataTable
-        Dim tmp As Integer = Utilidades.nz_integer( _
+        Dim cambios As Integer = Utilidades.nz_integer( _
         Dal.Pg.Query.scalar("select COALESCE(n_tup_ins + n_tup_upd + n_tup_del, 0) AS cambios " & _
                             "FROM pg_stat_user_tables WHERE schemaname='public' AND relname='usuarios'"))
 
@@ -585,11 +585,11 @@ Public Class Usuario
         If IsNothing(listaUsuariosTodos) Then
             listaUsuariosTodos = Dal.Pg.Query.tabla(query_)
             listaUsuariosTodos.Rows.Add("%", "< todos >")
-            cambiosListaUsuarios = tmp
+            cambiosListaUsuarios = cambios
         Else
             'hay algo cambiado. 
-            If tmp <> cambiosListaUsuarios Then
-                cambiosListaUsuarios = tmp
+            If cambios <> cambiosListaUsuarios Then
+                cambiosListaUsuarios = cambios
                 listaUsuariosTodos = Dal.Pg.Query.tabla(query_)
                 listaUsuariosTodos.Rows.Add("%", "< todos >")
             End If
