@@ -106,13 +106,13 @@ Public Class Permiso
     Public Sub cargarPermitidos(Optional usuario As Integer = 0)
         _permitidos = New List(Of Integer)
         If usuario = 0 Then usuario = DORSANIA.Usuario.id_por_usuario(Dal.Pg.ConnString.usuario)
-        Dim tabla = Dal.Pg.Query.reader(String.Format("SELECT tarea FROM permisos WHERE usuario={0}", Utilidades.fix(usuario, True, False), True))
-        If tabla.HasRows Then
-            While tabla.Read
-                _permitidos.Add(tabla.GetInt32(0))
+        Dim dr = Dal.Pg.Query.reader(String.Format("SELECT tarea FROM permisos WHERE usuario={0}", Utilidades.fix(usuario, True, False), True))
+        If dr.HasRows Then
+            While dr.Read
+                _permitidos.Add(dr.GetInt32(0))
             End While
         End If
-        tabla.Close()
+        dr.Close()
     End Sub
 
     ''' <summary>
