@@ -1319,12 +1319,12 @@ Public Class Venta
 
     Public ReadOnly Property mensaje_transacciones_asociadas() As String Implements IAsociableConTransaccion.mensaje_transacciones_asociadas
         Get
-            Dim Str As String = String.Empty, dt As DataRow
-            For Each dt In transacciones_asociadas.Rows
-                Dim interno As String = Nz_string(dt.Item(0))
+            Dim Str As String = String.Empty, fila As DataRow
+            For Each fila In transacciones_asociadas.Rows
+                Dim interno As String = Nz_string(fila.Item(0))
                 ' Column 0 is the internal number and column 1 the date, which is parsed with the
                 ' current culture.
-                Dim fecha As Date = Date.Parse(CStr(dt.Item(1)))
+                Dim fecha As Date = Date.Parse(CStr(fila.Item(1)))
                 Str += interno & " (" & fecha.ToString("dd/MM/yyyy") & ")" & vbCrLf
             Next
 
