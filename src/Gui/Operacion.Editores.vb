@@ -18,69 +18,69 @@ Partial Public Class Operacion
         Dim id As Integer = dgvLista.SelectedRows(0).Cells("id").Value
         Dim tipo_doc As Integer = dgvLista.SelectedRows(0).Cells("tipo_doc").Value
 
-        ' Opens the editor for the first selected row only. Numeric codes are grouped by the
-        ' editor that handles them, so 5, 6, 7 and 8 all reach editar_transaccion. A code not
-        ' listed here, including an unknown one, does nothing.
+        ' Opens the editor for the first selected row only. Document types are grouped by the
+        ' editor that handles them, so Cheque, Deposito, DebitoBanco and CreditoBanco all reach
+        ' editar_transaccion. A code not listed here, including an unknown one, does nothing.
         Select Case tipo_doc
 
-            Case 9
+            Case TiposDocumento.NotaCreditoVenta
 
                 editar_nota_venta(id)
 
-            Case 1, 2, 30, 31
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.FYDUCA, TiposDocumento.DTO2989
                 editar_venta(id)
 
-            Case 5, 6
+            Case TiposDocumento.Cheque, TiposDocumento.Deposito
 
                 editar_transaccion(id)
 
-            Case 7, 8
+            Case TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
 
                 editar_transaccion(id)
 
-            Case 10
+            Case TiposDocumento.Poliza
 
                 editar_poliza(id)
 
-            Case 11, 22
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIvaEmitida
 
                 editar_retencion(id)
 
-            Case 16, 17
+            Case TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida
 
                 editar_retencion_isr(id)
 
-            Case 20
+            Case TiposDocumento.RetencionISRNoResidentes
 
                 editar_retencion_isr_no_residentes(id)
 
-            Case 12, 13
+            Case TiposDocumento.NotaCreditoCompra, TiposDocumento.NotaDebitoCompra
 
                 editar_nota_compra(id)
 
-            Case 3, 4, 14, 21
+            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion, TiposDocumento.FacturaEspecial
 
                 editar_compra(id)
 
-            Case 15
+            Case TiposDocumento.Cotizacion
 
                 editar_cotizacion(id)
 
-            Case 19 'Compra en Dólares
+            Case TiposDocumento.CompraDolares 'Compra en Dólares
 
                 editar_compra_dolares(id)
 
-            Case 23 'Orden de Compra
+            Case TiposDocumento.OrdenCompra 'Orden de Compra
 
                 editar_orden_compra(id)
 
-            Case 24 'Boleta de pago de sueldos
+            Case TiposDocumento.BoletaSueldo 'Boleta de pago de sueldos
 
                 editar_boleta_sueldo(id)
             ' Code 0 carries no numeric type, so the editor is chosen from the "tipo" text column.
             ' These strings must match that column exactly, including accents. An unmatched text
             ' opens nothing.
-            Case 0
+            Case TiposDocumento.Ninguno
                 Dim tipo As String
 
                 tipo = dgvLista.SelectedRows(0).Cells("tipo").Value
