@@ -597,9 +597,9 @@ Public Class HistorialCuentaContable
     Private Sub editar_retencion(id As Integer)
         Dim ret As New Retencion(id)
         Dim permiso As Boolean = False
-        ' A retention whose tipo_documento is 22 needs the emitted-retentions task; any other
-        ' needs the received one.
-        If ret.tipo_documento = 22 Then
+        ' A retention whose tipo_documento is RetencionIvaEmitida needs the emitted-retentions
+        ' task; any other needs the received one.
+        If ret.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
             permiso = Sesion.permitidos().tareaPermitida(Tarea.Tareas.RetencionesEmitidas)
         Else
             permiso = Sesion.permitidos().tareaPermitida(Tarea.Tareas.RetencionesRecibidas)
