@@ -836,7 +836,7 @@ Public Class HojaTrabajo
             End Try
         Else
             'Constructor de nueva hoja de trabajo
-            Me.tipo_documento = 29
+            Me.tipo_documento = TiposDocumento.HojaTrabajo
         End If
 
     End Sub
