@@ -209,13 +209,13 @@ Partial Public Class Proyectos
                 Me.dgvLista.Columns("fecha_vence").Visible = False
                 Me.dgvLista.Columns("siguiente_proyecto").Visible = False
                 Me.txtAl.Enabled = False
-            Case 1
+            Case Ver.Cerrados
                 dtLista = Proyecto.lista_cerrados()
                 Me.dgvLista.Columns("fecha_fin").Visible = True
                 Me.dgvLista.Columns("fecha_vence").Visible = False
                 Me.dgvLista.Columns("siguiente_proyecto").Visible = False
                 Me.txtAl.Enabled = False
-            Case 2
+            Case Ver.PorVencer
                 Me.txtAl.Enabled = True
                 ' For Por Vencer and Vencidos, an empty date falls back to
                 ' Utilidades.ultimo_dia_mes for today's month and year before the list is queried.
@@ -224,14 +224,14 @@ Partial Public Class Proyectos
                 Me.dgvLista.Columns("fecha_fin").Visible = True
                 Me.dgvLista.Columns("fecha_vence").Visible = True
                 Me.dgvLista.Columns("siguiente_proyecto").Visible = True
-            Case 3
+            Case Ver.Vencidos
                 Me.txtAl.Enabled = True
                 If (txtAl.Fecha = Nothing) Then Me.txtAl.Fecha = Utilidades.ultimo_dia_mes(Date.Today.Month, Date.Today.Year)
                 dtLista = Proyecto.lista_vencidos(Me.txtAl.Fecha)
                 Me.dgvLista.Columns("fecha_fin").Visible = True
                 Me.dgvLista.Columns("fecha_vence").Visible = True
                 Me.dgvLista.Columns("siguiente_proyecto").Visible = True
-            Case 4
+            Case Ver.Todos
                 dtLista = Proyecto.lista_completa
                 Me.dgvLista.Columns("fecha_fin").Visible = True
                 Me.dgvLista.Columns("fecha_vence").Visible = False
