@@ -208,14 +208,14 @@ Public Class ImportarExcelFacturasEspeciales
                     ' A goods amount gives book 3, a services amount gives book 4, and neither
                     ' gives the default book. For example, bienes 0 and servicios 50 ends at 4.
                     ' The montoServicio check must stay after the montoBienes check.
-                    Dim libro As Int32 = 3
+                    Dim libro As Int32 = LibroIva.Tipos.Compras
 
                     If montoBienes = 0 Then
-                        libro = 4
+                        libro = LibroIva.Tipos.ComprasServicios
                     End If
 
                     If montoServicio = 0 Then
-                        libro = 3
+                        libro = LibroIva.Tipos.Compras
                     End If
 
                     If montoBienes = 0 And montoServicio = 0 Then

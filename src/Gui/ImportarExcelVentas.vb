@@ -290,7 +290,7 @@ Public Class ImportarExcelVentas
                         If .tipo_documento = TiposDocumento.FacturaVenta Then
                             .iva = Sesion.iva
                             .fiscal = True
-                            If .libro_iva = 8 Then
+                            If .libro_iva = LibroIva.Tipos.VentasExento Then
                                 .iva = Decimal.Zero
                             End If
                             If .es_exportacion Then
@@ -316,14 +316,14 @@ Public Class ImportarExcelVentas
                         ' Book by which amount is present: bienes gives 1, servicios gives 2,
                         ' exento gives 8, all zero gives the chosen default. Example: bienes 0,
                         ' servicios 150, exento 0 gives book 2.
-                        Dim libroSeleccionado As Integer = 1
-                        If bienes = Decimal.Zero Then libroSeleccionado = 2
-                        If bienes = Decimal.Zero AndAlso servicios = Decimal.Zero Then libroSeleccionado = 8
+                        Dim libroSeleccionado As Integer = LibroIva.Tipos.Ventas
+                        If bienes = Decimal.Zero Then libroSeleccionado = LibroIva.Tipos.VentasServicios
+                        If bienes = Decimal.Zero AndAlso servicios = Decimal.Zero Then libroSeleccionado = LibroIva.Tipos.VentasExento
                         If bienes = Decimal.Zero And servicios = Decimal.Zero And exento = Decimal.Zero Then
                             libroSeleccionado = CInt(m_importar.getColumna(Columnas.libroDefault).ValorDefault)
                         End If
                         .libro_iva = libroSeleccionado
-                        If .tipo_documento = TiposDocumento.FacturaVenta AndAlso .libro_iva = 8 Then .iva = Decimal.Zero
+                        If .tipo_documento = TiposDocumento.FacturaVenta AndAlso .libro_iva = LibroIva.Tipos.VentasExento Then .iva = Decimal.Zero
 
                     End With
 
