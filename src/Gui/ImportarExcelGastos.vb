@@ -42,7 +42,7 @@ Public Class ImportarExcelGastos
         Me.Icon = My.Resources.clientes
         Me.txtTasa.Formato = Constantes.FMonedaTasa
         ' Overrides the designer's 2 decimals so the exchange rate keeps 5.
-        Me.txtTasa.decimales = 5
+        Me.txtTasa.decimales = Constantes.decimales_tasa
         Me.txtTasa.numero = Sesion.parametros.tasa_dolares
 
         Me.cargar_cbbs()

@@ -38,7 +38,7 @@ Public Class ImportarExcelVentas
         Me.Icon = My.Resources.clientes
 
         txtTasa.Formato = Constantes.FMonedaTasa
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         txtTasa.numero = Sesion.parametros.tasa_dolares
 
         ' cbbTipo is still empty here, so the series list starts with type 1. It is reloaded when
