@@ -40,7 +40,7 @@ Partial Public Class ParametrosGenerales
         ' Five decimals for the dollar exchange rate, so a rate such as 7.12345 keeps all its
         ' digits.
         txtTasa.Formato = FMonedaTasa
-        txtTasa.decimales = 5
+        txtTasa.decimales = decimales_tasa
         ' The unit price decimal count cannot go below zero.
         txtDecimalesPrecioUnitario.Minimo = 0
 
