@@ -63,7 +63,7 @@ Public Class ImportarExcelLineasConteo
 
 
     Public Function crearLineas() As List(Of IHijoImportableXls)
-        Dim lse As New List(Of IHijoImportableXls)
+        Dim lineas As New List(Of IHijoImportableXls)
 
         Dim fila As Integer = 1
         ' With a title row the first data row is reported as 2; without one it is reported as 1.
@@ -114,7 +114,7 @@ Public Class ImportarExcelLineasConteo
                     End If
                 End With
 
-                lse.Add(linea)
+                lineas.Add(linea)
                 fila += 1
             Catch ex As InvalidCastException
                 Throw New ImportarXlsException( _
@@ -123,7 +123,7 @@ Public Class ImportarExcelLineasConteo
             End Try
         Next
 
-        Return lse
+        Return lineas
     End Function
 
 
