@@ -52,8 +52,8 @@ Partial Public Class Login
         Try
             Conn.Open()
             Dim da As NpgsqlDataReader
-            Dim comango As New NpgsqlCommand("SELECT datname FROM pg_database WHERE datistemplate=false AND datname <> 'postgres' ORDER BY datname", Conn)
-            da = comango.ExecuteReader
+            Dim comando As New NpgsqlCommand("SELECT datname FROM pg_database WHERE datistemplate=false AND datname <> 'postgres' ORDER BY datname", Conn)
+            da = comando.ExecuteReader
             Dim strCollection As New AutoCompleteStringCollection
             Do While da.Read
                 strCollection.Add(da.GetString(0))
