@@ -92,7 +92,7 @@ Public Class ImportarHojas
             End If
 
             Dim feriados_fechas As New List(Of String), feriados_nombres As New List(Of String)
-            Dim string1 = "NULL", string2 = "NULL"
+            Dim arreglo_fechas = "NULL", arreglo_nombres = "NULL"
             If dgvLista.Rows.Count > 0 Then
                 For Each fila As DataGridViewRow In dgvLista.Rows
                     ' Rows without a date, such as the grid's blank entry row, are skipped along
@@ -106,8 +106,8 @@ Public Class ImportarHojas
                 ' Both arguments become PostgreSQL array literals between '{ and }'. With no dated
                 ' rows they stay NULL.
                 If feriados_fechas.Count > 0 Then
-                    string1 = Utilidades.build_criterio("'{", feriados_fechas, "}'", False)
-                    string2 = Utilidades.build_criterio("'{", feriados_nombres, "}'", False)
+                    arreglo_fechas = Utilidades.build_criterio("'{", feriados_fechas, "}'", False)
+                    arreglo_nombres = Utilidades.build_criterio("'{", feriados_nombres, "}'", False)
                 End If
             End If
 
@@ -116,7 +116,7 @@ Public Class ImportarHojas
                                                  Utilidades.fix(txtDesde.Fecha, True, False),
                                                  Utilidades.fix(txtHasta.Fecha, True, False),
                                                  Utilidades.fix(comboEmpresa.SelectedItem.ToString(), True, False),
-                                                 string1, string2, Utilidades.fix(CInt(cbbRubro.SelectedValue), True, False)))
+                                                 arreglo_fechas, arreglo_nombres, Utilidades.fix(CInt(cbbRubro.SelectedValue), True, False)))
 
             MessageBox.Show("Hojas importadas con éxito.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
