@@ -135,7 +135,7 @@ Public Class ImportarExcelDetalleVentas
                                 Throw New ImportarXlsException(String.Format("Error en la fila {0}" & vbCrLf & "El " &
                                                                              "precio debe ser igual o mayor a 0.",
                                                                              fila_excel.ToString(), .monto))
-                            .monto = Moneda.deDolares(.monto_dolares, ventaFactura.tasa_dolares, GetlPrecision())
+                            .monto = Moneda.deDolares(.monto_dolares, ventaFactura.tasa_dolares, decimalesPrecio())
                         Else
                             .monto = Utilidades.nz_decimal(m_importar.valor(Columnas.precio, fila))
 
@@ -144,7 +144,7 @@ Public Class ImportarExcelDetalleVentas
                                     "Error en la fila {0}" & vbCrLf & "El precio debe ser igual o mayor a 0.",
                                     fila_excel.ToString(), .monto))
 
-                            .monto_dolares = Moneda.aDolares(.monto, ventaFactura.tasa_dolares, GetlPrecision())
+                            .monto_dolares = Moneda.aDolares(.monto, ventaFactura.tasa_dolares, decimalesPrecio())
                         End If
 
                         'validaciones que ameritan un mensaje de alerta pero no permiten grabar
@@ -281,7 +281,7 @@ Public Class ImportarExcelDetalleVentas
     ''' Decimals kept when a unit price is converted between quetzales and dollars: those of the
     ''' sales unit prices in the parameters.
     ''' </summary>
-    Private Function GetlPrecision() As Integer
+    Private Function decimalesPrecio() As Integer
         Return Sesion.parametros.decimales_precio_unitario_ventas
     End Function
 End Class
