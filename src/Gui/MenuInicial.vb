@@ -48,8 +48,8 @@ Public Class MenuInicial : Implements IFormPadre
         Dim vercompuesta = String.Format("{0}.{1}", v.Major, v.Minor)
 
         ' Si el titulo del ejecutable no es el estándar, es versión revendida.
-        Dim arr = My.Application.Info.Title
-        If arr <> "Q3" Then vercompuesta &= "-" & arr
+        Dim tituloEjecutable = My.Application.Info.Title
+        If tituloEjecutable <> "Q3" Then vercompuesta &= "-" & tituloEjecutable
         Me.Text = String.Format("{0} :: {1} - {2}", title, Dal.Pg.ConnString.db, dbversion)
         ' Icono del programa
         Me.Icon = My.Resources.parametros
