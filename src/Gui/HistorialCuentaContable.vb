@@ -708,7 +708,7 @@ Public Class HistorialCuentaContable
         dgvDebe.ClearSelection()
     End Sub
     ' seleccion en load
-    Private Sub HistorialProducto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub HistorialCuentaContable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         dgvDebe.ClearSelection()
         dgvHaber.ClearSelection()
     End Sub
