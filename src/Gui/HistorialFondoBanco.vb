@@ -243,7 +243,7 @@ Public Class HistorialFondoBanco
         StatusStrip1.Items.Clear()
     End Sub
 
-    Private Sub HistorialProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub HistorialFondoBanco_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         dgvIngresos.ClearSelection()
         dgvEgresos.ClearSelection()
     End Sub
