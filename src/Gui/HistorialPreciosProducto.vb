@@ -293,7 +293,7 @@ Public Class HistorialPreciosProducto
             End Try
         End If
     End Sub
-    Private Sub HistorialProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub HistorialPreciosProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.dgvLista.ClearSelection()
 

@@ -307,7 +307,7 @@ Public Class IntegracionCostoProducto
         End Try
     End Sub
 
-    Private Sub HistorialProducto_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub IntegracionCostoProducto_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         dgvLista.ClearSelection()
     End Sub
 

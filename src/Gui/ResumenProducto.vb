@@ -133,7 +133,7 @@ Public Class ResumenProducto
         End If
     End Sub
 
-    Private Sub HistorialProducto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ResumenProducto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.dgvIngresos.ClearSelection()
     End Sub
 
