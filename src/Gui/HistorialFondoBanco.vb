@@ -341,7 +341,7 @@ Public Class HistorialFondoBanco
     ''' KeyPreview lets the form see Escape before the focused control. Clearing the text removes
     ''' the filter through TextChanged.
     ''' </summary>
-    Private Sub HistorialCuentaBancaria_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub HistorialFondoBanco_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Clear()
         End If

@@ -364,7 +364,7 @@ Public Class HistorialProyecto
         filtrar()
         sumar_seleccion(dgvLista.SelectedRows)
     End Sub
-    Private Sub HistorialContacto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub HistorialProyecto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets Escape clear the search from any control. The clear raises TextChanged,
         ' which refilters.
         If e.KeyCode = Keys.Escape Then txtBuscar.Clear()

@@ -45,7 +45,7 @@ Public Class RepartirEnFondos
         Me.Icon = My.Resources.caja
     End Sub
 
-    Private Sub RepartirEnProyectos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub RepartirEnFondos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txtMonto.numero = 0D
 
         calcular_porcentaje()
@@ -377,7 +377,7 @@ Public Class RepartirEnFondos
         End Select
     End Sub
 
-    Private Sub RepartirEnProyectos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub RepartirEnFondos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so Escape reaches the form from any child control and cancels the
         ' current entry.
         If e.KeyCode = Keys.Escape Then limpiar()

@@ -163,7 +163,7 @@ Public Class RubrosProyectos
         filtrar()
     End Sub
 
-    Private Sub Categorias_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub RubrosProyectos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             ' KeyPreview is set, so Escape works from any control. Clearing the text raises
             ' TextChanged, which refilters the list.
