@@ -109,7 +109,7 @@ Public Class MarcasVehiculo
     ''' KeyPreview is on, so Escape clears the search from any control, and the text change
     ''' refilters the list.
     ''' </summary>
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub MarcasVehiculo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()

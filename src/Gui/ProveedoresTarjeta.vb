@@ -58,7 +58,7 @@ Public Class ProveedoresTarjeta
     End Sub
 
 
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub ProveedoresTarjeta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             ' Setting Text fires TextChanged, which refilters with no search text. KeyPreview lets
             ' the form see Escape while the list has focus.

@@ -111,7 +111,7 @@ Public Class TiposVehiculo
     ''' KeyPreview is on, so Escape clears the search from any control, and the text change
     ''' refilters the list.
     ''' </summary>
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub TiposVehiculo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()
