@@ -108,7 +108,7 @@ Public Class ListasOpcionesCampos
     Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
         filtrar()
     End Sub
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub ListasOpcionesCampos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets Escape clear the search from any control.
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty

@@ -86,7 +86,7 @@ Public Class ListasPrecios
         Me.filtrar()
     End Sub
 
-    Private Sub ListaBancos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub ListasPrecios_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets the form see Escape; clearing the text resets the filter through
         ' TextChanged.
         If e.KeyCode = Keys.Escape Then Me.txtBuscar.Text = String.Empty : Me.txtBuscar.Focus()

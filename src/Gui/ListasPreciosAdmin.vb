@@ -14,7 +14,7 @@ Public Class ListasPreciosAdmin
     Private WithEvents f_redondeo As SeleccionarRedondeoListaPrecios
 
 
-    Private Sub LimitesDescuentosProductos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ListasPreciosAdmin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Inicializar las propiedades del formulario
         Me.Icon = My.Resources.catalogo
         Me.Text = "Listas de Precios"

@@ -62,7 +62,7 @@ Public Class MotivosAjustes
     ''' <summary>
     ''' KeyPreview is on, so Escape reaches the form from any child control.
     ''' </summary>
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub MotivosAjustes_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()

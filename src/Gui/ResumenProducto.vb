@@ -126,7 +126,7 @@ Public Class ResumenProducto
         Me.dgvIngresos.ClearSelection()
     End Sub
 
-    Private Sub HistorialProducto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub ResumenProducto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F5 Then
             Me.cargarListas()
             Me.calcularTotales()

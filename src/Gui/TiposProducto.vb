@@ -113,7 +113,7 @@ Public Class TiposProducto
     ''' KeyPreview lets Escape reach here from any control. Clearing the text fires TextChanged,
     ''' which removes the filter.
     ''' </summary>
-    Private Sub Categorias_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub TiposProducto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 txtBuscar.Text = String.Empty
