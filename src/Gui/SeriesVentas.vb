@@ -512,7 +512,7 @@ Public Class SeriesVentas
     ''' <summary>
     ''' Receives keys from every control because KeyPreview is True. Escape cancels an edit.
     ''' </summary>
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub SeriesVentas_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             modo_agregar = True

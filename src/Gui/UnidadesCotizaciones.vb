@@ -118,7 +118,7 @@ Public Class UnidadesCotizaciones
     filtrar()
   End Sub
 
-  Private Sub Categorias_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+  Private Sub UnidadesCotizaciones_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
     If e.KeyCode = Keys.Escape Then
       Me.txtBuscar.Text = String.Empty
       Me.txtBuscar.Focus()

@@ -102,7 +102,7 @@ Public Class Vencimientos
         filtrar()
     End Sub
 
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Vencimientos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()
