@@ -131,7 +131,7 @@ Public Class ListaReportesContablesPersonalizados
         Me.filtrar()
     End Sub
 
-    Private Sub ListaBancos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub ListaReportesContablesPersonalizados_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Windows.Forms.Keys.Escape Then
             Me.txtBuscar.Text = String.Empty
             Me.txtBuscar.Focus()

@@ -273,7 +273,7 @@ Public Class MesesAbiertos
     ''' <summary>
     ''' KeyPreview is on, so Escape reaches the form even when a child control has focus.
     ''' </summary>
-    Private Sub EditarLineasCompra_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MesesAbiertos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode.Equals(Keys.Escape) Then
             e.SuppressKeyPress = True
             modo_agregar = True
