@@ -108,7 +108,7 @@ Public Class PerfilesImportacion
     ''' KeyPreview is on, so Escape clears the search from any control. The cleared text also fires
     ''' TextChanged, which refilters the list.
     ''' </summary>
-    Private Sub ListaBancos_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub PerfilesImportacion_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()

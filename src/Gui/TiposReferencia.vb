@@ -120,7 +120,7 @@ Public Class TiposReferencia
         filtrar()
     End Sub
 
-    Private Sub ListaBancos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub TiposReferencia_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.Escape Then
 
