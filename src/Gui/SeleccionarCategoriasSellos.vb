@@ -19,7 +19,7 @@ Public Class SeleccionarCategoriasSellos
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
 
     End Sub
-    Private Sub SeleccionarCategorias_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub SeleccionarCategoriasSellos_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.lstCategorias.Sorted = True
         If Me.opcion_todas = False Then
             ' Collapses the radio-button row so only the list is shown.
