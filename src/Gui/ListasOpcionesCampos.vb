@@ -116,7 +116,7 @@ Public Class ListasOpcionesCampos
         End If
     End Sub
 
-    Private Sub lstCategorias_KeyDown(sender As Object, e As KeyEventArgs) Handles lista.KeyDown
+    Private Sub lista_KeyDown(sender As Object, e As KeyEventArgs) Handles lista.KeyDown
         ' Enter and Delete are ignored while nothing is selected.
         If lista.SelectedIndex <> -1 Then
             Select Case e.KeyCode
@@ -135,7 +135,7 @@ Public Class ListasOpcionesCampos
         End If
     End Sub
 
-    Private Sub lstCategorias_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lista.DoubleClick
+    Private Sub lista_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lista.DoubleClick
         If lista.SelectedIndex <> -1 Then
             f_editar = New EditarListaTipoProducto(lista.SelectedValue)
             f_editar.ShowDialog()

@@ -69,7 +69,7 @@ Public Class MotivosAjustes
         End If
     End Sub
 
-    Private Sub lstCategorias_KeyDown(sender As Object, e As KeyEventArgs) Handles lstMotivos.KeyDown
+    Private Sub lstMotivos_KeyDown(sender As Object, e As KeyEventArgs) Handles lstMotivos.KeyDown
         If lstMotivos.SelectedIndex <> -1 Then
             Select Case e.KeyCode
                 Case Keys.Enter
@@ -110,7 +110,7 @@ Public Class MotivosAjustes
         End If
     End Sub
 
-    Private Sub lstCategorias_DoubleClick(sender As Object, e As EventArgs) Handles lstMotivos.DoubleClick
+    Private Sub lstMotivos_DoubleClick(sender As Object, e As EventArgs) Handles lstMotivos.DoubleClick
         editar_motivo()
     End Sub
 

@@ -121,7 +121,7 @@ Public Class TiposProducto
         End Select
     End Sub
 
-    Private Sub lstCategorias_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lista.KeyDown
+    Private Sub lista_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lista.KeyDown
         If lista.SelectedIndex <> -1 Then
             Select Case e.KeyCode
                 Case Keys.Enter
@@ -139,7 +139,7 @@ Public Class TiposProducto
         End If
     End Sub
 
-    Private Sub lstCategorias_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lista.DoubleClick
+    Private Sub lista_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lista.DoubleClick
         If lista.SelectedIndex <> -1 Then
             f_editar = New EditarTipoProducto(CInt(lista.SelectedValue))
             f_editar.ShowDialog()
