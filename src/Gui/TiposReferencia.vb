@@ -135,7 +135,7 @@ Public Class TiposReferencia
 
     End Sub
 
-    Private Sub lstPerfiles_KeyDown(sender As Object, e As KeyEventArgs) Handles lstTipos.KeyDown
+    Private Sub lstTipos_KeyDown(sender As Object, e As KeyEventArgs) Handles lstTipos.KeyDown
 
         If Me.lstTipos.SelectedIndex <> -1 Then
             Select Case e.KeyCode
@@ -152,7 +152,7 @@ Public Class TiposReferencia
 
     End Sub
 
-    Private Sub lstPerfiles_DoubleClick(sender As Object, e As EventArgs) Handles lstTipos.DoubleClick
+    Private Sub lstTipos_DoubleClick(sender As Object, e As EventArgs) Handles lstTipos.DoubleClick
         If Me.lstTipos.SelectedIndex = -1 Then Return
         Me.editar()
     End Sub
