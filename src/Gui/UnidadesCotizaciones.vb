@@ -125,7 +125,7 @@ Public Class UnidadesCotizaciones
     End If
   End Sub
 
-  Private Sub lstMotivos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles listaUnidades.KeyDown
+  Private Sub listaUnidades_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles listaUnidades.KeyDown
     If Me.listaUnidades.SelectedIndex = -1 Then Return
     Select Case e.KeyCode
       Case Keys.Enter
@@ -140,7 +140,7 @@ Public Class UnidadesCotizaciones
     End Select
   End Sub
 
-  Private Sub lstMotivos_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles listaUnidades.DoubleClick
+  Private Sub listaUnidades_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles listaUnidades.DoubleClick
     If Me.listaUnidades.SelectedIndex = -1 Then Return
     editar()
   End Sub

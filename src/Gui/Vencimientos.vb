@@ -109,7 +109,7 @@ Public Class Vencimientos
         End If
     End Sub
 
-    Private Sub lstMotivos_KeyDown(sender As Object, e As KeyEventArgs) Handles lstVencimientos.KeyDown
+    Private Sub lstVencimientos_KeyDown(sender As Object, e As KeyEventArgs) Handles lstVencimientos.KeyDown
       If lstVencimientos.SelectedIndex <> -1 Then
          Select Case e.KeyCode
             Case Keys.Enter
@@ -126,7 +126,7 @@ Public Class Vencimientos
       End If
     End Sub
 
-    Private Sub lstMotivos_DoubleClick(sender As Object, e As EventArgs) Handles lstVencimientos.DoubleClick
+    Private Sub lstVencimientos_DoubleClick(sender As Object, e As EventArgs) Handles lstVencimientos.DoubleClick
         If lstVencimientos.SelectedIndex = -1 Then Return
         editar()
     End Sub
