@@ -311,19 +311,19 @@ Public Class RepartirEnFondos
     ''' Picking a fund fills the amount with what is still unassigned, so the user only edits it to
     ''' assign less.
     ''' </summary>
-    Private Sub cbbProyecto_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFondo.SelectedIndexChanged
+    Private Sub cbbFondo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFondo.SelectedIndexChanged
         If Not inicializado Then Exit Sub
         If cbbFondo.SelectedIndex = -1 Then Exit Sub
         cargar_fondo()
         calcular_porcentaje()
     End Sub
 
-    Private Sub txtPago_Validated(sender As Object, e As EventArgs) Handles txtMonto.Validated
+    Private Sub txtMonto_Validated(sender As Object, e As EventArgs) Handles txtMonto.Validated
         If Not inicializado Then Exit Sub
         calcular_porcentaje()
     End Sub
 
-    Private Sub cbbProyecto_TextChanged(sender As Object, e As EventArgs) Handles cbbFondo.TextChanged
+    Private Sub cbbFondo_TextChanged(sender As Object, e As EventArgs) Handles cbbFondo.TextChanged
         If Not inicializado Then Exit Sub
         ' Clearing the fund text resets the whole entry, including leaving edit mode.
         If String.IsNullOrEmpty(cbbFondo.Text) Then

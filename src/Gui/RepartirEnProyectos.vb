@@ -374,7 +374,7 @@ Public Class RepartirEnProyectos
         End If
     End Sub
 
-    Private Sub txtPago_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtMonto.Validated
+    Private Sub txtMonto_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtMonto.Validated
         If inicializado = True Then
             calcular_porcentaje()
         End If
