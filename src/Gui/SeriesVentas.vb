@@ -262,7 +262,7 @@ Public Class SeriesVentas
 
             ' DTE.
             chkElectronica.Checked = serie.es_electronica
-            ' Called by hand because modo_agregar is already False, so chkGface_CheckedChanged
+            ' Called by hand because modo_agregar is already False, so chkElectronica_CheckedChanged
             ' skips it. It unchecks Ticket and resets Líneas, so both are loaded below it.
             actualizar_electronica()
 
@@ -528,7 +528,7 @@ Public Class SeriesVentas
     ''' Only in add mode. While editing, lines and ticket are loaded from the record and must not be
     ''' reset by the load. modificar_linea forces lines to Maximum on save when DTE is checked.
     ''' </summary>
-    Private Sub chkGface_CheckedChanged(sender As Object, e As EventArgs) Handles chkElectronica.CheckedChanged
+    Private Sub chkElectronica_CheckedChanged(sender As Object, e As EventArgs) Handles chkElectronica.CheckedChanged
         If modo_agregar Then actualizar_electronica()
     End Sub
 
