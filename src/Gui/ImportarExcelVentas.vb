@@ -151,7 +151,7 @@ Public Class ImportarExcelVentas
     End Sub
 
     Private Sub cargar_cbbs_tipo()
-        Dim serieTipo As Integer = 1
+        Dim serieTipo As Integer = TiposDocumento.FacturaVenta
         If Me.cbbTipo.SelectedIndex > -1 Then serieTipo = CInt(DirectCast(cbbTipo.SelectedItem, DataRowView).Item("id"))
         With Me.cbbSerie
             .DataSource = SerieVenta.combo(serieTipo, False)
@@ -422,14 +422,14 @@ Public Class ImportarExcelVentas
 
     Private Sub cbbTipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbTipo.SelectedIndexChanged
         cargar_cbbs_tipo()
-        Dim serieTipo As Integer = 1
+        Dim serieTipo As Integer = TiposDocumento.FacturaVenta
         If Me.cbbTipo.SelectedIndex > -1 Then serieTipo = CInt(DirectCast(cbbTipo.SelectedItem, DataRowView).Item("id"))
-        ' The default VAT book can be chosen only for document type id 1.
-        cbbOpcionLibro.Enabled = serieTipo = 1
+        ' The default VAT book can be chosen only for FacturaVenta.
+        cbbOpcionLibro.Enabled = serieTipo = TiposDocumento.FacturaVenta
     End Sub
 
     Private Sub cbbSerie_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbSerie.SelectedIndexChanged
-        Dim serieTipo As Integer = 1
+        Dim serieTipo As Integer = TiposDocumento.FacturaVenta
         If Me.cbbTipo.SelectedIndex > -1 Then serieTipo = CInt(DirectCast(cbbTipo.SelectedItem, DataRowView).Item("id"))
         ' Changing the series proposes the next number for today's date. That number becomes the
         ' default when no number column is mapped.
