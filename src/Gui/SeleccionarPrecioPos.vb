@@ -3,7 +3,7 @@ Imports DORSANIA.General.Objetos
 Namespace Gui
 Public Class SeleccionarPrecioPos
     Public Event Seleccion(ByVal precio As Decimal, ByVal descuento As Decimal, ByVal cantidad As Decimal)
-    Public Event SeleccionPrecio(ByVal nuev As Decimal)
+    Public Event SeleccionPrecio(ByVal nuevo As Decimal)
     Private precioOriginal As Decimal
     Private descuentoOriginal As Decimal
 
