@@ -275,7 +275,7 @@ Public Class Sellos
                         ' All updates share one transaction, so if any row fails nothing is
                         ' changed; disposing the uncommitted transaction rolls it back.
                         For Each r As Object In Me.lstSellos.SelectedItems
-                            x.Parameters("@categoria").Value = CStr(cat)
+                            x.Parameters("@categoria").Value = cat
                             x.Parameters("@id").Value = CType(r, DataRowView)(0).ToString
                             x.ExecuteNonQuery()
                         Next
