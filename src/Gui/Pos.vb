@@ -166,7 +166,7 @@ Public Class Pos
                 .comision = New Vendedor(.vendedor).comision
                 .bodega = bodega
                 .lista_precios = Sesion.parametros.lista_precios_general
-                .tasa_dolares = Nz_decimal(Sesion.parametros.tasa_dolares)
+                .tasa_dolares = Sesion.parametros.tasa_dolares
                 .establecimiento = If(s.establecimiento > 0, s.establecimiento, Sesion.empresa.establecimiento)
                 .direccion_fiscal = If(String.IsNullOrEmpty(s.direccion_fiscal), Sesion.empresa.direccion_fiscal, s.direccion_fiscal)
                 .libro_iva = If(.lleva_iva, Venta.ultimoLibroIVA(.serie), 0)
