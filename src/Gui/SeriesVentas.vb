@@ -299,7 +299,7 @@ Public Class SeriesVentas
                 ' entry. agregar_linea and modificar_linea map -1 back to Integer.MinValue.
                 cbbBodega.SelectedValue = -1
             Else
-                cbbBodega.SelectedValue = Utilidades.nz_integer(serie.bodega)
+                cbbBodega.SelectedValue = serie.bodega
             End If
 
 
