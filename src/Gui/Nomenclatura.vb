@@ -115,7 +115,7 @@ Public Class Nomenclatura
     ''' <summary>
     ''' Its menu text is "Nueva Cuenta" (Shift+Insert), so it adds an account at the same level.
     ''' </summary>
-    Private Sub NuevaSubuentaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub NuevaSubcuentaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
      Handles NuevaSubcuentaToolStripMenuItem.Click
         insertar_arbol(True)
     End Sub
@@ -178,7 +178,7 @@ Public Class Nomenclatura
 
     End Sub
 
-    Private Sub ImprimirPolizasRenderCompleted(sender As Object, e As EventArgs) Handles Imprimir.RenderCompleted
+    Private Sub Imprimir_RenderCompleted(sender As Object, e As EventArgs) Handles Imprimir.RenderCompleted
         Try
             Dim form As PerpetuumSoft.Reporting.View.PreviewForm = New PerpetuumSoft.Reporting.View.PreviewForm(Imprimir)
             AddHandler form.ReportViewer.Actions("Export").Executing, New PerpetuumSoft.Reporting.Windows.Forms.Action.ExecutingEventHandler(AddressOf exportar_excel)
