@@ -204,12 +204,12 @@ Public Class ListasPreciosAdmin
         dv.RowFilter = condiciones
     End Sub
     Private Sub editar(objetoId As Object, objetoTipo As Object)
-        Dim objetoId2 As String = objetoId
+        Dim idCategoria As String = objetoId
         ' The cases must match the text of the tipo column exactly; any other type does nothing.
         Select Case objetoTipo
             Case "Categoría"
                 ' Category ids stay as text, while product ids are converted with CInt.
-                f_cat = New EditarCategoria(p.usar_grupos_categorias, objetoId2)
+                f_cat = New EditarCategoria(p.usar_grupos_categorias, idCategoria)
                 f_cat.ShowDialog()
             Case "Producto"
                 Dim cod As New Producto(CInt(objetoId))
