@@ -266,7 +266,7 @@ Public Class HistorialProyecto
             Exit Sub
         End If
         Dim form As FormEdicion
-        If tipo = 0 Then
+        If tipo = TiposDocumento.Ninguno Then
             If Not formsHijosNombre.ContainsKey(nombre_tipo) Then
                 formsHijosNombre(nombre_tipo) = New Hijos(Me)
             End If
