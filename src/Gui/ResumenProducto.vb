@@ -181,7 +181,7 @@ Public Class ResumenProducto
         e.Parameters("Al").Value = Me.dtAl.Value.Date
     End Sub
 
-    Private Sub Original_RenderCompleted(ByVal sender As Object, ByVal e As System.EventArgs) Handles Historial.RenderCompleted
+    Private Sub Historial_RenderCompleted(ByVal sender As Object, ByVal e As System.EventArgs) Handles Historial.RenderCompleted
         Try
             Dim vista As New PreviewReport(Me.Historial)
             vista.ReportViewer.Actions("SinglePage").ExecuteAction()
