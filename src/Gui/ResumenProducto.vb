@@ -14,7 +14,6 @@ Public Class ResumenProducto
 
         Me.Size = New Size(830, 595)
         Me.id = producto
-        Dim p As New Producto(producto)
         Me.crearColumnas()
         Me.dtAl.Value = Sesion.rango_al
         Me.dtDel.Value = Sesion.rango_del
