@@ -185,8 +185,6 @@ Public Class ImportarExcelDetalleVentas
     End Function
 
     Private Sub btnArchivo_Click(sender As Object, e As EventArgs) Handles btnArchivo.Click
-        Dim archivo As String = txtArchivo.Text
-
         Dim open As String = General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
 
         If Not String.IsNullOrEmpty(open) Then

@@ -197,8 +197,6 @@ Public Class ImportarExcelLineas
 
 
     Private Sub btnArchivo_Click(sender As System.Object, e As System.EventArgs) Handles btnArchivo.Click
-        Dim anterior As String = txtArchivo.Text
-
         Dim archivo As String = General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
         If Not String.IsNullOrEmpty(archivo) Then
             txtArchivo.Text = archivo

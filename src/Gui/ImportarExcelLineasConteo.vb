@@ -128,7 +128,6 @@ Public Class ImportarExcelLineasConteo
 
 
     Private Sub btnArchivo_Click(sender As System.Object, e As System.EventArgs) Handles btnArchivo.Click
-        Dim current_file As String = Me.txtArchivo.Text
         Dim file As String = DORSANIA.General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
         ' Cancelling the dialog keeps the previous file and its loaded data.
         If String.IsNullOrEmpty(file) Then

@@ -175,7 +175,6 @@ Public Class ImportarExcelLineasCotizacion
     End Function
 
     Private Sub btnArchivo_Click(sender As System.Object, e As System.EventArgs) Handles btnArchivo.Click
-        Dim dir As String = Me.txtArchivo.Text
         Dim archivo As String = DORSANIA.General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
         If Not String.IsNullOrEmpty(archivo) Then
             Me.txtArchivo.Text = archivo

@@ -91,7 +91,6 @@ Public Class ImportarExcelLineasMovimientoBodega
         Return resultado
     End Function
     Private Sub btnArchivo_Click(sender As Object, e As EventArgs) Handles btnArchivo.Click
-        Dim actual As String = Me.txtArchivo.Text
         Dim archivo As String = General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
         If Not String.IsNullOrEmpty(archivo) Then
             Me.txtArchivo.Text = archivo
@@ -111,7 +110,6 @@ Public Class ImportarExcelLineasMovimientoBodega
             Windows.Forms.MessageBox.Show("No hay nada guardado.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
-        Dim importar As ImportarXls = Me.m_importar
 
         Me.cbbOpcionCantidad.SelectedIndex = getIndex(Columnas.cantidad)
         Me.cbbOpcionCodigo.SelectedIndex = getIndex(Columnas.producto)

@@ -132,7 +132,6 @@ Public Class ImportarExcelLineasOrdenCompra
     Private Sub btnArchivo_Click(ByVal sender As System.Object,
                                  ByVal e As System.EventArgs) _
                                          Handles btnArchivo.Click
-        Dim anterior As String = txtArchivo.Text
         Dim archivo As String = Dialogos.openxls("Seleccione el archivo para importar...")
 
         If Not String.IsNullOrEmpty(archivo) Then

@@ -150,7 +150,6 @@ Public Class ImportarExcelLineasPoliza
         End If
 
         '|-> Aplicar al form
-        Dim i As ImportarXls = m_importar
         cbbOpcionCodigo.SelectedIndex = getIndex(Columnas.codigo)
         cbbOpcionDebe.SelectedIndex = getIndex(Columnas.debe)
         cbbOpcionHaber.SelectedIndex = getIndex(Columnas.haber)

@@ -171,7 +171,6 @@ Public Class ImportarExcelLineasReciboConsignacion
     ''' <param name="e"></param>
     Private Sub btnArchivo_Click(sender As Object, e As EventArgs) Handles btnArchivo.Click
         Dim archivo As String
-        Dim actual As String = txtArchivo.Text
 
         'Pedir el nombre del archivo
         archivo = Dialogos.openxls("Seleccione el archivo para importar...")

@@ -131,7 +131,6 @@ Public Class ImportarExcelPolizasCompras
     End Function
 
     Private Sub btnArchivo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArchivo.Click
-        Dim archivo As String = txtArchivo.Text
         Dim archivoAbrir As String = General.Controles.Dialogos.openxls("Seleccione el archivo para importar...")
         If Not String.IsNullOrEmpty(archivoAbrir) Then
             txtArchivo.Text = archivoAbrir
