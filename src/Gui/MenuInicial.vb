@@ -80,7 +80,6 @@ Public Class MenuInicial : Implements IFormPadre
 
     Private Sub MenuInicial_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim v = New Version(Application.ProductVersion)
-        Dim title = String.Format("{0} - {1}.{2}.{3}{4}", My.Application.Info.Title, v.Major, v.Minor, v.Build, IIf(v.Revision > 0, "." & v.Revision, ""))
         ' Chequear compatibilidad de versión con la base de datos
         Dim dbversion As String = Utilidades.nz_string(Dal.Pg.Query.scalar("SELECT version FROM parametros"))
         Dim vercompuesta = String.Format("{0}.{1}", v.Major, v.Minor)
