@@ -422,7 +422,7 @@ Partial Public Class Operacion
     Private Sub ImportarTransaccionesBancariasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportarTransaccionesBancariasToolStripMenuItem.Click
         ' Slot 1 of hijos_importar holds the bank-transaction profile window. Registering the new
         ' one lets the next click reuse it instead of opening another.
-        Dim perfil = DirectCast(hijos_importar.referencia(1), DORSANIA.Gui.ImportarPerfil)
+        Dim perfil = DirectCast(hijos_importar.referencia(PerfilImportacion.Destinos.TransaccionesBancarias), DORSANIA.Gui.ImportarPerfil)
         If Not se_puede_abrir(Of DORSANIA.Gui.ImportarPerfil)(perfil) Then
             perfil = New ImportarPerfil(PerfilImportacion.Destinos.TransaccionesBancarias)
             hijos_importar.registrar(perfil)
@@ -434,7 +434,7 @@ Partial Public Class Operacion
     Private Sub DocumentosSATToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DocumentosSATToolStripMenuItem.Click
         ' Slot 2 holds the SAT documents profile window; it is kept apart from slot 1 so both can
         ' be open at once.
-        Dim perfil = DirectCast(hijos_importar.referencia(2), DORSANIA.Gui.ImportarPerfil)
+        Dim perfil = DirectCast(hijos_importar.referencia(PerfilImportacion.Destinos.DocumentosSAT), DORSANIA.Gui.ImportarPerfil)
         If Not se_puede_abrir(Of DORSANIA.Gui.ImportarPerfil)(perfil) Then
             perfil = New ImportarPerfil(PerfilImportacion.Destinos.DocumentosSAT)
             hijos_importar.registrar(perfil)
