@@ -243,7 +243,7 @@ Public Class FondoBanco
       Dim fondo As New FondoBanco(idFondo)
       ' Funds with moneda 2 read the dollar balance column; every other value reads the
       ' local-currency one.
-      If fondo.moneda = 2 Then
+      If fondo.moneda = Monedas.Dolares Then
         sql = "SELECT saldo_dolares FROM saldos_fondos_bancos({0}) WHERE fondo_bancos = {1}"
       End If
 
@@ -266,7 +266,7 @@ Public Class FondoBanco
       Dim sql As String = "SELECT ingresos, egresos, saldo FROM movimiento_fondos_bancos({0}, {1}) WHERE fondo_bancos = {2}"
       Dim fondo As New FondoBanco(idFondo)
       ' Funds with moneda 2 read the dollar columns instead.
-      If fondo.moneda = 2 Then
+      If fondo.moneda = Monedas.Dolares Then
         'caso dollares
         sql = "SELECT ingresos_dolares, egresos_dolares, saldo_dolares FROM movimiento_fondos_bancos({0}, {1}) WHERE fondo_bancos = {2}"
       End If
