@@ -147,7 +147,7 @@ Partial Public Class Busqueda
             ' Only tipo_doc 1 and 2 are treated as sales. Other rows are skipped before procesadas
             ' is counted, so they appear in the selected total but not among processed or not
             ' sent.
-            If tipo <> 1 And tipo <> 2 Then Continue For
+            If tipo <> TiposDocumento.FacturaVenta And tipo <> TiposDocumento.ReciboVenta Then Continue For
 
             Dim venta As New Venta(CInt(row.Cells("id").Value))
             Dim serie As SerieVenta = venta.ref_serie
@@ -300,7 +300,7 @@ Partial Public Class Busqueda
             Dim row As DataGridViewRow = dgvLista.SelectedRows.Item(i)
             Dim tipo As Integer = CInt(row.Cells("tipo_doc").Value)
 
-            If tipo <> 1 And tipo <> 2 Then Continue For
+            If tipo <> TiposDocumento.FacturaVenta And tipo <> TiposDocumento.ReciboVenta Then Continue For
             ' Unlike the email loop, procesadas is counted before the electronic and
             ' already-certified checks, so those rows end up among the "no certificadas" in the
             ' summary.
