@@ -322,15 +322,15 @@ Public Class Caja
         dif_efectivo = Me.m_corte.efectivo - sistema_efectivo
         ' Each difference is counted minus system: positive means money over, negative means money
         ' short. For example, counted cash 500 against system 520 gives -20.
-        lblDiferenciaEfectivo.moneda = CType(dif_efectivo, Decimal)
+        lblDiferenciaEfectivo.moneda = dif_efectivo
 
         ' tarjeta
         dif_tarjeta = Me.m_corte.tarjeta - sistema_tarjeta
-        lblDiferenciaTarjeta.moneda = CType(dif_tarjeta, Decimal)
+        lblDiferenciaTarjeta.moneda = dif_tarjeta
 
         'cheque
         dif_cheque = Me.m_corte.cheque - sistema_cheque
-        Me.lblDiferenciaCheques.moneda = CType(dif_cheque, Decimal)
+        Me.lblDiferenciaCheques.moneda = dif_cheque
 
         'dólares
         dif_dolares = Me.m_corte.dolares - sistema_dolares
