@@ -701,7 +701,7 @@ Public Class EntregaVenta : Implements IOperable
 
         Dim vendedor = "< sin vendedor >"
         ' A sale with vendedor 1 prints the placeholder instead of a looked-up name.
-        If vta.vendedor <> 1 Then vendedor = vta.ref_vendedor.nombre_completo
+        If vta.vendedor <> DORSANIA.Vendedor.Ninguno Then vendedor = vta.ref_vendedor.nombre_completo
 
         ' fecha_cobro is the issue date plus vence days. For example, a sale issued on 1 March
         ' with vence 30 gives 31 March.
