@@ -103,7 +103,7 @@ Public Class Comisiones : Inherits Form
         Dim id As Integer
         id = CInt(dgvComisiones.SelectedRows(0).Cells(0).Value)
         ' The salesperson with id 1 is never opened here.
-        If id <> 1 Then
+        If id <> Vendedor.Ninguno Then
             ' An edit window already open for this id is reused instead of opening a second one.
             f = CType(Me.hijos.referencia(id), EditarVendedor)
             If Not Utilidades.se_puede_abrir(f) Then
@@ -185,7 +185,7 @@ Public Class Comisiones : Inherits Form
 
                     Dim vd As Vendedor
                     vd = New Vendedor(CInt(dgvComisiones.SelectedRows(0).Cells(0).Value))
-                    If vd.id <> 1 Then
+                    If vd.id <> Vendedor.Ninguno Then
                         If DialogResult.Yes = MessageBox.Show(String.Format(My.Resources.DeseaEliminar, "el vendedor .", vd.nombre_completo), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
 
                             Try
@@ -204,7 +204,7 @@ Public Class Comisiones : Inherits Form
                             vd = New Vendedor(CInt(fila.Cells(0).Value))
                             ' A salesperson with sales shows a message, and the loop continues
                             ' with the rest. The list is reloaded once, after all deletes.
-                            If vd.id <> 1 Then
+                            If vd.id <> Vendedor.Ninguno Then
                                 Try
                                     vd.delete()
                                 Catch ex As LlaveForaneaException
