@@ -624,34 +624,34 @@ Public Class EntregaVenta : Implements IOperable
     ''' </summary>
     Public Function impresion() As DataTable
 
-        Dim t1 = System.Type.GetType("System.String")
-        Dim t2 = System.Type.GetType("System.Decimal")
+        Dim tString = System.Type.GetType("System.String")
+        Dim tDecimal = System.Type.GetType("System.Decimal")
 
         Dim dt As New DataTable
-        dt.Columns.Add("numero_entrega", t1)
+        dt.Columns.Add("numero_entrega", tString)
         dt.Columns.Add("fecha_entrega", System.Type.GetType("System.DateTime"))
         dt.Columns.Add("hora_entrega", System.Type.GetType("System.TimeSpan"))
         dt.Columns.Add("tipo_entrega", System.Type.GetType("System.Int32"))
-        dt.Columns.Add("direccion", t1)
-        dt.Columns.Add("observaciones", t1)
-        dt.Columns.Add("para", t1)
-        dt.Columns.Add("firma", t1)
+        dt.Columns.Add("direccion", tString)
+        dt.Columns.Add("observaciones", tString)
+        dt.Columns.Add("para", tString)
+        dt.Columns.Add("firma", tString)
         dt.Columns.Add("fecha_venta", System.Type.GetType("System.DateTime"))
         dt.Columns.Add("fecha_cobro", System.Type.GetType("System.DateTime"))
-        dt.Columns.Add("numero_venta", t1)
-        dt.Columns.Add("serie_sat", t1)
-        dt.Columns.Add("numero_sat", t1)
-        dt.Columns.Add("nit", t1)
-        dt.Columns.Add("nombre_factura", t1)
-        dt.Columns.Add("observaciones_venta", t1)
-        dt.Columns.Add("monto_factura", t2)
-        dt.Columns.Add("cliente", t1)
-        dt.Columns.Add("vendedor", t1)
-        dt.Columns.Add("telefono", t1)
-        dt.Columns.Add("email", t1)
-        dt.Columns.Add("observaciones_cobro", t1)
-        dt.Columns.Add("direccion_cobro", t1)
-        dt.Columns.Add("hecho_por", t1)
+        dt.Columns.Add("numero_venta", tString)
+        dt.Columns.Add("serie_sat", tString)
+        dt.Columns.Add("numero_sat", tString)
+        dt.Columns.Add("nit", tString)
+        dt.Columns.Add("nombre_factura", tString)
+        dt.Columns.Add("observaciones_venta", tString)
+        dt.Columns.Add("monto_factura", tDecimal)
+        dt.Columns.Add("cliente", tString)
+        dt.Columns.Add("vendedor", tString)
+        dt.Columns.Add("telefono", tString)
+        dt.Columns.Add("email", tString)
+        dt.Columns.Add("observaciones_cobro", tString)
+        dt.Columns.Add("direccion_cobro", tString)
+        dt.Columns.Add("hecho_por", tString)
 
         ' hecho_por comes from the user stored in usuario.
         Dim u As New Usuario(DORSANIA.Usuario.id_por_usuario(usuario))
@@ -733,13 +733,13 @@ Public Class EntregaVenta : Implements IOperable
     ''' </summary>
     Public Function impresionTarjeta() As DataTable
 
-        Dim t1 = System.Type.GetType("System.String")
+        Dim tString = System.Type.GetType("System.String")
 
         Dim dt As New DataTable
-        dt.Columns.Add("para", t1)
-        dt.Columns.Add("saludo", t1)
-        dt.Columns.Add("firma", t1)
-        dt.Columns.Add("numero_entrega", t1)
+        dt.Columns.Add("para", tString)
+        dt.Columns.Add("saludo", tString)
+        dt.Columns.Add("firma", tString)
+        dt.Columns.Add("numero_entrega", tString)
 
         dt.Rows.Add(para, saludo, firma, numero)
 
