@@ -275,7 +275,7 @@ Public Class AsociadosComprasVentas
     ''' <summary>
     ''' Lets the owner react to the window closing, whether it was closed by cerrar or by the user.
     ''' </summary>
-    Private Sub ConsultaEntregas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub AsociadosComprasVentas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         RaiseEvent Cerrado()
     End Sub
 
