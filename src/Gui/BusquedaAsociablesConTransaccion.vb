@@ -85,7 +85,7 @@ Public Class BusquedaAsociablesConTransaccion
     ''' <summary>
     ''' With no row selected, Enter and Up in the grid do nothing until the user picks a row.
     ''' </summary>
-    Private Sub BusquedaAuxiliar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub BusquedaAsociablesConTransaccion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         dgvLista.ClearSelection()
     End Sub
 
@@ -367,7 +367,7 @@ Public Class BusquedaAsociablesConTransaccion
     ''' This works because KeyPreview is set, so the form sees Escape before the focused control
     ''' does.
     ''' </summary>
-    Private Sub BusquedaAuxiliar_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub BusquedaAsociablesConTransaccion_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             limpiar()
         End If

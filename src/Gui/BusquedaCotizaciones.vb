@@ -209,7 +209,7 @@ Public Class BusquedaCotizaciones
     ''' <summary>
     ''' KeyPreview lets Escape reach the form even while the grid or the textbox has focus.
     ''' </summary>
-    Private Sub BusquedaSalidasBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub BusquedaCotizaciones_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             limpiar()
         End If

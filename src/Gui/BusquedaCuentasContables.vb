@@ -128,7 +128,7 @@ Public Class BusquedaCuentasContables
         limpiar()
     End Sub
 
-    Private Sub BusquedaSalidasBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub BusquedaCuentasContables_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets Escape reach the form even when the grid or text box has focus.
         If e.KeyCode = Keys.Escape Then
             limpiar()

@@ -188,7 +188,7 @@ Public Class BusquedaHojasTrabajo
         limpiar()
     End Sub
 
-    Private Sub BusquedaSalidasBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub BusquedaHojasTrabajo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets the form see Escape first. Escape clears the search instead of closing.
         If e.KeyCode = Keys.Escape Then
             limpiar()

@@ -152,7 +152,7 @@ Public Class BusquedaPrestamosCuotasPendientes
         Call limpiar()
     End Sub
 
-    Private Sub BusquedaSalidasBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub BusquedaPrestamosCuotasPendientes_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview lets the form see Escape first; it clears the search instead of closing the
         ' window.
         If e.KeyCode = Keys.Escape Then

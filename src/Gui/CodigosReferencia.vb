@@ -455,7 +455,7 @@ Public Class CodigosReferencia
         ver_historial()
     End Sub
 
-    Private Sub Proyectos_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub CodigosReferencia_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview lets Shift+Enter reach this handler from any control.
         If e.KeyCode = Keys.Enter And e.Shift = True Then
             e.Handled = True
