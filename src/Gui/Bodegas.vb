@@ -101,7 +101,7 @@ Public Class Bodegas
         filtrar()
     End Sub
 
-    Private Sub Categorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Bodegas_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()

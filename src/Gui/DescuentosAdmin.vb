@@ -8,7 +8,7 @@ Public Class DescuentosAdmin
     Private WithEvents f_fechas As SeleccionarRango
 
 #Region "Eventos"
-    Private Sub LimitesDescuentosProductos_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub DescuentosAdmin_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = My.Resources.catalogo
         Me.Text = "Descuentos de Productos"
 
