@@ -174,7 +174,7 @@ Public Class EditarAnticiposVenta
         Call Utilidades.cerrar_si_se_puede(f_buscar)
     End Sub
 #End Region
-    Private Sub EditarLineasRecibosCaja_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarAnticiposVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' The form has KeyPreview on, so F1 works even while the grid has focus.
         If e.KeyCode = Keys.F1 Then
             buscar_documentos()
