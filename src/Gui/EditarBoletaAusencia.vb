@@ -142,7 +142,7 @@ Public Class EditarBoletaAusencia
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub EditarPrestamoEmpleado_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarBoletaAusencia_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.P AndAlso e.Control AndAlso Me.tipo = "Vacaciones" AndAlso btnImprimir.Enabled Then ver_reporte()
     End Sub
 

@@ -377,7 +377,7 @@ Public Class EditarBoletaSueldo
     ''' <summary>
     ''' Child windows are tied to this slip, so they are closed with it.
     ''' </summary>
-    Private Sub EditarSalidaBodega_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarBoletaSueldo_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas)
         Utilidades.cerrar_si_se_puede(f_lineas_poliza)
         Utilidades.cerrar_si_se_puede(f_contacto)
@@ -393,7 +393,7 @@ Public Class EditarBoletaSueldo
     ''' <summary>
     ''' KeyPreview is set on the form, so these shortcuts work whichever control has focus.
     ''' </summary>
-    Private Sub EditarSalidaBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarBoletaSueldo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If btnLineas.Enabled Then ver_lineas()
         ElseIf e.KeyCode = Keys.F2 Then
