@@ -91,7 +91,7 @@ Public Class ListaCategorias
         filtrar()
     End Sub
 
-    Private Sub Categorias_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub ListaCategorias_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Text = String.Empty
             txtBuscar.Focus()
