@@ -699,7 +699,7 @@ Public Class Bancos
     ''' Setting comboVista.SelectedIndex raises its event only when the index actually changes. The
     ''' explicit call rebuilds the columns even when the view was already 0.
     ''' </summary>
-    Private Sub cbbFiltro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles comboTipo.SelectedIndexChanged
+    Private Sub comboTipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles comboTipo.SelectedIndexChanged
         If Me.inicializado Then
             Dim tipo = Me.comboTipo.SelectedIndex = 0
             Me.cambiarTipo(tipo)
@@ -711,7 +711,7 @@ Public Class Bancos
         End If
     End Sub
 
-    Private Sub cbbFiltro_TextUpdate(sender As Object, e As EventArgs) Handles comboTipo.TextUpdate
+    Private Sub comboTipo_TextUpdate(sender As Object, e As EventArgs) Handles comboTipo.TextUpdate
         If Me.inicializado Then
             If String.IsNullOrEmpty(Me.comboTipo.Text) Then
                 Me.comboTipo.SelectedIndex = -1
