@@ -173,7 +173,7 @@ Public Class CategoriasServicios
         filtrar()
     End Sub
 
-    Private Sub AgregarNuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgregarToolStripMenuItem.Click
+    Private Sub AgregarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgregarToolStripMenuItem.Click
         If Not se_puede_abrir(f_buscar) Then
             f_buscar = New BusquedaProductosSimple(CategoriaServicio.lista_productos, False)
         End If
@@ -182,11 +182,11 @@ Public Class CategoriasServicios
         f_buscar.Focus()
     End Sub
 
-    Private Sub cbbMotivo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFiltro.SelectedIndexChanged
+    Private Sub cbbFiltro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFiltro.SelectedIndexChanged
         filtrar()
     End Sub
 
-    Private Sub cbbMotivo_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
+    Private Sub cbbFiltro_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
         If inicializado AndAlso String.IsNullOrEmpty(cbbFiltro.Text) Then
             cbbFiltro.SelectedIndex = -1
             filtrar()

@@ -163,14 +163,14 @@ Public Class CodigosProveedores
     Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
         filtrar()
     End Sub
-    Private Sub AgregarNuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgregarToolStripMenuItem.Click
+    Private Sub AgregarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgregarToolStripMenuItem.Click
         ' Always opens a new editor, without looking one up in hijos.
         Dim hijo As New EditarCodigoProveedor(Integer.MinValue)
         hijos.registrar(hijo)
         hijo.Show()
         hijo.Focus()
     End Sub
-    Private Sub cbbMotivo_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
+    Private Sub cbbFiltro_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
         If inicializado Then
             If String.IsNullOrEmpty(cbbFiltro.Text) Then
                 cbbFiltro.SelectedIndex = -1
