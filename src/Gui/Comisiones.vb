@@ -166,13 +166,13 @@ Public Class Comisiones : Inherits Form
         Me.hijos.registrar(f)
         f.Show()
     End Sub
-    Private Sub dgvAjustes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvComisiones.CellDoubleClick
+    Private Sub dgvComisiones_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvComisiones.CellDoubleClick
         ' A row index of -1 is the header row.
         If e.RowIndex = -1 Then Exit Sub
         editar()
     End Sub
 
-    Private Sub dgvAjustes_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvComisiones.KeyDown
+    Private Sub dgvComisiones_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvComisiones.KeyDown
         If dgvComisiones.SelectedRows.Count = 0 Then Exit Sub
         Select Case e.KeyCode
             Case Keys.Enter

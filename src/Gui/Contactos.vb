@@ -577,7 +577,7 @@ Public Class Contactos
 
     End Sub
 
-    Private Sub MovimientoCuentatodoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovimientoCuentaToolStripMenuItem.Click
+    Private Sub MovimientoCuentaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovimientoCuentaToolStripMenuItem.Click
 
         If Me.dgvLista.SelectedRows.Count = 0 Then Exit Sub
 
@@ -944,7 +944,7 @@ Public Class Contactos
 
     End Sub
 
-    Private Sub ImpresionCompra_GetReportParameter(ByVal sender As System.Object, ByVal e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) Handles ImpresionLiquidacion.GetReportParameter
+    Private Sub ImpresionLiquidacion_GetReportParameter(ByVal sender As System.Object, ByVal e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) Handles ImpresionLiquidacion.GetReportParameter
 
         If Me.dgvLista.SelectedRows.Count < 1 Then Exit Sub
 
