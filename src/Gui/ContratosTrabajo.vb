@@ -352,7 +352,7 @@ Partial Public Class ContratosTrabajo
         End Try
     End Sub
     'Permite asignarle el valor al parámtro "ubicacion" del informe y no mande a pedirlo
-    Private Sub Al_Contables_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) Handles Impresion.GetReportParameter
+    Private Sub Impresion_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) Handles Impresion.GetReportParameter
         e.Parameters("ubicacion").Value = Sesion.empresa.ubicacion
     End Sub
     Private Sub ImpresionTransaccionRenderCompleted(sender As Object, e As EventArgs) Handles Impresion.RenderCompleted

@@ -893,7 +893,7 @@ Public Class CuentasContables
         End If
     End Sub
 
-    Private Sub VerHistorialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerMayorToolStripMenuItem.Click
+    Private Sub VerMayorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerMayorToolStripMenuItem.Click
         ver_historial()
     End Sub
 

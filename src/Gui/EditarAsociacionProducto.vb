@@ -93,7 +93,7 @@ Public Class EditarAsociacionProducto
         End Try
     End Sub
 
-    Private Sub cbbAsociar_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbCodigo.SelectedIndexChanged
+    Private Sub cbbCodigo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbCodigo.SelectedIndexChanged
         ' Binding the lists and setting SelectedValue in the constructor raise this event before
         ' m_asociacion exists; the flag skips those calls.
         If Me.inicializado Then
