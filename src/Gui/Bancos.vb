@@ -1161,8 +1161,8 @@ Public Class Bancos
     ''' formato_otros.
     ''' </summary>
     Private Sub btnQuitar_Click(sender As Object, e As EventArgs) Handles btnQuitar.Click, btnQuitarOtros.Click
-        Dim form As String = "¿Desea borrar el formato? No se podrá recuperar después. Baje antes el formato a un archivo para guardar una copia."
-        If Not DialogResult.No = MessageBox.Show(form, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) Then
+        Dim mensaje As String = "¿Desea borrar el formato? No se podrá recuperar después. Baje antes el formato a un archivo para guardar una copia."
+        If Not DialogResult.No = MessageBox.Show(mensaje, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) Then
             Dim selRow As DataGridViewRow = Me.dgvLista.SelectedRows(0)
             Dim cb As New CuentaBancaria(nz_integer(selRow.Cells("id").Value))
             If CType(sender, Button).Name = "btnQuitar" Then
