@@ -1091,15 +1091,15 @@ Public Class Bancos
     Private Sub subirArchivo(archivo As String, Optional otros As Boolean = False)
         Dim selRow As DataGridViewRow = Me.dgvLista.SelectedRows(0)
         Dim formato = IO.File.ReadAllText(archivo)
-        Dim sv As New CuentaBancaria(nz_integer(selRow.Cells("id").Value))
+        Dim cb As New CuentaBancaria(nz_integer(selRow.Cells("id").Value))
         If Not otros Then
-            sv.formato_cheques = formato
+            cb.formato_cheques = formato
             selRow.Cells("tiene_formato_cheques").Value = True
         Else
-            sv.formato_otros = formato
+            cb.formato_otros = formato
             selRow.Cells("tiene_formato_otros").Value = True
         End If
-        sv.update()
+        cb.update()
         Me.actualizarBotones()
     End Sub
     ''' <summary>
@@ -1108,12 +1108,12 @@ Public Class Bancos
     Private Sub bajarArchivo(archivo As String, Optional otros As Boolean = False)
         Dim selRow As DataGridViewRow = Me.dgvLista.SelectedRows(0)
         Dim formato As String
-        Dim sv As New CuentaBancaria(nz_integer(selRow.Cells("id").Value))
+        Dim cb As New CuentaBancaria(nz_integer(selRow.Cells("id").Value))
 
         If Not otros Then
-            formato = sv.formato_cheques
+            formato = cb.formato_cheques
         Else
-            formato = sv.formato_otros
+            formato = cb.formato_otros
         End If
         IO.File.WriteAllText(archivo, formato)
         MessageBox.Show("Formato guardado con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
