@@ -493,10 +493,10 @@ Public Class Catalogo
     End Sub
     Private Sub eliminar()
 
-        Dim ptemp As Producto
-        ptemp = New Producto(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
+        Dim producto As Producto
+        producto = New Producto(CInt(dgvLista.SelectedRows(0).Cells(0).Value))
 
-        If DialogResult.No = MessageBox.Show(String.Format(My.Resources.DeseaEliminar, "el producto:", ptemp.nombre), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
+        If DialogResult.No = MessageBox.Show(String.Format(My.Resources.DeseaEliminar, "el producto:", producto.nombre), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             Exit Sub
         Else
             ' Permission is checked after the confirmation, and without it nothing is deleted.
@@ -505,7 +505,7 @@ Public Class Catalogo
                 Exit Sub
             End If
             Try
-                ptemp.delete()
+                producto.delete()
                 cargarProductos(chkInactivos.Checked)
                 filtrar()
             Catch ex As Exception
@@ -524,9 +524,9 @@ Public Class Catalogo
                 Exit Sub
             End If
             For Each row As DataGridViewRow In dgvLista.SelectedRows
-                Dim categoria As New Producto(CInt(row.Cells(0).Value))
+                Dim producto As New Producto(CInt(row.Cells(0).Value))
                 Try
-                    categoria.delete()
+                    producto.delete()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
