@@ -691,8 +691,8 @@ Public Class Catalogo
         Utilidades.cerrar_si_se_puede(f_importar)
         Utilidades.cerrar_si_se_puede(f_limites)
         Utilidades.cerrar_si_se_puede(f_descuentos)
-        For Each ventanax In f_agregar_texto
-            Utilidades.cerrar_si_se_puede(ventanax)
+        For Each ventana In f_agregar_texto
+            Utilidades.cerrar_si_se_puede(ventana)
         Next
 
 
