@@ -148,10 +148,10 @@ Public Class CodigosProveedores
         If MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "los códigos seleccionados"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Return
         ' Each code is deleted on its own. A failure is shown and the loop goes on with the rest,
         ' and the list is reloaded once at the end.
-        For Each lista As DataGridViewRow In dgvLista.SelectedRows
-            Dim miembro As New CodigoProveedor(lista.Cells(0).Value)
+        For Each fila As DataGridViewRow In dgvLista.SelectedRows
+            Dim codigo As New CodigoProveedor(fila.Cells(0).Value)
             Try
-                miembro.delete()
+                codigo.delete()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
