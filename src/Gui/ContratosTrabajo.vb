@@ -266,9 +266,9 @@ Partial Public Class ContratosTrabajo
 
     Private Sub btnSubir_Click(sender As Object, e As EventArgs) Handles btnSubir.Click
         'Subir el formato del cliente
-        Dim Nombre = New OpenFileDialog
+        Dim dlg = New OpenFileDialog
 
-        With Nombre
+        With dlg
             .Title = Application.ProductName
             .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
@@ -282,9 +282,9 @@ Partial Public Class ContratosTrabajo
 
     Private Sub btnBajar_Click(sender As Object, e As EventArgs) Handles btnBajar.Click
         'Bajar el formato del cliente
-        Dim Nombre = New SaveFileDialog
+        Dim dlg = New SaveFileDialog
 
-        With Nombre
+        With dlg
             .Title = Application.ProductName
             .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
@@ -317,9 +317,9 @@ Partial Public Class ContratosTrabajo
     End Sub
 
     Private Sub btnOriginal_Click(sender As Object, e As EventArgs) Handles btnOriginal.Click
-        Dim Nombre = New SaveFileDialog
+        Dim dlg = New SaveFileDialog
 
-        With Nombre
+        With dlg
             .Title = Application.ProductName
             .InitialDirectory = Application.StartupPath
             .Filter = "Formatos de impresión Q3 (*.rst)|*.rst"
