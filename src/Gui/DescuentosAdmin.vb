@@ -259,8 +259,8 @@ Public Class DescuentosAdmin
         For Each row As DataGridViewRow In dgvLista.SelectedRows
             Dim idDescuento As Integer = CInt(row.Cells("id").Value)
             Try
-                Dim mi As New DescuentoCantidad(idDescuento)
-                mi.delete()
+                Dim descuento As New DescuentoCantidad(idDescuento)
+                descuento.delete()
             Catch ex As Exception
                 MessageBox.Show(String.Format("No se pudo eliminar el descuento: {0}" & vbNewLine & ex.Message, nz_string(row.Cells("nombre").Value)), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
