@@ -302,9 +302,9 @@ Public Class EditarBoletaSueldo
                 ' If no advance is linked but one was before, it is released by clearing its
                 ' boleta_sueldo. Removing an advance on screen only reaches the database here.
                 ElseIf .anticipo_anterior > 0 Then
-                    Dim nuevo_anticipo As BoletaSueldoAnticipo = New BoletaSueldoAnticipo(.anticipo_anterior)
-                    nuevo_anticipo.boleta_sueldo = Integer.MinValue
-                    nuevo_anticipo.update()
+                    Dim anticipo_liberado As BoletaSueldoAnticipo = New BoletaSueldoAnticipo(.anticipo_anterior)
+                    anticipo_liberado.boleta_sueldo = Integer.MinValue
+                    anticipo_liberado.update()
                 End If
 
                 ' The amount is recalculated only after the advance link has been written.
