@@ -29,9 +29,7 @@ Public Class FELAnuladoCari
                 Return Errors.ToString
             ElseIf TypeOf Errors Is JObject Then
                 Dim error_obj As JObject = CType(Errors, JObject)
-                Dim sub_error As String = error_obj("message").ToString
-
-                Return sub_error
+                Return error_obj("message").ToString
             ElseIf Errors IsNot Nothing Then
                 ' Any other JSON shape, such as an array, falls back to its raw ToString text.
                 Return Errors.ToString
