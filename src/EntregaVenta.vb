@@ -759,12 +759,10 @@ Public Class EntregaVenta : Implements IOperable
         Dim pg As New ParametroGeneral()
         Dim costo = pg.costeo_ultima_compra
 
-        Dim dt = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_repartidores_realizados,
+        Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_repartidores_realizados,
                                      fix(del, True, False),
                                      fix(al, True, False),
                                      sel_cat), "tabla")
-
-        Return dt
 
     End Function
     Shared Function por_repartidor_pendientes(seleccion_categorias As List(Of String),
@@ -779,12 +777,10 @@ Public Class EntregaVenta : Implements IOperable
         Dim pg As New ParametroGeneral()
         Dim costo = pg.costeo_ultima_compra
 
-        Dim dt = Dal.Pg.Query.tabla(String.Format(My.Resources.qry_repartidores_pendientes,
+        Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_repartidores_pendientes,
                                      fix(del, True, False),
                                      fix(al, True, False),
                                      sel_cat), "tabla")
-
-        Return dt
 
     End Function
 End Class
