@@ -96,24 +96,24 @@ Public Class BusquedaCotizaciones
 
     Private Sub cargar_lista()
         Me.Cursor = Cursors.WaitCursor
-        Dim dataView1 As New DataView(Cotizacion.lista())
-        Me.dgvLista.DataSource = dataView1
+        Dim dv As New DataView(Cotizacion.lista())
+        Me.dgvLista.DataSource = dv
         Me.TotalToolStripStatusLabel.Text = Me.dgvLista.RowCount.ToString()
         Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub cargar_lista(id As Integer)
         Me.Cursor = Cursors.WaitCursor
-        Dim dataView1 As New DataView(Cotizacion.por_liquidar(id))
-        Me.dgvLista.DataSource = dataView1
+        Dim dv As New DataView(Cotizacion.por_liquidar(id))
+        Me.dgvLista.DataSource = dv
         Me.TotalToolStripStatusLabel.Text = Me.dgvLista.RowCount.ToString()
         Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub cargar_lista_hojas()
         Me.Cursor = Cursors.WaitCursor
-        Dim dataView1 As New DataView(Cotizacion.listaPorAsociarHojas())
-        Me.dgvLista.DataSource = dataView1
+        Dim dv As New DataView(Cotizacion.listaPorAsociarHojas())
+        Me.dgvLista.DataSource = dv
         Me.TotalToolStripStatusLabel.Text = Me.dgvLista.RowCount.ToString()
         Me.Cursor = Cursors.Default
     End Sub
