@@ -44,14 +44,14 @@ Public Class Bodegas
     Private Sub editar()
         Dim id = CInt(lstCategorias.SelectedValue)
 
-        Dim w1 = CType(hijos.referencia(id), EditarBodega)
-        If Not Utilidades.se_puede_abrir(w1) Then
-            w1 = New EditarBodega(id)
-            hijos.registrar(w1)
+        Dim f = CType(hijos.referencia(id), EditarBodega)
+        If Not Utilidades.se_puede_abrir(f) Then
+            f = New EditarBodega(id)
+            hijos.registrar(f)
         End If
 
-        w1.Show()
-        w1.Focus()
+        f.Show()
+        f.Focus()
     End Sub
 
     Private Sub eliminar()
@@ -128,9 +128,9 @@ Public Class Bodegas
     End Sub
 
     Private Sub btnNueva_Click(sender As Object, e As EventArgs) Handles btnNueva.Click
-        Dim w1 = New EditarBodega(Integer.MinValue)
-        hijos.registrar(w1)
-        w1.Show()
+        Dim f = New EditarBodega(Integer.MinValue)
+        hijos.registrar(f)
+        f.Show()
     End Sub
 
     Public Sub actualizar(ByVal id As Object) Handles hijos.Actualizar
