@@ -55,16 +55,16 @@ Public Class Bodegas
     End Sub
 
     Private Sub eliminar()
-        Dim cat = New Bodega(CInt(lstCategorias.SelectedValue))
+        Dim bodega = New Bodega(CInt(lstCategorias.SelectedValue))
 
         If DialogResult.Yes = MessageBox.Show(String.Format(My.Resources.DeseaEliminar, _
                                                              "la bodega", _
-                                                             cat.nombre), _
+                                                             bodega.nombre), _
                                               Application.ProductName, _
                                               MessageBoxButtons.YesNo, _
                                               MessageBoxIcon.Question) Then
             Try
-                cat.delete()
+                bodega.delete()
                 cargar_lista()
                 filtrar()
                 RaiseEvent Actualizado()
@@ -80,12 +80,12 @@ Public Class Bodegas
     Private Sub eliminar_varios()
         If DialogResult.Yes = MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "las bodegas seleccionadas"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             For Each e As DataRowView In lstCategorias.SelectedItems
-                Dim cat = New Bodega(CInt(e(0)))
+                Dim bodega = New Bodega(CInt(e(0)))
                 Try
-                    cat.delete()
+                    bodega.delete()
                 Catch ex As Dal.LlaveForaneaException
                     MessageBox.Show(String.Format("No se pudo eliminar la bodega {0} porque tiene movimientos asociados.", _
-                                                  cat.nombre), _
+                                                  bodega.nombre), _
                                     Application.ProductName, _
                                     MessageBoxButtons.OK, _
                                     MessageBoxIcon.Warning)
