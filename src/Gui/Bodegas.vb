@@ -12,13 +12,13 @@ Public Class Bodegas
     End Sub
 
     Private Sub cargar_lista()
-        Dim d_t = New DataView(Bodega.lista_mantenimiento())
+        Dim dv = New DataView(Bodega.lista_mantenimiento())
 
         With lstCategorias
             .BeginUpdate()
-            .DisplayMember = d_t.Table.Columns(1).ColumnName
-            .ValueMember = d_t.Table.Columns(0).ColumnName
-            .DataSource = d_t
+            .DisplayMember = dv.Table.Columns(1).ColumnName
+            .ValueMember = dv.Table.Columns(0).ColumnName
+            .DataSource = dv
             .EndUpdate()
         End With
     End Sub
