@@ -1214,9 +1214,9 @@ Public Class Catalogo
     ''' Prepare only renders the report. The preview window opens here once rendering finishes.
     ''' </summary>
     Private Sub ImpresionEtiquetasCatalogo_RenderCompleted(sender As Object, e As EventArgs) Handles ImpresionEtiquetasCatalogo.RenderCompleted
-        Dim PreviewReport As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasCatalogo)
-        PreviewReport.Icon = My.Resources.reportes
-        PreviewReport.Show(Me)
+        Dim preview As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasCatalogo)
+        preview.Icon = My.Resources.reportes
+        preview.Show(Me)
     End Sub
 
     ''' <summary>
@@ -1260,9 +1260,9 @@ Public Class Catalogo
     End Sub
 
     Private Sub ImpresionEtiquetasSerie_RenderCompleted(sender As Object, e As EventArgs) Handles ImpresionEtiquetasSerie.RenderCompleted
-        Dim PreviewReport As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasSerie)
-        PreviewReport.Icon = My.Resources.reportes
-        PreviewReport.Show(Me)
+        Dim preview As Windows.Forms.Form = New PreviewReport(ImpresionEtiquetasSerie)
+        preview.Icon = My.Resources.reportes
+        preview.Show(Me)
     End Sub
 End Class
 End Namespace
