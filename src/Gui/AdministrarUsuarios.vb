@@ -244,7 +244,7 @@ Public Class AdministrarUsuarios
     ''' <summary>
     ''' Works from any control because the form has KeyPreview set.
     ''' </summary>
-    Private Sub Usuarios_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub AdministrarUsuarios_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             txtBuscar.Clear()
             lstUsuarios.ClearSelected()
