@@ -33,8 +33,8 @@ Public Class EditarContratoTrabajo
 
         ' 15 is both the default and the minimum, matching m.dias_vacaciones_anuales in
         ' crearNuevo.
-        Me.txtDiasVacaciones.Numero = 15
-        Me.txtDiasVacaciones.Minimo = 15
+        Me.txtDiasVacaciones.Numero = ContratoTrabajo.vacacionesAnuales
+        Me.txtDiasVacaciones.Minimo = ContratoTrabajo.vacacionesAnuales
 
         Me.txtLunesDescanso.numero = 0
         Me.txtMartesDescanso.numero = 0
@@ -96,7 +96,7 @@ Public Class EditarContratoTrabajo
     Private Sub crearNuevo()
         m = New ContratoTrabajo(Integer.MinValue)
 
-        m.dias_vacaciones_anuales = 15
+        m.dias_vacaciones_anuales = ContratoTrabajo.vacacionesAnuales
         m.contacto = m_trabajador.id
         m.operador = Dal.Pg.ConnString.usuario
 
@@ -390,7 +390,7 @@ Public Class EditarContratoTrabajo
         Dim d As JornadaTrabajo = ContratoTrabajo.datosJornada(cbbJornada.SelectedValue)
         labelMaximoTrabajo.Text = String.Format("{0} horas", d.max_semana)
         ' The minimum rest shown is always 3 and does not depend on the selected jornada.
-        labelMinimoDescanso.Text = String.Format("{0} horas", 3)
+        labelMinimoDescanso.Text = String.Format("{0} horas", ContratoTrabajo.horasDescansoSemanalMinimo)
     End Sub
 
     ''' <summary>
