@@ -64,7 +64,7 @@ Public Class EditarCompra
         cbbDoc.SelectedIndex = 0
         cbbVence.SelectedIndex = 0
         cbbBodega.SelectedValue = 0
-        cbbCategoria.SelectedValue = -1
+        cbbCategoria.SelectedValue = Egreso.CompraInventario
 
         m_compra = New Compra
         With m_compra
@@ -319,7 +319,7 @@ Public Class EditarCompra
         If m_compra.lleva_iva Then
             ' Document type 14 uses the import VAT books. Every other type that carries VAT uses
             ' the inventory purchase books.
-            If m_compra.tipo_documento = 14 Then
+            If m_compra.tipo_documento = TiposDocumento.PolizaImportacion Then
                 With cbbLibroIva
                     .DataSource = LibroIva.importaciones
                     .DisplayMember = "nombre"
@@ -353,7 +353,7 @@ Public Class EditarCompra
     Private Sub actualizar_libro()
         ' For VAT book 7, services and exempt are locked at zero, in m_compra as well as on
         ' screen.
-        If m_compra.libro_iva = 7 Then
+        If m_compra.libro_iva = LibroIva.Tipos.PequenoContribuyente Then
             txtServicios.ReadOnly = True
             txtExento.ReadOnly = True
 
@@ -628,7 +628,7 @@ Public Class EditarCompra
         m_compra.servicios = txtServicios.Numero
         ' Outside book 7 the amount is the sum of its parts, for example bienes 100 + servicios 50
         ' + importaciones 0 + combustible 25 = 175. The exempt amount is not part of this sum.
-        If m_compra.libro_iva <> 7 Then
+        If m_compra.libro_iva <> LibroIva.Tipos.PequenoContribuyente Then
             m_compra.monto = m_compra.bienes + m_compra.servicios + m_compra.importaciones + m_compra.combustible
         End If
         actualizar_totales()
