@@ -96,7 +96,7 @@ Public Class EditarFacturaEspecial
         With m
             .isr = Constantes.CIsr
             .es_compra = False
-            .tipo_documento = 21
+            .tipo_documento = TiposDocumento.FacturaEspecial
             .vence = cbbVence.SelectedValue
             .fecha_emision = Servidor.fecha
             ' Operation and accounting dates start equal to the issue date; later edits of the
@@ -332,9 +332,9 @@ Public Class EditarFacturaEspecial
                 m.peqcontrib = 0
 
                 Select Case m.libro_iva
-                    Case 3
+                    Case LibroIva.Tipos.Compras
                         m.bienes = m.monto
-                    Case 4
+                    Case LibroIva.Tipos.ComprasServicios
                         m.servicios = m.monto
                 End Select
 
