@@ -18,7 +18,7 @@ Public Class EditarLineasRetencion
     Me.Text = retencion.titulo_detalle
     txtRetenido.Formato = Constantes.FMoneda
     ' Type 22 works on Compra throughout this form. Any other type works on Venta.
-    If m.tipo_documento = 22 Then
+    If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
       labelDoc.Text = "Compra"
     End If
     crear_columnas()
@@ -90,7 +90,7 @@ Public Class EditarLineasRetencion
     lblTotal.moneda = m.monto
   End Sub
   Private Sub mostrar_datos_doc()
-    If m.tipo_documento = 22 Then
+    If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
       Dim c As New Compra(CInt(cbbDocumento.SelectedValue))
       lblFecha.fecha = c.fecha_emision
       lblTotalFactura.moneda = c.monto
@@ -119,7 +119,7 @@ Public Class EditarLineasRetencion
   Private Sub guardarRecibido()
     If cbbDocumento.SelectedIndex = -1 Then Return
     Dim v As New Venta(CInt(cbbDocumento.SelectedValue))
-    If m.tipo_documento = 11 Then
+    If m.tipo_documento = TiposDocumento.RetencionIvaRecibida Then
       If v.tiene_retencion Then
         With v.ref_retencion
           MessageBox.Show(String.Format("Esta venta ya fue asociada a la retención de IVA no.{0} del {1}.", .numero, .emision.ToString("dd/MM/yyyy")), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -210,7 +210,7 @@ Public Class EditarLineasRetencion
     End If
   End Sub
   Private Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
-    If m.tipo_documento = 22 Then
+    If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
       guardarEmitido()
     Else
       guardarRecibido()
@@ -241,12 +241,12 @@ Public Class EditarLineasRetencion
         ' back and the grid is not reloaded.
         For Each fila As DataGridViewRow In dgvLineas.SelectedRows
           Try
-            If m.tipo_documento = 22 Then
+            If m.tipo_documento = TiposDocumento.RetencionIvaEmitida Then
               ' Removing a link writes retencion = Integer.MinValue and clears the withheld amount
               ' to 0.
               Dim c As New Compra(CInt(fila.Cells("id").Value)) With {.retencion = Integer.MinValue, .retenido = 0}
               c.update(cn)
-            ElseIf m.tipo_documento = 11 Then
+            ElseIf m.tipo_documento = TiposDocumento.RetencionIvaRecibida Then
               Dim v As New Venta(CInt(fila.Cells("id").Value)) With {.retencion = Integer.MinValue, .retenido = 0}
               v.update(cn)
             End If
