@@ -162,12 +162,11 @@ Public Class EditarCamposAdicionalesCategoria
 
         If dgvLineas.SelectedRows.Count Then
             Select Case e.KeyCode
-                Case 13
-                    ' Enter (13) would otherwise move the grid to the next row before editing.
+                Case Keys.Enter
+                    ' Enter would otherwise move the grid to the next row before editing.
                     e.SuppressKeyPress = True
                     editar_linea()
-                ' 46 is the Delete key.
-                Case 46  'Registro eliminado
+                Case Keys.Delete  'Registro eliminado
                     e.SuppressKeyPress = True
                     If vbYes = MessageBox.Show(String.Format(My.Resources.DeseaEliminarVarios, "las líneas seleccionadas"),
                                Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
