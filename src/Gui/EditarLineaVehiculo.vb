@@ -24,7 +24,7 @@ Public Class EditarLineaVehiculo
         ' Runs first so the branch below can select within the bound list.
         cargar_marcas()
 
-        nuevo_registro = CBool(id = Integer.MinValue)
+        nuevo_registro = (id = Integer.MinValue)
 
         If nuevo_registro Then
             m_linea = New LineaVehiculo
