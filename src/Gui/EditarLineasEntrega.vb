@@ -208,7 +208,7 @@ Public Class EditarLineasEntrega
 			Dim producto As New Producto(CInt(Me.cbbCodigo.SelectedValue))
 
 			Dim disponibles As Decimal = producto.disponibles_programar_entrega(_entrega.venta)
-			Me.txtCantidad.numero = CDec(disponibles)
+			Me.txtCantidad.numero = disponibles
 		End If
 
 	End Sub
@@ -526,7 +526,7 @@ Public Class EditarLineasEntrega
 					' Each unit of the line's quantity gives one label row, so a quantity of 3
 					' gives three rows and 0 gives none. CInt rounds a fractional quantity to the
 					' nearest even whole number, so 2.5 gives 2.
-					total_lineas = CInt(CInt(row.Cells(1).Value))
+					total_lineas = CInt(row.Cells(1).Value)
 
 					For index = 1 To total_lineas
 
