@@ -976,16 +976,16 @@ Public Class EditarLineasCompraSurtir
             ' Thirty labels per sheet. Starting at position 25 with 10 labels gives 35 - 31 = 4,
             ' which is more than zero, so 2 sheets. Starting at 21 with 10 labels gives 0, so 1
             ' sheet.
-            Dim call_one = -1 * (30 - (etiqueta_inicial + cantidad_etiquetas) + 1)
-            If call_one > 0 Then
+            Dim restantes = -1 * (30 - (etiqueta_inicial + cantidad_etiquetas) + 1)
+            If restantes > 0 Then
                 Do
                     hojas += 1
-                    If call_one <= 30 Then
-                        call_one = 0
+                    If restantes <= 30 Then
+                        restantes = 0
                     Else
-                        call_one -= 30
+                        restantes -= 30
                     End If
-                Loop While call_one > 0
+                Loop While restantes > 0
             End If
 
             'Imprimiendo
