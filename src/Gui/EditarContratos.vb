@@ -202,24 +202,24 @@ Public Class EditarContratos
         btnGuardarImpresion.Enabled = algunAceptado
         labelAvisoImpresion.Visible = Not algunAceptado
 
-        Dim idContratoSeleccionado1 As Integer = 0
-        Dim idContratoSeleccionado2 As Integer = 0
+        Dim idDetalleSeleccionado As Integer = 0
+        Dim idImpresionSeleccionada As Integer = 0
 
         ' The selected detail and printing ids are read before the reload, because reloading
         ' rebinds both grids and drops their selection. If an id no longer exists in the new
         ' lists, nothing is selected.
         If Me.dgvDetalle.SelectedRows.Count > 0 Then
-            idContratoSeleccionado1 = Utilidades.nz_integer(Me.dgvDetalle.SelectedRows.Item(0).Cells.Item("id").Value)
+            idDetalleSeleccionado = Utilidades.nz_integer(Me.dgvDetalle.SelectedRows.Item(0).Cells.Item("id").Value)
         End If
 
         If Me.dgvImpresion.SelectedRows.Count > 0 Then
-            idContratoSeleccionado2 = Utilidades.nz_integer(Me.dgvImpresion.SelectedRows.Item(0).Cells.Item("id").Value)
+            idImpresionSeleccionada = Utilidades.nz_integer(Me.dgvImpresion.SelectedRows.Item(0).Cells.Item("id").Value)
         End If
 
 
         cargar_lineas(False, True, True)
-        seleccionar_linea(dgvDetalle, idContratoSeleccionado1)
-        seleccionar_linea(dgvImpresion, idContratoSeleccionado2)
+        seleccionar_linea(dgvDetalle, idDetalleSeleccionado)
+        seleccionar_linea(dgvImpresion, idImpresionSeleccionada)
 
 
     End Sub
