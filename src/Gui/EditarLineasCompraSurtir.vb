@@ -593,11 +593,11 @@ Public Class EditarLineasCompraSurtir
             e.Cancel = True
 
             Try
-                Dim ex = Producto.buscar_por_codigo(cbbCodigo.Text)
+                Dim idProducto = Producto.buscar_por_codigo(cbbCodigo.Text)
                 ' The code exists but is missing from the list, which is reported as a product
                 ' without inventory tracking. A code that is not found at all raises
                 ' IdNoEncontradoException, and the code goes on to offer a new product.
-                If ex > 0 Then
+                If idProducto > 0 Then
                     MessageBox.Show("El producto seleccionado existe en el catálogo pero tiene la opción 'llevar inventario' desactivada." & vbNewLine & "Por favor seleccione un producto de la lista.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     cbbCodigo.SelectedIndex = 0
                     cbbCodigo.DroppedDown = True
@@ -654,8 +654,8 @@ Public Class EditarLineasCompraSurtir
             e.Cancel = True
 
             Try
-                Dim ex = Producto.buscar_por_nombre(cbbNombre.Text)
-                If ex > 0 Then
+                Dim idProducto = Producto.buscar_por_nombre(cbbNombre.Text)
+                If idProducto > 0 Then
                     MessageBox.Show("El producto seleccionado existe en el catálogo pero tiene la opción 'llevar inventario' desactivada." & vbNewLine & "Por favor seleccione un producto de la lista.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     cbbNombre.SelectedIndex = 0
                     cbbNombre.DroppedDown = True
