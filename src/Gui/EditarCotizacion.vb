@@ -71,7 +71,7 @@ Public Class EditarCotizacion
 
         ' This overrides the two decimals set in the designer, so the exchange rate is edited with
         ' five.
-        Me.txtTasa.decimales = 5
+        Me.txtTasa.decimales = Constantes.decimales_tasa
         Me.txtTasa.Formato = Constantes.FMonedaTasa
 
         If Me.nuevo_registro Then
