@@ -51,7 +51,7 @@ Public Class EditarGastoCuentaAjena
         End Try
 
         ' This overrides the designer's 2 decimals, so the rate is shown and read with 5.
-        txtTasa.decimales = 5
+        txtTasa.decimales = Constantes.decimales_tasa
         txtTasa.Formato = Constantes.FMonedaTasa
         If nuevo_registro Then inicializar() Else cargarDatos()
 
