@@ -980,7 +980,7 @@ Public Class EditarCotizacion
 
         Dim v As String = ""
         ' Salesperson id 1 is printed as an empty name.
-        If m.vendedor <> 1 Then
+        If m.vendedor <> Vendedor.Ninguno Then
             v = New Vendedor(m.vendedor).nombre_completo
         End If
         e.Parameters("vendedor").Value = v
