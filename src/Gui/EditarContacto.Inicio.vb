@@ -31,7 +31,7 @@ Partial Public Class EditarContacto
 			m_contacto.lista_precios = 0
 			m_contacto.segmento = "< no asignado >"
 			m_contacto.municipio = 0
-			m_contacto.vendedor = 1
+			m_contacto.vendedor = Vendedor.Ninguno
 		Else
 			m_contacto = New Contacto(id_cliente)
 			Me.cargar_datos()
