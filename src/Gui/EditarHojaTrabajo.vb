@@ -295,7 +295,7 @@ Public Class EditarHojaTrabajo
                 End If
                 m.cobrada = False
 
-                cbbRubro.SelectedValue = 0
+                cbbRubro.SelectedValue = RubroProyecto.NINGUNO
                 cbbRubro.Enabled = False
 
                 grCodigosReferencia.Visible = False
@@ -313,7 +313,7 @@ Public Class EditarHojaTrabajo
                 End If
                 m.cobrada = True
 
-                cbbRubro.SelectedValue = 0
+                cbbRubro.SelectedValue = RubroProyecto.NINGUNO
                 cbbRubro.Enabled = False
 
                 grCodigosReferencia.Visible = False
@@ -355,7 +355,7 @@ Public Class EditarHojaTrabajo
                 End If
                 m.cobrada = False
 
-                cbbRubro.SelectedValue = 0
+                cbbRubro.SelectedValue = RubroProyecto.NINGUNO
                 cbbRubro.Enabled = False
 
                 grCodigosReferencia.Visible = False
