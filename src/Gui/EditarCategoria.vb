@@ -51,7 +51,7 @@ Partial Public Class EditarCategoria : Inherits FormEdicion
 
         ' A limit of -1 means no limit, whatever the stored type. A type other than "porcentaje"
         ' or "monto" leaves the designer default, Desactivado, checked.
-        If m_categoria.limite_descuento = -1 Then
+        If m_categoria.limite_descuento = LimitesDescuentoProductos.DESACTIVADO Then
             rbDesactivado.Checked = True
             txtPorcentaje.Enabled = False
             txtPorcentaje.numero = 0
@@ -197,7 +197,7 @@ Partial Public Class EditarCategoria : Inherits FormEdicion
             ' Desactivado stores type "porcentaje" with -1, the pair the constructor reads back as
             ' no limit.
             m_categoria.limite_descuento_tipo = "porcentaje"
-            m_categoria.limite_descuento = -1
+            m_categoria.limite_descuento = LimitesDescuentoProductos.DESACTIVADO
             Modificado = True
         End If
     End Sub
