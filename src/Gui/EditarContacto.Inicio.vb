@@ -28,7 +28,7 @@ Partial Public Class EditarContacto
 		If nuevo_registro Then
 			m_contacto = New Contacto(Integer.MinValue)
 			m_contacto.sexo = CStr(cbbSexo.SelectedItem)
-			m_contacto.lista_precios = 0
+			m_contacto.lista_precios = ListaPrecios.NoAsignada
 			m_contacto.segmento = "< no asignado >"
 			m_contacto.municipio = 0
 			m_contacto.vendedor = Vendedor.Ninguno
