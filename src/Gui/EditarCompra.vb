@@ -340,7 +340,7 @@ Public Class EditarCompra
             cbbLibroIva.SelectedIndex = 0
         Else
             ' A document without VAT keeps no VAT book.
-            m_compra.libro_iva = 0
+            m_compra.libro_iva = LibroIva.Tipos.Ninguno
         End If
     End Sub
     Private Sub actualizar_periodos_iva()

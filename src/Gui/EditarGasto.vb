@@ -331,7 +331,7 @@ Public Class EditarGasto
             m_compra.libro_iva = cbbLibroIva.SelectedValue
         Else
             m_compra.iva = 0
-            m_compra.libro_iva = 0
+            m_compra.libro_iva = LibroIva.Tipos.Ninguno
         End If
     End Sub
     Private Sub actualizarPeriodosIVAsegunEmision()
