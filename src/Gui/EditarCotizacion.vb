@@ -173,8 +173,7 @@ Public Class EditarCotizacion
         ' A freshly loaded record has nothing unsaved, so Save starts disabled.
         Me.btnGuardar.Enabled = False
 
-        Dim cot = Me.m
-        With cot
+        With Me.m
             Me.txtNumero.Text = .numero
             Me.txtFecha.set_fecha(.fecha_emision)
 
@@ -209,26 +208,26 @@ Public Class EditarCotizacion
 
         End With
 
-        Me.cbbEntrega.SelectedValue = cot.entrega
+        Me.cbbEntrega.SelectedValue = Me.m.entrega
 
         Me.btnImprimir.Enabled = True
 
-        Me.lblVenta.Text = cot.numero_venta
+        Me.lblVenta.Text = Me.m.numero_venta
 
-        Me.cbbVendedor.SelectedValue = cot.vendedor
-        Me.txtDirigida.Text = cot.dirigida_a
+        Me.cbbVendedor.SelectedValue = Me.m.vendedor
+        Me.txtDirigida.Text = Me.m.dirigida_a
 
-        Me.cbbSerie.SelectedValue = cot.serie
+        Me.cbbSerie.SelectedValue = Me.m.serie
 
-        Me.txtTasa.set_numero(cot.tasa)
-        Me.chkImprimirTasa.Checked = cot.imprimir_tasa
+        Me.txtTasa.set_numero(Me.m.tasa)
+        Me.chkImprimirTasa.Checked = Me.m.imprimir_tasa
 
-        Me.txtReferencia.Text = cot.referencia
-        Me.txtObservacionesEntrega.Text = cot.observaciones_entrega
+        Me.txtReferencia.Text = Me.m.referencia
+        Me.txtObservacionesEntrega.Text = Me.m.observaciones_entrega
 
-        Me.txtValidez.Text = cot.validez
+        Me.txtValidez.Text = Me.m.validez
 
-        If cot.venta > 0 Then
+        If Me.m.venta > 0 Then
             Me.btnEditarVenta.Enabled = True
         End If
 
