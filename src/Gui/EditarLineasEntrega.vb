@@ -487,7 +487,7 @@ Public Class EditarLineasEntrega
 
 		Me.cargar_template()
 
-		Dim compra As New Venta(EntregaVenta.venta_origen(Me._entrega.id))
+		Dim venta As New Venta(EntregaVenta.venta_origen(Me._entrega.id))
 
 		Dim tipo As New TipoEntrega(Me._entrega.tipo)
 
@@ -545,8 +545,8 @@ Public Class EditarLineasEntrega
 						r(4) = tipo.nombre
 
 						' The phone column stays empty when the sale has no linked customer.
-						If Not IsNothing(compra.ref_cliente) Then
-							r(5) = compra.ref_cliente.telefono
+						If Not IsNothing(venta.ref_cliente) Then
+							r(5) = venta.ref_cliente.telefono
 						End If
 						r(6) = Me._entrega.fecha_entrega.ToString("dd/MM/yyyy")
 
