@@ -122,8 +122,8 @@ Public Class EditarInsumosProducto
         registrar_rowleave = True
     End Sub
     Private Function agregar_linea() As Boolean
-        Dim linea_compra As New InsumoProducto(Integer.MinValue)
-        With linea_compra
+        Dim linea As New InsumoProducto(Integer.MinValue)
+        With linea
             .producto = id_producto
             .cantidad = txtCantidad.Numero
             .insumo = cbbCodigo.SelectedValue
@@ -138,8 +138,8 @@ Public Class EditarInsumosProducto
     Private Function modificar_linea() As Boolean
         ' Requires a selected row. The line updated is whichever row is selected at the moment of
         ' saving.
-        Dim linea_compra As New InsumoProducto(dgvLineas.SelectedRows(0).Cells("id").Value)
-        With linea_compra
+        Dim linea As New InsumoProducto(dgvLineas.SelectedRows(0).Cells("id").Value)
+        With linea
             .cantidad = txtCantidad.Numero
             .insumo = cbbCodigo.SelectedValue
             .update()
