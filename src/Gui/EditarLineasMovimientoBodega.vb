@@ -187,10 +187,10 @@ Public Class EditarLineasMovimientoBodega
     End Function
 
     Private Function modificar_linea() As Boolean
-        Dim lineacompras = New LineaMovimientoBodega(Me.dgvLineas.SelectedRows(0).Cells("id").Value)
+        Dim linea = New LineaMovimientoBodega(Me.dgvLineas.SelectedRows(0).Cells("id").Value)
         Dim prod = New Producto(Me.cbbCodigo.SelectedValue)
 
-        With lineacompras
+        With linea
             .cantidad = Me.txtCantidad.Numero
             .producto = prod.id
             .update()
