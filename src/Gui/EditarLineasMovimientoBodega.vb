@@ -115,11 +115,11 @@ Public Class EditarLineasMovimientoBodega
 
             ' An empty table gives the bounds 0 To -1, which is a valid zero-length array, so no
             ' suggestions are added.
-            Dim l_nombres(0 To tabla.Rows.Count - 1) As String
+            Dim l_codigos(0 To tabla.Rows.Count - 1) As String
             For i = 0 To tabla.Rows.Count - 1
-                l_nombres(i) = tabla.Rows(i).Item("codigo").ToString
+                l_codigos(i) = tabla.Rows(i).Item("codigo").ToString
             Next
-            .AutoCompleteCustomSource.AddRange(l_nombres)
+            .AutoCompleteCustomSource.AddRange(l_codigos)
 
         End With
 
