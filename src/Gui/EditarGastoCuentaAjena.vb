@@ -337,15 +337,15 @@ Public Class EditarGastoCuentaAjena
     ''' </summary>
     Private Sub txtNit_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtNit.Validating
         If nit_modificado Then
-            Dim Nit As New Nit(txtNit.Text)
+            Dim datosNit As New Nit(txtNit.Text)
             txtDireccion.Clear()
             txtNombre.Clear()
             txtTelefono.Clear()
-            If Nit.existe Then
+            If datosNit.existe Then
                 nit_modificado = False
-                txtNombre.Text = Nit.nombre
-                txtDireccion.Text = Nit.direccion
-                txtTelefono.Text = Nit.telefono
+                txtNombre.Text = datosNit.nombre
+                txtDireccion.Text = datosNit.direccion
+                txtTelefono.Text = datosNit.telefono
                 txtSerie.Focus()
             Else
                 nit_modificado = False
