@@ -142,15 +142,15 @@ Public Class EditarLineasNotaCompra
             ' Amount still open on the invoice after this entry. For example, a total of 1000 with
             ' 300 already in notes and 150 typed gives 550. The result is rounded to 2 decimals
             ' with banker's rounding.
-            Dim ov As Decimal = Decimal.Round(total_factura - pagado - txtPago.Numero, 2, MidpointRounding.ToEven)
-            lblRestante.moneda = ov
+            Dim restante As Decimal = Decimal.Round(total_factura - pagado - txtPago.Numero, 2, MidpointRounding.ToEven)
+            lblRestante.moneda = restante
             ' This always enables the button, so limpiar disables it again for read-only windows.
             btnGuardar.Enabled = True
         Else
             ' While editing, total_notas already counts this line, so its stored amount is added
             ' back. For example, 1000 - 300 + 100 (this line) - 150 typed gives 650.
-            Dim ov As Decimal = Decimal.Round(total_factura - pagado + m_linea.monto - txtPago.Numero, 2, MidpointRounding.ToEven)
-            lblRestante.moneda = ov
+            Dim restante As Decimal = Decimal.Round(total_factura - pagado + m_linea.monto - txtPago.Numero, 2, MidpointRounding.ToEven)
+            lblRestante.moneda = restante
             btnGuardar.Enabled = True
         End If
     End Sub
