@@ -124,7 +124,7 @@ Public Class EditarEntrega
             Me.txtNumero.Text = Me.m_entrega.numero
             .tipo = tipo.id
             .tipo_repartidor = EntregaVenta.TipoRepartidor.NoAsignado
-            .repartidor = 0
+            .repartidor = EntregaVenta.RepartidorNoAsignado
             .empacada = Nothing
             .empacada_por = Nothing
             ' Date, time and operation date come from the server clock.
