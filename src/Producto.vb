@@ -989,8 +989,6 @@ Public Class Producto
 
         Dim qrydr As NpgsqlDataReader = Query.reader(String.Format("SELECT {0} FROM productos LEFT JOIN (SELECT id_item::integer AS producto, precio_actual, precio_dolares_actual FROM precios_productos WHERE tipo='Producto' AND id_lista={1}) AS precios_productos ON productos.id=precios_productos.producto WHERE NOT es_insumo AND NOT es_compuesto", sqlInsert, IdlistaPrecios))
 
-        Dim Producedo As String = ""
-
         Dim i As Integer = 1
         While qrydr.Read
 
@@ -1006,7 +1004,7 @@ Public Class Producto
         End While
         qrydr.Close()
 
-        Return Producedo
+        Return ""
 
     End Function
 
