@@ -471,7 +471,7 @@ Public Class OrdenCompra
 		' Fields set later in the initializer can read earlier ones: fecha_contable takes the
 		' fecha_emision assigned just above.
 		Dim com As New Compra(Integer.MinValue) With {
-			.tipo_documento = 4,
+			.tipo_documento = TiposDocumento.FacturaCompra,
 			.es_compra = True,
 			.fecha_emision = Dal.Pg.Servidor.fecha,
 			.fecha_operacion = Dal.Pg.Servidor.fecha,
@@ -763,7 +763,7 @@ Public Class OrdenCompra
 		Else
 			' Defaults for a new order; duplicar later overwrites tipo_documento with the source's
 			' value.
-			tipo_documento = 23
+			tipo_documento = TiposDocumento.OrdenCompra
 			monto = 0
 			monto_dolares = 0
 			otros_gastos = 0
