@@ -1022,7 +1022,7 @@ Public Class ParametroGeneral
       lista_precios_general = 0
       mostrar_administrativo_estados_financieros = True
       no_facturar_cobro_parcial_proyectos = False
-      origen_venta = 1
+      origen_venta = OrigenesVentas.Mostrador
       precios_en_dolares = False
       preferir_nombre_factura = False
       regimen_isr = 2
@@ -1043,8 +1043,8 @@ Public Class ParametroGeneral
       tasa_dolares = 8D
       ' The rate is given as a fraction: 0.12 is 12 percent, so a base of 100.00 gives 12.00.
       tasa_iva = 0.12D
-      tipo_entrega = 1
-      tipodoc_ventas = 1
+      tipo_entrega = TipoEntrega.Tipos.Inmediata
+      tipodoc_ventas = TiposDocumento.FacturaVenta
       usar_grupos_categorias = False
       usar_lector = False
       vencimiento = 0
