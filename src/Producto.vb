@@ -627,12 +627,12 @@ Public Class Producto
     End Function
 
     ''' <summary>
-    ''' When incluirInactivos is True, only deactivated products are selected, not active and
+    ''' When soloInactivos is True, only deactivated products are selected, not active and
     ''' deactivated together.
     ''' </summary>
-    Public Shared Function lista(Optional incluirInactivos As Boolean = False) As System.Data.DataTable
+    Public Shared Function lista(Optional soloInactivos As Boolean = False) As System.Data.DataTable
         Dim condicion As String = "WHERE productos.desactivado = TRUE"
-        If incluirInactivos = False Then
+        If soloInactivos = False Then
             condicion = "WHERE productos.desactivado = FALSE"
         End If
         Return Query.tabla(String.Format(My.Resources.qry_lista_productos, Utilidades.fix(Servidor.fecha), condicion))
