@@ -1368,8 +1368,7 @@ Public Class Producto
 
 
     Public Shared Function valorInicial(id As Object, fecha As Date) As Decimal
-        Dim fecha_ini As Date = fecha
-        Dim dt As Data.DataTable = Query.tabla(String.Format("SELECT valor_inventario FROM costo_promedio WHERE producto={0} AND fecha<={1} ORDER BY fecha DESC, numero DESC, ingresos DESC LIMIT 1", Utilidades.fix(CInt(id)), Utilidades.fix(fecha_ini)))
+        Dim dt As Data.DataTable = Query.tabla(String.Format("SELECT valor_inventario FROM costo_promedio WHERE producto={0} AND fecha<={1} ORDER BY fecha DESC, numero DESC, ingresos DESC LIMIT 1", Utilidades.fix(CInt(id)), Utilidades.fix(fecha)))
         If dt.Rows.Count > 0 Then
             Return nz_decimal(dt.Rows(0).Item("valor_inventario"))
         Else
