@@ -92,11 +92,11 @@ Public Class ReportesContables
   Public Shared Function estado_resultados(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
     ' Uses the custom report query with -1 in place of a report id; the tax version differs only
     ' in passing True for the fourth argument.
-    Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_reporte_contable_personalizado, Utilidades.fix(-1, True, False), Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(False, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), True, False)), "tabla")
+    Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_reporte_contable_personalizado, Utilidades.fix(ReporteContable.EERR, True, False), Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(False, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), True, False)), "tabla")
   End Function
 
   Public Shared Function estado_resultados_fiscal(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer)) As DataTable
-    Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_reporte_contable_personalizado, Utilidades.fix(-1, True, False), Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(True, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), True, False)), "tabla")
+    Return Dal.Pg.Query.tabla(String.Format(My.Resources.qry_reporte_contable_personalizado, Utilidades.fix(ReporteContable.EERR, True, False), Utilidades.fix(del, True, False), Utilidades.fix(al, True, False), Utilidades.fix(True, True, False), Utilidades.fix(elegirEscenario(seleccion_categorias), True, False)), "tabla")
   End Function
 
   Public Shared Function personalizado(seleccion_categorias As List(Of String), del As Date, al As Date, seleccion_ids As List(Of Integer), idReporte As String) As DataTable
