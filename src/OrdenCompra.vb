@@ -478,9 +478,9 @@ Public Class OrdenCompra
 			.fecha_contable = .fecha_emision,
 			.vence = vence,
 			.usuario = Dal.Pg.ConnString.usuario,
-			.egreso = -1,
+			.egreso = Egreso.CompraInventario,
 			.idReferenciaContacto = proveedor,
-			.libro_iva = 3
+			.libro_iva = LibroIva.Tipos.Compras
 		}
 		com.calcular_iva()
 		com.bodega = 0
