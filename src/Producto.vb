@@ -371,7 +371,7 @@ Public Class Producto
             es_insumo = False
             fob_dolares = 0
             fob_quetzales = 0
-            limite_descuento = -1
+            limite_descuento = LimitesDescuentoProductos.DESACTIVADO
             limite_descuento_tipo = "porcentaje"
             lleva_inventario = True
             maximo = 0

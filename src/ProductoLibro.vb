@@ -267,7 +267,7 @@ Public Class ProductoLibro
 			desactivado = False
 			es_compuesto = False
 			es_insumo = False
-			limite_descuento = -1D
+			limite_descuento = LimitesDescuentoProductos.DESACTIVADO
 			limite_descuento_tipo = "porcentaje"
 			lleva_inventario = True
 			maximo = 0D
