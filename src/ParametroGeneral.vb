@@ -1018,7 +1018,7 @@ Public Class ParametroGeneral
       decimales_precio_unitario_ventas = 2
       imprimir_partidas_asociados_transaccion = False
       libro_default_en_compras = False
-      limite_descuento_porcentaje_catalogo = -1
+      limite_descuento_porcentaje_catalogo = LimitesDescuentoProductos.DESACTIVADO
       lista_precios_general = 0
       mostrar_administrativo_estados_financieros = True
       no_facturar_cobro_parcial_proyectos = False
