@@ -251,7 +251,7 @@ Public Class NotaVenta
         Get
             ' Returns 0 for libro_iva 8 and otherwise the session value, never this note's
             ' stored iva.
-            If libro_iva = 8 Then
+            If libro_iva = LibroIva.Tipos.VentasExento Then
                 Return 0
             Else
                 Return Sesion.iva
