@@ -531,11 +531,10 @@ Public Class NotaVenta
     ''' more lines than slots.
     ''' </summary>
     Public Function datos_impresion_detalle(ByVal lineas As Integer) As DataTable
-        Dim c As Integer = lineas
         Dim r As DataTable = LineaNotaVenta.impresion(id)
         ' Nothing here is what template_formato turns into the "too many lines" error.
-        If r.Rows.Count > c Then Return Nothing
-        For i As Integer = r.Rows.Count To c - 1
+        If r.Rows.Count > lineas Then Return Nothing
+        For i As Integer = r.Rows.Count To lineas - 1
             r.Rows.Add()
         Next
         Return r
