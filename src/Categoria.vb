@@ -105,7 +105,7 @@ Public Class Categoria
             End Try
         Else
             grupo = CategoriaGrupo.GENERAL
-            limite_descuento = -1
+            limite_descuento = LimitesDescuentoProductos.DESACTIVADO
             limite_descuento_tipo = "porcentaje"
         End If
     End Sub

@@ -107,7 +107,7 @@ Namespace Gui
             grLimiteDescuento.Enabled = Sesion.permitidos.tareaPermitida(Tarea.Tareas.LimitesDescuentoProductos)
 
             'limite de descuento
-            If (m.limite_descuento = -1) Then
+            If (m.limite_descuento = LimitesDescuentoProductos.DESACTIVADO) Then
                 ' A limit of -1 means no discount limit; rbDesactivado_CheckedChanged writes the
                 ' same value. These radio changes happen before inicializado is set, so their
                 ' handlers do not reset the fields.
@@ -624,7 +624,7 @@ Namespace Gui
                 ' A disabled limit is stored as type "porcentaje" with value -1, the same pair the
                 ' constructor checks for.
                 m.limite_descuento_tipo = "porcentaje"
-                m.limite_descuento = -1
+                m.limite_descuento = LimitesDescuentoProductos.DESACTIVADO
                 modificado = True
             End If
         End Sub

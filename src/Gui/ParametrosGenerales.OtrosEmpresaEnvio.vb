@@ -115,7 +115,7 @@ Partial Public Class ParametrosGenerales
                 'cuando se desactiva el limite se setea el valor en negativo
                 txtLimiteDescuento.Valor = 0
                 txtLimiteDescuento.Enabled = False
-                m.limite_descuento_porcentaje_catalogo = -1
+                m.limite_descuento_porcentaje_catalogo = LimitesDescuentoProductos.DESACTIVADO
             End If
             ' This is reached in both branches, so toggling the box always marks the form
             ' modified.
