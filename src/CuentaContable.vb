@@ -238,7 +238,7 @@ Public Class CuentaContable
 
         ' COALESCE gives group header rows, which have no nombre, the group name as their label.
         ' Rows without a saldo are dropped.
-        s = "SELECT id, orden, codigo, COALESCE(nombre, grupo) AS nombre, saldo, nivel FROM conta.reportes_personalizados(" & fix(-1, False) & ", " & fix(del) & ", " & fix(al) & ", " & fix(fiscal) & ", " & fix(escenario) & ") WHERE saldo IS NOT NULL"
+        s = "SELECT id, orden, codigo, COALESCE(nombre, grupo) AS nombre, saldo, nivel FROM conta.reportes_personalizados(" & fix(ReporteContable.EERR, False) & ", " & fix(del) & ", " & fix(al) & ", " & fix(fiscal) & ", " & fix(escenario) & ") WHERE saldo IS NOT NULL"
         Return Dal.Pg.Query.tabla(s, "tabla")
     End Function
 
@@ -247,21 +247,21 @@ Public Class CuentaContable
 
         ' These resource queries receive one more leading argument than the balance ones, so their
         ' placeholders start one index later.
-        s = String.Format(My.Resources.qry_estado_resultados_intermensual, fix(-1, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
+        s = String.Format(My.Resources.qry_estado_resultados_intermensual, fix(ReporteContable.EERR, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
         Return Dal.Pg.Query.tabla(s, "tabla")
     End Function
 
     Public Shared Function estado_resultados_trimestral(ByVal año As Integer, ByVal fiscal As Boolean, ByVal escenario As String) As DataTable
         Dim s As String
 
-        s = String.Format(My.Resources.qry_estado_resultados_trimestral, fix(-1, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
+        s = String.Format(My.Resources.qry_estado_resultados_trimestral, fix(ReporteContable.EERR, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
         Return Dal.Pg.Query.tabla(s, "tabla")
     End Function
 
     Public Shared Function estado_resultados_interanual(ByVal año As Integer, ByVal fiscal As Boolean, ByVal escenario As String) As DataTable
         Dim s As String
 
-        s = String.Format(My.Resources.qry_estado_resultados_interanual, fix(-1, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
+        s = String.Format(My.Resources.qry_estado_resultados_interanual, fix(ReporteContable.EERR, False), fix(año), fix(fiscal), fix(escenario), fix(cActivoGeneral), fix(cPasivoPatrimonioGeneral))
         Return Dal.Pg.Query.tabla(s, "tabla")
     End Function
 
