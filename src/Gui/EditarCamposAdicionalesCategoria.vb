@@ -152,7 +152,7 @@ Public Class EditarCamposAdicionalesCategoria
 
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCamposAdicionalesCategoria_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent Cerrado()
     End Sub
 
@@ -217,7 +217,7 @@ Public Class EditarCamposAdicionalesCategoria
         Close()
     End Sub
 
-    Private Sub EditarListaPreciosCategorias_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarCamposAdicionalesCategoria_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Reaches the form before the focused control because KeyPreview is True.
         If e.KeyCode = Keys.Escape Then
             modo_agregar = True

@@ -95,7 +95,7 @@ Public Class EditarCategoriaServicio
     ''' <summary>
     ''' Child windows opened from this dialog close with it.
     ''' </summary>
-    Private Sub EditarEncargadoServicio_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCategoriaServicio_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         cerrar_si_se_puede(f_buscar)
         cerrar_si_se_puede(f_producto)
     End Sub

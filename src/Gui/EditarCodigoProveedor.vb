@@ -79,7 +79,7 @@ Public Class EditarCodigoProveedor
     ''' <summary>
     ''' Both search windows are closed with this form so they do not outlive it.
     ''' </summary>
-    Private Sub EditarEncargadoServicio_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCodigoProveedor_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_productos)
         Utilidades.cerrar_si_se_puede(f_proveedores)
     End Sub

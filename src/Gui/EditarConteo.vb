@@ -170,7 +170,7 @@ Public Class EditarConteo
         generarAjustes()
     End Sub
 
-    Private Sub EditarMovimientoBodega_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarConteo_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' The lines window is not owned by this form, so it is closed here explicitly.
         If Not IsNothing(f_lineas) Then
             f_lineas.Close()
@@ -189,7 +189,7 @@ Public Class EditarConteo
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub EditarMovimientoBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarConteo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If (e.KeyCode = Keys.F1) Then
             If btnLineas.Enabled Then
                 Call BtnLineas_Click(sender, e)

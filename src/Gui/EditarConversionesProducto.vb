@@ -260,7 +260,7 @@ Public Class EditarConversionesProducto
         modo_agregar = True
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarConversionesProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' The form sees this key before the focused control because KeyPreview is set.
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True

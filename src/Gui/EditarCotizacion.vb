@@ -600,7 +600,7 @@ Public Class EditarCotizacion
     ''' <summary>
     ''' Every child form opened from here is closed together with this form.
     ''' </summary>
-    Private Sub EditarSalidaBodega_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCotizacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(Me.f_lineas)
 
         Utilidades.cerrar_si_se_puede(Me.f_contacto)
@@ -630,7 +630,7 @@ Public Class EditarCotizacion
     ''' KeyPreview is on, so these shortcuts work from any control. Each one checks the matching
     ''' button, so an unsaved quotation cannot open lines, budget or print.
     ''' </summary>
-    Private Sub EditarSalidaBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarCotizacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If Me.btnLineas.Enabled Then
                 Me.verLineas()

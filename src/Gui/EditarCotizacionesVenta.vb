@@ -122,13 +122,13 @@ Public Class EditarCotizacionesVenta
         End If
     End Sub
 
-    Private Sub EditarAnticiposVenta_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCotizacionesVenta_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Close the search together with this form so it cannot report a selection here
         ' afterwards.
         cerrar_si_se_puede(f_buscar)
     End Sub
 
-    Private Sub EditarLineasRecibosCaja_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarCotizacionesVenta_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets F7 reach the form even while the grid has focus.
         If e.KeyCode = Windows.Forms.Keys.F7 Then
             buscar_documentos()

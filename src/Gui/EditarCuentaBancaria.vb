@@ -18,7 +18,7 @@ Public Class EditarCuentaBancaria
         Size = New Size(490, 335)
     End Sub
 
-    Private Sub EditarProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub EditarCuentaBancaria_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cargar_cbbs()
 
         If nuevo_registro Then

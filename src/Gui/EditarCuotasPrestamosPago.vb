@@ -97,13 +97,13 @@ Public Class EditarCuotasPrestamosPago
         End If
     End Sub
 
-    Private Sub EditarAnticiposVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarCuotasPrestamosPago_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' The search window works on this form's payment, so it is passed to cerrar_si_se_puede
         ' when this form closes.
         Utilidades.cerrar_si_se_puede(f_buscar)
     End Sub
 
-    Private Sub EditarLineasRecibosCaja_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarCuotasPrestamosPago_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' F5 reaches this handler even when the grid has focus, because the form has KeyPreview
         ' set.
         If e.KeyCode = Keys.F5 Then

@@ -183,7 +183,7 @@ Public Class EditarDevolucionConsignacion
         guardar()
     End Sub
 
-    Private Sub EditarSalidaBodega_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarDevolucionConsignacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas)
         Utilidades.cerrar_si_se_puede(f_contacto)
         Utilidades.cerrar_si_se_puede(f_contactos)
@@ -193,7 +193,7 @@ Public Class EditarDevolucionConsignacion
         verLineas()
     End Sub
 
-    Private Sub EditarReciboConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarDevolucionConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If btnLineas.Enabled Then
                 verLineas()

@@ -54,7 +54,7 @@ Public Class EditarDevolucionesVenta
         Icon = My.Resources.caja
     End Sub
 
-    Private Sub EditarLineasVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub EditarDevolucionesVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cargar_cbbs()
         modo_agregar = True
 
@@ -373,7 +373,7 @@ Public Class EditarDevolucionesVenta
         RaiseEvent Actualizado()
     End Sub
 
-    Private Sub EditarLineasVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarDevolucionesVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         RaiseEvent Cerrado()
     End Sub
 
@@ -411,7 +411,7 @@ Public Class EditarDevolucionesVenta
         modo_agregar = True
     End Sub
 
-    Private Sub EditarLineasVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarDevolucionesVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview lets the form see Escape before the focused control. Escape drops any edit in
         ' progress.
         If e.KeyCode = Keys.Escape Then

@@ -419,7 +419,7 @@ Public Class EditarEntrega
     ''' This form receives the keys first because KeyPreview is on. Ctrl+Shift+P is tested before
     ''' Ctrl+P, since Ctrl+Shift+P also has Control set.
     ''' </summary>
-    Private Sub EditarAjuste_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarEntrega_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.F1
                 If Me.btnLineas.Enabled Then Me.btnLineas_Click(sender, e)

@@ -496,7 +496,7 @@ Public Class EditarFacturaEspecial
         verLineas()
     End Sub
 
-    Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarFacturaEspecial_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Closes every child window this form opened.
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_lineas_poliza)
@@ -505,7 +505,7 @@ Public Class EditarFacturaEspecial
         cerrar_si_se_puede(f_imagen)
     End Sub
 
-    Private Sub EditarEgreso_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarFacturaEspecial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so these keys work whichever control has focus.
         If e.KeyCode = Keys.F1 Then
             verLineas()

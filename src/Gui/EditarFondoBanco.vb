@@ -143,7 +143,7 @@ Public Class EditarFondoBanco
     ''' <summary>
     ''' Child contact windows opened from here are closed with this form.
     ''' </summary>
-    Private Sub EditarSalidaBodega_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarFondoBanco_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         cerrar_si_se_puede(Me.f_contacto)
         cerrar_si_se_puede(Me.f_contactos)
     End Sub

@@ -578,7 +578,7 @@ Public Class EditarGasto
     ''' <summary>
     ''' Closes the child windows this form opened, so none outlive the document they edit.
     ''' </summary>
-    Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarGasto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas)
         Utilidades.cerrar_si_se_puede(f_lineas_poliza)
         Utilidades.cerrar_si_se_puede(f_proveedor)

@@ -313,7 +313,7 @@ Public Class EditarGastoCuentaAjena
         End If
     End Sub
 
-    Private Sub EditarGasto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarGastoCuentaAjena_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.P And e.Control Then
         End If
@@ -406,7 +406,7 @@ Public Class EditarGastoCuentaAjena
         ver_lineas()
     End Sub
 
-    Private Sub EditarEgreso_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarGastoCuentaAjena_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Every child window opened from this form is closed with it.
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_proveedor)

@@ -225,7 +225,7 @@ Public Class EditarInsumosProducto
         txtCantidad.SelectAll()
         RaiseEvent Actualizado()
     End Sub
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarInsumosProducto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent Cerrado()
     End Sub
     Private Sub dgvLineas_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvLineas.KeyDown
@@ -258,7 +258,7 @@ Public Class EditarInsumosProducto
         modo_agregar = True
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarInsumosProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview is on, so Escape reaches the form from any child control and drops an edit
         ' without saving.
         If e.KeyCode = Keys.Escape Then

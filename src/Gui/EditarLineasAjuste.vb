@@ -322,7 +322,7 @@ Public Class EditarLineasAjuste
         End If
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasAjuste_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent Cerrado()
     End Sub
 

@@ -405,7 +405,7 @@ Public Class EditarLineasBoletasSueldo
         End If
     End Sub
 
-    Private Sub EditarLineasCotizacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasBoletasSueldo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' This handler also catches Escape: both handlers run, and both return to add mode and
         ' focus the grid.
         If e.KeyCode = Keys.Escape Then

@@ -762,7 +762,7 @@ Public Class EditarLineasCompraSurtir
         calcularSubtotal(False)
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasCompraSurtir_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         'Actualizar la compra padre
         RaiseEvent Cerrado()
     End Sub
@@ -862,7 +862,7 @@ Public Class EditarLineasCompraSurtir
         f_importar.Show()
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub EditarLineasCompraSurtir_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The prompt appears only with unsaved changes and an open month. Answering No closes
         ' without saving.
         If Me.btnGuardar.Enabled AndAlso Not mesCerrado Then
@@ -1084,7 +1084,7 @@ Public Class EditarLineasCompraSurtir
         frmPreview.Show(Me)
     End Sub
 
-    Private Sub EditarLineasCompra_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub EditarLineasCompraSurtir_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Brings the window to the front once it is shown.
         Me.Activate()
     End Sub

@@ -293,7 +293,7 @@ Public Class EditarLineasConteo
         RaiseEvent Actualizado()
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasConteo_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The import window is closed together with this form.
         cerrar_si_se_puede(f_importar)
         RaiseEvent Cerrado()
@@ -328,7 +328,7 @@ Public Class EditarLineasConteo
         End If
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasConteo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             modo_agregar = True

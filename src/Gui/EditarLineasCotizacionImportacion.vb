@@ -604,7 +604,7 @@ Public Class EditarLineasCotizacionImportacion
         End If
     End Sub
 
-    Private Sub EditarLineasCotizacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasCotizacionImportacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         cerrar_si_se_puede(f_busqueda)
     End Sub
 
@@ -637,7 +637,7 @@ Public Class EditarLineasCotizacionImportacion
         End If
     End Sub
 
-    Private Sub EditarLineasCotizacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasCotizacionImportacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets the form see Escape first, from any control. It cancels an edit by
         ' returning to add mode; fields other than the quantity keep what was typed.
         If e.KeyCode = Keys.Escape Then

@@ -384,7 +384,7 @@ Public Class EditarLineasDevolucionConsignacion
         modo_agregar = True
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasDevolucionConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so Escape reaches the form even while a box has focus; it cancels
         ' editing without saving.
         If e.KeyCode = Keys.Escape Then

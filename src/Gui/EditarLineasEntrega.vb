@@ -423,7 +423,7 @@ Public Class EditarLineasEntrega
 
 	End Sub
 
-	Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+	Private Sub EditarLineasEntrega_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 		RaiseEvent Cerrado()
 	End Sub
 

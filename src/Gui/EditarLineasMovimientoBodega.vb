@@ -338,7 +338,7 @@ Public Class EditarLineasMovimientoBodega
         RaiseEvent Actualizado()
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasMovimientoBodega_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' The import window is closed along with this one, so it cannot keep writing lines for a
         ' form that is gone.
         Utilidades.cerrar_si_se_puede(Me.f_importar)
@@ -373,7 +373,7 @@ Public Class EditarLineasMovimientoBodega
         End If
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasMovimientoBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             Me.modo_agregar = True

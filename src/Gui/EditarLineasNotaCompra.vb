@@ -37,7 +37,7 @@ Public Class EditarLineasNotaCompra
         Me.Icon = My.Resources.caja
     End Sub
 
-    Private Sub EditarLineasVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarLineasNotaCompra_Load(sender As Object, e As EventArgs) Handles Me.Load
         txtPago.Numero = 0
         calcular_subtotal()
         actualizar_total()
@@ -389,7 +389,7 @@ Public Class EditarLineasNotaCompra
     ''' KeyPreview is set on the form, so Escape reaches this handler from any control and cancels
     ''' the current entry.
     ''' </summary>
-    Private Sub EditarLineasRecibosCaja_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasNotaCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             limpiar()
         End If

@@ -44,7 +44,7 @@ Public Class EditarLineasNotaVenta
         Me.Icon = My.Resources.caja
     End Sub
 
-    Private Sub EditarLineasVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarLineasNotaVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Me.txtPago.Numero = 0
 
@@ -421,7 +421,7 @@ Public Class EditarLineasNotaVenta
         End If
     End Sub
 
-    Private Sub EditarLineasRecibosCaja_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarLineasNotaVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview is on, so Escape reaches the form from any control and cancels the current
         ' entry or edit.
         If (e.KeyCode = Keys.Escape) Then

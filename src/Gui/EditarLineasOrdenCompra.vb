@@ -596,7 +596,7 @@ Public Class EditarLineasOrdenCompra
         calcular_subtotal()
     End Sub
 
-    Private Sub EditarLineasCotizacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasOrdenCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_busqueda)
         Utilidades.cerrar_si_se_puede(f_busqueda_cotizaciones)
         Utilidades.cerrar_si_se_puede(f_importar)

@@ -352,7 +352,7 @@ Public Class EditarLineasPoliza
 
         modo_agregar = True
     End Sub
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarLineasPoliza_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' Reaches the form because KeyPreview is on. Cancels an edit without saving.
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True

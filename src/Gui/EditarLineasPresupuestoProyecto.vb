@@ -627,7 +627,7 @@ Public Class EditarLineasPresupuestoProyecto
         calcular_subtotal()
     End Sub
 
-    Private Sub EditarLineasVenta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasPresupuestoProyecto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_busqueda)
     End Sub
 
@@ -656,7 +656,7 @@ Public Class EditarLineasPresupuestoProyecto
     ''' <summary>
     ''' Escape cancels an edit from any control, because KeyPreview is on.
     ''' </summary>
-    Private Sub EditarLineasVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasPresupuestoProyecto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             modo_agregar = True

@@ -449,7 +449,7 @@ Public Class EditarLineasReciboConsignacion
   ''' <summary>
   ''' KeyPreview lets the form see Escape before the focused control. Escape cancels an edit.
   ''' </summary>
-  Private Sub EditarLineasCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+  Private Sub EditarLineasReciboConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
     If e.KeyCode = Keys.Escape Then
       e.SuppressKeyPress = True
       modo_agregar = True

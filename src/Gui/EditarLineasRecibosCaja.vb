@@ -51,7 +51,7 @@ Public Class EditarLineasRecibosCaja
     ''' Setting the combo's DataSource in the constructor already raises SelectedIndexChanged. The
     ''' handlers ignore events until inicializado is set at the end of this method.
     ''' </summary>
-    Private Sub EditarLineasVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarLineasRecibosCaja_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         txtPago.Numero = 0
         calcular_subtotal()

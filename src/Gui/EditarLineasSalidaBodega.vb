@@ -435,7 +435,7 @@ Public Class EditarLineasSalidaBodega
         End If
     End Sub
 
-    Private Sub EditarLineasCompra_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasSalidaBodega_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             modo_agregar = True

@@ -66,7 +66,7 @@ Public Class EditarLineasTransaccion
 
     End Sub
 
-    Private Sub EditarLineasTransacciones_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarLineasTransaccion_Load(sender As Object, e As EventArgs) Handles Me.Load
         txtPago.Numero = 0
     End Sub
 
@@ -406,7 +406,7 @@ Public Class EditarLineasTransaccion
 
     End Sub
 
-    Private Sub EditarLineasTransacciones_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub EditarLineasTransaccion_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Every close except one caused by the owner is cancelled, so the form is only hidden and
         ' reused with its state intact. FormClosed, and with it the closing of the search form,
         ' runs only when the owner closes.
@@ -417,7 +417,7 @@ Public Class EditarLineasTransaccion
         Me.Hide()
     End Sub
 
-    Private Sub EditarLineasTransacciones_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasTransaccion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.Handled = True
             limpiar()
@@ -435,7 +435,7 @@ Public Class EditarLineasTransaccion
         Me.Hide()
     End Sub
 
-    Private Sub EditarLineasTransacciones_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarLineasTransaccion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent FormCerrado()
         cerrar_si_se_puede(f_busqueda_auxiliar)
     End Sub

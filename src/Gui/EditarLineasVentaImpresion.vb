@@ -63,7 +63,7 @@ Public Class EditarLineasVentaImpresion
         Me.inicializado = True
     End Sub
 
-    Private Sub EditarLineasVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarLineasVentaImpresion_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.setFocus()
     End Sub
 
@@ -435,7 +435,7 @@ Public Class EditarLineasVentaImpresion
         Me.modo_agregar = True
     End Sub
 
-    Private Sub EditarLineasVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarLineasVentaImpresion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             ' Handled is set so that Form_KeyDown, which checks e.Handled, skips its own Escape

@@ -153,7 +153,7 @@ Public Class EditarListaPreciosCategorias
 
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarListaPreciosCategorias_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent Cerrado()
     End Sub
 

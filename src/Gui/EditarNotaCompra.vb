@@ -412,7 +412,7 @@ Public Class EditarNotaCompra
         ver_lineas()
     End Sub
 
-    Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarNotaCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' The child windows opened from this form are closed along with it.
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_lineas_poliza)
@@ -422,7 +422,7 @@ Public Class EditarNotaCompra
         cerrar_si_se_puede(f_proyectos)
     End Sub
 
-    Private Sub EditarEgreso_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarNotaCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             ver_lineas()
         End If

@@ -15,7 +15,7 @@ Public Class EditarObservacion
     End Sub
 
 
-    Private Sub Caja_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub EditarObservacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txtObservaciones.Text = m_corte.notas
         Dim usr = Usuario.actual
         Text = "Observaciones corte del " + m_corte.fecha.ToString("dd/MM/yyyy") + ", " + usr.nombre

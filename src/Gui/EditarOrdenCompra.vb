@@ -357,7 +357,7 @@ Public Class EditarOrdenCompra
     ''' <summary>
     ''' Child windows opened from here are closed together with this form.
     ''' </summary>
-    Private Sub EditarSalidaBodega_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarOrdenCompra_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_contacto)
         cerrar_si_se_puede(f_contactos)
@@ -372,7 +372,7 @@ Public Class EditarOrdenCompra
     ''' This works because KeyPreview is set in the designer. F1 and Ctrl+P do nothing while their
     ''' buttons are disabled.
     ''' </summary>
-    Private Sub EditarSalidaBodega_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarOrdenCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             If btnLineas.Enabled Then verLineas()
         ElseIf e.KeyCode = Keys.P AndAlso e.Control AndAlso btnImprimir.Enabled Then

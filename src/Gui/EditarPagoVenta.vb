@@ -70,7 +70,7 @@ Public Class EditarPagoVenta
 
     End Sub
 
-    Private Sub EditarObservacionesVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub EditarPagoVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Text = "Pago " & m_venta.get_serie_numero
         ' Until this flag is set, every Validated and SelectedIndexChanged handler ignores its
         ' event. This keeps the constructor's filling of the controls from writing back into

@@ -247,7 +247,7 @@ Public Class EditarPreciosProductos
         End Try
     End Sub
 
-    Private Sub EditarLineasCompra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarPreciosProductos_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         RaiseEvent Cerrado()
     End Sub
 

@@ -285,7 +285,7 @@ Public Class EditarProductoConsignacion
         f_precios.Focus()
     End Sub
 
-    Private Sub EditarProducto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarProductoConsignacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_precios)
         Utilidades.cerrar_si_se_puede(f_imagenes)
         Utilidades.cerrar_si_se_puede(f_campos)
@@ -308,7 +308,7 @@ Public Class EditarProductoConsignacion
         End If
     End Sub
 
-    Private Sub EditarProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarProductoConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' This works only because KeyPreview is on, and it is ignored while the images button is
         ' disabled.
         If (e.KeyCode = Keys.F1) And btnImagenes.Enabled Then

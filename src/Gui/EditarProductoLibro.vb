@@ -525,7 +525,7 @@ Public Class EditarProductoLibro
     ''' <summary>
     ''' Child windows opened from this form are closed with it.
     ''' </summary>
-    Private Sub EditarProducto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarProductoLibro_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_precios)
         Utilidades.cerrar_si_se_puede(f_conversiones)
         Utilidades.cerrar_si_se_puede(f_imagen)
@@ -533,7 +533,7 @@ Public Class EditarProductoLibro
         Utilidades.cerrar_si_se_puede(f_imagenes)
     End Sub
 
-    Private Sub EditarProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarProductoLibro_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' These shortcuts depend on KeyPreview being on. They follow the buttons' Enabled state,
         ' so they stay unavailable until the product has been loaded or saved.
         If e.KeyCode = Keys.F1 And btnImagenes.Enabled Then

@@ -353,7 +353,7 @@ Public Class EditarProductoLibroConsignacion
     ''' Child windows opened from this form are closed with it, so none stays open against a product
     ''' that is no longer being edited.
     ''' </summary>
-    Private Sub EditarProducto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarProductoLibroConsignacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(Me.f_precios)
         Utilidades.cerrar_si_se_puede(Me.f_campos)
         Utilidades.cerrar_si_se_puede(Me.f_imagenes)
@@ -375,7 +375,7 @@ Public Class EditarProductoLibroConsignacion
         End If
     End Sub
 
-    Private Sub EditarProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarProductoLibroConsignacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so F1 reaches the form from any control. It only works once
         ' btnImagenes is enabled, which means the product already exists.
         If e.KeyCode = Keys.F1 And Me.btnImagenes.Enabled Then

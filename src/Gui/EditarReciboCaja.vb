@@ -72,7 +72,7 @@ Public Class EditarReciboCaja
     ''' on them. inicializado is set last, so the change events raised while filling controls are
     ''' ignored.
     ''' </summary>
-    Private Sub EditarVenta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EditarReciboCaja_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cargar_cbbs()
 
         If nuevo_registro Then

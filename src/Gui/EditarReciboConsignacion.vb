@@ -208,7 +208,7 @@ Public Class EditarReciboConsignacion
         guardar()
     End Sub
 
-    Private Sub EditarSalidaBodega_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarReciboConsignacion_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_contacto)
         cerrar_si_se_puede(f_contactos)

@@ -235,7 +235,7 @@ Public Class EditarReciboCuentaAjena
         End If
     End Sub
 
-    Private Sub EditarGasto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarReciboCuentaAjena_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.P And e.Control Then
         End If
     End Sub
@@ -300,7 +300,7 @@ Public Class EditarReciboCuentaAjena
         ver_lineas()
     End Sub
 
-    Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarReciboCuentaAjena_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Child windows opened from here close together with this form.
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_cliente)

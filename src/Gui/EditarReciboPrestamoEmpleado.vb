@@ -120,7 +120,7 @@ Public Class EditarReciboPrestamoEmpleado
         End Try
     End Sub
 
-    Private Sub EditarPrestamoEmpleado_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarReciboPrestamoEmpleado_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         cerrar_si_se_puede(f_lineas)
     End Sub
 
@@ -132,7 +132,7 @@ Public Class EditarReciboPrestamoEmpleado
     ''' Only fires because KeyPreview is True. F1 is ignored while btnLineas is disabled, so it
     ''' matches the button's state.
     ''' </summary>
-    Private Sub EditarPrestamoEmpleado_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub EditarReciboPrestamoEmpleado_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 AndAlso btnLineas.Enabled Then ver_lineas()
     End Sub
 

@@ -309,7 +309,7 @@ Public Class EditarRetencion
     Private Sub btnLineas_Click(sender As Object, e As EventArgs) Handles btnLineas.Click
         ver_lineas()
     End Sub
-    Private Sub EditarEgreso_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub EditarRetencion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         cerrar_si_se_puede(f_lineas)
         cerrar_si_se_puede(f_lineas_poliza)
         cerrar_si_se_puede(f_lineas_proyecto)
@@ -320,7 +320,7 @@ Public Class EditarRetencion
     ''' <summary>
     ''' KeyPreview is on in the designer, so these keys reach the form whatever control has focus.
     ''' </summary>
-    Private Sub EditarEgreso_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub EditarRetencion_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then ver_lineas()
         If e.KeyCode = Keys.F2 Then ver_lineas_poliza()
         If e.KeyCode = Keys.F4 Then ver_lineas_proyecto()

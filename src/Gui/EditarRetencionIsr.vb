@@ -255,7 +255,7 @@ Public Class EditarRetencionIsr
     Protected Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
         guardar()
     End Sub
-    Protected Sub EditarRetencion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Protected Sub EditarRetencionIsr_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas_poliza)
         Utilidades.cerrar_si_se_puede(f_compra)
         Utilidades.cerrar_si_se_puede(f_gasto)
@@ -265,7 +265,7 @@ Public Class EditarRetencionIsr
         Utilidades.cerrar_si_se_puede(f_buscarv)
         Utilidades.cerrar_si_se_puede(f_lineas_proyecto)
     End Sub
-    Protected Sub EditarRetencion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Protected Sub EditarRetencionIsr_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F2 Then
             ver_lineas_poliza()
         End If

@@ -215,7 +215,7 @@ Public Class EditarRetencionIsrEmitida
         guardar()
     End Sub
 
-    Protected Sub EditarRetencion_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Protected Sub EditarRetencionIsrEmitida_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' Child windows opened from this form are closed with it.
         cerrar_si_se_puede(f_lineas_poliza)
         cerrar_si_se_puede(f_compra)
@@ -225,7 +225,7 @@ Public Class EditarRetencionIsrEmitida
         cerrar_si_se_puede(f_lineas_proyecto)
     End Sub
 
-    Protected Sub EditarRetencion_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+    Protected Sub EditarRetencionIsrEmitida_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F2 Then
             ver_lineas_poliza()
         End If

@@ -206,7 +206,7 @@ Public Class EditarRetencionIsrNoResidentes
     ''' <summary>
     ''' Closes child windows so they don't stay open after this form is gone.
     ''' </summary>
-    Protected Sub EditarRetencion_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Protected Sub EditarRetencionIsrNoResidentes_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(f_lineas_poliza)
         Utilidades.cerrar_si_se_puede(f_lineas_proyecto)
         Utilidades.cerrar_si_se_puede(f_compra)
@@ -216,7 +216,7 @@ Public Class EditarRetencionIsrNoResidentes
     ''' <summary>
     ''' KeyPreview is set in the designer so F2 and F4 reach the form from any control.
     ''' </summary>
-    Protected Sub EditarRetencion_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Protected Sub EditarRetencionIsrNoResidentes_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F2 Then ver_lineas_poliza()
         If e.KeyCode = Keys.F4 Then ver_lineas_proyecto()
     End Sub

@@ -64,7 +64,7 @@ Public Class EditarSegmento
         Me.guardar()
     End Sub
 
-    Private Sub EditarCategoria_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub EditarSegmento_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Utilidades.cerrar_si_se_puede(Me.f_listas)
     End Sub
 

@@ -178,12 +178,12 @@ Public Class EditarSolicitudCobro
     guardar()
   End Sub
 
-  Private Sub EditarEntrega_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+  Private Sub EditarSolicitudCobro_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     ' Any query window opened from here closes together with this form.
     cerrar_si_se_puede(f_consulta)
   End Sub
 
-  Private Sub EditarAjuste_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+  Private Sub EditarSolicitudCobro_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     ' KeyPreview is on, so Ctrl+P reaches the form even when a text box has focus.
     If e.KeyCode = System.Windows.Forms.Keys.P And e.Control Then
       imprimir_entrega()

@@ -248,7 +248,7 @@ Namespace Gui
             imprimir()
         End Sub
 
-        Private Sub EditarVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        Private Sub EditarVentaOperacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
             ' Ctrl+P prints, F1 opens the detail lines and F2 opens the print detail.
             If e.KeyCode = Keys.P And e.Control Then imprimir()
             If e.KeyCode = Keys.F1 Then ver_lineas()
@@ -350,7 +350,7 @@ Namespace Gui
         ''' <summary>
         ''' Every child window is closed with the form so none outlives the sale it edits.
         ''' </summary>
-        Private Sub EditarVenta_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Private Sub EditarVentaOperacion_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
             cerrar_si_se_puede(f_lineas)
             cerrar_si_se_puede(f_devoluciones)
             cerrar_si_se_puede(f_impresion)
