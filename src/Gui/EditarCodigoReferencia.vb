@@ -369,7 +369,7 @@ Public Class EditarCodigoReferencia
         editar_unidad()
     End Sub
 
-    Private Sub btnAgregarAccion_Click(sender As Object, e As EventArgs) Handles btnAgregar.Click
+    Private Sub btnAgregar_Click(sender As Object, e As EventArgs) Handles btnAgregar.Click
         guardar_unidad()
     End Sub
 
@@ -480,7 +480,7 @@ Public Class EditarCodigoReferencia
         editar_proyecto()
     End Sub
 
-    Private Sub btnBuscarProyecto_Click(sender As Object, e As EventArgs) Handles btnAgregarProyectos.Click
+    Private Sub btnAgregarProyectos_Click(sender As Object, e As EventArgs) Handles btnAgregarProyectos.Click
         buscar_proyecto()
     End Sub
 

@@ -213,7 +213,7 @@ Public Class EditarConteo
             End If
         End If
     End Sub
-    Private Sub cbbDestino_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbBodega.SelectedIndexChanged
+    Private Sub cbbBodega_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbBodega.SelectedIndexChanged
         If Not inicializado Then Exit Sub
         m_conteo.bodega = CInt(Me.cbbBodega.SelectedValue)
     End Sub

@@ -388,7 +388,7 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
         If inicializado Then m.fecha_fin = txtFin.Fecha
     End Sub
 
-    Private Sub dgvDescuentosProducto_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvProductos.CellDoubleClick
+    Private Sub dgvProductos_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvProductos.CellDoubleClick
         editarProductos()
     End Sub
 
@@ -400,7 +400,7 @@ Public Class EditarDescuentoCantidad : Inherits FormEdicion
         txtPrecioCalcular.Numero = New Producto(nz_integer(dgvProductos.Rows(0).Cells("producto").Value)).precio
     End Sub
 
-    Private Sub dgvDescuentosProducto_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvProductos.KeyDown
+    Private Sub dgvProductos_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvProductos.KeyDown
         If e.KeyCode = Keys.Enter Then
             editarProductos()
         End If

@@ -362,7 +362,7 @@ Public Class EditarEntrega
         End If
     End Sub
 
-    Private Sub txtDescripcion_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtObservaciones.TextChanged
+    Private Sub txtObservaciones_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtObservaciones.TextChanged
         If (Me.inicializado) Then
             Me.m_entrega.observaciones = Me.txtObservaciones.Text
         End If

@@ -124,7 +124,7 @@ Public Class EditarFondoBanco
     ''' <summary>
     ''' Dates reach m on Validated, not per keystroke, so guardar sees the last validated value.
     ''' </summary>
-    Private Sub txtFecha_Validated(sender As Object, e As EventArgs) Handles txtFechaInicio.Validated
+    Private Sub txtFechaInicio_Validated(sender As Object, e As EventArgs) Handles txtFechaInicio.Validated
         If Me.inicializado Then
             m.fecha_inicio = txtFechaInicio.Fecha
         End If
@@ -173,7 +173,7 @@ Public Class EditarFondoBanco
         End If
     End Sub
 
-    Private Sub txtFechaTrabajo_Validated(sender As Object, e As EventArgs) Handles txtFechaEstimadaFin.Validated
+    Private Sub txtFechaEstimadaFin_Validated(sender As Object, e As EventArgs) Handles txtFechaEstimadaFin.Validated
         If Me.inicializado Then
             m.fecha_estimada_fin = txtFechaEstimadaFin.Fecha
         End If

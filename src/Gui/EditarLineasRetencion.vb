@@ -204,7 +204,7 @@ Public Class EditarLineasRetencion
       cn.Dispose()
     End Try
   End Sub
-  Private Sub cbbCodigo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbDocumento.SelectedIndexChanged
+  Private Sub cbbDocumento_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbDocumento.SelectedIndexChanged
     If inicializado AndAlso cbbDocumento.SelectedIndex <> -1 Then
       mostrar_datos_doc()
     End If

@@ -224,7 +224,7 @@ Public Class EditarNotaVenta
     Private Sub txtEmision_Validated(sender As Object, e As EventArgs) Handles txtEmision.Validated
         If inicializado Then m.emision = txtEmision.Fecha
     End Sub
-    Private Sub txtObservaciones_TextChanged(sender As Object, e As EventArgs) Handles txtDescripcion.TextChanged
+    Private Sub txtDescripcion_TextChanged(sender As Object, e As EventArgs) Handles txtDescripcion.TextChanged
         If inicializado Then m.concepto = txtDescripcion.Text
     End Sub
     Private Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click

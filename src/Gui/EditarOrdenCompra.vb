@@ -313,7 +313,7 @@ Public Class EditarOrdenCompra
     ''' <summary>
     ''' Date fields are copied to m on Validated, so only after the user leaves the field.
     ''' </summary>
-    Private Sub txtFecha_Validated(sender As Object, e As System.EventArgs) Handles txtEmision.Validated
+    Private Sub txtEmision_Validated(sender As Object, e As System.EventArgs) Handles txtEmision.Validated
         If Not inicializado Then Exit Sub
         m.fecha_emision = txtEmision.Fecha
     End Sub
@@ -323,7 +323,7 @@ Public Class EditarOrdenCompra
         m.fecha_cotizacion_proveedor = txtFechaCotizacionProveedor.Fecha
     End Sub
 
-    Private Sub txtDescripcion_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtObservaciones.TextChanged
+    Private Sub txtObservaciones_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtObservaciones.TextChanged
         If Not inicializado Then Exit Sub
         m.concepto = txtObservaciones.Text
     End Sub
@@ -438,11 +438,11 @@ Public Class EditarOrdenCompra
         editarCompra()
     End Sub
 
-    Private Sub btnEditarVenta_Click(sender As Object, e As EventArgs) Handles btnEditarCompra.Click
+    Private Sub btnEditarCompra_Click(sender As Object, e As EventArgs) Handles btnEditarCompra.Click
         editarCompra()
     End Sub
 
-    Private Sub txtDirigida_TextChanged(sender As Object, e As EventArgs) Handles txtNombreContacto.TextChanged
+    Private Sub txtNombreContacto_TextChanged(sender As Object, e As EventArgs) Handles txtNombreContacto.TextChanged
         If Not inicializado Then Exit Sub
         m.nombre_contacto_proveedor = txtNombreContacto.Text
     End Sub

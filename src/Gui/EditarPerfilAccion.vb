@@ -55,7 +55,7 @@ Public Class EditarPerfilAccion
         End Try
     End Sub
 
-    Private Sub txtNombre_TextChanged(sender As Object, e As EventArgs) Handles txtDescripcion.TextChanged
+    Private Sub txtDescripcion_TextChanged(sender As Object, e As EventArgs) Handles txtDescripcion.TextChanged
         If inicializado Then
             m.descripcion = txtDescripcion.Text
             Text = m(nuevo_registro)

@@ -309,7 +309,7 @@ Public Class EditarPreciosProductos
         Me.Close()
     End Sub
 
-    Private Sub txtDescuento_Validated(sender As Object, e As System.EventArgs) Handles txtPorcentaje.Validated
+    Private Sub txtPorcentaje_Validated(sender As Object, e As System.EventArgs) Handles txtPorcentaje.Validated
         ' Price and percentage exclude each other. Whichever field was left last wins, and the
         ' other is reset to 0 with the notice shown.
         If txtPorcentaje.Valor > 0 And txtPrecio.Numero > 0 Then

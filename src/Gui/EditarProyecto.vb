@@ -269,7 +269,7 @@ Public Class EditarProyecto
         End If
     End Sub
 
-    Private Sub txtFecha_Validated(sender As Object, e As EventArgs) Handles txtFechaInicio.Validated
+    Private Sub txtFechaInicio_Validated(sender As Object, e As EventArgs) Handles txtFechaInicio.Validated
         If inicializado Then
             m_proyecto.fecha_inicio = txtFechaInicio.Fecha
         End If

@@ -642,7 +642,7 @@ Public Class EditarReciboCaja
             f_venta.Focus()
         End If
     End Sub
-    Private Sub txtDescripcion_TextChanged(sender As Object, e As EventArgs) Handles txtObservaciones.TextChanged
+    Private Sub txtObservaciones_TextChanged(sender As Object, e As EventArgs) Handles txtObservaciones.TextChanged
         If inicializado Then
             m_recibo.observaciones = txtObservaciones.Text
         End If

@@ -53,7 +53,7 @@ Public Class EditarSegmento
         End Try
     End Sub
 
-    Private Sub TxtCategoria_TextChanged(sender As Object, e As EventArgs) Handles txtSegmento.TextChanged
+    Private Sub txtSegmento_TextChanged(sender As Object, e As EventArgs) Handles txtSegmento.TextChanged
         If Me.inicializado Then
             Me.m.id = Me.txtSegmento.Text
             Me.Text = Me.m.et(Me.nuevo_registro)

@@ -305,7 +305,7 @@ Public Class EditarSerieVenta
         End If
     End Sub
 
-    Private Sub textColor_TextChanged(sender As Object, e As EventArgs) Handles txtDireccion.TextChanged
+    Private Sub txtDireccion_TextChanged(sender As Object, e As EventArgs) Handles txtDireccion.TextChanged
         If inicializado Then
             m.direccion_fiscal = txtDireccion.Text
             Me.Text = m(Me.nuevo_registro)

@@ -162,13 +162,13 @@ Public Class EditarSolicitudCobro
   ''' Date, time and amount are copied on Validated rather than on every keystroke. A value being
   ''' typed reaches m_solicitud only when focus leaves the box.
   ''' </summary>
-  Private Sub txtFecha_Validated(sender As Object, e As System.EventArgs) Handles txtFechaCobro.Validated
+  Private Sub txtFechaCobro_Validated(sender As Object, e As System.EventArgs) Handles txtFechaCobro.Validated
     If inicializado Then
       m_solicitud.fecha_cobro = txtFechaCobro.Fecha
     End If
   End Sub
 
-  Private Sub txtDescripcion_TextChanged(sender As Object, e As System.EventArgs) Handles txtObservaciones.TextChanged
+  Private Sub txtObservaciones_TextChanged(sender As Object, e As System.EventArgs) Handles txtObservaciones.TextChanged
     If Me.inicializado Then
       m_solicitud.observaciones = txtObservaciones.Text
     End If
@@ -196,7 +196,7 @@ Public Class EditarSolicitudCobro
     End If
   End Sub
 
-  Private Sub txtHora_Validated(sender As Object, e As System.EventArgs) Handles txtHoraCobro.Validated
+  Private Sub txtHoraCobro_Validated(sender As Object, e As System.EventArgs) Handles txtHoraCobro.Validated
     If inicializado Then
       m_solicitud.hora_cobro = txtHoraCobro.Hora
     End If

@@ -114,14 +114,14 @@ Public Class EditarVehiculo
         End Try
     End Sub
 
-    Private Sub txtPlacas_TextChanged(sender As Object, e As EventArgs) Handles textPlacas.TextChanged
+    Private Sub textPlacas_TextChanged(sender As Object, e As EventArgs) Handles textPlacas.TextChanged
         If inicializado Then
             m_vehiculo.placa = textPlacas.Text
             Text = m_vehiculo(nuevo_registro)
         End If
     End Sub
 
-    Private Sub textColor_TextChanged(sender As Object, e As EventArgs) Handles txtColor.TextChanged
+    Private Sub txtColor_TextChanged(sender As Object, e As EventArgs) Handles txtColor.TextChanged
         If inicializado Then
             m_vehiculo.color = txtColor.Text
             Text = m_vehiculo(nuevo_registro)

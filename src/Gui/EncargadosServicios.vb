@@ -141,11 +141,11 @@ Public Class EncargadosServicios
         f_buscar.Focus()
     End Sub
 
-    Private Sub cbbMotivo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFiltro.SelectedIndexChanged
+    Private Sub cbbFiltro_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbFiltro.SelectedIndexChanged
         filtrar()
     End Sub
 
-    Private Sub cbbMotivo_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
+    Private Sub cbbFiltro_TextUpdate(sender As Object, e As EventArgs) Handles cbbFiltro.TextUpdate
         If inicializado AndAlso String.IsNullOrEmpty(cbbFiltro.Text) Then
             cbbFiltro.SelectedIndex = -1
             filtrar()
