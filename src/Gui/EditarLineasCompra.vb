@@ -243,10 +243,11 @@ Public Class EditarLineasCompra
     cbbCodigo.SelectedValue = l.producto
     actualizarDetalleProducto(l.producto, False)
     ' l.precio holds the line total, because btnAgregar stores precio = monto = subtotal. It
-    ' therefore goes into txtSubtotal, and the unit price is derived from it.
+    ' therefore goes into txtSubtotal, and the unit price is derived from it and the line's
+    ' quantity, which must be in its box first.
+    txtCantidad.numero = l.cantidad
     txtSubtotal.numero = l.precio
     calcularSubtotal(False)
-    txtCantidad.numero = l.cantidad
     txtObservaciones.Text = l.observaciones
 
 

@@ -1216,6 +1216,26 @@ Public Class OperacionTests
     End Sub
 #End Region
 
+#Region "Editores de líneas, categorías de servicios y retenciones emitidas"
+    <Fact>
+    Public Sub Linea_de_compra_editada_guarda_su_total_con_la_cantidad_de_la_linea()
+        Dim c = nuevaCompra()
+        linea(c, producto(unico("E")), 3, 30)
+        Using f As New Gui.EditarLineasCompra(New Compra(c.id))
+            f.Show()
+            ' The quantity box holds 1; the line holds 3 for a total of 30.
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            grid.Rows(0).Selected = True
+            llamar(f, "dgvLineas_CellDoubleClick", grid, New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(10D, ctl(Of General.Controles.TextBoxDecimal)(f, "txtPrecio").Numero)
+            ' Pressing Guardar takes the focus off the quantity box first.
+            llamar(f, "txtCantidad_Validated", f, EventArgs.Empty)
+            conMensajes(Sub() llamar(f, "btnAgregar_Click", f, EventArgs.Empty))
+        End Using
+        Assert.Equal(30D, CDec(sql("SELECT monto FROM lineas_compras WHERE compra = @p0", c.id)))
+    End Sub
+#End Region
+
 End Class
 
 End Namespace
