@@ -281,6 +281,9 @@ Public Class EditarLineasNotaCompra
             End Try
 
         Else
+            ' The note's total already counts the line's stored amount, which is taken off once the
+            ' update is done.
+            Dim monto_anterior As Decimal = m_linea.monto
             With m_linea
                 .compra = cbbCodigo.SelectedValue
                 .monto = txtPago.Numero
@@ -293,6 +296,7 @@ Public Class EditarLineasNotaCompra
                 MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End Try
+            m_nota.monto -= monto_anterior
 
         End If
 

@@ -1234,6 +1234,39 @@ Public Class OperacionTests
         End Using
         Assert.Equal(30D, CDec(sql("SELECT monto FROM lineas_compras WHERE compra = @p0", c.id)))
     End Sub
+
+    <Fact>
+    Public Sub Linea_de_nota_de_proveedor_editada_deja_a_la_nota_el_monto_nuevo()
+        Dim nit = unico("NE")
+        Dim c = nuevaCompra(nit:=nit, monto:=560)
+        Dim n As New NotaCompra
+        n.tipo_documento = TiposDocumento.NotaCreditoCompra
+        n.numero = unico("NC")
+        n.nit = nit
+        n.nombre = "PROVEEDOR"
+        n.emision = hoy
+        n.fecha_contable = hoy
+        n.iva = 0.12D
+        n.insert()
+        Dim l As New LineaNotaCompra
+        l.nota_compra = n.id
+        l.compra = c.id
+        l.monto = 112
+        l.insert()
+
+        Dim nota As New NotaCompra(n.id)
+        Using f As New Gui.EditarLineasNotaCompra(nota, True)
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            grid.Rows(0).Selected = True
+            llamar(f, "editar_linea")
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtPago").Numero = 200
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Assert.Equal(200D, CDec(sql("SELECT monto FROM notas_compras WHERE id = @p0", n.id)))
+        ' The note the editor shares with its window, which saves it, holds the same amount.
+        Assert.Equal(200D, nota.monto)
+    End Sub
 #End Region
 
 End Class
