@@ -257,7 +257,7 @@ Public Class CategoriasServicios
         filtrar()
 
         For Each i As DataGridViewRow In dgvLista.Rows
-            If CInt(i.Cells(0).Value) = CInt(id) Then
+            If CInt(i.Cells(0).Value) = categoria.id Then
                 i.Selected = True
                 dgvLista.CurrentCell = i.Cells(1)
             End If

@@ -1267,6 +1267,21 @@ Public Class OperacionTests
         ' The note the editor shares with its window, which saves it, holds the same amount.
         Assert.Equal(200D, nota.monto)
     End Sub
+
+    <Fact>
+    Public Sub Categoria_de_servicio_agregada_queda_seleccionada_en_la_lista()
+        Dim servicio = CInt(sql("INSERT INTO productos (codigo, nombre, precio, lleva_inventario) VALUES (@p0, @p1, 10, false) RETURNING id", unico("S"), unico("Servicio ")))
+        ' Another category comes first in the list.
+        sql("INSERT INTO categorias_servicios (servicio, orden) VALUES (@p0, 0)",
+            CInt(sql("INSERT INTO productos (codigo, nombre, precio, lleva_inventario) VALUES (@p0, @p1, 10, false) RETURNING id", unico("S"), unico("Servicio "))))
+        Using f As New Gui.CategoriasServicios()
+            f.Show()
+            llamar(f, "producto_seleccionado", CObj(servicio))
+            Dim nueva = CInt(sql("SELECT id FROM categorias_servicios WHERE servicio = @p0", servicio))
+            Dim filas = ctl(Of DataGridView)(f, "dgvLista").SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells(0).Value)).ToList()
+            Assert.Equal({nueva}, filas)
+        End Using
+    End Sub
 #End Region
 
 End Class
