@@ -46,9 +46,13 @@ Partial Public Class Operacion
 
                 editar_retencion(id)
 
-            Case TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida
+            Case TiposDocumento.RetencionIsrRecibida
 
                 editar_retencion_isr(id)
+
+            Case TiposDocumento.RetencionIsrEmitida
+
+                editar_retencion_isr_emitida(id)
 
             Case TiposDocumento.RetencionISRNoResidentes
 

@@ -1282,6 +1282,35 @@ Public Class OperacionTests
             Assert.Equal({nueva}, filas)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Operacion_abre_la_retencion_isr_emitida_en_su_editor()
+        Dim c = nuevaCompra()
+        Dim r As New Retencion
+        r.tipo_documento = TiposDocumento.RetencionIsrEmitida
+        r.numero = unico("RE")
+        r.emision = hoy
+        r.fecha_contable = hoy
+        r.usuario = "operador"
+        r.fecha_operacion = hoy
+        r.monto = 50
+        r.insert()
+        Dim compra As New Compra(c.id)
+        compra.retencion_isr = r.id
+        compra.update()
+
+        Using f As New Gui.Operacion()
+            f.Show()
+            ctl(Of DateTimePicker)(f, "dtFiltro").Value = hoy
+            llamar(f, "cargar_lista")
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CInt(x.Cells("id").Value) = r.id AndAlso CInt(x.Cells("tipo_doc").Value) = TiposDocumento.RetencionIsrEmitida).Selected = True
+            llamar(f, "editar")
+            Dim abierta = Application.OpenForms.OfType(Of Gui.FormEdicion)().Single(Function(x) TypeOf x Is Gui.EditarRetencionIsrEmitida OrElse TypeOf x Is Gui.EditarRetencionIsr)
+            Assert.IsType(Of Gui.EditarRetencionIsrEmitida)(abierta)
+        End Using
+    End Sub
 #End Region
 
 End Class
