@@ -242,6 +242,8 @@ Public Class EditarLineasCompra
     inicializado = False
     cbbCodigo.SelectedValue = l.producto
     actualizarDetalleProducto(l.producto, False)
+    ' The line keeps the unit it was bought in; a unit no longer listed leaves the first one.
+    cbbUnidades.SelectedItem = If(CType(cbbUnidades.DataSource, List(Of ConversionProducto)).Find(Function(u) u.id = l.unidades_conversion), cbbUnidades.SelectedItem)
     ' l.precio holds the line total, because btnAgregar stores precio = monto = subtotal. It
     ' therefore goes into txtSubtotal, and the unit price is derived from it and the line's
     ' quantity, which must be in its box first.

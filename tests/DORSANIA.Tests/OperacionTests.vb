@@ -1236,6 +1236,24 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Linea_de_compra_editada_guarda_la_unidad_en_que_se_compro()
+        Dim c = nuevaCompra()
+        Dim p = producto(unico("U"))
+        Dim caja = CInt(sql("INSERT INTO conversiones_producto (producto, nombre, cantidad) VALUES (@p0, 'CAJA', 12) RETURNING id", p))
+        linea(c, p, 2, 240)
+        sql("UPDATE lineas_compras SET unidades_conversion = @p0, cantidad_conversion = 24 WHERE compra = @p1", caja, c.id)
+        Using f As New Gui.EditarLineasCompra(New Compra(c.id))
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            grid.Rows(0).Selected = True
+            llamar(f, "dgvLineas_CellDoubleClick", grid, New DataGridViewCellEventArgs(0, 0))
+            conMensajes(Sub() llamar(f, "btnAgregar_Click", f, EventArgs.Empty))
+        End Using
+        Assert.Equal(caja, CInt(sql("SELECT unidades_conversion FROM lineas_compras WHERE compra = @p0", c.id)))
+        Assert.Equal(24D, CDec(sql("SELECT cantidad_conversion FROM lineas_compras WHERE compra = @p0", c.id)))
+    End Sub
+
+    <Fact>
     Public Sub Linea_de_nota_de_proveedor_editada_deja_a_la_nota_el_monto_nuevo()
         Dim nit = unico("NE")
         Dim c = nuevaCompra(nit:=nit, monto:=560)
