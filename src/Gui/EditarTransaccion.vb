@@ -446,7 +446,7 @@ Public Class EditarTransaccion
 
     Private Sub chbImpresa_CheckedChanged(sender As Object, e As EventArgs) Handles chbImpresa.CheckedChanged
         If inicializado Then
-            m.anulado = chbImpresa.Checked
+            m.impresa = chbImpresa.Checked
         End If
     End Sub
 

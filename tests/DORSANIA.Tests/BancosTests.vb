@@ -1221,4 +1221,30 @@ Public Class BancosBancaEnLineaTests
         Assert.DoesNotContain(lineas, Function(l) l.Contains("300-2"))
     End Sub
 End Class
+
+''' <summary>The transaction editor's flags and the transaction categories.</summary>
+Public Class BancosTransaccionMarcasTests
+    Inherits Prueba
+
+    Public Sub New()
+        abrirAño(2018)
+    End Sub
+
+    ''' <summary>
+    ''' Ticking "impresa" in the editor and saving marks the transaction printed and leaves it not
+    ''' voided.
+    ''' </summary>
+    <Fact>
+    Public Sub Marcar_impresa_guarda_impresa_y_no_anulada()
+        Dim t = nuevaTransaccion(nuevaCuenta(unico("MI-")), TiposDocumento.Cheque, New Date(2018, 6, 1), 75)
+        Using f As New Gui.EditarTransaccion(t.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of CheckBox)(f, "chbImpresa").Checked = True
+            Assert.Empty(conMensajes(Sub() llamar(f, "guardar", False)))
+        End Using
+        Dim guardada As New Transaccion(t.id)
+        Assert.True(guardada.impresa)
+        Assert.False(guardada.anulado)
+    End Sub
+End Class
 End Namespace
