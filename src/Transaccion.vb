@@ -936,11 +936,11 @@ Public Class Transaccion
 
 		'Guardar de los datos actuales
 		Public Sub guardar(nombre As String, tipo As String)
-			If String.IsNullOrEmpty(Me.nombre) Then
+			If String.IsNullOrEmpty(tipo) Then
 				Throw New CampoRequeridoException("Por favor ingrese un tipo (ingresos o egresos)", "tipo")
 			End If
 
-			If String.IsNullOrEmpty(Me.nombre) Then
+			If String.IsNullOrEmpty(nombre) Then
 				Throw New CampoRequeridoException("Por favor ingrese un nombre", "nombre")
 			End If
 

@@ -1246,5 +1246,20 @@ Public Class BancosTransaccionMarcasTests
         Assert.True(guardada.impresa)
         Assert.False(guardada.anulado)
     End Sub
+
+    ''' <summary>
+    ''' A new category is saved with the name and type handed to guardar; a blank name or type is
+    ''' refused.
+    ''' </summary>
+    <Fact>
+    Public Sub Categoria_nueva_se_guarda_con_nombre_y_tipo_dados()
+        Dim nombre = unico("Categoría ")
+        Dim cat As New Transaccion.Categorias()
+        cat.guardar(nombre, Transaccion.CategoriaTipo.Egresos)
+        Assert.Equal(Transaccion.CategoriaTipo.Egresos, CStr(sql("SELECT tipo FROM categorias_transacciones WHERE id = @p0 AND nombre = @p1", cat.id, nombre)))
+        Dim otra As New Transaccion.Categorias()
+        Assert.ThrowsAny(Of CampoRequeridoException)(Sub() otra.guardar("", Transaccion.CategoriaTipo.Ingresos))
+        Assert.ThrowsAny(Of CampoRequeridoException)(Sub() otra.guardar(nombre, ""))
+    End Sub
 End Class
 End Namespace
