@@ -1096,6 +1096,39 @@ Public Class CajaTests
             lineas.Close()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A credit note saved with its project split (F4) open and its lines (F1) never opened: the
+    ''' save goes through and the split editor shows what is left to assign of the new amount.
+    ''' </summary>
+    <Fact>
+    Public Sub Nota_de_credito_se_guarda_con_el_reparto_en_proyectos_abierto()
+        Dim s As New SerieVenta() With {.serie = unico("P"), .tipo = SerieVenta.Tipos.NotaCredito,
+            .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
+        s.insert()
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}})
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.serie = s.serie
+        n.numero = NotaVenta.siguiente(s.serie)
+        n.emision = diaLibre()
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        n.cliente = nuevoCliente("RAQUEL")
+        n.insert()
+        sql("INSERT INTO lineas_notas_ventas (nota_venta, venta, monto) VALUES (@p0, @p1, 25)", n.id, v.id)
+        Using f As New Gui.EditarNotaVenta(n.id)
+            f.Show()
+            llamar(f, "ver_lineas_proyecto")
+            Dim r = ctl(Of Gui.RepartirEnProyectos)(f, "f_lineas_proyecto")
+            Assert.Empty(conMensajes(Sub() llamar(f, "guardar")))
+            Assert.Equal(25D, CDec(sql("SELECT monto FROM notas_ventas WHERE id = @p0", n.id)))
+            Assert.Equal(25D.ToString(Constantes.FMoneda), ctl(Of Control)(r, "lblTotal").Text)
+            r.Close()
+        End Using
+    End Sub
 #End Region
 
 #Region "Cotizaciones"
