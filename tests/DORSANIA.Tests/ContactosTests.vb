@@ -416,6 +416,23 @@ Public Class ContactosTests
         Assert.Equal(45D, CDec(fila("a_liquidar")))
         Assert.Empty(DORSANIA.Contacto.liquidacionConsignacion(proveedor.id, New Date(2026, 2, 1), New Date(2026, 2, 28), New List(Of Integer)).Rows)
     End Sub
+
+    ''' <summary>
+    ''' Cuentas por cobrar por vendedor integrado with one seller picked: the seller's sale comes
+    ''' with its payments as detail.
+    ''' </summary>
+    <Fact>
+    Public Sub Cuentas_por_cobrar_por_vendedor_integrado_trae_los_abonos_de_sus_ventas()
+        Dim c = nuevoContacto("Víctor", "Vendedor")
+        Dim vendedor = CInt(sql("INSERT INTO vendedores (nombres, apellidos) VALUES ('VENDEDOR', @p0) RETURNING id", unico("I")))
+        Dim idVenta = nuevaVenta(c.id, New Date(2026, 4, 10), 500, vendedor:=vendedor)
+        nuevoRecibo(c.id, idVenta, New Date(2026, 4, 20), 200)
+
+        Dim ds = DORSANIA.Contacto.cuentas_por_cobrar_vendedor_integrado(New List(Of String), New Date(2026, 4, 30), New Date(2026, 4, 30), New List(Of Integer) From {vendedor})
+        Dim fila = ds.Tables("Encabezado").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(idVenta, CInt(fila("venta")))
+        Assert.Equal(200D, CDec(fila.GetChildRows("PagosVentas").Single()("monto")))
+    End Sub
 #End Region
 
 #Region "Empleados"
