@@ -272,13 +272,13 @@ Public Class HistorialCuentaContable
                 documento = New Compra(_id)
             Case TiposDocumento.NotaCreditoVenta
                 documento = New NotaVenta(_id)
-            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.VentaDolares
                 documento = New Venta(_id)
             Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
                 documento = New Transaccion(_id)
             Case TiposDocumento.Poliza
                 documento = New Poliza(_id)
-            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida, TiposDocumento.RetencionISRNoResidentes
+            Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida, TiposDocumento.RetencionISRNoResidentes, TiposDocumento.RetencionIvaEmitida
                 documento = New Retencion(_id)
             Case TiposDocumento.CompraDolares
                 documento = New CompraDolares(_id)

@@ -945,4 +945,42 @@ Public Class ContaArchivosTests
     End Sub
 End Class
 
+''' <summary>The ledger's delete of each kind it lists.</summary>
+Public Class ContaPolizaYMayorTests
+    Inherits Prueba
+
+    ''' <summary>
+    ''' The ledger deletes an issued VAT withholding and a sale in dollars from their rows, as it
+    ''' deletes the other documents it lists.
+    ''' </summary>
+    <Fact>
+    Public Sub Mayor_elimina_retencion_iva_emitida_y_venta_en_dolares()
+        abrirAño(2005)
+        Dim dia = New Date(2005, 6, 10)
+        Dim caja = cuenta(unico("ME"), "Caja ME", "D", True)
+        Dim r As New Retencion
+        r.tipo_documento = TiposDocumento.RetencionIvaEmitida
+        r.numero = unico("RE")
+        r.emision = dia
+        r.fecha_contable = dia
+        r.insert()
+        sql("INSERT INTO lineas_partidas_retenciones (padre, cuenta_contable, debe) VALUES (@p0, @p1, 15)", r.id, caja)
+        Dim venta = CInt(sql("INSERT INTO ventas (tipo_documento, serie, numero, nombre, fecha_emision, fecha_contable, monto, anulado, es_dolarizada) " &
+                             "VALUES (@p0, @p1, '1', 'Cliente ME', @p2, @p2, 40, false, true) RETURNING id", CInt(TiposDocumento.VentaDolares), nuevaSerie("ME").serie, dia))
+        sql("INSERT INTO lineas_partidas_ventas (padre, cuenta_contable, debe) VALUES (@p0, @p1, 40)", venta, caja)
+
+        Using f As New Gui.HistorialCuentaContable(New CuentaContable(caja), New Date(2005, 12, 31))
+            ctl(Of DateTimePicker)(f, "dtDel").Value = New Date(2005, 1, 1)
+            Dim debe = CType(ctl(Of DataGridView)(f, "dgvDebe").DataSource, DataView)
+            For Each id In {r.id, venta}
+                Dim fila = debe.Cast(Of DataRowView).Single(Function(x) CInt(x("id")) = id)
+                Dim mensajes = conMensajes(Sub() llamar(f, "eliminar_uno", fila("tipodoc"), fila("id")))
+                Assert.Contains(mensajes, Function(m) m.Contains("Desea eliminar"))
+            Next
+        End Using
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM retenciones WHERE id = @p0", r.id)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", venta)))
+    End Sub
+End Class
+
 End Namespace
