@@ -163,10 +163,9 @@ Public Class Poliza
                 escenario = Convert.ToString(padmin("escenario"))
                 es_presupuesto = Convert.ToBoolean(padmin("es_presupuesto"))
                 fecha_contable = Convert.ToDateTime(padmin("fecha_contable"))
-                ' The emision setter also sets fecha_contable, so the value loaded on the previous
-                ' line is replaced by fecha_emision. Swapping these two lines changes which date
-                ' wins.
-                emision = Convert.ToDateTime(padmin("emision"))
+                ' The emision setter also sets fecha_contable, so the loaded date goes into its
+                ' field alone and the fecha_contable loaded on the previous line stays.
+                _fecha_emision = Convert.ToDateTime(padmin("emision"))
                 fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 fiscal = Convert.ToBoolean(padmin("fiscal"))
                 Me.id = Convert.ToInt32(padmin("id"))

@@ -945,9 +945,31 @@ Public Class ContaArchivosTests
     End Sub
 End Class
 
-''' <summary>The ledger's delete of each kind it lists.</summary>
+''' <summary>An entry loaded again, and the ledger's delete of each kind it lists.</summary>
 Public Class ContaPolizaYMayorTests
     Inherits Prueba
+
+    ''' <summary>
+    ''' An entry issued on the last day of a closed month and booked in the next, open one: loaded
+    ''' again it keeps its accounting date, and so it can still be deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Poliza_cargada_conserva_su_fecha_contable()
+        abrirAño(2007)
+        sql("DELETE FROM meses_abiertos WHERE annio = 2007 AND mes = 3")
+        Dim p As New Poliza()
+        p.emision = New Date(2007, 3, 31)
+        p.fecha_contable = New Date(2007, 4, 2)
+        p.concepto = "Fecha contable PF"
+        p.numero = DORSANIA.Poliza.siguiente(Nothing)
+        p.tipo_documento = TiposDocumento.Poliza
+        p.insert()
+        Dim cargada As New Poliza(p.id)
+        Assert.Equal(New Date(2007, 3, 31), cargada.emision)
+        Assert.Equal(New Date(2007, 4, 2), cargada.fecha_contable)
+        cargada.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM polizas WHERE id = @p0", p.id)))
+    End Sub
 
     ''' <summary>
     ''' The ledger deletes an issued VAT withholding and a sale in dollars from their rows, as it
