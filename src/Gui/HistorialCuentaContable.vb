@@ -268,11 +268,11 @@ Public Class HistorialCuentaContable
         Dim documento As IOperable
         Dim _id As Integer = CInt(id)
         Select Case CInt(tipo)
-            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion
+            Case TiposDocumento.ReciboCompra, TiposDocumento.FacturaCompra, TiposDocumento.PolizaImportacion, TiposDocumento.FacturaEspecial
                 documento = New Compra(_id)
             Case TiposDocumento.NotaCreditoVenta
                 documento = New NotaVenta(_id)
-            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.VentaDolares
+            Case TiposDocumento.FacturaVenta, TiposDocumento.ReciboVenta, TiposDocumento.VentaDolares, TiposDocumento.FYDUCA, TiposDocumento.DTO2989
                 documento = New Venta(_id)
             Case TiposDocumento.Cheque, TiposDocumento.Deposito, TiposDocumento.DebitoBanco, TiposDocumento.CreditoBanco
                 documento = New Transaccion(_id)
@@ -280,6 +280,8 @@ Public Class HistorialCuentaContable
                 documento = New Poliza(_id)
             Case TiposDocumento.RetencionIvaRecibida, TiposDocumento.RetencionIsrRecibida, TiposDocumento.RetencionIsrEmitida, TiposDocumento.RetencionISRNoResidentes, TiposDocumento.RetencionIvaEmitida
                 documento = New Retencion(_id)
+            Case TiposDocumento.NotaCreditoCompra, TiposDocumento.NotaDebitoCompra
+                documento = New NotaCompra(_id)
             Case TiposDocumento.CompraDolares
                 documento = New CompraDolares(_id)
             Case TiposDocumento.BoletaSueldo

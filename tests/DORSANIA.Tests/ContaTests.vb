@@ -1003,6 +1003,35 @@ Public Class ContaPolizaYMayorTests
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM retenciones WHERE id = @p0", r.id)))
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM ventas WHERE id = @p0", venta)))
     End Sub
+
+    ''' <summary>
+    ''' Deleting several ledger rows at once, among them a purchase credit note that the ledger
+    ''' may not delete, says so of the note and deletes the rest.
+    ''' </summary>
+    <Fact>
+    Public Sub Mayor_elimina_varios_y_rechaza_la_nota_de_compra()
+        abrirAño(2004)
+        Dim dia = New Date(2004, 6, 10)
+        Dim caja = cuenta(unico("MV"), "Caja MV", "D", True)
+        Dim nota = CInt(sql("INSERT INTO notas_compras (tipo_documento, serie, numero, nombre, fecha_emision, fecha_contable, monto) " &
+                            "VALUES (@p0, 'MV', @p1, 'Proveedor MV', @p2, @p2, 30) RETURNING id", CInt(TiposDocumento.NotaCreditoCompra), unico(), dia))
+        sql("INSERT INTO lineas_partidas_notas_compras (padre, cuenta_contable, debe) VALUES (@p0, @p1, 30)", nota, caja)
+        Dim p = poliza(dia, "Varios MV", {{caja, 20D, 0D}})
+
+        Using f As New Gui.HistorialCuentaContable(New CuentaContable(caja), New Date(2004, 12, 31))
+            f.Show()
+            ctl(Of DateTimePicker)(f, "dtDel").Value = New Date(2004, 1, 1)
+            Dim debe = ctl(Of DataGridView)(f, "dgvDebe")
+            For Each fila As DataGridViewRow In debe.Rows
+                fila.Selected = True
+            Next
+            Assert.Equal(2, debe.SelectedRows.Count)
+            Dim mensajes = conMensajes(Sub() llamar(f, "eliminar_varios", debe))
+            Assert.Contains(mensajes, Function(m) m.Contains("No tiene permitido eliminar la nota"))
+        End Using
+        Assert.Equal(1L, CLng(sql("SELECT count(*) FROM notas_compras WHERE id = @p0", nota)))
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM polizas WHERE id = @p0", p.id)))
+    End Sub
 End Class
 
 End Namespace
