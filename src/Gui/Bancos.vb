@@ -770,11 +770,11 @@ Public Class Bancos
         End If
     End Sub
     ''' <summary>
-    ''' One handler serves three slots. The sender is the slot that finished rendering, and its
+    ''' One handler serves four slots. The sender is the slot that finished rendering, and its
     ''' viewer's Export runs exportar_excel instead.
     ''' </summary>
     Private Sub Movimiento_RenderCompleted(ByVal sender As Object, ByVal e As EventArgs) _
-      Handles FlujoIntermensual.RenderCompleted, FlujoInteranual.RenderCompleted, Movimientos.RenderCompleted
+      Handles FlujoIntermensual.RenderCompleted, FlujoInteranual.RenderCompleted, Movimientos.RenderCompleted, MovimientosFondo.RenderCompleted
         Try
             Dim f As New PreviewReport(DirectCast(sender, PerpetuumSoft.Reporting.Components.IReportSource))
             AddHandler f.ReportViewer.Actions("Export").Executing, AddressOf exportar_excel

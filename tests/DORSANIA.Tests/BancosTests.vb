@@ -408,6 +408,39 @@ Public Class BancosFondosTests
     Private Shared Function CuentaBancariaFondo(transaccion As Integer) As DataRow
         Return New Transaccion(transaccion).lineas_fondos().Rows.Cast(Of DataRow).Single()
     End Function
+
+    ''' <summary>
+    ''' The movement report of a fund, printed from the fund list, opens in a preview with the
+    ''' chosen range and the fund's lines.
+    ''' </summary>
+    <Fact>
+    Public Sub Movimiento_de_un_fondo_se_muestra()
+        Dim c = nuevaCuenta("FM-2017")
+        Dim f = fondo("Fondo movimiento 2017", 1)
+        Dim l As New LineaFondoBanco()
+        l.fondo_bancos = f.id
+        l.transaccion = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2017, 5, 2), 700).id
+        l.monto = 250
+        l.insert()
+        Using b As New Gui.Bancos()
+            b.Show()
+            ctl(Of ComboBox)(b, "comboTipo").SelectedIndex = 1
+            Dim grid = ctl(Of DataGridView)(b, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = f.id).Selected = True
+            conDialogos(Of Gui.SeleccionarRango)(Sub() llamar(b, "imprimir_movimiento"),
+                Sub(d)
+                    ctl(Of DateTimePicker)(d, "dtDel").Value = New Date(2017, 5, 1)
+                    ctl(Of DateTimePicker)(d, "dtAl").Value = New Date(2017, 5, 31)
+                    ctl(Of Button)(d, "btnAceptar").PerformClick()
+                End Sub)
+            Dim vista = Application.OpenForms.OfType(Of PreviewReport)().Single()
+            Dim texto = vista.ReportViewer.Document.ToString()
+            vista.Close()
+            Assert.Contains("del: 01/05/2017", texto)
+            Assert.Contains("250.00", texto)
+        End Using
+    End Sub
 End Class
 
 ''' <summary>A bank transaction: numbering, closed months, links, journal entry and splits.</summary>
