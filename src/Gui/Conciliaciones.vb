@@ -30,8 +30,8 @@ Public Class Conciliaciones
         filtrar()
         Me.Size = New Size(730, 560)
         Me.Icon = My.Resources.compras
-        ' This is set last so the TextChanged and SelectedIndexChanged handlers do not filter
-        ' during setup.
+        ' This is set last so the TextChanged, SelectedIndexChanged and ValueChanged handlers do
+        ' not filter during setup.
         Me.inicializado = True
     End Sub
 #End Region
@@ -180,6 +180,8 @@ Public Class Conciliaciones
         cargar_lista()
         actualizar_titulo()
         calcular_totales()
+        ' The new DataView has no RowFilter, so the type and text chosen are applied again.
+        If inicializado Then filtrar()
     End Sub
 
     Private Sub Conciliaciones_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

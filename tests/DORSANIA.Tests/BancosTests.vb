@@ -250,6 +250,27 @@ Public Class BancosHistorialTests
     End Sub
 
     ''' <summary>
+    ''' The text searched for in the reconciliation window still narrows the list after the date
+    ''' is changed.
+    ''' </summary>
+    <Fact>
+    Public Sub Conciliacion_conserva_la_busqueda_al_cambiar_la_fecha()
+        Dim c = nuevaCuenta("CB-2016")
+        nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2016, 6, 1), 50, "Pago de luz")
+        nuevaTransaccion(c, TiposDocumento.Cheque, New Date(2016, 6, 2), 20, "Pago de agua")
+        Using f As New Gui.Conciliaciones(c.id)
+            f.Show()
+            Dim fecha = ctl(Of DateTimePicker)(f, "dtFecha")
+            fecha.Value = New Date(2016, 6, 30)
+            ctl(Of TextBox)(f, "txtBuscar").Text = "luz"
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+            Assert.Equal(1, grid.Rows.Count)
+            fecha.Value = New Date(2016, 7, 31)
+            Assert.Equal(1, grid.Rows.Count)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A category with transactions cannot simply be deleted; deleting it as "no asignada" moves
     ''' its transactions to -1 (income) or -2 (expenses) first.
     ''' </summary>
