@@ -844,7 +844,7 @@ Public Class Bancos
         Me.ver_conciliacion()
     End Sub
 
-    Private Sub RefrescarListaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RefrescarListaToolStripMenuItem.Click
+    Private Sub RefrescarListaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RefrescarListaToolStripMenuItem.Click, ToolStripMenuItem1.Click
         Me.cargar_lista()
         Me.filtrar()
     End Sub

@@ -462,6 +462,27 @@ Public Class BancosFondosTests
             Assert.Contains("250.00", texto)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Refrescar Lista of the Fondos menu reloads the fund list with the lines saved meanwhile.
+    ''' </summary>
+    <Fact>
+    Public Sub Refrescar_lista_de_fondos_toma_las_lineas_nuevas()
+        Dim c = nuevaCuenta("FR-2017")
+        Dim f = fondo("Fondo refresco 2017", 1)
+        Using b As New Gui.Bancos()
+            b.Show()
+            ctl(Of ComboBox)(b, "comboTipo").SelectedIndex = 1
+            Dim l As New LineaFondoBanco()
+            l.fondo_bancos = f.id
+            l.transaccion = nuevaTransaccion(c, TiposDocumento.Deposito, New Date(2017, 6, 1), 90).id
+            l.monto = 90
+            l.insert()
+            ctl(Of ToolStripMenuItem)(b, "ToolStripMenuItem1").PerformClick()
+            Dim grid = ctl(Of DataGridView)(b, "dgvLista")
+            Assert.Equal(90D, CDec(grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = f.id).Cells("saldo").Value))
+        End Using
+    End Sub
 End Class
 
 ''' <summary>A bank transaction: numbering, closed months, links, journal entry and splits.</summary>
