@@ -358,6 +358,8 @@ Public Class EditarNotaVenta
             ' Set before guardar so the printed flag is stored with the save.
             m.impresa = True
             guardar()
+            ' A save that failed leaves the changes unsaved, so nothing is printed or certified.
+            If modificado Then Exit Sub
             imprimir_formato()
         End If
     End Sub

@@ -1019,7 +1019,7 @@ Public Class CajaTests
 
     ''' <summary>
     ''' A pre-printed note whose series has its layout but no detail layout is not printed: the
-    ''' message names the missing detail layout.
+    ''' message names the missing detail layout. Nor is a note whose save before printing is refused.
     ''' </summary>
     <Fact>
     Public Sub Nota_de_credito_preimpresa_sin_formato_de_detalle_no_se_imprime()
@@ -1037,9 +1037,16 @@ Public Class CajaTests
         n.nombre = "CONSUMIDOR FINAL"
         n.direccion = "CIUDAD"
         n.insert()
+        sql("INSERT INTO lineas_notas_ventas (nota_venta, venta, monto) VALUES (@p0, @p1, 25)", n.id, nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}}).id)
         Using f As New Gui.EditarNotaVenta(n.id)
             f.Show()
             Assert.Contains("formato de detalle", conMensajes(Sub() llamar(f, "imprimir_formato")).Single())
+            ' Ctrl+P after clearing the name: the save is refused and nothing goes on to print.
+            f.modificado = True
+            ctl(Of Control)(f, "txtNombre").Text = ""
+            Dim mensajes = conMensajes(Sub() llamar(f, "imprimir"))
+            Assert.Contains(mensajes, Function(x) x.Contains("Nombre"))
+            Assert.DoesNotContain(mensajes, Function(x) x.Contains("formato de detalle"))
         End Using
     End Sub
 
