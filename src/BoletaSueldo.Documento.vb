@@ -472,8 +472,9 @@ Partial Public Class BoletaSueldo
     ''' Genera las lineas de poliza para el pago de la boleta de sueldo por parte de una transacción de banco
     ''' </summary>
     Public Sub generar_lineas_banco(id_transaccion As Integer, id_asociacion As Integer) Implements IPoliza.generar_lineas_banco
-        ' The slip's full total_a_pagar is debited to sueldos_por_pagar on the bank transaction's
-        ' entry. Only that debit line is written here.
+        ' The amount of this association, the part of the slip that the bank transaction pays, is
+        ' debited to sueldos_por_pagar on the bank transaction's entry. Only that debit line is
+        ' written here.
         Dim trans As New Transaccion(id_transaccion)
         Dim lp_d As New LineaPartidaTransaccion(Integer.MinValue)
         lp_d.padre = id_transaccion
@@ -481,7 +482,7 @@ Partial Public Class BoletaSueldo
 
         Dim aso As New AsociacionGeneral
 
-        insertar_linea(lp_d, aso.sueldos_por_pagar, total_a_pagar, 0)
+        insertar_linea(lp_d, aso.sueldos_por_pagar, panel.monto, 0)
     End Sub
 
 

@@ -770,6 +770,36 @@ Public Class ContaNominaTests
         Assert.Equal(100D, b.total_cuotas_prestamos())
     End Sub
 
+    ''' <summary>
+    ''' A slip paid by two cheques: the entry of each cheque debits sueldos por pagar with what that
+    ''' cheque pays of the slip, not with the whole slip.
+    ''' </summary>
+    <Fact>
+    Public Sub Boleta_pagada_con_dos_cheques_debita_lo_de_cada_uno()
+        abrirAño(2025)
+        Dim g As New AsociacionGeneral()
+        g.sueldos_por_pagar = cuenta(unico("SPP-"), "Sueldos por pagar SPP", "H", True)
+        g.update()
+        Dim lia = empleado(unico("Lía SPP "), "Mora")
+        Dim id = CInt(sql("INSERT INTO boletas_sueldos (numero, fecha_emision, fecha_contable, pago_desde, pago_hasta, empleado) VALUES (@p0, '2025-06-30', '2025-06-30', '2025-06-01', '2025-06-30', @p1) RETURNING id", unico("SPP-"), lia))
+        Dim l As New LineaBoletaSueldo()
+        l.boleta_sueldo = id
+        l.grupo = "Sueldo"
+        l.asignarMontoPorSubtotal("percepciones", 3000D)
+        l.insert()
+        BoletaSueldo.actualizar_monto(id)
+        Dim b As New BoletaSueldo(id)
+        Dim cb = Bancos.nuevaCuenta(unico("SPP"))
+        For Each monto In {1200D, 1800D}
+            Dim t = Bancos.nuevaTransaccion(cb, TiposDocumento.Cheque, New Date(2025, 7, 1), monto)
+            Dim a = DirectCast(b.nueva_linea(monto, False), TransaccionBoletaSueldo)
+            a.transaccion = t.id
+            a.insert(New Date(2025, 7, 1), b.fecha_emision)
+            b.generar_lineas_banco(t.id, a.id)
+            Assert.Equal(monto, CDec(sql("SELECT sum(debe) FROM lineas_partidas_transacciones WHERE padre = @p0 AND cuenta_contable = @p1", t.id, g.sueldos_por_pagar)))
+        Next
+    End Sub
+
 End Class
 
 ''' <summary>Work contracts (EditarContratoTrabajo) with their weekly schedule and print data.</summary>
