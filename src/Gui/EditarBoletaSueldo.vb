@@ -299,9 +299,11 @@ Public Class EditarBoletaSueldo
                     Dim abono As BoletaSueldoAnticipo = .ref_anticipo
                     abono.boleta_sueldo = .id
                     abono.update()
-                ' If no advance is linked but one was before, it is released by clearing its
-                ' boleta_sueldo. Removing an advance on screen only reaches the database here.
-                ElseIf .anticipo_anterior > 0 Then
+                End If
+                ' If the advance linked before was removed or replaced by another, it is released
+                ' by clearing its boleta_sueldo. Removing an advance on screen only reaches the
+                ' database here.
+                If .anticipo_anterior > 0 AndAlso .anticipo_anterior <> .anticipo Then
                     Dim anticipo_liberado As BoletaSueldoAnticipo = New BoletaSueldoAnticipo(.anticipo_anterior)
                     anticipo_liberado.boleta_sueldo = Integer.MinValue
                     anticipo_liberado.update()

@@ -800,6 +800,49 @@ Public Class ContaNominaTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Replacing the advance of a saved slip with another on its screen frees the first one, so
+    ''' that it can be taken again, and links the second.
+    ''' </summary>
+    <Fact>
+    Public Sub Cambiar_el_anticipo_de_una_boleta_libera_el_anterior()
+        abrirAño(2028)
+        Dim noe = empleado(unico("Noé CA "), "Cruz")
+        contrato(noe, New Date(2027, 1, 1), 3000D)
+        Dim anticipos As New List(Of Integer)
+        For Each monto In {300D, 400D}
+            Dim a As New BoletaSueldoAnticipo()
+            a.numero = unico("ANT-CA")
+            a.fecha = New Date(2028, 4, 10)
+            a.empleado = noe
+            a.monto = monto
+            a.insert()
+            anticipos.Add(a.id)
+        Next
+        configuracion(unico("Mensual CA "))
+        Dim f As New Gui.EditarBoletaSueldo()
+        llamar(f, "cliente_seleccionado", CObj(noe))
+        ctl(Of Object)(f, "txtEmision").Fecha = New Date(2028, 4, 30)
+        llamar(f, "txtEmision_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(f, "txtDesde").Fecha = New Date(2028, 4, 1)
+        llamar(f, "txtdesde_Validated", Nothing, EventArgs.Empty)
+        ctl(Of Object)(f, "txtHasta").Fecha = New Date(2028, 4, 30)
+        llamar(f, "txtHasta_Validated", Nothing, EventArgs.Empty)
+        llamar(f, "anticipo_seleccionado", New List(Of Integer) From {anticipos(0)})
+        conMensajes(Sub() llamar(f, "guardar"))
+        Dim id = ctl(Of BoletaSueldo)(f, "m").id
+        f.Close()
+        Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(0))))
+
+        Dim g As New Gui.EditarBoletaSueldo(id)
+        llamar(g, "anticipo_seleccionado", New List(Of Integer) From {anticipos(1)})
+        conMensajes(Sub() llamar(g, "guardar"))
+        g.Close()
+        Assert.IsType(Of DBNull)(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(0)))
+        Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(1))))
+        Assert.Equal(anticipos(1), CInt(sql("SELECT anticipo FROM boletas_sueldos WHERE id = @p0", id)))
+    End Sub
+
 End Class
 
 ''' <summary>Work contracts (EditarContratoTrabajo) with their weekly schedule and print data.</summary>
