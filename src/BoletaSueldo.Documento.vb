@@ -60,9 +60,11 @@ Partial Public Class BoletaSueldo
             Return _anticipo
         End Get
         Set(value As Integer)
-            ' anticipo_anterior keeps the value held before this assignment, so it must be read
-            ' before _anticipo is overwritten.
-            anticipo_anterior = anticipo
+            ' anticipo_anterior keeps the value held before the first change since the slip was
+            ' loaded or updated (EditarBoletaSueldo.guardar also sets it on each save), so that
+            ' saving can release that advance however many times it was changed in between. It
+            ' must be read before _anticipo is overwritten.
+            If Not padmin.modificado("anticipo") Then anticipo_anterior = anticipo
             padmin("anticipo") = value
             _anticipo = value
         End Set

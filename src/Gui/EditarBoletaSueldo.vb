@@ -308,6 +308,8 @@ Public Class EditarBoletaSueldo
                     anticipo_liberado.boleta_sueldo = Integer.MinValue
                     anticipo_liberado.update()
                 End If
+                ' The advance now saved is the one a later change releases.
+                .anticipo_anterior = .anticipo
 
                 ' The amount is recalculated only after the advance link has been written.
                 m.actualizarMonto()

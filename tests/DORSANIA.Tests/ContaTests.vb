@@ -802,7 +802,8 @@ Public Class ContaNominaTests
 
     ''' <summary>
     ''' Replacing the advance of a saved slip with another on its screen frees the first one, so
-    ''' that it can be taken again, and links the second.
+    ''' that it can be taken again, and links the second; also when another advance was picked
+    ''' first and then changed before saving.
     ''' </summary>
     <Fact>
     Public Sub Cambiar_el_anticipo_de_una_boleta_libera_el_anterior()
@@ -810,7 +811,7 @@ Public Class ContaNominaTests
         Dim noe = empleado(unico("Noé CA "), "Cruz")
         contrato(noe, New Date(2027, 1, 1), 3000D)
         Dim anticipos As New List(Of Integer)
-        For Each monto In {300D, 400D}
+        For Each monto In {300D, 400D, 500D}
             Dim a As New BoletaSueldoAnticipo()
             a.numero = unico("ANT-CA")
             a.fecha = New Date(2028, 4, 10)
@@ -828,10 +829,14 @@ Public Class ContaNominaTests
         llamar(f, "txtdesde_Validated", Nothing, EventArgs.Empty)
         ctl(Of Object)(f, "txtHasta").Fecha = New Date(2028, 4, 30)
         llamar(f, "txtHasta_Validated", Nothing, EventArgs.Empty)
-        llamar(f, "anticipo_seleccionado", New List(Of Integer) From {anticipos(0)})
+        llamar(f, "anticipo_seleccionado", New List(Of Integer) From {anticipos(2)})
         conMensajes(Sub() llamar(f, "guardar"))
         Dim id = ctl(Of BoletaSueldo)(f, "m").id
+        Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(2))))
+        llamar(f, "anticipo_seleccionado", New List(Of Integer) From {anticipos(0)})
+        conMensajes(Sub() llamar(f, "guardar"))
         f.Close()
+        Assert.IsType(Of DBNull)(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(2)))
         Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(0))))
 
         Dim g As New Gui.EditarBoletaSueldo(id)
@@ -841,6 +846,15 @@ Public Class ContaNominaTests
         Assert.IsType(Of DBNull)(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(0)))
         Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(1))))
         Assert.Equal(anticipos(1), CInt(sql("SELECT anticipo FROM boletas_sueldos WHERE id = @p0", id)))
+
+        Dim h As New Gui.EditarBoletaSueldo(id)
+        llamar(h, "anticipo_seleccionado", New List(Of Integer) From {anticipos(2)})
+        llamar(h, "anticipo_seleccionado", New List(Of Integer) From {anticipos(0)})
+        conMensajes(Sub() llamar(h, "guardar"))
+        h.Close()
+        Assert.IsType(Of DBNull)(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(1)))
+        Assert.IsType(Of DBNull)(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(2)))
+        Assert.Equal(id, CInt(sql("SELECT boleta_sueldo FROM boletas_sueldos_anticipos WHERE id = @p0", anticipos(0))))
     End Sub
 
 End Class
