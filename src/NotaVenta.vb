@@ -793,10 +793,9 @@ Public Class NotaVenta
                 direccion = Convert.ToString(padmin("direccion"))
                 empresa = Convert.ToInt32(padmin("empresa"))
                 fecha_contable = Convert.ToDateTime(padmin("fecha_contable"))
-                ' The emision setter also overwrites fecha_contable. After loading,
-                ' fecha_contable therefore holds fecha_emision, not the stored fecha_contable
-                ' read just above.
-                emision = Convert.ToDateTime(padmin("emision"))
+                ' The emision setter also overwrites fecha_contable, so the loaded date goes into
+                ' its field alone and the fecha_contable loaded on the previous line stays.
+                _fecha_emision = Convert.ToDateTime(padmin("emision"))
                 fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
                 fel_nit_certificador = Convert.ToString(padmin("fel_nit_certificador"))
                 fel_nombre_certificador = Convert.ToString(padmin("fel_nombre_certificador"))

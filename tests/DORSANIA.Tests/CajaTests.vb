@@ -1136,6 +1136,32 @@ Public Class CajaTests
             r.Close()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A credit note issued on the last day of a closed month and booked in the next, open one:
+    ''' loaded again it keeps its accounting date, and so it can still be deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Nota_de_credito_cargada_conserva_su_fecha_contable()
+        abrirAño(2003)
+        sql("DELETE FROM meses_abiertos WHERE annio = 2003 AND mes = 6")
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.serie = unico("P")
+        n.numero = NotaVenta.siguiente(n.serie)
+        n.emision = New Date(2003, 6, 30)
+        n.fecha_contable = New Date(2003, 7, 1)
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        n.insert()
+        Dim cargada As New NotaVenta(n.id)
+        Assert.Equal(New Date(2003, 6, 30), cargada.emision)
+        Assert.Equal(New Date(2003, 7, 1), cargada.fecha_contable)
+        cargada.delete()
+        Assert.Equal(0L, CLng(sql("SELECT count(*) FROM notas_ventas WHERE id = @p0", n.id)))
+    End Sub
 #End Region
 
 #Region "Cotizaciones"
