@@ -814,10 +814,9 @@ Public Class NotaVenta
                 numero = Convert.ToString(padmin("numero"))
                 rubro = Convert.ToInt32(padmin("rubro"))
                 serie = Convert.ToString(padmin("serie"))
-                ' The tipo_documento setter recomputes fiscal from TipoDocumento.es_fiscal,
-                ' replacing the stored fiscal value loaded earlier. Moving this line above the
-                ' fiscal line would change which value wins.
-                tipo_documento = Convert.ToInt32(padmin("tipo_documento"))
+                ' The tipo_documento setter recomputes fiscal from TipoDocumento.es_fiscal, so the
+                ' loaded type goes into its field alone and the stored fiscal loaded earlier stays.
+                _tipo_documento = Convert.ToInt32(padmin("tipo_documento"))
                 usuario = Convert.ToString(padmin("usuario"))
                 ' Every setter above marked its column as modified. Clearing the flag here
                 ' keeps a plain load from counting as an edit.

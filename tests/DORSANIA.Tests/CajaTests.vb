@@ -1162,6 +1162,26 @@ Public Class CajaTests
         cargada.delete()
         Assert.Equal(0L, CLng(sql("SELECT count(*) FROM notas_ventas WHERE id = @p0", n.id)))
     End Sub
+
+    ''' <summary>
+    ''' A credit note stored as not fiscal, though its type is fiscal, loads as not fiscal.
+    ''' </summary>
+    <Fact>
+    Public Sub Nota_de_credito_cargada_conserva_su_marca_fiscal()
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.fiscal = False
+        n.serie = unico("P")
+        n.numero = NotaVenta.siguiente(n.serie)
+        n.emision = diaLibre()
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        n.insert()
+        Assert.False(CBool(sql("SELECT fiscal FROM notas_ventas WHERE id = @p0", n.id)))
+        Assert.False(New NotaVenta(n.id).fiscal)
+    End Sub
 #End Region
 
 #Region "Cotizaciones"
