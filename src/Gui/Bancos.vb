@@ -894,34 +894,38 @@ Public Class Bancos
         Me.ver_historial_fondo()
     End Sub
     ''' <summary>
-    ''' Expects a selected fund row. The cutoff date is read from Sesion.fecha_al once the dialog
-    ''' closes.
+    ''' Does nothing without a selected fund row. The cutoff date is read from Sesion.fecha_al once
+    ''' the dialog closes.
     ''' </summary>
     Private Sub ReporteDeGastosPorProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteDeGastosPorProyectoToolStripMenuItem.Click
-        Me.f_al = New SeleccionarFecha("Gastos por proyecto")
-        If Not Me.f_al.ShowDialog = DialogResult.Cancel Then
-            ' preparar datos para el reporte
-            Dim dt As DataTable = FondoBanco.gastosPorProyecto(Me.dgvLista.SelectedRows(0).Cells("id").Value, Sesion.fecha_al)
-            If dt.Rows.Count = 0 Then
-                MessageBox.Show("No se encontraron datos.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Return
+        If Me.dgvLista.SelectedRows.Count <> 0 Then
+            Me.f_al = New SeleccionarFecha("Gastos por proyecto")
+            If Not Me.f_al.ShowDialog = DialogResult.Cancel Then
+                ' preparar datos para el reporte
+                Dim dt As DataTable = FondoBanco.gastosPorProyecto(Me.dgvLista.SelectedRows(0).Cells("id").Value, Sesion.fecha_al)
+                If dt.Rows.Count = 0 Then
+                    MessageBox.Show("No se encontraron datos.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+                Me.ReportManager1.DataSources("Datos") = dt
+                Me.GastosPorProyecto.Prepare()
             End If
-            Me.ReportManager1.DataSources("Datos") = dt
-            Me.GastosPorProyecto.Prepare()
         End If
     End Sub
 
     Private Sub ReporteDeTransaccionesPorProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteDeTransaccionesPorProyectoToolStripMenuItem.Click
-        Me.f_al = New SeleccionarFecha("Transacciones por proyecto")
-        If Not Me.f_al.ShowDialog = DialogResult.Cancel Then
-            ' preparar datos para el reporte
-            Dim dt As DataTable = FondoBanco.transaccionesPorProyecto(Me.dgvLista.SelectedRows(0).Cells("id").Value, Sesion.fecha_al)
-            If dt.Rows.Count = 0 Then
-                MessageBox.Show("No se encontraron datos.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                Return
+        If Me.dgvLista.SelectedRows.Count <> 0 Then
+            Me.f_al = New SeleccionarFecha("Transacciones por proyecto")
+            If Not Me.f_al.ShowDialog = DialogResult.Cancel Then
+                ' preparar datos para el reporte
+                Dim dt As DataTable = FondoBanco.transaccionesPorProyecto(Me.dgvLista.SelectedRows(0).Cells("id").Value, Sesion.fecha_al)
+                If dt.Rows.Count = 0 Then
+                    MessageBox.Show("No se encontraron datos.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+                Me.ReportManager1.DataSources("Datos") = dt
+                Me.TransaccionesPorProyecto.Prepare()
             End If
-            Me.ReportManager1.DataSources("Datos") = dt
-            Me.TransaccionesPorProyecto.Prepare()
         End If
     End Sub
     Private Sub Fondos_GetReportParameter(sender As Object, e As PerpetuumSoft.Reporting.Components.GetReportParameterEventArgs) _

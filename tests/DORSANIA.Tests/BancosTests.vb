@@ -464,6 +464,24 @@ Public Class BancosFondosTests
     End Sub
 
     ''' <summary>
+    ''' The project reports of the Fondos menu do nothing while the search leaves no fund in the list.
+    ''' </summary>
+    <Fact>
+    Public Sub Reportes_por_proyecto_sin_fondo_en_la_lista()
+        fondo("Fondo proyectos 2017", 1)
+        Using b As New Gui.Bancos()
+            b.Show()
+            ctl(Of ComboBox)(b, "comboTipo").SelectedIndex = 1
+            ctl(Of TextBox)(b, "txtBuscar").Text = "ningún fondo se llama así"
+            Assert.Empty(ctl(Of DataGridView)(b, "dgvLista").SelectedRows)
+            For Each item In {"ReporteDeGastosPorProyectoToolStripMenuItem", "ReporteDeTransaccionesPorProyectoToolStripMenuItem"}
+                Assert.Empty(conDialogos(Of Gui.SeleccionarFecha)(Sub() ctl(Of ToolStripMenuItem)(b, item).PerformClick(),
+                    Sub(d) ctl(Of Button)(d, "btnAceptar").PerformClick()))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Refrescar Lista of the Fondos menu reloads the fund list with the lines saved meanwhile.
     ''' </summary>
     <Fact>
