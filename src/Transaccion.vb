@@ -216,9 +216,9 @@ Public Class Transaccion
 				conciliada = Convert.ToBoolean(padmin("conciliada"))
 				cuenta_bancaria = Convert.ToInt32(padmin("cuenta_bancaria"))
 				fecha_contable = Convert.ToDateTime(padmin("fecha_contable"))
-				' The emision setter also overwrites fecha_contable. After loading, fecha_contable
-				' therefore holds the fecha_emision value, not the stored fecha_contable.
-				emision = Convert.ToDateTime(padmin("emision"))
+				' The emision setter also sets fecha_contable, so the loaded date goes into its
+				' field alone and the fecha_contable loaded on the previous line stays.
+				_fecha_emision = Convert.ToDateTime(padmin("emision"))
 				fecha_operacion = Convert.ToDateTime(padmin("fecha_operacion"))
 				' This must stay after cuenta_bancaria. That setter copies the account's fiscal
 				' flag, and this line then restores the stored value.

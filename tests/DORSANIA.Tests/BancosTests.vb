@@ -543,6 +543,21 @@ Public Class BancosTransaccionesTests
     End Sub
 
     ''' <summary>
+    ''' A stored transaction keeps its accounting date when loaded, also where it differs from its issue
+    ''' date, and a change to it is refused while that date's month is closed.
+    ''' </summary>
+    <Fact>
+    Public Sub Transaccion_cargada_conserva_su_fecha_contable()
+        Dim t = nuevaTransaccion(nuevaCuenta("FC-2018"), TiposDocumento.Deposito, New Date(2018, 8, 1), 40)
+        Dim cerrado = mesCerrado()
+        sql("UPDATE transacciones SET fecha_contable = @p0 WHERE id = @p1", cerrado, t.id)
+        Dim cargada As New Transaccion(t.id)
+        Assert.Equal(cerrado, cargada.fecha_contable)
+        cargada.concepto = "Concepto cambiado"
+        Assert.Throws(Of MesCerradoException)(Sub() cargada.update())
+    End Sub
+
+    ''' <summary>
     ''' Documents picked in BusquedaAuxiliar are linked for what the transaction still has to link;
     ''' a document dated in a closed month cannot be linked.
     ''' </summary>
