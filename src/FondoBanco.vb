@@ -222,7 +222,7 @@ Public Class FondoBanco
   End Property
   Public Shared Function lista(ByVal al As Date, ByVal abiertos As Boolean) As DataTable
     Dim sql As String = String.Format(My.Resources.qry_fondos_bancos, Utilidades.fix(abiertos, True, False))
-    Return Dal.Pg.Query.tabla(sql, "tabla")
+    Return tablaParametros(sql, al)
   End Function
 
   Public Class Saldo

@@ -6,6 +6,6 @@ SELECT f.id, f.codigo, f.nombre, nombre_cliente(c.nombres, c.apellidos, NULL) AS
 FROM fondos_bancos f
      JOIN monedas m ON f.moneda = m.id
      LEFT JOIN contactos c ON f.contacto = c.id
-     LEFT JOIN movimiento_fondos_bancos('-infinity'::date, 'infinity'::date) s ON s.fondo_bancos = f.id
+     LEFT JOIN movimiento_fondos_bancos('-infinity'::date, @p0::date) s ON s.fondo_bancos = f.id
 WHERE (f.fecha_fin IS NULL) = {0}
 ORDER BY f.codigo

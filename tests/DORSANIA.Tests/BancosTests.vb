@@ -358,6 +358,24 @@ Public Class BancosFondosTests
     End Sub
 
     ''' <summary>
+    ''' The fund list as of a date counts only the lines of transactions issued up to that date.
+    ''' </summary>
+    <Fact>
+    Public Sub Lista_de_fondos_al_dia_pedido()
+        Dim c = nuevaCuenta("FL-2017")
+        Dim f = fondo("Fondo al día 2017", 1)
+        For Each x In {(New Date(2017, 3, 1), 400D), (New Date(2017, 9, 1), 150D)}
+            Dim l As New LineaFondoBanco()
+            l.fondo_bancos = f.id
+            l.transaccion = nuevaTransaccion(c, TiposDocumento.Deposito, x.Item1, x.Item2).id
+            l.monto = x.Item2
+            l.insert()
+        Next
+        Assert.Equal(400D, CDec(fila(FondoBanco.lista(New Date(2017, 6, 30), True), "id", f.id)("saldo")))
+        Assert.Equal(550D, CDec(fila(FondoBanco.lista(New Date(2017, 12, 31), True), "id", f.id)("saldo")))
+    End Sub
+
+    ''' <summary>
     ''' RepartirEnFondos on a dollar account takes the amount in dollars and stores its local value
     ''' at the transaction's rate; it refuses more than the transaction has left.
     ''' </summary>
