@@ -207,7 +207,7 @@ Public Class EditarReporteContablePersonalizado
     End Sub
 
     Private Sub cargar_detalle()
-        If inicializado AndAlso Me.dgvEncabezado.SelectedRows.Count <> 0 Then
+        If Me.dgvEncabezado.SelectedRows.Count <> 0 Then
             ' The heading id is read from the hidden id column.
             Me.dgvDetalle.DataSource = New DataView(ReporteCuentaTitulo.lista(CInt(Me.dgvEncabezado.SelectedRows(0).Cells("id").Value)))
         End If

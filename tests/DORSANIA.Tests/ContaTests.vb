@@ -369,6 +369,11 @@ Public Class ContaReportesPersonalizadosTests
 
             Dim lst = ctl(Of ListBox)(lista, "lstReportes")
             lst.SelectedValue = id
+            ' Opened again, the report shows the accounts of its first heading.
+            llamar(lista, "lstBancos_DoubleClick", lst, EventArgs.Empty)
+            f = Application.OpenForms.OfType(Of Gui.EditarReporteContablePersonalizado)().Single()
+            Assert.Equal({"RL11"}, ctl(Of DataGridView)(f, "dgvDetalle").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("codigo").Value)).ToArray())
+            f.Close()
             Dim mensajes = conMensajes(Sub() llamar(lista, "lstBancos_KeyDown", lst, New KeyEventArgs(Keys.Delete)))
             Assert.Contains(mensajes, Function(m) m.Contains("Desea eliminar el reporte 'Caja RL'"))
             Assert.Equal(0, CInt(sql("SELECT count(*) FROM conta.reportes WHERE id = @p0", id)))
