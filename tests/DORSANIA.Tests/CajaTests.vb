@@ -1534,6 +1534,22 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' A saved quote series downloads the shipped quote layout with "Bajar Original".
+    ''' </summary>
+    <Fact>
+    Public Sub Serie_de_cotizacion_baja_el_formato_original_de_cotizaciones()
+        Dim ruta = Path.Combine(Path.GetTempPath(), "original-" & Guid.NewGuid().ToString("N") & ".rst")
+        Using f As New Gui.EditarSerieCotizacion()
+            f.Show()
+            ctl(Of Control)(f, "txtSerie").Text = unico("Q")
+            conMensajes(Sub() llamar(f, "guardar"))
+            Dim mensajes = conArchivo(ruta, Sub() ctl(Of Button)(f, "btnOriginal").PerformClick())
+            Assert.Contains(mensajes, Function(m) m.StartsWith("Formato guardado con éxito."))
+        End Using
+        Assert.Equal(CStr(sql("SELECT formato_original FROM formatos WHERE tipodoc = 'cotizaciones'")), File.ReadAllText(ruta))
+    End Sub
+
+    ''' <summary>
     ''' Operación → Importar → Excel de Ventas: "Ignorar primera fila" takes the first row as the
     ''' columns' titles and leaves it out of the rows; unticked, the first row is a row of data.
     ''' </summary>
