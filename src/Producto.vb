@@ -1593,16 +1593,18 @@ Public Class Producto
             listaPrecios.precioActual = listaPrecios.precioFicha
             listaPrecios.precioActualDolares = listaPrecios.precioFichaDolares
         Else
-            ' The product must have a row in this price list, because Rows(0) is read without
-            ' checking the count. With no row it throws IndexOutOfRangeException.
+            ' A product with no row in this price list (a deactivated one, or a list that no
+            ' longer exists) gets zero prices, as precio_actual gives.
             Dim dt As DataTable = DORSANIA.Dal.Pg.Query.tabla(String.Format("SELECT precio_producto, descuento, precio_actual, precio_dolares_producto, descuento_dolares, precio_dolares_actual FROM precios_productos WHERE id_lista={0} AND id_item={1} AND tipo='Producto'", Utilidades.fix(lista_precios), Utilidades.fix(id.ToString)))
-            listaPrecios.precioFicha = nz_decimal(dt.Rows(0).Item("precio_producto"))
-            listaPrecios.descuento = nz_decimal(dt.Rows(0).Item("descuento"))
-            listaPrecios.precioActual = nz_decimal(dt.Rows(0).Item("precio_actual"))
+            If dt.Rows.Count > 0 Then
+                listaPrecios.precioFicha = nz_decimal(dt.Rows(0).Item("precio_producto"))
+                listaPrecios.descuento = nz_decimal(dt.Rows(0).Item("descuento"))
+                listaPrecios.precioActual = nz_decimal(dt.Rows(0).Item("precio_actual"))
 
-            listaPrecios.precioFichaDolares = nz_decimal(dt.Rows(0).Item("precio_dolares_producto"))
-            listaPrecios.descuentoDolares = nz_decimal(dt.Rows(0).Item("descuento_dolares"))
-            listaPrecios.precioActualDolares = nz_decimal(dt.Rows(0).Item("precio_dolares_actual"))
+                listaPrecios.precioFichaDolares = nz_decimal(dt.Rows(0).Item("precio_dolares_producto"))
+                listaPrecios.descuentoDolares = nz_decimal(dt.Rows(0).Item("descuento_dolares"))
+                listaPrecios.precioActualDolares = nz_decimal(dt.Rows(0).Item("precio_dolares_actual"))
+            End If
         End If
 
     End Function

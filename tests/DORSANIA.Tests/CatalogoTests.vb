@@ -474,6 +474,11 @@ Public Class CatalogoTests
         Dim precios = Producto.listaPrecios(p.id, lista.id)
         Assert.Equal(99.99D, precios.precioFicha)
         Assert.Equal(19.99D, precios.descuento)
+        ' A deactivated product has no row in the list: its prices there are zero.
+        sql("UPDATE productos SET desactivado = true WHERE id = @p0", p.id)
+        precios = Producto.listaPrecios(p.id, lista.id)
+        Assert.Equal(0D, precios.precioActual)
+        Assert.Equal(0D, precios.precioFicha)
     End Sub
 
     <Fact>
