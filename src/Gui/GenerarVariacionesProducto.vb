@@ -197,7 +197,7 @@ Public Class GenerarVariacionesProducto
             Next
             ' One statement: each new product gets a single UNIDADES conversion of quantity 1, and
             ' both inserts succeed or fail together.
-            Dal.Pg.Query.non_query($"WITH nuevos AS ({sql} {String.Join(", ", lst)} RETURNING id) INSERT INTO conversiones_producto(producto, nombre, cantidad) SELECT id, 'UNIDADES', 1 FROM nuevos")
+            Dim nuevos As String = $"WITH nuevos AS ({sql} {String.Join(", ", lst)} RETURNING id) INSERT INTO conversiones_producto(producto, nombre, cantidad) SELECT id, 'UNIDADES', 1 FROM nuevos"
 
             ' Finds the new product by codigo, so this must run after the first statement and
             ' codigo must match a single product.
@@ -217,7 +217,9 @@ Public Class GenerarVariacionesProducto
                     Loop
                 End If
             Next
-            Dal.Pg.Query.non_query(String.Join(";", lst))
+            ' Both batches go in one command, which runs as one transaction: if the extra fields
+            ' fail, no product is left without them.
+            Dal.Pg.Query.non_query(nuevos & ";" & String.Join(";", lst))
 
             RaiseEvent Actualizado()
 

@@ -268,6 +268,31 @@ Public Class CatalogoTests
             Assert.Equal(3, CInt(ctl(Of ComboBox)(fp, "cbbRedondeo").SelectedValue))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' GenerarVariacionesProducto: when the extra fields of one ticked variation can't be written
+    ''' (its field and option pairs are missing), no variation is left as a product, so generating
+    ''' again does not meet half-made ones.
+    ''' </summary>
+    <Fact>
+    Public Sub Catalogo_variaciones_se_generan_con_sus_campos_o_ninguna()
+        Dim sufijo = Guid.NewGuid.ToString("N").Substring(0, 6).ToUpper()
+        Dim listaOpciones = CInt(sql("INSERT INTO motor.productos_tipos_listas (nombre) VALUES ('Tallas') RETURNING id"))
+        sql("INSERT INTO motor.productos_tipos_listas_opciones (lista, nombre, fragmento_codigo) VALUES (@p0, 'Chica', '-S'), (@p0, 'Grande', '-L')", listaOpciones)
+        Dim tipo = CInt(sql("INSERT INTO motor.productos_tipos (nombre) VALUES (@p0) RETURNING id", "Ropa " & sufijo))
+        sql("INSERT INTO motor.productos_tipos_campos (tipo, nombre, opciones, orden) VALUES (@p0, 'Talla', @p1, 1)", tipo, listaOpciones)
+        Dim base = CInt(sql("INSERT INTO motor.productos_base_variaciones (codigo, nombre) VALUES (@p0, 'Camisa') RETURNING id", "CAM" & sufijo))
+        Using f As New Gui.GenerarVariacionesProducto(base)
+            f.Show()
+            ctl(Of ComboBox)(f, "cbbTipo").SelectedValue = tipo
+            Dim filas = CType(ctl(Of DataGridView)(f, "dgvLineas").DataSource, DataView).Table.Rows
+            Assert.Equal(2, filas.Count)
+            ctl(Of CheckBox)(f, "chkTodas").Checked = True
+            filas(1)("campo_opcion") = DBNull.Value
+            Record.Exception(Sub() conMensajes(Sub() ctl(Of Button)(f, "btnGenerar").PerformClick()))
+        End Using
+        Assert.Equal(0L, sql("SELECT count(*) FROM productos WHERE base_variacion = @p0", base))
+    End Sub
 #End Region
 
 
