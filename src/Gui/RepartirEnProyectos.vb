@@ -193,7 +193,7 @@ Public Class RepartirEnProyectos
             lblPorcentaje.porcentaje(2) = porc
         End If
 
-        btnGuardar.Enabled = True
+        btnGuardar.Enabled = permitido_editar
     End Sub
 
     Private Sub actualizar_total()

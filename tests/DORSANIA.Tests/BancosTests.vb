@@ -1298,6 +1298,23 @@ Public Class BancosProyectosTests
             Assert.Empty(Application.OpenForms.OfType(Of Gui.HistorialProyecto)())
         End Using
     End Sub
+
+    ''' <summary>
+    ''' RepartirEnProyectos opened only to look (a printed document): picking a project from the
+    ''' search (F3) leaves the save button off.
+    ''' </summary>
+    <Fact>
+    Public Sub Reparto_solo_para_ver_no_se_guarda_al_buscar_proyecto()
+        Dim t = nuevaTransaccion(nuevaCuenta("RV-2020"), TiposDocumento.Cheque, New Date(2020, 5, 4), 300)
+        Dim norte = nuevoProyecto("RVN-2020", New Date(2020, 1, 1))
+        Using r As New Gui.RepartirEnProyectos(New Transaccion(t.id), False)
+            r.Show()
+            Assert.False(ctl(Of Button)(r, "btnGuardar").Enabled)
+            llamar(r, "proyectoSeleccionado", norte)
+            Assert.Equal(norte.id, CInt(ctl(Of ComboBox)(r, "cbbProyecto").SelectedValue))
+            Assert.False(ctl(Of Button)(r, "btnGuardar").Enabled)
+        End Using
+    End Sub
 End Class
 
 ''' <summary>The online-banking payroll file.</summary>
