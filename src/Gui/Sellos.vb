@@ -276,7 +276,7 @@ Public Class Sellos
                         ' changed; disposing the uncommitted transaction rolls it back.
                         For Each r As Object In Me.lstSellos.SelectedItems
                             x.Parameters("@categoria").Value = cat
-                            x.Parameters("@id").Value = CType(r, DataRowView)(0).ToString
+                            x.Parameters("@id").Value = CType(r, DataRowView)(0)
                             x.ExecuteNonQuery()
                         Next
                     End Using
@@ -286,7 +286,13 @@ Public Class Sellos
             End Using
 
             MessageBox.Show("Sellos actualizados con éxito.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' Same save and restore of the category as in eliminarSellos.
+            Dim categoria As String = lstCategorias.SelectedValue.ToString
             cargarListas()
+            lstCategorias.SelectedValue = categoria
+            filtrar()
+
+            RaiseEvent Actualizado()
         Catch ex As Exception
             MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

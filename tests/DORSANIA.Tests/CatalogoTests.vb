@@ -406,6 +406,44 @@ Public Class CatalogoTests
         f.Close()
     End Sub
 
+    ''' <summary>
+    ''' Sellos: moving the selected stamp to another category keeps the chosen category and search
+    ''' text filtering the list, and tells the other windows.
+    ''' </summary>
+    <Fact>
+    Public Sub Catalogo_Sellos_categorizar_deja_la_lista_filtrada_y_avisa()
+        Dim categoria = Function(id As String)
+                            Dim c As New CategoriaSello()
+                            c.id = id & " " & Guid.NewGuid.ToString("N").Substring(0, 6)
+                            c.insert()
+                            Return c.id
+                        End Function
+        Dim sello = Function(nombre As String, cat As String)
+                        Dim s As New Sello()
+                        s.nombre = nombre & " " & cat
+                        s.categoria = cat
+                        s.insert()
+                        Return s.id
+                    End Function
+        Dim origen = categoria("ORIGEN"), destino = categoria("DESTINO")
+        Dim movido = sello("Revisar", origen), otro = sello("Revisado", origen)
+        sello("Aparte", origen)
+        Using f As New Gui.Sellos()
+            f.Show()
+            Dim avisos = 0
+            AddHandler f.Actualizado, Sub() avisos += 1
+            ctl(Of ListBox)(f, "lstCategorias").SelectedValue = origen
+            ctl(Of TextBox)(f, "txtBuscar").Text = "Revis"
+            Dim lista = ctl(Of ListBox)(f, "lstSellos")
+            lista.ClearSelected()
+            lista.SelectedValue = movido
+            conMensajes(Sub() llamar(f, "categorizar", New List(Of String) From {destino}))
+            Assert.Equal(destino, CStr(sql("SELECT categoria FROM motor.sellos WHERE id = @p0", movido)))
+            Assert.Equal({otro}, lista.Items.Cast(Of DataRowView).Select(Function(r) CInt(r("id"))).ToArray())
+            Assert.Equal(1, avisos)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Catalogo_cambiar_precio_sin_permiso_pide_un_supervisor_con_la_tarea()
         Dim s As New Gui.SeleccionarUsuarioPermiso("Autorizar", Tarea.Tareas.ModificarPrecios)
