@@ -45,6 +45,8 @@ Public Class EditarLineasCompra
   Private mesCerrado As Boolean
   Private parametros As ParametroGeneral
   Private id_compra As Integer
+  ' The line that editarLinea loaded; btnAgregar saves over it in edit mode.
+  Private id_linea_editada As Integer
   Public Event Cerrado()
   Public Event Actualizado()
 
@@ -240,6 +242,7 @@ Public Class EditarLineasCompra
     ' Cleared while the line is loaded, so the combo and unit handlers do not replace the line's
     ' stored amount with the last purchase price.
     inicializado = False
+    id_linea_editada = l.id
     cbbCodigo.SelectedValue = l.producto
     actualizarDetalleProducto(l.producto, False)
     ' The line keeps the unit it was bought in; a unit no longer listed leaves the first one.
@@ -422,9 +425,8 @@ Seleccionar:
       l.precio = l.monto
       l.insert()
     Else
-      ' Saves over the row currently selected in the grid, not the line passed to editarLinea. The
-      ' selection must still be the double-clicked row, and at least one row must be selected.
-      Dim l As New LineaCompra(nz_integer(dgvLineas.SelectedRows(0).Cells("id").Value))
+      ' Saves over the line passed to editarLinea, whatever row is selected in the grid now.
+      Dim l As New LineaCompra(id_linea_editada)
       l.producto = cbbCodigo.SelectedValue
       l.cantidad = txtCantidad.Numero
       l.unidades_conversion = CType(cbbUnidades.SelectedValue, ConversionProducto).id

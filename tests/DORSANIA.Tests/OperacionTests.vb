@@ -1254,6 +1254,27 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Linea_de_compra_editada_se_guarda_aunque_se_seleccione_otra_fila()
+        Dim c = nuevaCompra()
+        linea(c, producto(unico("F")), 3, 30)
+        linea(c, producto(unico("F")), 5, 50)
+        Using f As New Gui.EditarLineasCompra(New Compra(c.id))
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            Dim editada = CInt(grid.Rows(0).Cells("id").Value)
+            grid.Rows(0).Selected = True
+            llamar(f, "dgvLineas_CellDoubleClick", grid, New DataGridViewCellEventArgs(0, 0))
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtSubtotal").Numero = 45
+            ' The user clicks the other row before pressing Guardar.
+            grid.ClearSelection()
+            grid.Rows(1).Selected = True
+            conMensajes(Sub() llamar(f, "btnAgregar_Click", f, EventArgs.Empty))
+            Assert.Equal(45D, CDec(sql("SELECT monto FROM lineas_compras WHERE id = @p0", editada)))
+            Assert.Equal(50D, CDec(sql("SELECT monto FROM lineas_compras WHERE compra = @p0 AND id <> @p1", c.id, editada)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Linea_de_nota_de_proveedor_editada_deja_a_la_nota_el_monto_nuevo()
         Dim nit = unico("NE")
         Dim c = nuevaCompra(nit:=nit, monto:=560)
