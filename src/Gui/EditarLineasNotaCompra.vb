@@ -147,9 +147,10 @@ Public Class EditarLineasNotaCompra
             ' This always enables the button, so limpiar disables it again for read-only windows.
             btnGuardar.Enabled = True
         Else
-            ' While editing, total_notas already counts this line, so its stored amount is added
-            ' back. For example, 1000 - 300 + 100 (this line) - 150 typed gives 650.
-            Dim restante As Decimal = Decimal.Round(total_factura - pagado + m_linea.monto - txtPago.Numero, 2, MidpointRounding.ToEven)
+            ' While editing, total_notas of the line's own invoice already counts this line, so its
+            ' stored amount is added back there. For example, 1000 - 300 + 100 (this line) - 150
+            ' typed gives 650. Another invoice chosen in the combo gets nothing added back.
+            Dim restante As Decimal = Decimal.Round(total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0) - txtPago.Numero, 2, MidpointRounding.ToEven)
             lblRestante.moneda = restante
             btnGuardar.Enabled = True
         End If
@@ -196,9 +197,9 @@ Public Class EditarLineasNotaCompra
         If Not editando Then
             lblSaldo.moneda = total_factura - pagado
         Else
-            ' The balance shown while editing includes the line being edited, matching the limit
-            ' checked in validar.
-            lblSaldo.moneda = total_factura - pagado + m_linea.monto
+            ' The balance shown while editing includes the line being edited when it is on this
+            ' invoice, matching the limit checked in validar.
+            lblSaldo.moneda = total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0)
         End If
         lblFecha.fecha = _compra.fecha_emision
     End Sub
@@ -253,7 +254,7 @@ Public Class EditarLineasNotaCompra
         Else
             ' This uses the same add-back as the edit branch of calcular_subtotal, so a line can
             ' keep or lower its own amount without tripping the balance check.
-            If txtPago.Numero > total_factura - pagado + m_linea.monto Then
+            If txtPago.Numero > total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0) Then
                 MessageBox.Show(String.Format("El pago no puede ser mayor al saldo de la factura."),
                                  Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtPago.Focus()

@@ -1308,6 +1308,41 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Linea_de_nota_de_proveedor_pasada_a_otra_compra_no_supera_su_saldo()
+        Dim nit = unico("NS")
+        Dim c = nuevaCompra(nit:=nit, monto:=560)
+        Dim otra = nuevaCompra(nit:=nit, monto:=100)
+        Dim n As New NotaCompra
+        n.tipo_documento = TiposDocumento.NotaCreditoCompra
+        n.numero = unico("NC")
+        n.nit = nit
+        n.nombre = "PROVEEDOR"
+        n.emision = hoy
+        n.fecha_contable = hoy
+        n.iva = 0.12D
+        n.insert()
+        Dim l As New LineaNotaCompra
+        l.nota_compra = n.id
+        l.compra = c.id
+        l.monto = 112
+        l.insert()
+
+        Using f As New Gui.EditarLineasNotaCompra(New NotaCompra(n.id), True)
+            f.Show()
+            Dim grid = ctl(Of DataGridView)(f, "dgvLineas")
+            grid.Rows(0).Selected = True
+            llamar(f, "editar_linea")
+            ' The line moves to the other purchase, whose balance is 100.
+            ctl(Of ComboBox)(f, "cbbCodigo").SelectedValue = otra.id
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtPago").Numero = 150
+            Dim mensajes = conMensajes(Sub() llamar(f, "guardar"))
+            Assert.Contains(mensajes, Function(m) m.Contains("mayor al saldo de la factura"))
+        End Using
+        Assert.Equal(c.id, CInt(sql("SELECT compra FROM lineas_notas_compras WHERE nota_compra = @p0", n.id)))
+        Assert.Equal(112D, CDec(sql("SELECT monto FROM lineas_notas_compras WHERE nota_compra = @p0", n.id)))
+    End Sub
+
+    <Fact>
     Public Sub Categoria_de_servicio_agregada_queda_seleccionada_en_la_lista()
         Dim servicio = CInt(sql("INSERT INTO productos (codigo, nombre, precio, lleva_inventario) VALUES (@p0, @p1, 10, false) RETURNING id", unico("S"), unico("Servicio ")))
         ' Another category comes first in the list.
