@@ -188,6 +188,8 @@ Public Class EditarCompra
             ' period can be selected in it.
             actualizar_periodos_iva()
             cbbPeriodoIva.SelectedValue = m_compra.fecha_contable
+            ' An import document lists the import VAT books, as actualizar_iva binds them for its type.
+            If .tipo_documento = TiposDocumento.PolizaImportacion Then cbbLibroIva.DataSource = LibroIva.importaciones
             cbbLibroIva.SelectedValue = m_compra.libro_iva
             txtSerie.Text = .serie
             txtNumero.Text = .numero

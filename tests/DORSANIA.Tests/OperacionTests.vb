@@ -238,6 +238,21 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Poliza_de_importacion_guardada_abre_con_los_libros_de_importacion()
+        Dim c = nuevaCompra(tipo:=TiposDocumento.PolizaImportacion)
+        sql("UPDATE compras SET libro_iva = 5 WHERE id = @p0", c.id)
+        Using f As New Gui.EditarCompra(c.id)
+            f.Show()
+            ' The same books a new import document is offered.
+            Dim libros = ctl(Of ComboBox)(f, "cbbLibroIva")
+            Assert.Equal(LibroIva.importaciones().Rows.Cast(Of DataRow).Select(Function(r) CInt(r("id"))),
+                         Enumerable.Range(0, libros.Items.Count).Select(Function(i) CInt(CType(libros.Items(i), DataRowView)("id"))))
+            Assert.Equal(5, CInt(libros.SelectedValue))
+            conMensajes(Sub() f.Close(), si:=False)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Descuento_general_rebaja_las_lineas_y_cero_lo_deshace()
         Dim c = nuevaCompra()
         linea(c, producto(unico("D")), 1, 200)
