@@ -1251,6 +1251,21 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Linea_de_compra_con_cantidad_cero_deja_el_precio_al_cambiar_el_subtotal()
+        Dim c = nuevaCompra()
+        producto(unico("Z"))
+        Using f As New Gui.EditarLineasCompra(New Compra(c.id))
+            f.Show()
+            Dim precio = ctl(Of General.Controles.TextBoxDecimal)(f, "txtPrecio")
+            precio.Numero = 12.5D
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtCantidad").Numero = 0
+            ctl(Of General.Controles.TextBoxDecimal)(f, "txtSubtotal").Numero = 50
+            llamar(f, "txtSubtotal_Validated", f, EventArgs.Empty)
+            Assert.Equal(12.5D, precio.Numero)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Linea_de_compra_editada_guarda_la_unidad_en_que_se_compro()
         Dim c = nuevaCompra()
         Dim p = producto(unico("U"))
