@@ -9,6 +9,7 @@ Public Class EditarCompra
     Inherits FormEdicion
     Private m_compra As Compra
     Private nit_modificado As Boolean
+    Private guardado As Boolean
 
     Public Sub New(Optional ByVal id As Integer = Integer.MinValue)
         MyBase.New()
@@ -403,6 +404,7 @@ Public Class EditarCompra
         End If
     End Function
     Protected Overrides Sub guardar()
+        guardado = False
         m_compra.es_compra = True
         If comprobar_datos() = False Then Exit Sub
 
@@ -417,6 +419,7 @@ Public Class EditarCompra
             Else
                 m_compra.update()
             End If
+            guardado = True
 
             ' Totals are reloaded after saving so the labels show the stored amounts.
             m_compra.actualizarMonto()
@@ -645,7 +648,7 @@ Public Class EditarCompra
     End Sub
     Private Sub btnGuardarNuevo_Click(sender As Object, e As EventArgs) Handles btnGuardarNuevo.Click
         guardar()
-        nuevo()
+        If guardado Then nuevo()
     End Sub
     Private Sub cbbCategoria_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbbCategoria.SelectedIndexChanged
         If inicializado = False Then Exit Sub

@@ -238,6 +238,25 @@ Public Class OperacionTests
     End Sub
 
     <Fact>
+    Public Sub Compra_repetida_con_guardar_y_nuevo_se_queda_en_pantalla()
+        Dim c = nuevaCompra()
+        Using f As New Gui.EditarCompra()
+            f.Show()
+            ctl(Of TextBox)(f, "txtNit").Text = c.nit
+            ctl(Of TextBox)(f, "txtNombre").Text = c.nombre
+            ctl(Of TextBox)(f, "txtSerie").Text = c.serie
+            ctl(Of TextBox)(f, "txtNumero").Text = c.numero
+            ctl(Of TextBox)(f, "txtDescripcion").Text = "Repetida"
+            Dim mensajes = conMensajes(Sub() llamar(f, "btnGuardarNuevo_Click", f, EventArgs.Empty))
+            Assert.Contains(mensajes, Function(m) m.Contains("El número ya existe"))
+            ' The refused document stays on screen to be corrected.
+            Assert.Equal(c.numero, ctl(Of TextBox)(f, "txtNumero").Text)
+            Assert.Equal("Repetida", ctl(Of TextBox)(f, "txtDescripcion").Text)
+            conMensajes(Sub() f.Close(), si:=False)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Poliza_de_importacion_guardada_abre_con_los_libros_de_importacion()
         Dim c = nuevaCompra(tipo:=TiposDocumento.PolizaImportacion)
         sql("UPDATE compras SET libro_iva = 5 WHERE id = @p0", c.id)
