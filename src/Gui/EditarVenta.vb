@@ -1195,7 +1195,7 @@ Public Class EditarVenta
     ''' </summary>
     Private Sub actualizar() Handles f_lineas.Actualizado, f_devoluciones.Actualizado
         actualizar_totales()
-        lblVuelto.moneda = m_venta.get_vuelto(txtEfectivo.Numero, m_venta.pago_efectivo)
+        lblVuelto.moneda = m_venta.get_vuelto(txtPagoVuelto.Numero, m_venta.pago_efectivo)
         lineas_modificadas = True
         OnActualizado(m_venta.id)
     End Sub

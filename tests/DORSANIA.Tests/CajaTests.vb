@@ -428,6 +428,9 @@ Public Class CajaTests
             Dim recibido As Object = ctl(Of Object)(f, "txtPagoVuelto")
             recibido.Numero = 150D
             llamar(f, "txtPagoVuelto_Validated", f, EventArgs.Empty)
+            ' A later update from the lines window keeps the change of what was tendered.
+            llamar(f, "actualizar")
+            Assert.Equal(50D.ToString(Constantes.FMoneda), ctl(Of Control)(f, "lblVuelto").Text)
             conMensajes(Sub() llamar(f, "guardar"))
             Dim lineas = ctl(Of Form)(f, "f_lineas")
             If lineas IsNot Nothing Then lineas.Close()
