@@ -1294,7 +1294,9 @@ Public Class EditarVenta
                                                                            Application.ProductName, MessageBoxButtons.OKCancel, _
                                                                            MessageBoxIcon.Question) Then
                 ' Checking this fires chkImpreso_CheckedChanged, which sets m_venta.impresa and
-                ' locks the form before saving or certifying.
+                ' locks the form before saving or certifying. A failed certification puts the mark
+                ' back as it was.
+                Dim impresa As Boolean = m_venta.impresa
                 chkImpreso.Checked = True
 
                 Dim serie As SerieVenta
@@ -1335,6 +1337,7 @@ Public Class EditarVenta
                         m_venta.certificarFEL(nitValidado.tipo)
                     Catch ex As VentaFelException
                         MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        chkImpreso.Checked = impresa
                         Exit Sub
                     Finally
                         ' Runs even when certification fails, so open line and return windows

@@ -89,6 +89,8 @@ Partial Public Class EditarVentaOperacion
             End If
         End If
 
+        ' A failed certification puts the printed mark back as it was.
+        Dim impresa As Boolean = m_venta.impresa
         chkImpreso.Checked = True
 
         Dim serie As SerieVenta = m_venta.ref_serie
@@ -133,6 +135,7 @@ Partial Public Class EditarVentaOperacion
                 mostrar_datos_fel()
             Catch ex As VentaFelException
                 MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                chkImpreso.Checked = impresa
                 Exit Sub
             Finally
                 If Utilidades.se_puede_abrir(f_lineas) Then f_lineas.permitidoEditar(False)

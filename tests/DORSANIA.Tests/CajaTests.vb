@@ -781,6 +781,30 @@ Public Class CajaTests
         Assert.False(New Venta(mala.id).certificada(True))
     End Sub
 
+    ''' <summary>
+    ''' Printing a sale of an electronic series whose certification fails leaves it unprinted, in
+    ''' Caja (EditarVenta) and in Operación (EditarVentaOperacion), also when it is saved afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_electronica_que_no_se_certifica_al_imprimir_no_queda_impresa()
+        certificador(Fel.Certificadores.Ecofactura)
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), "1234567-8", lineas:={{1D, 10D, 0D}})
+        Using f As New Gui.EditarVenta(v.fecha_emision, v.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            conMensajes(Sub() llamar(f, "imprimir"))
+            Assert.False(ctl(Of Venta)(f, "m_venta").impresa)
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Assert.False(CBool(sql("SELECT impresa FROM ventas WHERE id = @p0", v.id)))
+        Using f As New Gui.EditarVentaOperacion(v.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            conMensajes(Sub() llamar(f, "imprimir"))
+            Assert.False(ctl(Of Venta)(f, "m_venta").impresa)
+            conMensajes(Sub() llamar(f, "guardar"))
+        End Using
+        Assert.False(CBool(sql("SELECT impresa FROM ventas WHERE id = @p0", v.id)))
+    End Sub
+
     <Fact>
     Public Sub Venta_certificada_se_imprime_a_pdf_y_se_envia_por_correo()
         certificador(Fel.Certificadores.Digifact)
