@@ -1537,8 +1537,9 @@ Public Class Venta
         End If
 
         ' With requerir_proyecto_en_ventas set, the sale needs project lines. lineas reads the
-        ' saved lineas_ventas_proyectos rows for the current id.
-        If Sesion.parametros.requerir_proyecto_en_ventas And lineas.Rows.Count = 0 Then
+        ' saved lineas_ventas_proyectos rows for the current id, so a sale without an id yet, whose
+        ' project lines can only be saved after it, is held to it on update.
+        If Sesion.parametros.requerir_proyecto_en_ventas And id > 0 And lineas.Rows.Count = 0 Then
             Throw New Exception("Debe asignar la venta a algún proyecto, en el menú Editar -> Detalle Proyectos")
         End If
 
@@ -1571,7 +1572,7 @@ Public Class Venta
             Throw New MesCerradoException()
         End If
 
-        If Sesion.parametros.requerir_proyecto_en_ventas And lineas.Rows.Count = 0 Then
+        If Sesion.parametros.requerir_proyecto_en_ventas And id > 0 And lineas.Rows.Count = 0 Then
             Throw New Exception("Debe asignar la venta a algún proyecto, en el menú Editar -> Detalle Proyectos")
         End If
 

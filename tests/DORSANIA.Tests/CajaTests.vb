@@ -287,6 +287,34 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
+    ''' With projects required in sales, a sale with its projects is duplicated with them, and a
+    ''' sale made in EditarVentaOperacion is saved before its projects can be split.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_con_proyectos_requeridos_se_duplica_y_se_crea()
+        Dim s = nuevaSerie("T")
+        Dim v = nuevaVenta(diaLibre(), s, lineas:={{1D, 40D, 0D}})
+        Dim proyecto = nuevoProyecto("CENTRO")
+        sql("INSERT INTO lineas_ventas_proyectos (venta, proyecto, monto) VALUES (@p0, @p1, 40)", v.id, proyecto)
+        sql("UPDATE parametros SET requerir_proyecto_en_ventas = true")
+        Sesion.recargarParametros()
+        v.crear_siguiente(True)
+        Dim nueva = CInt(sql("SELECT id FROM ventas WHERE serie_id = @p0 AND numero = '000002'", s.id))
+        Assert.Equal(proyecto, CInt(sql("SELECT proyecto FROM lineas_ventas_proyectos WHERE venta = @p0", nueva)))
+        Sesion.ultimaSerieVenta = s.id
+        Using f As New Gui.EditarVentaOperacion()
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of Control)(f, "txtNit").Text = "CF"
+            ctl(Of Control)(f, "txtNombre").Text = "ANA PEREZ"
+            ctl(Of Control)(f, "txtDireccion").Text = "CIUDAD"
+            conMensajes(Sub() llamar(f, "guardar"))
+            Assert.True(ctl(Of Venta)(f, "m_venta").id > 0)
+            Dim lineas = ctl(Of Form)(f, "f_lineas")
+            If lineas IsNot Nothing Then lineas.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Every report of the sales area (the catalog rows of reportes for its classes) runs on a day
     ''' with a sale, a receipt, a delivery and a quotation, as Gui.Reportes runs it.
     ''' </summary>
