@@ -1275,13 +1275,20 @@ Public Class EditarVenta
     Private WithEvents DetalleFactura As New PerpetuumSoft.Reporting.Components.InlineReportSlot
 
     ''' <summary>
-    ''' A sale without lines cannot print. On a cash sale whose payments differ from the total, the
-    ''' user must confirm. Unsaved edits need a second confirmation before continuing.
+    ''' A sale without lines cannot print, nor an unprinted one without projects where they are
+    ''' required, as its save would be refused after certifying. On a cash sale whose payments
+    ''' differ from the total, the user must confirm. Unsaved edits need a second confirmation
+    ''' before continuing.
     ''' </summary>
     Private Sub imprimir()
         If m_venta.total_lineas() = 0 Then
             MessageBox.Show("No puede imprimir una venta sin detalle.", Application.ProductName, _
                             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If Not m_venta.impresa And Sesion.parametros.requerir_proyecto_en_ventas And m_venta.cantidad_lineas_proyectos = 0 Then
+            MessageBox.Show("No ha asociado proyectos a la venta. Antes de imprimir debe asociar al menos uno.", _
+                            Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 

@@ -833,6 +833,25 @@ Public Class CajaTests
         Assert.False(CBool(sql("SELECT impresa FROM ventas WHERE id = @p0", v.id)))
     End Sub
 
+    ''' <summary>
+    ''' With projects required in sales, Caja doesn't print a sale without projects: it is neither
+    ''' certified nor marked printed, as its save would be refused.
+    ''' </summary>
+    <Fact>
+    Public Sub Venta_de_caja_sin_los_proyectos_requeridos_no_se_certifica_al_imprimir()
+        certificador(Fel.Certificadores.Digifact)
+        Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), lineas:={{1D, 10D, 0D}})
+        sql("UPDATE parametros SET requerir_proyecto_en_ventas = true")
+        Sesion.recargarParametros()
+        Using f As New Gui.EditarVenta(v.fecha_emision, v.id)
+            llamar(f, "OnLoad", EventArgs.Empty)
+            Assert.Contains("No ha asociado proyectos", conMensajes(Sub() llamar(f, "imprimir")).First())
+        End Using
+        v = New Venta(v.id)
+        Assert.False(v.certificada(True))
+        Assert.False(v.impresa)
+    End Sub
+
     <Fact>
     Public Sub Venta_certificada_se_imprime_a_pdf_y_se_envia_por_correo()
         certificador(Fel.Certificadores.Digifact)
