@@ -815,7 +815,7 @@ Public Class CajaTests
     ''' </summary>
     <Fact>
     Public Sub Venta_electronica_que_no_se_certifica_al_imprimir_no_queda_impresa()
-        certificador(Fel.Certificadores.Ecofactura)
+        certificador(Fel.Certificadores.Digifact)
         Dim v = nuevaVenta(diaLibre(), nuevaSerie("T", True), "1234567-8", lineas:={{1D, 10D, 0D}})
         Using f As New Gui.EditarVenta(v.fecha_emision, v.id)
             llamar(f, "OnLoad", EventArgs.Empty)
