@@ -147,10 +147,9 @@ Public Class EditarLineasNotaCompra
             ' This always enables the button, so limpiar disables it again for read-only windows.
             btnGuardar.Enabled = True
         Else
-            ' While editing, total_notas of the line's own invoice already counts this line, so its
-            ' stored amount is added back there. For example, 1000 - 300 + 100 (this line) - 150
-            ' typed gives 650. Another invoice chosen in the combo gets nothing added back.
-            Dim restante As Decimal = Decimal.Round(total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0) - txtPago.Numero, 2, MidpointRounding.ToEven)
+            ' While editing, monto_devuelto adds the line back to its own invoice. For example,
+            ' 1000 - 300 + 100 (this line) - 150 typed gives 650.
+            Dim restante As Decimal = Decimal.Round(total_factura - pagado + monto_devuelto() - txtPago.Numero, 2, MidpointRounding.ToEven)
             lblRestante.moneda = restante
             btnGuardar.Enabled = True
         End If
@@ -186,6 +185,14 @@ Public Class EditarLineasNotaCompra
     End Sub
 
 
+    ''' <summary>
+    ''' While editing: the edited line's stored amount when it is on the invoice chosen in the
+    ''' combo, whose total_notas already counts it; nothing on another invoice.
+    ''' </summary>
+    Private Function monto_devuelto() As Decimal
+        Return If(m_linea.compra = _compra.id, m_linea.monto, 0D)
+    End Function
+
     Private Sub calculos()
         ' total_factura and pagado are refreshed only here, and validar and calcular_subtotal read
         ' whatever the last selected invoice left in them.
@@ -199,7 +206,7 @@ Public Class EditarLineasNotaCompra
         Else
             ' The balance shown while editing includes the line being edited when it is on this
             ' invoice, matching the limit checked in validar.
-            lblSaldo.moneda = total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0)
+            lblSaldo.moneda = total_factura - pagado + monto_devuelto()
         End If
         lblFecha.fecha = _compra.fecha_emision
     End Sub
@@ -254,7 +261,7 @@ Public Class EditarLineasNotaCompra
         Else
             ' This uses the same add-back as the edit branch of calcular_subtotal, so a line can
             ' keep or lower its own amount without tripping the balance check.
-            If txtPago.Numero > total_factura - pagado + If(m_linea.compra = _compra.id, m_linea.monto, 0) Then
+            If txtPago.Numero > total_factura - pagado + monto_devuelto() Then
                 MessageBox.Show(String.Format("El pago no puede ser mayor al saldo de la factura."),
                                  Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtPago.Focus()
