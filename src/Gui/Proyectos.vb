@@ -1408,14 +1408,15 @@ Partial Public Class Proyectos
 
     ''' <summary>
     ''' Reloads without keeping the selection, selects exactly the rows whose ids are in ids, then
-    ''' scrolls to the first of them.
+    ''' scrolls to the first of them. Where the search or the list view hides them all, nothing is
+    ''' selected or scrolled to.
     ''' </summary>
     Private Sub actualizado(ids As List(Of Integer)) Handles f_duplicar.Actualizado
         cargar_lista(False)
         For Each row As DataGridViewRow In dgvLista.Rows
             row.Selected = ids.Contains(nz_integer(row.Cells("id").Value))
         Next
-        Me.dgvLista.FirstDisplayedScrollingRowIndex = Me.dgvLista.SelectedRows(0).Index
+        If dgvLista.SelectedRows.Count > 0 Then Me.dgvLista.FirstDisplayedScrollingRowIndex = Me.dgvLista.SelectedRows(0).Index
     End Sub
 
     ''' <summary>

@@ -1048,7 +1048,8 @@ Public Class BancosProyectosTests
 
     ''' <summary>
     ''' DuplicarProyectos copies each project under its new code and dates, with its budget and
-    ''' contracts, and the original points to the copy.
+    ''' contracts, and the original points to the copy. Duplicated from Proyectos under a code its
+    ''' search hides, the list stays filtered with nothing selected.
     ''' </summary>
     <Fact>
     Public Sub Duplicar_copia_presupuesto_y_contratos()
@@ -1063,6 +1064,25 @@ Public Class BancosProyectosTests
         Assert.Equal(New Date(2021, 1, 15), CDate(sql("SELECT fecha_emision FROM contratos WHERE proyecto = @p0", nuevo)))
         Assert.Equal(80D, CDec(sql("SELECT sum(costo) FROM lineas_presupuestos_proyecto WHERE proyecto = @p0", nuevo)))
         Assert.Throws(Of DORSANIA.Exception)(Sub() Dal.Pg.Query.scalar(String.Format("SELECT duplicar_proyecto({0}, '', NULL, '2021-01-01', NULL)", p.id)))
+        Using f As New Gui.Proyectos()
+            f.Show()
+            ctl(Of TextBox)(f, "txtBuscar").Text = "DU-2021"
+            Dim grid = ctl(Of DataGridView)(f, "dgvLista")
+            grid.ClearSelection()
+            grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = nuevo).Selected = True
+            llamar(f, "DuplicarToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Dim d = Application.OpenForms.OfType(Of Gui.DuplicarProyectos)().Single()
+            Dim fila = ctl(Of DataGridView)(d, "dgvLineas").Rows(0)
+            fila.Cells("codigo_nuevo").Value = "DU-2022"
+            fila.Cells("descripcion_nueva").Value = "Otra renovación"
+            fila.Cells("inicio_nuevo").Value = New Date(2022, 1, 1)
+            fila.Cells("vence_nuevo").Value = New Date(2022, 12, 31)
+            llamar(d, "btnGuardar_Click", Nothing, EventArgs.Empty)
+            Assert.True(d.IsDisposed)
+            Assert.Equal(CInt(sql("SELECT id FROM proyectos WHERE codigo = 'DU-2022'")), New Proyecto(nuevo).siguiente)
+            Assert.Equal({nuevo}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("id").Value)))
+            Assert.Empty(grid.SelectedRows)
+        End Using
     End Sub
 
     ''' <summary>
