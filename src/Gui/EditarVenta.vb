@@ -1144,9 +1144,9 @@ Public Class EditarVenta
             Dim serie As SerieVenta
             serie = m_venta.ref_serie
 
-            ' A series warehouse of 0 or more is pushed into the combo, which then updates
-            ' m_venta.bodega through its own handler.
-            If serie.bodega >= 0 Then cbbBodega.SelectedValue = serie.bodega
+            ' A series warehouse greater than 0 is pushed into the combo, which then updates
+            ' m_venta.bodega through its own handler. Otherwise the chosen warehouse stays.
+            If serie.bodega > 0 Then cbbBodega.SelectedValue = serie.bodega
         End If
     End Sub
     Private Sub btnAnticipos_Click(sender As Object, e As EventArgs) Handles btnAnticipos.Click
