@@ -481,8 +481,8 @@ Namespace Gui
                 cbbLibroIva.SelectedValue = m_venta.libro_iva
                 txtNumero.Text = m_venta.numero
                 Dim dr_serie_actual As SerieVenta = m_venta.ref_serie
-                ' The warehouse is changed only when the series defines one (0 or more).
-                If dr_serie_actual.bodega >= 0 Then cbbBodega.SelectedValue = dr_serie_actual.bodega
+                ' The warehouse is changed only when the series defines one (greater than 0).
+                If dr_serie_actual.bodega > 0 Then cbbBodega.SelectedValue = dr_serie_actual.bodega
                 mostrar_datos_fel()
             End If
         End Sub

@@ -471,8 +471,8 @@ Public Class CajaTests
     End Sub
 
     ''' <summary>
-    ''' Choosing a series set to warehouse 0 keeps the warehouse the user chose in Caja
-    ''' (EditarVenta), as a new sale does for such a series.
+    ''' Choosing a series set to warehouse 0 keeps the warehouse the user chose, in Caja
+    ''' (EditarVenta) and in Operación (EditarVentaOperacion), as a new sale does for such a series.
     ''' </summary>
     <Fact>
     Public Sub Venta_que_cambia_a_una_serie_de_bodega_0_conserva_la_bodega_elegida()
@@ -481,6 +481,13 @@ Public Class CajaTests
         Dim b = CInt(sql("INSERT INTO bodegas (nombre) VALUES (@p0) RETURNING id", unico("BODEGA ")))
         Sesion.ultimaSerieVenta = s.id
         Using f As New Gui.EditarVenta(diaLibre())
+            llamar(f, "OnLoad", EventArgs.Empty)
+            ctl(Of ComboBox)(f, "cbbBodega").SelectedValue = b
+            ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = principal.id
+            Assert.Equal(principal.serie, ctl(Of Venta)(f, "m_venta").serie)
+            Assert.Equal(b, ctl(Of Venta)(f, "m_venta").bodega)
+        End Using
+        Using f As New Gui.EditarVentaOperacion()
             llamar(f, "OnLoad", EventArgs.Empty)
             ctl(Of ComboBox)(f, "cbbBodega").SelectedValue = b
             ctl(Of ComboBox)(f, "cbbSerie").SelectedValue = principal.id
