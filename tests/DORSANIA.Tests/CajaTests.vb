@@ -1056,6 +1056,20 @@ Public Class CajaTests
         Assert.True(n.es_electronica)
     End Sub
 
+    ''' <summary>A credit note to the final consumer in the series, with its next number; not inserted.</summary>
+    Private Shared Function notaDeCredito(serie As String, emision As Date) As NotaVenta
+        Dim n As New NotaVenta()
+        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        n.serie = serie
+        n.numero = NotaVenta.siguiente(serie)
+        n.emision = emision
+        n.iva = 0.12D
+        n.nit = "CF"
+        n.nombre = "CONSUMIDOR FINAL"
+        n.direccion = "CIUDAD"
+        Return n
+    End Function
+
     Private Shared Function notaElectronica(fecha As Date, ParamArray lineas() As Tuple(Of Integer, Decimal)) As NotaVenta
         Dim s As New SerieVenta()
         s.serie = unico("N")
@@ -1065,15 +1079,7 @@ Public Class CajaTests
         s.lineas = 1000
         s.inactiva = False
         s.insert()
-        Dim n As New NotaVenta()
-        n.tipo_documento = TiposDocumento.NotaCreditoVenta
-        n.serie = s.serie
-        n.numero = NotaVenta.siguiente(s.serie)
-        n.emision = fecha
-        n.iva = 0.12D
-        n.nit = "CF"
-        n.nombre = "CONSUMIDOR FINAL"
-        n.direccion = "CIUDAD"
+        Dim n = notaDeCredito(s.serie, fecha)
         n.concepto = "DEVOLUCIÓN DE MERCADERÍA"
         n.insert()
         For Each l In lineas
@@ -1127,15 +1133,7 @@ Public Class CajaTests
             .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
         s.insert()
         sql("UPDATE series SET formato = '<Report Name=""nota""/>' WHERE id = @p0", s.id)
-        Dim n As New NotaVenta()
-        n.tipo_documento = TiposDocumento.NotaCreditoVenta
-        n.serie = s.serie
-        n.numero = NotaVenta.siguiente(s.serie)
-        n.emision = diaLibre()
-        n.iva = 0.12D
-        n.nit = "CF"
-        n.nombre = "CONSUMIDOR FINAL"
-        n.direccion = "CIUDAD"
+        Dim n = notaDeCredito(s.serie, diaLibre())
         n.insert()
         sql("INSERT INTO lineas_notas_ventas (nota_venta, venta, monto) VALUES (@p0, @p1, 25)", n.id, nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}}).id)
         Using f As New Gui.EditarNotaVenta(n.id)
@@ -1214,15 +1212,7 @@ Public Class CajaTests
             .tipo_documento = TiposDocumento.NotaCreditoVenta, .es_electronica = False, .lineas = 10, .inactiva = False}
         s.insert()
         Dim v = nuevaVenta(diaLibre(), nuevaSerie("T"), lineas:={{1D, 100D, 0D}})
-        Dim n As New NotaVenta()
-        n.tipo_documento = TiposDocumento.NotaCreditoVenta
-        n.serie = s.serie
-        n.numero = NotaVenta.siguiente(s.serie)
-        n.emision = diaLibre()
-        n.iva = 0.12D
-        n.nit = "CF"
-        n.nombre = "CONSUMIDOR FINAL"
-        n.direccion = "CIUDAD"
+        Dim n = notaDeCredito(s.serie, diaLibre())
         n.cliente = nuevoCliente("RAQUEL")
         n.insert()
         sql("INSERT INTO lineas_notas_ventas (nota_venta, venta, monto) VALUES (@p0, @p1, 25)", n.id, v.id)
@@ -1245,16 +1235,8 @@ Public Class CajaTests
     Public Sub Nota_de_credito_cargada_conserva_su_fecha_contable()
         abrirAño(2003)
         sql("DELETE FROM meses_abiertos WHERE annio = 2003 AND mes = 6")
-        Dim n As New NotaVenta()
-        n.tipo_documento = TiposDocumento.NotaCreditoVenta
-        n.serie = unico("P")
-        n.numero = NotaVenta.siguiente(n.serie)
-        n.emision = New Date(2003, 6, 30)
+        Dim n = notaDeCredito(unico("P"), New Date(2003, 6, 30))
         n.fecha_contable = New Date(2003, 7, 1)
-        n.iva = 0.12D
-        n.nit = "CF"
-        n.nombre = "CONSUMIDOR FINAL"
-        n.direccion = "CIUDAD"
         n.insert()
         Dim cargada As New NotaVenta(n.id)
         Assert.Equal(New Date(2003, 6, 30), cargada.emision)
@@ -1268,16 +1250,8 @@ Public Class CajaTests
     ''' </summary>
     <Fact>
     Public Sub Nota_de_credito_cargada_conserva_su_marca_fiscal()
-        Dim n As New NotaVenta()
-        n.tipo_documento = TiposDocumento.NotaCreditoVenta
+        Dim n = notaDeCredito(unico("P"), diaLibre())
         n.fiscal = False
-        n.serie = unico("P")
-        n.numero = NotaVenta.siguiente(n.serie)
-        n.emision = diaLibre()
-        n.iva = 0.12D
-        n.nit = "CF"
-        n.nombre = "CONSUMIDOR FINAL"
-        n.direccion = "CIUDAD"
         n.insert()
         Assert.False(CBool(sql("SELECT fiscal FROM notas_ventas WHERE id = @p0", n.id)))
         Assert.False(New NotaVenta(n.id).fiscal)

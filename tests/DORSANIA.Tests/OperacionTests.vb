@@ -72,6 +72,25 @@ Public Class OperacionTests
         Return c
     End Function
 
+    ''' <summary>A supplier credit note of the day, inserted, with one line of monto on compra.</summary>
+    Private Shared Function notaDeProveedor(nit As String, compra As Compra, monto As Decimal) As NotaCompra
+        Dim n As New NotaCompra
+        n.tipo_documento = TiposDocumento.NotaCreditoCompra
+        n.numero = unico("NC")
+        n.nit = nit
+        n.nombre = "PROVEEDOR"
+        n.emision = hoy
+        n.fecha_contable = hoy
+        n.iva = 0.12D
+        n.insert()
+        Dim l As New LineaNotaCompra
+        l.nota_compra = n.id
+        l.compra = compra.id
+        l.monto = monto
+        l.insert()
+        Return n
+    End Function
+
     Private Shared Sub linea(compra As Compra, idProducto As Integer, cantidad As Decimal, monto As Decimal)
         Dim l As New LineaCompra(Integer.MinValue)
         l.idRelacion = compra.id
@@ -482,20 +501,7 @@ Public Class OperacionTests
         lp.debe = 100
         lp.insert()
 
-        Dim n As New NotaCompra
-        n.tipo_documento = TiposDocumento.NotaCreditoCompra
-        n.numero = unico("NC")
-        n.nit = nit
-        n.nombre = "PROVEEDOR"
-        n.emision = hoy
-        n.fecha_contable = hoy
-        n.iva = 0.12D
-        n.insert()
-        Dim l As New LineaNotaCompra
-        l.nota_compra = n.id
-        l.compra = c.id
-        l.monto = 112
-        l.insert()
+        Dim n = notaDeProveedor(nit, c, 112)
 
         n = New NotaCompra(n.id)
         Assert.Equal(112D, n.monto)
@@ -1327,20 +1333,7 @@ Public Class OperacionTests
     Public Sub Linea_de_nota_de_proveedor_editada_deja_a_la_nota_el_monto_nuevo()
         Dim nit = unico("NE")
         Dim c = nuevaCompra(nit:=nit, monto:=560)
-        Dim n As New NotaCompra
-        n.tipo_documento = TiposDocumento.NotaCreditoCompra
-        n.numero = unico("NC")
-        n.nit = nit
-        n.nombre = "PROVEEDOR"
-        n.emision = hoy
-        n.fecha_contable = hoy
-        n.iva = 0.12D
-        n.insert()
-        Dim l As New LineaNotaCompra
-        l.nota_compra = n.id
-        l.compra = c.id
-        l.monto = 112
-        l.insert()
+        Dim n = notaDeProveedor(nit, c, 112)
 
         Dim nota As New NotaCompra(n.id)
         Using f As New Gui.EditarLineasNotaCompra(nota, True)
@@ -1361,20 +1354,7 @@ Public Class OperacionTests
         Dim nit = unico("NS")
         Dim c = nuevaCompra(nit:=nit, monto:=560)
         Dim otra = nuevaCompra(nit:=nit, monto:=100)
-        Dim n As New NotaCompra
-        n.tipo_documento = TiposDocumento.NotaCreditoCompra
-        n.numero = unico("NC")
-        n.nit = nit
-        n.nombre = "PROVEEDOR"
-        n.emision = hoy
-        n.fecha_contable = hoy
-        n.iva = 0.12D
-        n.insert()
-        Dim l As New LineaNotaCompra
-        l.nota_compra = n.id
-        l.compra = c.id
-        l.monto = 112
-        l.insert()
+        Dim n = notaDeProveedor(nit, c, 112)
 
         Using f As New Gui.EditarLineasNotaCompra(New NotaCompra(n.id), True)
             f.Show()
